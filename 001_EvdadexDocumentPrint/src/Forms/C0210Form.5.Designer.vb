@@ -1,0 +1,71 @@
+Namespace Forms
+Partial Class C0210Form
+    Inherits ApplicationBaseForm
+
+    Friend WithEvents MeisaiTabControl As System.Windows.Forms.TabControl
+    Friend WithEvents HyodaiTabPage As System.Windows.Forms.TabPage
+    Friend WithEvents UtiwakeTabPage As System.Windows.Forms.TabPage
+    Friend WithEvents TikuLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KosyuComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
+    Friend WithEvents KosyuLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KojiGenbaTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents KojiNameTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents KojiNbrTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents KojiGenbaLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KojiNameLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KojiNbrLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents EffectDateLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents TosyoHenkoComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
+    Friend WithEvents SyohiZeiLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents Per0LabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents SyohiZeiTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents ImageUpLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents HosyoHohoComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
+    Friend WithEvents HosyoHohoLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KiriageCheckBoxEx As Ajc.Standard.Controls.CheckBoxEx
+    Friend WithEvents MeterLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents TeityoTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents TeityoLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents JikiHoseiTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents Per2LabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents JikiHoseiLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents Per1LabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents MaeKinRituTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents MaeKinRituLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents HatKikanComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
+    Friend WithEvents HatKikanLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents TikuHoseiComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
+    Friend WithEvents TikuHoseiLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents ImageUpComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
+    Friend WithEvents KetaLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KosyuLevelComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
+    Friend WithEvents KosyuLevelLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KosyuSuComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
+    Friend WithEvents KosyuSuLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KeihiRituHoseiCheckBoxEx As Ajc.Standard.Controls.CheckBoxEx
+    Friend WithEvents LabelEx1 As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KeihiRituTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents KeihiRituLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents Hen1LabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents Tou1LabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KeihiRituHoseiLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents KojiDataGridViewEx As Ajc.Standard.Controls.DataGridViewEx
+    Friend WithEvents KyotuKasetuHenTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents KyotuKasetuTouTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents KyotuKasetuLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents ImageUpKeiLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents ImageUpKeiHenTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents ImageUpKeiTouTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents GenbaKanriHenTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents GenbaKanriTouTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents GenbaKanriLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents IppanKanriHenTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents IppanKanriTouTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents IppanKanriLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents PrintDetailGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents GyoAddressLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents GyoNameLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents Atena1LabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents Atena0LabelEx As Ajc.Standard.Controls.LabelEx
+End Class
+End Namespace

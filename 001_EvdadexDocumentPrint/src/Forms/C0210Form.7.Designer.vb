@@ -1,0 +1,70 @@
+Namespace Forms
+Partial Class C0210Form
+    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+
+    Friend WithEvents ReferenceButton As Button
+    Friend WithEvents CloseButton As Button
+    Friend WithEvents PrintButton As Button
+    Friend WithEvents DelButton As Button
+    Friend WithEvents SaveButton As Button
+    Friend WithEvents RefButton As Button
+    Friend WithEvents NewButton As Button
+    Friend WithEvents TikuLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KetaLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents DateTimePickerEx1 As Tortalix.Standard.Controls.DateTimePickerEx
+    Friend WithEvents LabelEx2 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents MarumeGroupBox As GroupBox
+    Friend WithEvents ImageUpGroupBox As GroupBox
+    Friend WithEvents HalfRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents AllRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents DayOffHenComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents DayOffTouComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents LabelEx3 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherGroupBox As GroupBox
+    Friend WithEvents OtherGenKaizenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherGenKaizenLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen39LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherEizenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents Yen33LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherGijyutuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents Yen38LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherEkimuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents Yen32LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherAnzenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents Yen37LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherJyunbiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents Yen31LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherUnpanTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherEizenLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherEkimuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherJyunbiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherGijyutuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherAnzenLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherUnpanLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen40LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherKeihiGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherKeihiGaiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen34LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherSyobunTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherSyobunLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen35LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherGenGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherGenGaiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen42LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherIkkatuKeijoTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherIkkatuKeijoLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen41LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherSikyuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherSikyuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents LabelEx11 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen8LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TyokuSikyuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents TyokuSikyuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen5LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TyokuGenIppanGaiLabelExTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents TyokuGenIppanGaiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TyokuMusyoTaiyoKikaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents TyokuMusyoTaiyoKikaiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TyokuAllTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+End Class
+End Namespace

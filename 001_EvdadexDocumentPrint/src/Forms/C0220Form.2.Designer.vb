@@ -1,0 +1,71 @@
+Namespace Forms
+Partial Class C0220Form
+    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+
+    Friend WithEvents HeaderPanel As System.Windows.Forms.Panel
+    Friend WithEvents CloseButton As System.Windows.Forms.Button
+    Friend WithEvents PrintButton As System.Windows.Forms.Button
+    Friend WithEvents CngExcelButton As Button
+    Friend WithEvents ReferenceButton As Button
+    Friend WithEvents AllPanel As Panel
+    Friend WithEvents AreaLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KojiNbrLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KojiPlaceLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KojiNameLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KojiPlaceTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents KojiNameTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents KojiNbrLabelEx2 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KousyuComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents KousyuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents UnitPriceAppYmdLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents FirstOrChangeComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents UnitPriceAppYmdLabelEx2 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ConsumptionTaxLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ConsumptionTaxLabelEx2 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ConsumptionTaxTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OrderOrganLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents PrintGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ExpensesCorrectionPanel As Panel
+    Friend WithEvents KojiPanel1 As Panel
+    Friend WithEvents AreaLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OrderOrganLabelEx2 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ECKojiCngTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECKojiFirstTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECKojiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ECIppanCngTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECIppanFirstTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECIppanLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ECGenbaCngTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECGenbaFirstTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECGenbaLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ECImageUpCngTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECImageUpFirstTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECImageUpLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ECKasetuHiCngTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECKasetuHiFirstTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ECKasetuHiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ChangeLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents FirstLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ExpensesCorrectionLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents DispKuraiComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents TankaRateTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OwnerNameTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents TraderAdrsTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents TraderNameTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents MarumeRadioButtonEx2 As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents MarumeRadioButtonEx1 As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents MarumeLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents DispKuraiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TankaRateLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OwnerNameLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TraderAdrsLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TraderNameLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KeisyoComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents Atena1ComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents Atena0ComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents Atena1LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Atena0LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents FormatRadioButtonEx2 As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents FormatRadioButtonEx1 As Tortalix.Standard.Controls.RadioButtonEx
+End Class
+End Namespace

@@ -1,0 +1,9 @@
+Namespace Forms
+Partial Public Class C0240Form
+    Inherits ApplicationBaseForm
+#Region " Windows フォーム デザイナーで生成されたコード "
+
+#End Region
+
+End Class
+End Namespace

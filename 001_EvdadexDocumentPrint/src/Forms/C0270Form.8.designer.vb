@@ -1,0 +1,72 @@
+Namespace Forms
+Partial Class C0270Form
+    Inherits Common.ApplicationBaseForm
+
+    Friend WithEvents KojiNbrLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KojiGenbaTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents KojiNameTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents KojiGenbaLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KojiNameLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TosyoHenkoComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents HosyoHohoComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents HosyoHohoLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents HatKikanComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents HatKikanLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Per0LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents SyohiZeiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents SyohiZeiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents EffectDateLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents MeterLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TeityoTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents TeityoLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JikiHoseiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents Per2LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JikiHoseiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Per1LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents MaeKinRituTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents MaeKinRituLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TikuHoseiComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents TikuHoseiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ImageUpComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents ImageUpLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TyokkinRakusatuRituLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TyokkinRakusatuRitTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents HeaderPanel As System.Windows.Forms.Panel
+    Friend WithEvents PrintUtiwakeButton As Button
+    Friend WithEvents ReferenceButton As Button
+    Friend WithEvents CloseButton As Button
+    Friend WithEvents PrintHyosiButton As Button
+    Friend WithEvents NewButton As Button
+    Friend WithEvents LabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KojiNbrLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KousyuComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents KousyuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents AreaLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents AreaLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TousyoRakusatuRitsuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents TousyoRakusatuRituLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents DaiLabelEx2 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KaisuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents EffectDateLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents TitleGroupBox As GroupBox
+    Friend WithEvents FirstGroupBox As GroupBox
+    Friend WithEvents NewLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents FirstLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents SekLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents HenkoGroupBox As GroupBox
+    Friend WithEvents HenNewLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents HenFirstLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents HenSekLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents DayOffGroupBox As GroupBox
+    Friend WithEvents DayOffHenComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents DayOffTouComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents ChangeDayOffLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents FirstDayOffLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KaijyoCheckBoxEx As Tortalix.Standard.Controls.CheckBoxEx
+    Friend WithEvents HenNewChokuGenIppanGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents HenNewChokuShikyuhinHiHikariLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents HenNewChokuShikyuhinHiKounyuLabelEx1LabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents HenNewChokuShikyuhinHiLabelEx1 As Tortalix.Standard.Controls.LabelEx
+End Class
+End Namespace

@@ -1,0 +1,71 @@
+Namespace Forms
+Partial Class C0290Form
+    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+
+    Friend WithEvents DayOffPanel As Panel
+    Friend WithEvents DayOffHenComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents DayOffTouComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents DayOffLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Hen1LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Tou1LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents CheckPriceCorrectionPanel As Panel
+    Friend WithEvents CpcEconomyLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcEconomyTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents CpcIkkatuLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcLumpSumTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents CpcIppanLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcIppanTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents CpcGenbaLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcGenbaTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents CpcKasetuLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcKasetuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents CpcChokuLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcChokuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents CpcEconomyLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcGItakuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcIppanLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcGenbaLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcKasetuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CpcChokuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents CheckPriceCorrectionLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents GppeiPanel As Panel
+    Friend WithEvents KyoutuKasetuGroupBox As GroupBox
+    Friend WithEvents OtherGroupBox As GroupBox
+    Friend WithEvents OtherIkkatuKeijyoLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherShikyuHinHiLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherKeihiGaiLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherGenbaKanriHiLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherShobunHiLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherSummaryLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherIkkatuKeijyoTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherShikyuHinHiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherKeihiGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherGenbaKanriHiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherShobunHiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherSummaryTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents OtherIkkatuKeijyoLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherShikyuHinHiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherKeihiGaiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherGenbaKanriHiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherShobunHiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents OtherSummaryLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoGroupBox As GroupBox
+    Friend WithEvents JigyoSikyuLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoSikyuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents JigyoSikyuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoKeihiGaiLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoKeihiGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents JigyoKeihiGaiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoGenIppanGaiLabelEx2 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoGenIppanGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents JigyoGenIppanGaiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoSonshituBoushiShisetuHiLabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoSonshituBoushiShisetuHiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents JigyoSonshituBoushiShisetuHiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ChokuKouHiGroupBox As GroupBox
+    Friend WithEvents ChokuGenIppanGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ChokuGenIppanGaiLabelEx As Tortalix.Standard.Controls.LabelEx
+End Class
+End Namespace
