@@ -1,10 +1,10 @@
-Imports Ajc.Standard.BaseClass
-Imports Ajc.Standard.Controls
-Imports Ajc.Standard.Utilities
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Constant
-Imports Ajc.Standard.Types.Collections
+Imports Tortalix.Standard.BaseClass
+Imports Tortalix.Standard.Controls
+Imports Tortalix.Standard.Utilities
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Constant
+Imports Tortalix.Standard.Types.Collections
 Imports Evdadex.Common
 Imports Evdadex.Operation
 Imports Evdadex.Common.DocumentPrint

@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports Evdadex.Operation
-Imports Ajc.Standard
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Data
+Imports Tortalix.Standard
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Data
 
 
 Partial Public Class CommonDocumentPrint

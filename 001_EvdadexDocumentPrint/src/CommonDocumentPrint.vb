@@ -4,9 +4,9 @@ Imports Evdadex.DocumentPrint.Masters.Entities
 Imports Evdadex.DocumentPrint.DataOperators
 Imports Evdadex.DocumentPrint.Definition.DocumentPrintDefinition
 Imports Evdadex.Common
-Imports Ajc.Standard
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Operation.OriginalFunctions
 Imports System.Text
 

@@ -1,18 +1,18 @@
 Imports System.Data.SqlClient
-Imports Ajc.Standard
-Imports Ajc.Standard.CommonFunctions
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
-Imports Ajc.Standard.Data.DataOperatorCollection
+Imports Tortalix.Standard
+Imports Tortalix.Standard.CommonFunctions
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
+Imports Tortalix.Standard.Data.DataOperatorCollection
 Imports Evdadex.Operation
 Imports Evdadex.Operation.OriginalFunctions
 Imports Evdadex.Common
-Imports Ajc.Standard.Controls
-Imports Ajc.Standard.Data
+Imports Tortalix.Standard.Controls
+Imports Tortalix.Standard.Data
 Imports Evdadex.DocumentPrint.Entities
 Imports Evdadex.Common.Entities
 Imports Evdadex.Common.DataOperators
-Imports Ajc.Standard.BaseClass.DataOperation
+Imports Tortalix.Standard.BaseClass.DataOperation
 Imports Evdadex.DocumentPrint.DataOperators
 
 

@@ -1,7 +1,7 @@
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Utilities
-Imports Ajc.Standard.Controls
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Utilities
+Imports Tortalix.Standard.Controls
 
 Namespace Batch
     ''' <summary>
@@ -10,7 +10,7 @@ Namespace Batch
     ''' input year.
     ''' </summary>
     Public Class DocumentPrintBatch
-        Inherits Ajc.Standard.BaseClass.Batch.ApplicationBatch
+        Inherits Tortalix.Standard.BaseClass.Batch.ApplicationBatch
 
         ''' <summary>
         ''' 帳票ID

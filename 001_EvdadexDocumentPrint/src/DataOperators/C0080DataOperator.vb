@@ -1,5 +1,5 @@
 Imports System.Configuration
-Imports Ajc.Standard.BaseClass.DataOperation
+Imports Tortalix.Standard.BaseClass.DataOperation
 
 Namespace DataOperators
 

@@ -6,9 +6,9 @@ Imports System
 Imports System.Data
 Imports System.Linq
 Imports System.Text
-Imports Ajc.Standard.Data
+Imports Tortalix.Standard.Data
 Imports Evdadex.DocumentPrint.Entities
-Imports Ajc.Standard.Logging
+Imports Tortalix.Standard.Logging
 
 
 Namespace DataOperators
@@ -18,7 +18,7 @@ Namespace DataOperators
     ''' SelectCommand, so each method resets its text and parameters before running.
     ''' </summary>
     Public Class C0210DataOperator
-        Inherits Ajc.Standard.BaseClass.DataOperation.DataOperator
+        Inherits Tortalix.Standard.BaseClass.DataOperation.DataOperator
 
 #Region " Constructors "
 
@@ -170,10 +170,10 @@ Namespace DataOperators
 
             ' Each parameter name, after its prefix, must match a placeholder in
             ' GetConstructionBreakdownCommandText.
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@ContractId", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.ContractId})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@WorkKubun", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.WorkKubun})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@TypeNbr", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.TypeNbr})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@ConstructionNumber", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.ConstructionNumber})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@ContractId", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.ContractId})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@WorkKubun", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.WorkKubun})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@TypeNbr", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.TypeNbr})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@ConstructionNumber", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.ConstructionNumber})
 
 
         End Sub
@@ -301,8 +301,8 @@ Namespace DataOperators
             ' carry @AtenaName.
             command.Parameters.Clear()
 
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@AtenaKbn", Ajc.Standard.Data.DbDataType.String) With {.Value = pKbn})
-            If Not pAtena.Equals(String.Empty) Then command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@AtenaName", Ajc.Standard.Data.DbDataType.String) With {.Value = pAtena})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@AtenaKbn", Tortalix.Standard.Data.DbDataType.String) With {.Value = pKbn})
+            If Not pAtena.Equals(String.Empty) Then command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@AtenaName", Tortalix.Standard.Data.DbDataType.String) With {.Value = pAtena})
 
         End Sub
 
@@ -353,9 +353,9 @@ Namespace DataOperators
 
             command.Parameters.Clear()
 
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@AtenaKbn", Ajc.Standard.Data.DbDataType.String) With {.Value = pKbn})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@AtenaNbr", Ajc.Standard.Data.DbDataType.String) With {.Value = pNumber})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@AtenaName", Ajc.Standard.Data.DbDataType.String) With {.Value = pAtena})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@AtenaKbn", Tortalix.Standard.Data.DbDataType.String) With {.Value = pKbn})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@AtenaNbr", Tortalix.Standard.Data.DbDataType.String) With {.Value = pNumber})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@AtenaName", Tortalix.Standard.Data.DbDataType.String) With {.Value = pAtena})
 
         End Sub
 
@@ -402,8 +402,8 @@ Namespace DataOperators
 
             command.Parameters.Clear()
 
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@AtenaKbn", Ajc.Standard.Data.DbDataType.String) With {.Value = AtenaKbn})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@AtenaNbr", Ajc.Standard.Data.DbDataType.String) With {.Value = AtenaNbr})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@AtenaKbn", Tortalix.Standard.Data.DbDataType.String) With {.Value = AtenaKbn})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@AtenaNbr", Tortalix.Standard.Data.DbDataType.String) With {.Value = AtenaNbr})
 
         End Sub
 
@@ -523,7 +523,7 @@ Namespace DataOperators
 
             command.Parameters.Clear()
 
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@AtenaKbn", Ajc.Standard.Data.DbDataType.String) With {.Value = pKbn})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@AtenaKbn", Tortalix.Standard.Data.DbDataType.String) With {.Value = pKbn})
 
         End Sub
 

@@ -6,9 +6,9 @@ Imports System
 Imports System.Data
 Imports System.Linq
 Imports System.Text
-Imports Ajc.Standard.Data
+Imports Tortalix.Standard.Data
 Imports Evdadex.DocumentPrint.Entities
-Imports Ajc.Standard.Logging
+Imports Tortalix.Standard.Logging
 
 
 Namespace DataOperators
@@ -18,7 +18,7 @@ Namespace DataOperators
     ''' discards the fetched rows.
     ''' </summary>
     Public Class C0230DataOperator
-        Inherits Ajc.Standard.BaseClass.DataOperation.DataOperator
+        Inherits Tortalix.Standard.BaseClass.DataOperation.DataOperator
 
 #Region " Constructors "
 
@@ -90,10 +90,10 @@ Namespace DataOperators
 
             ' The order of these four lines must follow the placeholders in
             ' GetKjuchiwakeDataCommandText.
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@ContractId", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.ContractId})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@WorkKbn", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.WorkKubun})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@TypeNbr", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.TypeNbr})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@KoujiNbr", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.ConstructionNumber})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@ContractId", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.ContractId})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@WorkKbn", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.WorkKubun})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@TypeNbr", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.TypeNbr})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@KoujiNbr", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.ConstructionNumber})
 
         End Sub
 
@@ -149,10 +149,10 @@ Namespace DataOperators
 
             command.Parameters.Clear()
 
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@ContractId", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.ContractId})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@WorkKbn", Ajc.Standard.Data.DbDataType.VarChar) With {.Value = ent.WorkKubun})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@TypeNbr", Ajc.Standard.Data.DbDataType.VarChar) With {.Value = ent.TypeNbr})
-            command.Parameters.Add(New Ajc.Standard.Data.DatabaseParameter("@KoujiNbr", Ajc.Standard.Data.DbDataType.String) With {.Value = ent.ConstructionNumber})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@ContractId", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.ContractId})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@WorkKbn", Tortalix.Standard.Data.DbDataType.VarChar) With {.Value = ent.WorkKubun})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@TypeNbr", Tortalix.Standard.Data.DbDataType.VarChar) With {.Value = ent.TypeNbr})
+            command.Parameters.Add(New Tortalix.Standard.Data.DatabaseParameter("@KoujiNbr", Tortalix.Standard.Data.DbDataType.String) With {.Value = ent.ConstructionNumber})
 
         End Sub
 

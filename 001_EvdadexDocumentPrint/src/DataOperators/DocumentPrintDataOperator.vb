@@ -1,6 +1,6 @@
-Imports Ajc.Standard.BaseClass.DataOperation
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Logging
+Imports Tortalix.Standard.BaseClass.DataOperation
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Logging
 
 Imports System.Configuration
 

@@ -1,9 +1,9 @@
 Imports System.Configuration
 Imports System.Data.Common
 Imports System.Text
-Imports Ajc.Standard.BaseClass.DataOperation
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Logging
+Imports Tortalix.Standard.BaseClass.DataOperation
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Logging
 Imports Evdadex.DocumentPrint.Entities
 
 Namespace DataOperators

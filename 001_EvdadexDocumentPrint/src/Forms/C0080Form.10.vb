@@ -4,7 +4,7 @@ Imports Evdadex.Common.Utilities
 Imports Evdadex.Operation
 Namespace Forms
 Partial Public Class C0080Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 
     '(0)=工事

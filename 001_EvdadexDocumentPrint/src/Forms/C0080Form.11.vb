@@ -14,7 +14,7 @@ Imports Evdadex.Operation
 Imports Evdadex.Operation.OriginalFunctions
 Namespace Forms
 Partial Public Class C0080Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 #Region "メンバー定数"
 #End Region
 

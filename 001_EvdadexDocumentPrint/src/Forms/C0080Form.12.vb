@@ -12,7 +12,7 @@ Imports Tortalix.Standard.Utilities
 
 Namespace Forms
     Partial Public Class C0080Form
-        Inherits Tortalix.Standard.Controls.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         '一括入力時に保存するヘッダー情報
 

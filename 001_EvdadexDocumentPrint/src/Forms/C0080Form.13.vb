@@ -9,7 +9,7 @@ Imports Evdadex.Operation
 Namespace Forms
 
     Partial Public Class C0080Form
-        Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         '共通仮設費(現場管理以外)
         '直接工事費

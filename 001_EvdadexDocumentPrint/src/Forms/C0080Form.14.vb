@@ -7,7 +7,7 @@ Imports Tortalix.Standard.Logging
 
 Namespace Forms
 Partial Public Class C0080Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "項目定数"
 

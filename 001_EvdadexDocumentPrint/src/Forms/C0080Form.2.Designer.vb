@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0080Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents KojiKbnLabelEx As Tortalix.Standard.Controls.LabelEx
     Friend WithEvents KojiNbrLabelEx As Tortalix.Standard.Controls.LabelEx

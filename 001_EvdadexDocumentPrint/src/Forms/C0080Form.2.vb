@@ -3,7 +3,7 @@ Imports Evdadex.DocumentPrint.Entities
 
 Namespace Forms
 Partial Public Class C0080Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' 経費

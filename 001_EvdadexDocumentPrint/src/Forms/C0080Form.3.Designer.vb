@@ -1,70 +1,70 @@
 Namespace Forms
 Partial Class C0080Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
-    Friend WithEvents KyotuGenTaiGaiTyokuLabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen9LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen8LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen6LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen5LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen4LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen3LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen2LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen1LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents ShikyuhinTyokuTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents MusyoTaiyoTyokuTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents KanzaiTyokuTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents KyotuGenTaiGaiTyokuLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen9LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen8LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen6LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen5LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen4LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen3LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen2LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen1LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ShikyuhinTyokuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents MusyoTaiyoTyokuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents KanzaiTyokuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
     Friend WithEvents KyotuTumiGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents Yen13LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen12LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen11LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Yen10LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents JigyoSikyuTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents JigyoKeihiGaiTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents JigyoSonBouTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents Yen13LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen12LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen11LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Yen10LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoSikyuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents JigyoKeihiGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents JigyoSonBouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
     Friend WithEvents KeihiHoseiGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents IppanKanriTouTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents GenbaKanriTouTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents ImageUpKeiTouTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents KyotuKasetuTouTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents IppanKanriKeihiLabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents GenbaKanriKeihiLabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents ImageUpKeihiLabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents KyotuKasetuKeihiLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents IppanKanriTouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents GenbaKanriTouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents ImageUpKeiTouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents KyotuKasetuTouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents IppanKanriKeihiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents GenbaKanriKeihiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents ImageUpKeihiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KyotuKasetuKeihiLabelEx As Tortalix.Standard.Controls.LabelEx
     Friend WithEvents MarumeGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents ZeikomiRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents KojiRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
+    Friend WithEvents ZeikomiRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents KojiRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
     Friend WithEvents HeaderPanel As System.Windows.Forms.Panel
     Friend WithEvents CloseButton As System.Windows.Forms.Button
     Friend WithEvents TyousaButton As System.Windows.Forms.Button
     Friend WithEvents HyojyunButton As System.Windows.Forms.Button
     Friend WithEvents ReferenceButton As System.Windows.Forms.Button
-    Friend WithEvents DayOffHenComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
-    Friend WithEvents DayOffTouComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
-    Friend WithEvents LabelEx3 As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Hen1LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents Tou1LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents LabelEx1 As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents SikyuKetaTyokuTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents LabelEx2 As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents LabelEx4 As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents SikyuKanzaiTyokuTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents LabelEx5 As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents JigyoGenGaiTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents KeihiRituHoseiCheckBoxEx As Ajc.Standard.Controls.CheckBoxEx
-    Friend WithEvents TosyoHenkoComboBoxEx As Ajc.Standard.Controls.ComboBoxEx
-    Friend WithEvents TankaTekiyoTextBoxEx As Ajc.Standard.Controls.TextBoxEx
-    Friend WithEvents EffectDateLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents DayOffHenComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents DayOffTouComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents LabelEx3 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Hen1LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents Tou1LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents LabelEx1 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents SikyuKetaTyokuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents LabelEx2 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents LabelEx4 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents SikyuKanzaiTyokuTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents LabelEx5 As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents JigyoGenGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents KeihiRituHoseiCheckBoxEx As Tortalix.Standard.Controls.CheckBoxEx
+    Friend WithEvents TosyoHenkoComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
+    Friend WithEvents TankaTekiyoTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
+    Friend WithEvents EffectDateLabelEx As Tortalix.Standard.Controls.LabelEx
     Friend WithEvents ImageUpGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents AllRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents HalfRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
+    Friend WithEvents AllRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents HalfRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
     Friend WithEvents JigyoSonGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents JigyoGenGaiLabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents SikyuSonTumiLabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents KeihiGaiTumiLabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents SonBouTumiLabelEx As Ajc.Standard.Controls.LabelEx
+    Friend WithEvents JigyoGenGaiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents SikyuSonTumiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents KeihiGaiTumiLabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents SonBouTumiLabelEx As Tortalix.Standard.Controls.LabelEx
     Friend WithEvents SonotaGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents Yen14LabelEx As Ajc.Standard.Controls.LabelEx
-    Friend WithEvents SonotaTumiTextBoxEx As Ajc.Standard.Controls.TextBoxEx
+    Friend WithEvents Yen14LabelEx As Tortalix.Standard.Controls.LabelEx
+    Friend WithEvents SonotaTumiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
 End Class
 End Namespace

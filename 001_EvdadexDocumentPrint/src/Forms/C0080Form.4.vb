@@ -6,7 +6,7 @@ Imports Evdadex.DocumentPrint.DataOperators
 
 Namespace Forms
     Partial Public Class C0080Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "인코지 작성"
 #Region "Constに設定"

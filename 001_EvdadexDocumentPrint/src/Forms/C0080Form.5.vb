@@ -8,7 +8,7 @@ Imports Evdadex.DocumentPrint.Entities
 
 Namespace Forms
   Partial Public Class C0080Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "プライベート定数"
 

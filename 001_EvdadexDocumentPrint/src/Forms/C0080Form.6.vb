@@ -15,7 +15,7 @@ Imports Evdadex.Operation
 Namespace Forms
 
    Partial Public Class C0080Form
-      Inherits ApplicationBaseForm
+      Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 
       ''' <summary>

@@ -14,7 +14,7 @@ Imports Tortalix.Standard.Logging
 
 Namespace Forms
 Partial Public Class C0080Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "定数の定義....."
 #End Region

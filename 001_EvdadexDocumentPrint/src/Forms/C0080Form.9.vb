@@ -5,7 +5,7 @@ Imports Evdadex.DocumentPrint.Entities
 Imports Evdadex.Operation.OriginalFunctions
 Namespace Forms
 Partial Public Class C0080Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region " Constractors "
 

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0080Form
-    Inherits Evdadex.Forms.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     '注意: 以下のプロシージャは Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して変更できます。  

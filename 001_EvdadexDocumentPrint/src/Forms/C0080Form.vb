@@ -11,7 +11,7 @@ Imports Evdadex.DocumentPrint.Entities
 Namespace Forms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class C0080Form
-    Inherits Evdadex.DocumentPrint.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     'Windows フォーム デザイナーで必要です。
     Private components As System.ComponentModel.IContainer

@@ -1,7 +1,7 @@
 Namespace Forms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class C0190Form
-    Inherits Ajc.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -25,15 +25,15 @@ Partial Class C0190Form
         Me.CloseButton = New System.Windows.Forms.Button()
         Me.ReferenceButton = New System.Windows.Forms.Button()
         Me.PrintPanel = New System.Windows.Forms.Panel()
-        Me.MituIppanGappei2RadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.AllReportRadioButtonEx1 = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.ShizaiRadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.HenkouRadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.KijyunKakakuRadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.TeisyutuYouUchiRadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.MituIppanGappeiRadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.MituGappeiRadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.MituUchiRadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
+        Me.MituIppanGappei2RadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.AllReportRadioButtonEx1 = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.ShizaiRadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.HenkouRadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.KijyunKakakuRadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.TeisyutuYouUchiRadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.MituIppanGappeiRadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.MituGappeiRadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.MituUchiRadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
         Me.HeaderPanel.SuspendLayout()
         Me.PrintPanel.SuspendLayout()
         Me.SuspendLayout()
@@ -237,14 +237,14 @@ Partial Class C0190Form
     Friend WithEvents CloseButton As Button
     Friend WithEvents ReferenceButton As Button
     Friend WithEvents PrintPanel As Panel
-    Friend WithEvents ShizaiRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents HenkouRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents KijyunKakakuRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents TeisyutuYouUchiRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents MituIppanGappeiRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents MituGappeiRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents MituUchiRadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents AllReportRadioButtonEx1 As Ajc.Standard.Controls.RadioButtonEx
-    Friend WithEvents MituIppanGappei2RadioButtonEx As Ajc.Standard.Controls.RadioButtonEx
+    Friend WithEvents ShizaiRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents HenkouRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents KijyunKakakuRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents TeisyutuYouUchiRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents MituIppanGappeiRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents MituGappeiRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents MituUchiRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents AllReportRadioButtonEx1 As Tortalix.Standard.Controls.RadioButtonEx
+    Friend WithEvents MituIppanGappei2RadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
 End Class
 End Namespace

@@ -1,8 +1,8 @@
 #Region " Imports "
 
-Imports Ajc.Standard.BaseClass
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.BaseClass
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Common
 Imports Evdadex.DocumentPrint.DataOperators
 Imports Evdadex.DocumentPrint.Definition

@@ -1,7 +1,7 @@
 Namespace Forms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class C0200Form
-  Inherits Evdadex.Operation.Forms.ApplicationBaseForm
+  Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
   'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
   <System.Diagnostics.DebuggerNonUserCode()> _

@@ -4,7 +4,7 @@ Imports Evdadex.Operation.OriginalFunctions
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits Tortalix.Standard.Controls.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "共通変数"
 

@@ -10,7 +10,7 @@ Imports Tortalix.Standard.Data
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "メンバー変数"
 

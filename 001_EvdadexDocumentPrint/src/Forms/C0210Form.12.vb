@@ -1,6 +1,6 @@
-Imports Ajc.Standard.Controls
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.Controls
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Common.DocumentPrint
 Imports Evdadex.Common.Entities
 Imports Evdadex.Operation
@@ -8,7 +8,7 @@ Imports Evdadex.Operation
 Namespace Forms
 
     Partial Public Class C0210Form
-        Inherits Ajc.Standard.Controls.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         ''' <summary>
         ''' Applies _TankaRitu with rounding to each child row's amount in column 3 and writes each

@@ -1,13 +1,13 @@
 Imports System.Globalization
-Imports Ajc.Standard.Controls
-Imports Ajc.Standard.Logging
+Imports Tortalix.Standard.Controls
+Imports Tortalix.Standard.Logging
 Imports Evdadex.Common
 Imports Evdadex.Common.DataOperators
 Imports Evdadex.Common.Entities
 
 Namespace Forms
     Partial Public Class C0210Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "ファンクション"
 

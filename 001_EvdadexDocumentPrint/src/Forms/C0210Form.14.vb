@@ -10,7 +10,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' Totals the detail rows into _Expense and _saveExpense. KyotuKbn 0 fills the direct works

@@ -11,7 +11,7 @@ Imports Evdadex.Operation.OriginalFunctions
 Namespace Forms
 
     Partial Public Class C0210Form
-        Inherits Tortalix.Standard.Controls.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region " Implement Defined Field "
 

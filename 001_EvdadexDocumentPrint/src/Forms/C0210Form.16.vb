@@ -11,7 +11,7 @@ Imports Evdadex.DocumentPrint.Entities
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' 処分関連の費用合計を集計します。</summary>

@@ -16,7 +16,7 @@ Imports Evdadex.DocumentPrint.Forms
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' Holds the settings for filling one combo box: the target control, whether a blank entry is

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits Evdadex.Common.Forms.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponentPart2()

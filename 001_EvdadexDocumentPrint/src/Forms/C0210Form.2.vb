@@ -16,7 +16,7 @@ Imports Evdadex.Common.Operation.Queries
 
 Namespace Forms
     Partial Public Class C0210Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         'Windows フォーム デザイナーで必要です。
 

@@ -5,7 +5,7 @@ Imports Evdadex.DocumentPrint.Operations
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "定数・変数"
 #End Region

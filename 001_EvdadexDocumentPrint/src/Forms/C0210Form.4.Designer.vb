@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0210Form
-    Inherits Evdadex.DocumentPrint.Forms.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponentPart4()

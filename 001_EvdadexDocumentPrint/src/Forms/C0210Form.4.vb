@@ -12,7 +12,7 @@ Imports Evdadex.DocumentPrint.Business.Common
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits Tortalix.Standard.Base.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "変数定義"
     '                                 '0:元に戻す初期情報 1:挿入した行を削除

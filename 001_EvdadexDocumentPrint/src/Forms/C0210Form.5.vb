@@ -12,7 +12,7 @@ Imports Evdadex.DocumentPrint.Definition.DocumentPrintDefinition
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "Initialize"
 

@@ -10,7 +10,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
     Partial Public Class C0210Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "クラス内定数定義"
         Private Const FontSize As Integer = 10

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0210Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents ReferenceButton As Button
     Friend WithEvents CloseButton As Button

@@ -8,7 +8,7 @@ Imports Evdadex.DocumentPrint.DataOperators
 Imports Evdadex.DocumentPrint.Entities
 
 Namespace Forms
-    Partial Public Class C0210Form : Inherits ApplicationBaseForm
+    Partial Public Class C0210Form : Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 
 #Region "Private Method "

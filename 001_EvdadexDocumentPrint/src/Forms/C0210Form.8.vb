@@ -12,7 +12,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>初期データ</summary>
     Private _initData As DocumentPrintEntity

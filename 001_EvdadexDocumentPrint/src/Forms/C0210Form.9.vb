@@ -7,7 +7,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0210Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' This builds the KU_DETAILS print table with one row per work item, one full-width digit per

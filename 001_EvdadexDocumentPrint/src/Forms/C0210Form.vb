@@ -17,7 +17,7 @@ Namespace Forms
 
     <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
     Partial Public Class C0210Form
-        Inherits Evdadex.DocumentPrint.Forms.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         'Windows フォーム デザイナで必要です。
         Private components As System.ComponentModel.IContainer

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0220Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents HeaderPanel As System.Windows.Forms.Panel
     Friend WithEvents CloseButton As System.Windows.Forms.Button

@@ -1,9 +1,9 @@
 Option Explicit On
 
-Imports Ajc.Standard.Controls
-Imports Ajc.Standard.Utilities
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Logging
+Imports Tortalix.Standard.Controls
+Imports Tortalix.Standard.Utilities
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Logging
 Imports Evdadex.Common
 Imports Evdadex.Common.DataOperators
 Imports Evdadex.Common.Entities
@@ -15,7 +15,7 @@ Imports Evdadex.DocumentPrint.Utility
 
 Namespace Forms
     Partial Public Class C0220Form
-        Inherits Evdadex.Common.Forms.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "ユーティリティーメソッド"
 

@@ -7,7 +7,7 @@ Imports Evdadex.DocumentPrint.Processors
 Namespace Forms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class C0220Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     'Windows フォーム デザイナーで必要です。
     Private components As System.ComponentModel.IContainer

@@ -3,7 +3,7 @@ Imports Tortalix.Standard.Utilities
 
 Namespace Forms
 Partial Public Class C0230Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "コントロール"
 

@@ -18,7 +18,7 @@ Imports Evdadex.Operation.DataOperators
 Namespace Forms
 
     Partial Public Class C0230Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "メソッド"
 

@@ -10,7 +10,7 @@ Imports Evdadex.DocumentPrint.Models
 
 Namespace Forms
 Partial Public Class C0230Form
-    Inherits Tortalix.Standard.Controls.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "内訳書格納データ"
 #End Region

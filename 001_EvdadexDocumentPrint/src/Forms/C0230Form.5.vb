@@ -10,7 +10,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0230Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 
 #Region " プライベート変数 "

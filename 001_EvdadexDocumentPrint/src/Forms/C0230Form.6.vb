@@ -14,7 +14,7 @@ Imports Tortalix.Standard.Logging
 
 Namespace Forms
     Partial Public Class C0230Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         '共通
 

@@ -14,7 +14,7 @@ Imports Evdadex.Operation.OriginalFunctions
 
 Namespace Forms
 Partial Public Class C0230Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "プロパティ"
 

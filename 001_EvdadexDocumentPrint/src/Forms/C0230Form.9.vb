@@ -12,7 +12,7 @@ Imports Evdadex.DocumentPrint.DataOperators
 Imports Evdadex.DocumentPrint.Entities
 Namespace Forms
     Partial Public Class C0230Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "宣言部"
 

@@ -13,7 +13,7 @@ Imports Evdadex.Operation.Components.Menu
 Namespace Forms
     <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
     Partial Public Class C0230Form
-        Inherits Tortalix.Standard.Controls.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         'Windows フォーム デザイナーで必要です。
         Private components As System.ComponentModel.IContainer

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "明細データをモジュール変数の変数へセット"
 

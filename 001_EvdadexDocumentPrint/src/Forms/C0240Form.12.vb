@@ -10,7 +10,7 @@ Imports Evdadex.Common.DocumentPrint
 
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "Field"
 

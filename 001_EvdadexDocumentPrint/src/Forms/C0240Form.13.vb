@@ -6,7 +6,7 @@ Imports Evdadex.DocumentPrint.Entities
 
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' Builds a one-row header table for one printed page. Index 1 holds the combined column plus

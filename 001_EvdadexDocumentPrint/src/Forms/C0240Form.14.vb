@@ -11,7 +11,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region " プロテクトメソッド "
 

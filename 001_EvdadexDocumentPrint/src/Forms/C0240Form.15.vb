@@ -8,7 +8,7 @@ Imports Tortalix.Standard.Utilities
 Imports Tortalix.Standard.BaseClass
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "内訳書関数"
     ''' <summary>

@@ -15,7 +15,7 @@ Namespace Forms
     ''' </summary>
     ''' <remarks></remarks>
     Partial Public Class C0240Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "定数 工事内訳書の転記用"
 

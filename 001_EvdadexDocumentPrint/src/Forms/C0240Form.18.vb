@@ -13,7 +13,7 @@ Namespace Forms
     ''' 内訳書兼見積書帳票クラス 
     ''' </summary>
     Partial Public Class C0240Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         ''' <summary>
         ''' 通常工事内訳データ編集

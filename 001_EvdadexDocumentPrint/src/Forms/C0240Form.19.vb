@@ -10,7 +10,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 
 #Region "その他内部メソッド"

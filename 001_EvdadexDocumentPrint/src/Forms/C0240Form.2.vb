@@ -3,7 +3,7 @@ Imports Dac = Evdadex.DocumentPrint.Definition.DocumentPrintDefinition
 
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits Evdadex.Common.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     'Windows フォーム デザイナーで必要です。
 

@@ -11,7 +11,7 @@ Imports Tortalix.Standard.Controls
 
 Namespace Forms
     Partial Public Class C0240Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "変数定義"
         '一時設定

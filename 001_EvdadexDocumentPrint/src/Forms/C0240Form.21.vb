@@ -1,12 +1,12 @@
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Common.DocumentPrint
 Imports Evdadex.DocumentPrint.CommonFunctions.CalculationLogic
 Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' 設備約文設定

@@ -8,7 +8,7 @@ Imports Evdadex.Operation
 Namespace Forms
 
     Partial Public Class C0240Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "見積内訳用データを作成する(普通工事(間接工事なし))"
 

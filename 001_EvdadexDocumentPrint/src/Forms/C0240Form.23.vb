@@ -21,7 +21,7 @@ Imports Tortalix.Standard.Logging
 
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     '単価工事工種別直接明細部費目データ
 

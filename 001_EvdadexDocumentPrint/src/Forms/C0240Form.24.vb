@@ -1,19 +1,19 @@
 Option Explicit On
 
-Imports Ajc.Standard.BaseClass
-Imports Ajc.Standard.Controls
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.BaseClass
+Imports Tortalix.Standard.Controls
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Common
 Imports Evdadex.Operation
 Imports Evdadex.DocumentPrint.Entities
-Imports Ajc.Standard.Logging
+Imports Tortalix.Standard.Logging
 Imports System.Data.Common
 
 Namespace Forms
 
     Partial Public Class C0240Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "メンバー変数"
 

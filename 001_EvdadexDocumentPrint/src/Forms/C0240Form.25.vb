@@ -15,7 +15,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
     Partial Public Class C0240Form
-        Inherits Evdadex.Common.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "種別を選択されているかチェックする"
         ''' <summary>

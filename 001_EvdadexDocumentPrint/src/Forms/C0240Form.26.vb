@@ -15,7 +15,7 @@ Imports Evdadex.Common.DocumentPrint.DocumentPrintDataPrincipal
 
 Namespace Forms
     Partial Public Class C0240Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         ''' <summary>コンボボックス一覧取得形状体</summary>
         Private Structure ComboboxListTargets

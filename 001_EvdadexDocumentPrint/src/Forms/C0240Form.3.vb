@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 #Region " Windows フォーム デザイナーで生成されたコード "
 
 #End Region

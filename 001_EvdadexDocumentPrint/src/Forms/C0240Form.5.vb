@@ -12,7 +12,7 @@ Imports Evdadex.Operation.Repositories
 
 Namespace Forms
     Partial Public Class C0240Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "内訳データ取得(明細データ)"
         ''' <summary>

@@ -13,7 +13,7 @@ Imports Evdadex.Operation
 Namespace Forms
 
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' 内訳データを明細に設定する

@@ -13,7 +13,7 @@ Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "フィールド"
 

@@ -17,7 +17,7 @@ Imports Evdadex.DocumentPrint.Entities
 
 Namespace Forms
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region " 共通項目 "
 

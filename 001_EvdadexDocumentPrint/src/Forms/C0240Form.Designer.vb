@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     '''<summary>
     '''InitializeComponent メソッド
@@ -28,172 +28,172 @@ Partial Class C0240Form
         Me.NewButton = New System.Windows.Forms.Button()
         Me.ReferenceButton = New System.Windows.Forms.Button()
         Me.KojiPanel1 = New System.Windows.Forms.Panel()
-        Me.KaisuTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.KaisuLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.KaisuLabelEx2 = New Ajc.Standard.Controls.LabelEx()
-        Me.UnitPriceAppYmdLabelEx4 = New Ajc.Standard.Controls.LabelEx()
-        Me.HatKikanComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
-        Me.UnitPriceAppYmdLabelEx2 = New Ajc.Standard.Controls.LabelEx()
-        Me.KojiNameTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.KojiNbrLabelEx2 = New Ajc.Standard.Controls.LabelEx()
-        Me.KojiNbrLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.KojiNameLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.OrderOrganLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.KojiPlaceLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ConsumptionTaxLabelEx2 = New Ajc.Standard.Controls.LabelEx()
-        Me.ConsumptionTaxTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ConsumptionTaxLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.KojiPlaceTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.UnitPriceAppYmdLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.FirstOrChangeComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
+        Me.KaisuTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.KaisuLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.KaisuLabelEx2 = New Tortalix.Standard.Controls.LabelEx()
+        Me.UnitPriceAppYmdLabelEx4 = New Tortalix.Standard.Controls.LabelEx()
+        Me.HatKikanComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
+        Me.UnitPriceAppYmdLabelEx2 = New Tortalix.Standard.Controls.LabelEx()
+        Me.KojiNameTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.KojiNbrLabelEx2 = New Tortalix.Standard.Controls.LabelEx()
+        Me.KojiNbrLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.KojiNameLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.OrderOrganLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.KojiPlaceLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ConsumptionTaxLabelEx2 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ConsumptionTaxTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ConsumptionTaxLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.KojiPlaceTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.UnitPriceAppYmdLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.FirstOrChangeComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
         Me.KojiPanel2 = New System.Windows.Forms.Panel()
-        Me.LabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.PriceRoundUpCheckBoxEx1 = New Ajc.Standard.Controls.CheckBoxEx()
-        Me.TeichoHeightTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.TeichoHeightLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.HosyoComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
-        Me.HosyoLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.BeforPayLateLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.BeforPayRateTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.BeforPayRateLabelEx2 = New Ajc.Standard.Controls.LabelEx()
-        Me.JikiHoseiLabelEx2 = New Ajc.Standard.Controls.LabelEx()
-        Me.JikiHoseiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.JikiHoseiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
+        Me.LabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.PriceRoundUpCheckBoxEx1 = New Tortalix.Standard.Controls.CheckBoxEx()
+        Me.TeichoHeightTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.TeichoHeightLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.HosyoComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
+        Me.HosyoLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.BeforPayLateLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.BeforPayRateTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.BeforPayRateLabelEx2 = New Tortalix.Standard.Controls.LabelEx()
+        Me.JikiHoseiLabelEx2 = New Tortalix.Standard.Controls.LabelEx()
+        Me.JikiHoseiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.JikiHoseiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.ImageUpGroupBox = New System.Windows.Forms.GroupBox()
-        Me.HalfRadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.AllRadioButtonEx = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.CpcLumpLabelEx = New Ajc.Standard.Controls.LabelEx()
+        Me.HalfRadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.AllRadioButtonEx = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.CpcLumpLabelEx = New Tortalix.Standard.Controls.LabelEx()
         Me.CheckPriceCorrectionPanel = New System.Windows.Forms.Panel()
-        Me.CpcEconomyLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcEconomyTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.CpcIkkatuLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcLumpSumTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.CpcIppanLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcIppanTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.CpcGenbaLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcGenbaTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.CpcKasetuLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcKasetuTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.CpcChokuLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcChokuTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.CpcEconomyLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcGItakuLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcIppanLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcGenbaLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcKasetuLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.CpcChokuLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.CheckPriceCorrectionLabelEx = New Ajc.Standard.Controls.LabelEx()
+        Me.CpcEconomyLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcEconomyTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.CpcIkkatuLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcLumpSumTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.CpcIppanLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcIppanTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.CpcGenbaLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcGenbaTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.CpcKasetuLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcKasetuTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.CpcChokuLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcChokuTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.CpcEconomyLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcGItakuLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcIppanLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcGenbaLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcKasetuLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.CpcChokuLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.CheckPriceCorrectionLabelEx = New Tortalix.Standard.Controls.LabelEx()
         Me.GppeiPanel = New System.Windows.Forms.Panel()
         Me.KyoutuKasetuGroupBox = New System.Windows.Forms.GroupBox()
         Me.OtherGroupBox = New System.Windows.Forms.GroupBox()
-        Me.OtherIkkatuKeijyoLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherShikyuHinHiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherKeihiGaiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherGenbaKanriHiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherShobunHiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherSummaryLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherIkkatuKeijyoTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.OtherShikyuHinHiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.OtherKeihiGaiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.OtherGenbaKanriHiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.OtherShobunHiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.OtherSummaryTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.OtherIkkatuKeijyoLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherShikyuHinHiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherKeihiGaiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherGenbaKanriHiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherShobunHiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.OtherSummaryLabelEx = New Ajc.Standard.Controls.LabelEx()
+        Me.OtherIkkatuKeijyoLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherShikyuHinHiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherKeihiGaiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherGenbaKanriHiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherShobunHiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherSummaryLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherIkkatuKeijyoTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.OtherShikyuHinHiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.OtherKeihiGaiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.OtherGenbaKanriHiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.OtherShobunHiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.OtherSummaryTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.OtherIkkatuKeijyoLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherShikyuHinHiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherKeihiGaiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherGenbaKanriHiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherShobunHiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.OtherSummaryLabelEx = New Tortalix.Standard.Controls.LabelEx()
         Me.JigyoGroupBox = New System.Windows.Forms.GroupBox()
-        Me.JigyoSikyuLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.JigyoSikyuTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.JigyoSikyuLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.JigyoKeihiGaiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.JigyoKeihiGaiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.JigyoKeihiGaiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.JigyoGenIppanGaiLabelEx2 = New Ajc.Standard.Controls.LabelEx()
-        Me.JigyoGenIppanGaiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.JigyoGenIppanGaiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.JigyoSonshituBoushiShisetuHiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.JigyoSonshituBoushiShisetuHiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.JigyoSonshituBoushiShisetuHiLabelEx = New Ajc.Standard.Controls.LabelEx()
+        Me.JigyoSikyuLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.JigyoSikyuTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.JigyoSikyuLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.JigyoKeihiGaiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.JigyoKeihiGaiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.JigyoKeihiGaiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.JigyoGenIppanGaiLabelEx2 = New Tortalix.Standard.Controls.LabelEx()
+        Me.JigyoGenIppanGaiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.JigyoGenIppanGaiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.JigyoSonshituBoushiShisetuHiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.JigyoSonshituBoushiShisetuHiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.JigyoSonshituBoushiShisetuHiLabelEx = New Tortalix.Standard.Controls.LabelEx()
         Me.ChokuKouHiGroupBox = New System.Windows.Forms.GroupBox()
-        Me.ChokuGenIppanGaiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuGenIppanGaiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuShikyuhinHiKanzaiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuShikyuhinHiDenryokuLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuShikyuhinHiKounyuLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuShikyuhinHiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuMushoKashiKikaiHyoukaLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKanzaiHiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKeihiGaiLabelEx11 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKyotuGenbaGaiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKyotuKasetuGaiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuShobunLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKouHiLabelEx1 = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuShikyuhinHiKanzaiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuShikyuhinHiKounyuTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuShikyuhinHiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuMushoKashiKikaiHyoukaTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuKanzaiHiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuKeihiGaiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuKyotuGenbaGaiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuKyotuKasetuGaiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuShobunTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuKouHiTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.ChokuShikyuhinHiKanzaiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuShikyuhinHiKounyuLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuShikyuhinHiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuMushoKashiKikaiHyoukaLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKanzaiHiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKeihiGaiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKyotuGenbaGaiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKyotuKasetuGaiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuShobunLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ChokuKouHiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.ImageUpLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.AreaCorrectionLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.KosyuLabelEx = New Ajc.Standard.Controls.LabelEx()
+        Me.ChokuGenIppanGaiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuGenIppanGaiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuShikyuhinHiKanzaiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuShikyuhinHiDenryokuLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuShikyuhinHiKounyuLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuShikyuhinHiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuMushoKashiKikaiHyoukaLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKanzaiHiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKeihiGaiLabelEx11 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKyotuGenbaGaiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKyotuKasetuGaiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuShobunLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKouHiLabelEx1 = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuShikyuhinHiKanzaiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuShikyuhinHiKounyuTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuShikyuhinHiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuMushoKashiKikaiHyoukaTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuKanzaiHiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuKeihiGaiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuKyotuGenbaGaiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuKyotuKasetuGaiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuShobunTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuKouHiTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.ChokuShikyuhinHiKanzaiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuShikyuhinHiKounyuLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuShikyuhinHiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuMushoKashiKikaiHyoukaLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKanzaiHiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKeihiGaiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKyotuGenbaGaiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKyotuKasetuGaiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuShobunLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ChokuKouHiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.ImageUpLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.AreaCorrectionLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.KosyuLabelEx = New Tortalix.Standard.Controls.LabelEx()
         Me.PrintGroupBox = New System.Windows.Forms.GroupBox()
-        Me.OutputTraderNameCheckBoxEx = New Ajc.Standard.Controls.CheckBoxEx()
-        Me.HasuCheckBoxEx1 = New Ajc.Standard.Controls.CheckBoxEx()
-        Me.TypeOfWorkComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
-        Me.TypeOfWorkLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.NyusatuYMDDateTimePickerEx = New Ajc.Standard.Controls.DateTimePickerEx()
-        Me.NyusatuYMDLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.DaihyoKatagakiComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
+        Me.OutputTraderNameCheckBoxEx = New Tortalix.Standard.Controls.CheckBoxEx()
+        Me.HasuCheckBoxEx1 = New Tortalix.Standard.Controls.CheckBoxEx()
+        Me.TypeOfWorkComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
+        Me.TypeOfWorkLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.NyusatuYMDDateTimePickerEx = New Tortalix.Standard.Controls.DateTimePickerEx()
+        Me.NyusatuYMDLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.DaihyoKatagakiComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
         Me.FormatPanel = New System.Windows.Forms.Panel()
-        Me.FormatRadioButtonEx1 = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.FormatRadioButtonEx2 = New Ajc.Standard.Controls.RadioButtonEx()
-        Me.DispKuraiComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
-        Me.TankaRateTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.OwnerNameTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.TraderAdrsTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.TraderNameTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.DispKuraiLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.TankaRateLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.OwnerNameLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.TraderAdrsLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.TraderNameLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.KeisyoComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
-        Me.Atena1ComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
-        Me.Atena0ComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
-        Me.Atena1LabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.Atena0LabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.FormatLabelEx = New Ajc.Standard.Controls.LabelEx()
+        Me.FormatRadioButtonEx1 = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.FormatRadioButtonEx2 = New Tortalix.Standard.Controls.RadioButtonEx()
+        Me.DispKuraiComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
+        Me.TankaRateTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.OwnerNameTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.TraderAdrsTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.TraderNameTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.DispKuraiLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.TankaRateLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.OwnerNameLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.TraderAdrsLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.TraderNameLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.KeisyoComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
+        Me.Atena1ComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
+        Me.Atena0ComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
+        Me.Atena1LabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.Atena0LabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.FormatLabelEx = New Tortalix.Standard.Controls.LabelEx()
         Me.KeihiHoseiGroupBox = New System.Windows.Forms.GroupBox()
-        Me.LabelEx3 = New Ajc.Standard.Controls.LabelEx()
-        Me.LabelEx2 = New Ajc.Standard.Controls.LabelEx()
-        Me.KeihiHoseiKojiPriceHenTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.KeihiHoseiIppanHenTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.KeihiHoseiKojiPriceTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.KeihiHoseiIppanTextBoxEx = New Ajc.Standard.Controls.TextBoxEx()
-        Me.KeihiHoseiKojiPriceLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.KeihiHoseiIppanLabelEx = New Ajc.Standard.Controls.LabelEx()
+        Me.LabelEx3 = New Tortalix.Standard.Controls.LabelEx()
+        Me.LabelEx2 = New Tortalix.Standard.Controls.LabelEx()
+        Me.KeihiHoseiKojiPriceHenTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.KeihiHoseiIppanHenTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.KeihiHoseiKojiPriceTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.KeihiHoseiIppanTextBoxEx = New Tortalix.Standard.Controls.TextBoxEx()
+        Me.KeihiHoseiKojiPriceLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.KeihiHoseiIppanLabelEx = New Tortalix.Standard.Controls.LabelEx()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
-        Me.KoukuDataGridViewEx = New Ajc.Standard.Controls.DataGridViewEx()
+        Me.KoukuDataGridViewEx = New Tortalix.Standard.Controls.DataGridViewEx()
         Me.Kouku1Column = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Kouku2Column = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Kouku3Column = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -205,11 +205,11 @@ Partial Class C0240Form
         Me.Kouku9Column = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Kouku10Column = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DayOffPanel = New System.Windows.Forms.Panel()
-        Me.DayOffHenComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
-        Me.DayOffTouComboBoxEx = New Ajc.Standard.Controls.ComboBoxEx()
-        Me.DayOffLabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.Hen1LabelEx = New Ajc.Standard.Controls.LabelEx()
-        Me.Tou1LabelEx = New Ajc.Standard.Controls.LabelEx()
+        Me.DayOffHenComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
+        Me.DayOffTouComboBoxEx = New Tortalix.Standard.Controls.ComboBoxEx()
+        Me.DayOffLabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.Hen1LabelEx = New Tortalix.Standard.Controls.LabelEx()
+        Me.Tou1LabelEx = New Tortalix.Standard.Controls.LabelEx()
         Me.HeaderPanel.SuspendLayout()
         Me.KojiPanel1.SuspendLayout()
         Me.KojiPanel2.SuspendLayout()
@@ -361,10 +361,10 @@ Partial Class C0240Form
         Me.KaisuTextBoxEx.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.KaisuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.KaisuTextBoxEx.CallName = "変更回数"
-        Me.KaisuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.KaisuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.KaisuTextBoxEx.DefaultValue = "1"
         Me.KaisuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.KaisuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.KaisuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.KaisuTextBoxEx.Location = New System.Drawing.Point(831, 4)
         Me.KaisuTextBoxEx.MaxLength = 1
         Me.KaisuTextBoxEx.Name = "KaisuTextBoxEx"
@@ -530,11 +530,11 @@ Partial Class C0240Form
         Me.ConsumptionTaxTextBoxEx.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ConsumptionTaxTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ConsumptionTaxTextBoxEx.CallNameLinkingLabel = "ConsumptionTaxLabelEx1"
-        Me.ConsumptionTaxTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ConsumptionTaxTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ConsumptionTaxTextBoxEx.DefaultValue = "8"
         Me.ConsumptionTaxTextBoxEx.FieldName = "shohi_zei"
         Me.ConsumptionTaxTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ConsumptionTaxTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ConsumptionTaxTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ConsumptionTaxTextBoxEx.Location = New System.Drawing.Point(1086, 29)
         Me.ConsumptionTaxTextBoxEx.MaxLength = 2
         Me.ConsumptionTaxTextBoxEx.Name = "ConsumptionTaxTextBoxEx"
@@ -642,12 +642,12 @@ Partial Class C0240Form
         '
         Me.TeichoHeightTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.TeichoHeightTextBoxEx.CallNameLinkingLabel = "TeichoHeightLabelEx1"
-        Me.TeichoHeightTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.TeichoHeightTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.TeichoHeightTextBoxEx.DecimalPlacesDigits = 1
         Me.TeichoHeightTextBoxEx.DefaultValue = "0"
         Me.TeichoHeightTextBoxEx.FieldName = "takasa"
         Me.TeichoHeightTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.TeichoHeightTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.TeichoHeightTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.TeichoHeightTextBoxEx.IntegerPartDigits = 4
         Me.TeichoHeightTextBoxEx.Location = New System.Drawing.Point(660, 3)
         Me.TeichoHeightTextBoxEx.MaxLength = 6
@@ -708,11 +708,11 @@ Partial Class C0240Form
         '
         Me.BeforPayRateTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.BeforPayRateTextBoxEx.CallNameLinkingLabel = "BeforPayLateLabelEx1"
-        Me.BeforPayRateTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.BeforPayRateTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.BeforPayRateTextBoxEx.DefaultValue = "0"
         Me.BeforPayRateTextBoxEx.FieldName = "maebarai"
         Me.BeforPayRateTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.BeforPayRateTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.BeforPayRateTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.BeforPayRateTextBoxEx.Location = New System.Drawing.Point(146, 3)
         Me.BeforPayRateTextBoxEx.MaxLength = 2
         Me.BeforPayRateTextBoxEx.Name = "BeforPayRateTextBoxEx"
@@ -747,11 +747,11 @@ Partial Class C0240Form
         '
         Me.JikiHoseiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.JikiHoseiTextBoxEx.CallNameLinkingLabel = "JikiHoseiLabelEx1"
-        Me.JikiHoseiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.JikiHoseiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.JikiHoseiTextBoxEx.DefaultValue = "0"
         Me.JikiHoseiTextBoxEx.FieldName = "jiki_hosei"
         Me.JikiHoseiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.JikiHoseiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.JikiHoseiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.JikiHoseiTextBoxEx.Location = New System.Drawing.Point(400, 3)
         Me.JikiHoseiTextBoxEx.MaxLength = 2
         Me.JikiHoseiTextBoxEx.Name = "JikiHoseiTextBoxEx"
@@ -896,11 +896,11 @@ Partial Class C0240Form
         'CpcEconomyTextBoxEx
         '
         Me.CpcEconomyTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.CpcEconomyTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.CpcEconomyTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.CpcEconomyTextBoxEx.DecimalPlacesDigits = 1
         Me.CpcEconomyTextBoxEx.DefaultValue = "0"
         Me.CpcEconomyTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.CpcEconomyTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.CpcEconomyTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.CpcEconomyTextBoxEx.IntegerPartDigits = 3
         Me.CpcEconomyTextBoxEx.Location = New System.Drawing.Point(171, 143)
         Me.CpcEconomyTextBoxEx.MaxLength = 3
@@ -908,7 +908,7 @@ Partial Class C0240Form
         Me.CpcEconomyTextBoxEx.Size = New System.Drawing.Size(105, 20)
         Me.CpcEconomyTextBoxEx.TabIndex = 12
         Me.CpcEconomyTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.CpcEconomyTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.CpcEconomyTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'CpcIkkatuLabelEx1
         '
@@ -924,11 +924,11 @@ Partial Class C0240Form
         'CpcLumpSumTextBoxEx
         '
         Me.CpcLumpSumTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.CpcLumpSumTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.CpcLumpSumTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.CpcLumpSumTextBoxEx.DecimalPlacesDigits = 1
         Me.CpcLumpSumTextBoxEx.DefaultValue = "0"
         Me.CpcLumpSumTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.CpcLumpSumTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.CpcLumpSumTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.CpcLumpSumTextBoxEx.IntegerPartDigits = 3
         Me.CpcLumpSumTextBoxEx.Location = New System.Drawing.Point(171, 119)
         Me.CpcLumpSumTextBoxEx.MaxLength = 3
@@ -936,7 +936,7 @@ Partial Class C0240Form
         Me.CpcLumpSumTextBoxEx.Size = New System.Drawing.Size(105, 20)
         Me.CpcLumpSumTextBoxEx.TabIndex = 11
         Me.CpcLumpSumTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.CpcLumpSumTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.CpcLumpSumTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'CpcIppanLabelEx1
         '
@@ -955,7 +955,7 @@ Partial Class C0240Form
         Me.CpcIppanTextBoxEx.CallNameLinkingLabel = "CpcIppanLabelEx"
         Me.CpcIppanTextBoxEx.DecimalPlacesDigits = 1
         Me.CpcIppanTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.CpcIppanTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.CpcIppanTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.CpcIppanTextBoxEx.IntegerPartDigits = 3
         Me.CpcIppanTextBoxEx.Location = New System.Drawing.Point(171, 95)
         Me.CpcIppanTextBoxEx.MaxLength = 3
@@ -964,7 +964,7 @@ Partial Class C0240Form
         Me.CpcIppanTextBoxEx.Size = New System.Drawing.Size(105, 20)
         Me.CpcIppanTextBoxEx.TabIndex = 10
         Me.CpcIppanTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.CpcIppanTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.CpcIppanTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'CpcGenbaLabelEx1
         '
@@ -983,7 +983,7 @@ Partial Class C0240Form
         Me.CpcGenbaTextBoxEx.CallNameLinkingLabel = "CpcGenbaLabelEx"
         Me.CpcGenbaTextBoxEx.DecimalPlacesDigits = 1
         Me.CpcGenbaTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.CpcGenbaTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.CpcGenbaTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.CpcGenbaTextBoxEx.IntegerPartDigits = 3
         Me.CpcGenbaTextBoxEx.Location = New System.Drawing.Point(171, 71)
         Me.CpcGenbaTextBoxEx.MaxLength = 3
@@ -992,7 +992,7 @@ Partial Class C0240Form
         Me.CpcGenbaTextBoxEx.Size = New System.Drawing.Size(105, 20)
         Me.CpcGenbaTextBoxEx.TabIndex = 9
         Me.CpcGenbaTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.CpcGenbaTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.CpcGenbaTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'CpcKasetuLabelEx1
         '
@@ -1011,7 +1011,7 @@ Partial Class C0240Form
         Me.CpcKasetuTextBoxEx.CallNameLinkingLabel = "CpcKasetuLabelEx"
         Me.CpcKasetuTextBoxEx.DecimalPlacesDigits = 1
         Me.CpcKasetuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.CpcKasetuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.CpcKasetuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.CpcKasetuTextBoxEx.IntegerPartDigits = 3
         Me.CpcKasetuTextBoxEx.Location = New System.Drawing.Point(171, 47)
         Me.CpcKasetuTextBoxEx.MaxLength = 3
@@ -1020,7 +1020,7 @@ Partial Class C0240Form
         Me.CpcKasetuTextBoxEx.Size = New System.Drawing.Size(105, 20)
         Me.CpcKasetuTextBoxEx.TabIndex = 8
         Me.CpcKasetuTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.CpcKasetuTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.CpcKasetuTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'CpcChokuLabelEx1
         '
@@ -1039,7 +1039,7 @@ Partial Class C0240Form
         Me.CpcChokuTextBoxEx.CallNameLinkingLabel = "CpcChokuLabelEx"
         Me.CpcChokuTextBoxEx.DecimalPlacesDigits = 1
         Me.CpcChokuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.CpcChokuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.CpcChokuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.CpcChokuTextBoxEx.IntegerPartDigits = 3
         Me.CpcChokuTextBoxEx.Location = New System.Drawing.Point(171, 23)
         Me.CpcChokuTextBoxEx.MaxLength = 3
@@ -1048,7 +1048,7 @@ Partial Class C0240Form
         Me.CpcChokuTextBoxEx.Size = New System.Drawing.Size(105, 20)
         Me.CpcChokuTextBoxEx.TabIndex = 7
         Me.CpcChokuTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.CpcChokuTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.CpcChokuTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'CpcEconomyLabelEx
         '
@@ -1250,10 +1250,10 @@ Partial Class C0240Form
         '
         Me.OtherIkkatuKeijyoTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.OtherIkkatuKeijyoTextBoxEx.CallNameLinkingLabel = "OtherIkkatuKeijyoLabelEx"
-        Me.OtherIkkatuKeijyoTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.OtherIkkatuKeijyoTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.OtherIkkatuKeijyoTextBoxEx.DefaultValue = "0"
         Me.OtherIkkatuKeijyoTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.OtherIkkatuKeijyoTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.OtherIkkatuKeijyoTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.OtherIkkatuKeijyoTextBoxEx.Location = New System.Drawing.Point(219, 155)
         Me.OtherIkkatuKeijyoTextBoxEx.MaxLength = 12
         Me.OtherIkkatuKeijyoTextBoxEx.Name = "OtherIkkatuKeijyoTextBoxEx"
@@ -1261,16 +1261,16 @@ Partial Class C0240Form
         Me.OtherIkkatuKeijyoTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.OtherIkkatuKeijyoTextBoxEx.TabIndex = 11
         Me.OtherIkkatuKeijyoTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.OtherIkkatuKeijyoTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.OtherIkkatuKeijyoTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'OtherShikyuHinHiTextBoxEx
         '
         Me.OtherShikyuHinHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.OtherShikyuHinHiTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiLabelEx"
-        Me.OtherShikyuHinHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.OtherShikyuHinHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.OtherShikyuHinHiTextBoxEx.DefaultValue = "0"
         Me.OtherShikyuHinHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.OtherShikyuHinHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.OtherShikyuHinHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.OtherShikyuHinHiTextBoxEx.Location = New System.Drawing.Point(219, 129)
         Me.OtherShikyuHinHiTextBoxEx.MaxLength = 12
         Me.OtherShikyuHinHiTextBoxEx.Name = "OtherShikyuHinHiTextBoxEx"
@@ -1279,16 +1279,16 @@ Partial Class C0240Form
         Me.OtherShikyuHinHiTextBoxEx.TabIndex = 10
         Me.OtherShikyuHinHiTextBoxEx.Text = "123456789012"
         Me.OtherShikyuHinHiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.OtherShikyuHinHiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.OtherShikyuHinHiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'OtherKeihiGaiTextBoxEx
         '
         Me.OtherKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.OtherKeihiGaiTextBoxEx.CallNameLinkingLabel = "OtherKeihiGaiLabelEx"
-        Me.OtherKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.OtherKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.OtherKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.OtherKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.OtherKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.OtherKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.OtherKeihiGaiTextBoxEx.Location = New System.Drawing.Point(219, 103)
         Me.OtherKeihiGaiTextBoxEx.MaxLength = 12
         Me.OtherKeihiGaiTextBoxEx.Name = "OtherKeihiGaiTextBoxEx"
@@ -1296,16 +1296,16 @@ Partial Class C0240Form
         Me.OtherKeihiGaiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.OtherKeihiGaiTextBoxEx.TabIndex = 9
         Me.OtherKeihiGaiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.OtherKeihiGaiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.OtherKeihiGaiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'OtherGenbaKanriHiTextBoxEx
         '
         Me.OtherGenbaKanriHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.OtherGenbaKanriHiTextBoxEx.CallNameLinkingLabel = "OtherGenbaKanriHiLabelEx"
-        Me.OtherGenbaKanriHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.OtherGenbaKanriHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.OtherGenbaKanriHiTextBoxEx.DefaultValue = "0"
         Me.OtherGenbaKanriHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.OtherGenbaKanriHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.OtherGenbaKanriHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.OtherGenbaKanriHiTextBoxEx.Location = New System.Drawing.Point(219, 77)
         Me.OtherGenbaKanriHiTextBoxEx.MaxLength = 12
         Me.OtherGenbaKanriHiTextBoxEx.Name = "OtherGenbaKanriHiTextBoxEx"
@@ -1313,16 +1313,16 @@ Partial Class C0240Form
         Me.OtherGenbaKanriHiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.OtherGenbaKanriHiTextBoxEx.TabIndex = 8
         Me.OtherGenbaKanriHiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.OtherGenbaKanriHiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.OtherGenbaKanriHiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'OtherShobunHiTextBoxEx
         '
         Me.OtherShobunHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.OtherShobunHiTextBoxEx.CallNameLinkingLabel = "OtherShobunHiLabelEx"
-        Me.OtherShobunHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.OtherShobunHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.OtherShobunHiTextBoxEx.DefaultValue = "0"
         Me.OtherShobunHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.OtherShobunHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.OtherShobunHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.OtherShobunHiTextBoxEx.Location = New System.Drawing.Point(219, 51)
         Me.OtherShobunHiTextBoxEx.MaxLength = 12
         Me.OtherShobunHiTextBoxEx.Name = "OtherShobunHiTextBoxEx"
@@ -1330,16 +1330,16 @@ Partial Class C0240Form
         Me.OtherShobunHiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.OtherShobunHiTextBoxEx.TabIndex = 7
         Me.OtherShobunHiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.OtherShobunHiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.OtherShobunHiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'OtherSummaryTextBoxEx
         '
         Me.OtherSummaryTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.OtherSummaryTextBoxEx.CallNameLinkingLabel = "OtherSummaryLabelEx"
-        Me.OtherSummaryTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.OtherSummaryTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.OtherSummaryTextBoxEx.DefaultValue = "0"
         Me.OtherSummaryTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.OtherSummaryTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.OtherSummaryTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.OtherSummaryTextBoxEx.Location = New System.Drawing.Point(219, ListRowNumber)
         Me.OtherSummaryTextBoxEx.MaxLength = 12
         Me.OtherSummaryTextBoxEx.Name = "OtherSummaryTextBoxEx"
@@ -1347,7 +1347,7 @@ Partial Class C0240Form
         Me.OtherSummaryTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.OtherSummaryTextBoxEx.TabIndex = 6
         Me.OtherSummaryTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.OtherSummaryTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.OtherSummaryTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'OtherIkkatuKeijyoLabelEx
         '
@@ -1451,10 +1451,10 @@ Partial Class C0240Form
         '
         Me.JigyoSikyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.JigyoSikyuTextBoxEx.CallNameLinkingLabel = "JigyoSikyuLabelEx"
-        Me.JigyoSikyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.JigyoSikyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.JigyoSikyuTextBoxEx.DefaultValue = "0"
         Me.JigyoSikyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.JigyoSikyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.JigyoSikyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.JigyoSikyuTextBoxEx.Location = New System.Drawing.Point(221, 97)
         Me.JigyoSikyuTextBoxEx.MaxLength = 12
         Me.JigyoSikyuTextBoxEx.Name = "JigyoSikyuTextBoxEx"
@@ -1462,7 +1462,7 @@ Partial Class C0240Form
         Me.JigyoSikyuTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.JigyoSikyuTextBoxEx.TabIndex = 7
         Me.JigyoSikyuTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.JigyoSikyuTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.JigyoSikyuTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'JigyoSikyuLabelEx
         '
@@ -1490,10 +1490,10 @@ Partial Class C0240Form
         '
         Me.JigyoKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.JigyoKeihiGaiTextBoxEx.CallNameLinkingLabel = "JigyoKeihiGaiLabelEx"
-        Me.JigyoKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.JigyoKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.JigyoKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.JigyoKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.JigyoKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.JigyoKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.JigyoKeihiGaiTextBoxEx.Location = New System.Drawing.Point(221, 71)
         Me.JigyoKeihiGaiTextBoxEx.MaxLength = 12
         Me.JigyoKeihiGaiTextBoxEx.Name = "JigyoKeihiGaiTextBoxEx"
@@ -1501,7 +1501,7 @@ Partial Class C0240Form
         Me.JigyoKeihiGaiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.JigyoKeihiGaiTextBoxEx.TabIndex = 6
         Me.JigyoKeihiGaiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.JigyoKeihiGaiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.JigyoKeihiGaiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'JigyoKeihiGaiLabelEx
         '
@@ -1529,10 +1529,10 @@ Partial Class C0240Form
         '
         Me.JigyoGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.JigyoGenIppanGaiTextBoxEx.CallNameLinkingLabel = "JigyoGenIppanGaiLabelEx"
-        Me.JigyoGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.JigyoGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.JigyoGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.JigyoGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.JigyoGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.JigyoGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.JigyoGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(221, 45)
         Me.JigyoGenIppanGaiTextBoxEx.MaxLength = 12
         Me.JigyoGenIppanGaiTextBoxEx.Name = "JigyoGenIppanGaiTextBoxEx"
@@ -1540,7 +1540,7 @@ Partial Class C0240Form
         Me.JigyoGenIppanGaiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.JigyoGenIppanGaiTextBoxEx.TabIndex = 5
         Me.JigyoGenIppanGaiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.JigyoGenIppanGaiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.JigyoGenIppanGaiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'JigyoGenIppanGaiLabelEx
         '
@@ -1568,10 +1568,10 @@ Partial Class C0240Form
         '
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.CallNameLinkingLabel = "JigyoSonshituBoushiShisetuHiLabelEx"
-        Me.JigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.JigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.DefaultValue = "0"
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.JigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.JigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.Location = New System.Drawing.Point(221, 19)
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.MaxLength = 12
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.Name = "JigyoSonshituBoushiShisetuHiTextBoxEx"
@@ -1579,7 +1579,7 @@ Partial Class C0240Form
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.TabIndex = 4
         Me.JigyoSonshituBoushiShisetuHiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.JigyoSonshituBoushiShisetuHiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.JigyoSonshituBoushiShisetuHiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'JigyoSonshituBoushiShisetuHiLabelEx
         '
@@ -1638,10 +1638,10 @@ Partial Class C0240Form
         '
         Me.ChokuGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuGenIppanGaiTextBoxEx.CallNameLinkingLabel = "ChokuGenIppanGaiLabelEx"
-        Me.ChokuGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.ChokuGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(236, 123)
         Me.ChokuGenIppanGaiTextBoxEx.MaxLength = 12
         Me.ChokuGenIppanGaiTextBoxEx.Name = "ChokuGenIppanGaiTextBoxEx"
@@ -1649,7 +1649,7 @@ Partial Class C0240Form
         Me.ChokuGenIppanGaiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuGenIppanGaiTextBoxEx.TabIndex = 15
         Me.ChokuGenIppanGaiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuGenIppanGaiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuGenIppanGaiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuGenIppanGaiLabelEx
         '
@@ -1787,10 +1787,10 @@ Partial Class C0240Form
         '
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKanzaiLabelEx"
-        Me.ChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.DefaultValue = "0"
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.Location = New System.Drawing.Point(236, 279)
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.MaxLength = 12
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.Name = "ChokuShikyuhinHiKanzaiTextBoxEx"
@@ -1798,16 +1798,16 @@ Partial Class C0240Form
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.TabIndex = 21
         Me.ChokuShikyuhinHiKanzaiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuShikyuhinHiKanzaiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuShikyuhinHiKanzaiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuShikyuhinHiKounyuTextBoxEx
         '
         Me.ChokuShikyuhinHiKounyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuShikyuhinHiKounyuTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKounyuLabelEx"
-        Me.ChokuShikyuhinHiKounyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuShikyuhinHiKounyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuShikyuhinHiKounyuTextBoxEx.DefaultValue = "0"
         Me.ChokuShikyuhinHiKounyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuShikyuhinHiKounyuTextBoxEx.Location = New System.Drawing.Point(236, 253)
         Me.ChokuShikyuhinHiKounyuTextBoxEx.MaxLength = 12
         Me.ChokuShikyuhinHiKounyuTextBoxEx.Name = "ChokuShikyuhinHiKounyuTextBoxEx"
@@ -1815,16 +1815,16 @@ Partial Class C0240Form
         Me.ChokuShikyuhinHiKounyuTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuShikyuhinHiKounyuTextBoxEx.TabIndex = 20
         Me.ChokuShikyuhinHiKounyuTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuShikyuhinHiKounyuTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuShikyuhinHiKounyuTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuShikyuhinHiTextBoxEx
         '
         Me.ChokuShikyuhinHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuShikyuhinHiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiLabelEx"
-        Me.ChokuShikyuhinHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuShikyuhinHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuShikyuhinHiTextBoxEx.DefaultValue = "0"
         Me.ChokuShikyuhinHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuShikyuhinHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuShikyuhinHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuShikyuhinHiTextBoxEx.Location = New System.Drawing.Point(236, 227)
         Me.ChokuShikyuhinHiTextBoxEx.MaxLength = 12
         Me.ChokuShikyuhinHiTextBoxEx.Name = "ChokuShikyuhinHiTextBoxEx"
@@ -1832,16 +1832,16 @@ Partial Class C0240Form
         Me.ChokuShikyuhinHiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuShikyuhinHiTextBoxEx.TabIndex = 19
         Me.ChokuShikyuhinHiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuShikyuhinHiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuShikyuhinHiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuMushoKashiKikaiHyoukaTextBoxEx
         '
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.CallNameLinkingLabel = "ChokuMushoKashiKikaiHyoukaLabelEx"
-        Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.DefaultValue = "0"
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.Location = New System.Drawing.Point(236, 201)
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.MaxLength = 12
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.Name = "ChokuMushoKashiKikaiHyoukaTextBoxEx"
@@ -1849,16 +1849,16 @@ Partial Class C0240Form
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.TabIndex = 18
         Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuMushoKashiKikaiHyoukaTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuKanzaiHiTextBoxEx
         '
         Me.ChokuKanzaiHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuKanzaiHiTextBoxEx.CallNameLinkingLabel = "ChokuKanzaiHiLabelEx"
-        Me.ChokuKanzaiHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuKanzaiHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuKanzaiHiTextBoxEx.DefaultValue = "0"
         Me.ChokuKanzaiHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuKanzaiHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuKanzaiHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuKanzaiHiTextBoxEx.Location = New System.Drawing.Point(236, 175)
         Me.ChokuKanzaiHiTextBoxEx.MaxLength = 12
         Me.ChokuKanzaiHiTextBoxEx.Name = "ChokuKanzaiHiTextBoxEx"
@@ -1866,16 +1866,16 @@ Partial Class C0240Form
         Me.ChokuKanzaiHiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuKanzaiHiTextBoxEx.TabIndex = 17
         Me.ChokuKanzaiHiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuKanzaiHiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuKanzaiHiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuKeihiGaiTextBoxEx
         '
         Me.ChokuKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuKeihiGaiTextBoxEx.CallNameLinkingLabel = "ChokuKeihiGaiLabelEx"
-        Me.ChokuKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.ChokuKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuKeihiGaiTextBoxEx.Location = New System.Drawing.Point(236, 149)
         Me.ChokuKeihiGaiTextBoxEx.MaxLength = 12
         Me.ChokuKeihiGaiTextBoxEx.Name = "ChokuKeihiGaiTextBoxEx"
@@ -1883,16 +1883,16 @@ Partial Class C0240Form
         Me.ChokuKeihiGaiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuKeihiGaiTextBoxEx.TabIndex = 16
         Me.ChokuKeihiGaiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuKeihiGaiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuKeihiGaiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuKyotuGenbaGaiTextBoxEx
         '
         Me.ChokuKyotuGenbaGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuKyotuGenbaGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuGenbaGaiLabelEx"
-        Me.ChokuKyotuGenbaGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuKyotuGenbaGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuKyotuGenbaGaiTextBoxEx.DefaultValue = "0"
         Me.ChokuKyotuGenbaGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuKyotuGenbaGaiTextBoxEx.Location = New System.Drawing.Point(236, 97)
         Me.ChokuKyotuGenbaGaiTextBoxEx.MaxLength = 12
         Me.ChokuKyotuGenbaGaiTextBoxEx.Name = "ChokuKyotuGenbaGaiTextBoxEx"
@@ -1900,16 +1900,16 @@ Partial Class C0240Form
         Me.ChokuKyotuGenbaGaiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuKyotuGenbaGaiTextBoxEx.TabIndex = 14
         Me.ChokuKyotuGenbaGaiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuKyotuGenbaGaiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuKyotuGenbaGaiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuKyotuKasetuGaiTextBoxEx
         '
         Me.ChokuKyotuKasetuGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuKyotuKasetuGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuKasetuGaiLabelEx"
-        Me.ChokuKyotuKasetuGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuKyotuKasetuGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuKyotuKasetuGaiTextBoxEx.DefaultValue = "0"
         Me.ChokuKyotuKasetuGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuKyotuKasetuGaiTextBoxEx.Location = New System.Drawing.Point(236, 71)
         Me.ChokuKyotuKasetuGaiTextBoxEx.MaxLength = 12
         Me.ChokuKyotuKasetuGaiTextBoxEx.Name = "ChokuKyotuKasetuGaiTextBoxEx"
@@ -1917,16 +1917,16 @@ Partial Class C0240Form
         Me.ChokuKyotuKasetuGaiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuKyotuKasetuGaiTextBoxEx.TabIndex = 13
         Me.ChokuKyotuKasetuGaiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuKyotuKasetuGaiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuKyotuKasetuGaiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuShobunTextBoxEx
         '
         Me.ChokuShobunTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuShobunTextBoxEx.CallNameLinkingLabel = "ChokuShobunLabelEx"
-        Me.ChokuShobunTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuShobunTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuShobunTextBoxEx.DefaultValue = "0"
         Me.ChokuShobunTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuShobunTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuShobunTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuShobunTextBoxEx.Location = New System.Drawing.Point(236, 45)
         Me.ChokuShobunTextBoxEx.MaxLength = 12
         Me.ChokuShobunTextBoxEx.Name = "ChokuShobunTextBoxEx"
@@ -1934,16 +1934,16 @@ Partial Class C0240Form
         Me.ChokuShobunTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuShobunTextBoxEx.TabIndex = 12
         Me.ChokuShobunTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuShobunTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuShobunTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuKouHiTextBoxEx
         '
         Me.ChokuKouHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.ChokuKouHiTextBoxEx.CallNameLinkingLabel = "ChokuKouHiLabelEx"
-        Me.ChokuKouHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.ChokuKouHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.ChokuKouHiTextBoxEx.DefaultValue = "0"
         Me.ChokuKouHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.ChokuKouHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
+        Me.ChokuKouHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberCharacter
         Me.ChokuKouHiTextBoxEx.Location = New System.Drawing.Point(236, 19)
         Me.ChokuKouHiTextBoxEx.MaxLength = 12
         Me.ChokuKouHiTextBoxEx.Name = "ChokuKouHiTextBoxEx"
@@ -1951,7 +1951,7 @@ Partial Class C0240Form
         Me.ChokuKouHiTextBoxEx.Size = New System.Drawing.Size(145, 20)
         Me.ChokuKouHiTextBoxEx.TabIndex = 11
         Me.ChokuKouHiTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ChokuKouHiTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.Number
+        Me.ChokuKouHiTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Number
         '
         'ChokuShikyuhinHiKanzaiLabelEx
         '
@@ -2265,11 +2265,11 @@ Partial Class C0240Form
         '
         Me.TankaRateTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.TankaRateTextBoxEx.CallNameLinkingLabel = "TankaRateLabelEx"
-        Me.TankaRateTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Number
+        Me.TankaRateTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Number
         Me.TankaRateTextBoxEx.DecimalPlacesDigits = 3
         Me.TankaRateTextBoxEx.DefaultValue = "1.0"
         Me.TankaRateTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.TankaRateTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.TankaRateTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.TankaRateTextBoxEx.IntegerPartDigits = 1
         Me.TankaRateTextBoxEx.Location = New System.Drawing.Point(141, 209)
         Me.TankaRateTextBoxEx.Name = "TankaRateTextBoxEx"
@@ -2478,7 +2478,7 @@ Partial Class C0240Form
         Me.KeihiHoseiKojiPriceHenTextBoxEx.CallNameLinkingLabel = "KeihiHoseiKojiPriceLabelEx"
         Me.KeihiHoseiKojiPriceHenTextBoxEx.DecimalPlacesDigits = 1
         Me.KeihiHoseiKojiPriceHenTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.KeihiHoseiKojiPriceHenTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.KeihiHoseiKojiPriceHenTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.KeihiHoseiKojiPriceHenTextBoxEx.IntegerPartDigits = 3
         Me.KeihiHoseiKojiPriceHenTextBoxEx.Location = New System.Drawing.Point(223, 64)
         Me.KeihiHoseiKojiPriceHenTextBoxEx.MaxLength = 5
@@ -2493,7 +2493,7 @@ Partial Class C0240Form
         Me.KeihiHoseiIppanHenTextBoxEx.CallNameLinkingLabel = "KeihiHoseiIppanLabelEx"
         Me.KeihiHoseiIppanHenTextBoxEx.DecimalPlacesDigits = 1
         Me.KeihiHoseiIppanHenTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.KeihiHoseiIppanHenTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.KeihiHoseiIppanHenTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.KeihiHoseiIppanHenTextBoxEx.IntegerPartDigits = 3
         Me.KeihiHoseiIppanHenTextBoxEx.Location = New System.Drawing.Point(223, 34)
         Me.KeihiHoseiIppanHenTextBoxEx.MaxLength = 5
@@ -2508,7 +2508,7 @@ Partial Class C0240Form
         Me.KeihiHoseiKojiPriceTextBoxEx.CallNameLinkingLabel = "KeihiHoseiKojiPriceLabelEx"
         Me.KeihiHoseiKojiPriceTextBoxEx.DecimalPlacesDigits = 1
         Me.KeihiHoseiKojiPriceTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.KeihiHoseiKojiPriceTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.KeihiHoseiKojiPriceTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.KeihiHoseiKojiPriceTextBoxEx.IntegerPartDigits = 3
         Me.KeihiHoseiKojiPriceTextBoxEx.Location = New System.Drawing.Point(104, 64)
         Me.KeihiHoseiKojiPriceTextBoxEx.MaxLength = 5
@@ -2523,7 +2523,7 @@ Partial Class C0240Form
         Me.KeihiHoseiIppanTextBoxEx.CallNameLinkingLabel = "KeihiHoseiIppanLabelEx"
         Me.KeihiHoseiIppanTextBoxEx.DecimalPlacesDigits = 1
         Me.KeihiHoseiIppanTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.KeihiHoseiIppanTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
+        Me.KeihiHoseiIppanTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.DecimalNumberCharacter
         Me.KeihiHoseiIppanTextBoxEx.IntegerPartDigits = 3
         Me.KeihiHoseiIppanTextBoxEx.Location = New System.Drawing.Point(104, 34)
         Me.KeihiHoseiIppanTextBoxEx.MaxLength = 15

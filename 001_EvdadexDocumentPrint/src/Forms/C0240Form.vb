@@ -23,7 +23,7 @@ Namespace Forms
 ''' <remarks></remarks>
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class C0240Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     'Windows フォーム デザイナーで必要です。
     Private components As System.ComponentModel.IContainer

@@ -1,8 +1,8 @@
-Imports Ajc.Standard.BaseClass
-Imports Ajc.Standard.Controls
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.BaseClass
+Imports Tortalix.Standard.Controls
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Common
 Imports Evdadex.Common.DocumentPrint
 Imports Evdadex.Common.WorkData
@@ -12,7 +12,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' This suffix marks the per-area source tables that are copied under their plain names for

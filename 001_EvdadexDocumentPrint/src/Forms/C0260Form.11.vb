@@ -17,7 +17,7 @@ Imports Tortalix.Standard
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' Builds the single-row title table for one page of the combined estimate. Index 1 covers

@@ -8,7 +8,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
     Partial Public Class C0260Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         ''' <summary>
         ''' 帳票出力処理

@@ -14,7 +14,7 @@ Imports System.Math
 
 Namespace Forms
 Partial Public Class C0260Form
-	Inherits ApplicationBaseForm
+	Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "変数"
 

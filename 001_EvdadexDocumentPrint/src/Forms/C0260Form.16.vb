@@ -7,7 +7,7 @@ Imports Evdadex.Common.DocumentPrint
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' Adds this area's detail rows to data. It copies the KK_DETAILS_WK rows for the area, totals

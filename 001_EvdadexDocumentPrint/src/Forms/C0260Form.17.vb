@@ -11,7 +11,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "帳票作成処理"
 

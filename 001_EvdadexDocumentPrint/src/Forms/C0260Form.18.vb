@@ -3,17 +3,17 @@ Imports Evdadex.DocumentPrint.Entities
 Imports Evdadex.DocumentPrint.Operation
 Imports Evdadex.Operation
 Imports DocumentPrintDef = Evdadex.DocumentPrint.Definition.DocumentPrintDefinition
-Imports Ajc.Standard
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Transfer.DataBag
+Imports Tortalix.Standard
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Transfer.DataBag
 Imports Evdadex.Common
 Imports Evdadex.Operation.Commons
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "コントロール宣言"
 
@@ -164,21 +164,21 @@ Partial Public Class C0260Form
                         If ent.SyubetsuNbr.Trim().StartsWith("UC") Then
                             'common_code = 'UCK1' And taiwa_kumiawase = '1'
                             Dim uchiWakeWhere As String = String.Format("{0} = {1}", "uchiwake_id",
-                                                                        Ajc.Standard.Utilities.Parse.ToInteger(sources(0)("uchiwake_id"), False))
+                                                                        Tortalix.Standard.Utilities.Parse.ToInteger(sources(0)("uchiwake_id"), False))
                             Dim uchiWakeSources As DataRow() = breakdownDetailData.Select(uchiWakeWhere)
                             If Not CommonFunctions.IsNull(uchiWakeSources) AndAlso uchiWakeSources.Count > 0 Then
                                 ent.RoundCode =
-                                    Ajc.Standard.Utilities.Parse.ToInteger(sources(0)("marume_code"), False)
+                                    Tortalix.Standard.Utilities.Parse.ToInteger(sources(0)("marume_code"), False)
                             End If
                         ElseIf ent.SyubetsuNbr.Trim().StartsWith("UB") Then
                             ent.RoundCode =
-                                    Ajc.Standard.Utilities.Parse.ToInteger(sources(0)("marume_code"), False)
+                                    Tortalix.Standard.Utilities.Parse.ToInteger(sources(0)("marume_code"), False)
                         End If
                     Case "P"
                         ent.RoundCode = 1
                     Case Else
                         ent.RoundCode =
-                            Ajc.Standard.Utilities.Parse.ToInteger(sources(0)("marume_code"), False)
+                            Tortalix.Standard.Utilities.Parse.ToInteger(sources(0)("marume_code"), False)
                 End Select
             End If
 
@@ -283,7 +283,7 @@ Partial Public Class C0260Form
                 Else
                     ' 前回以前分の場合
                     editRow.Item("Kingaku1") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0")) '2011/02/21 追加
-                    If ent.KousyuNbr = 9 And DirectCast(FirstOrChangeComboBoxEx, Ajc.Standard.Controls.ComboBoxEx).SelectedValue = DocumentPrintDef.KoujiKbn.change Then
+                    If ent.KousyuNbr = 9 And DirectCast(FirstOrChangeComboBoxEx, Tortalix.Standard.Controls.ComboBoxEx).SelectedValue = DocumentPrintDef.KoujiKbn.change Then
                         ' 次月へ繰越の場合
                         editRow.Item("Kingaku2") = ""
                     End If

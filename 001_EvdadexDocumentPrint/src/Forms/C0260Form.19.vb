@@ -14,7 +14,7 @@ Imports Evdadex.Operation
 Namespace Forms
 
     Partial Public Class C0260Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region " 定数定義 "
         Private Const FontName As String = "ＭＳ 明朝"

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents DayOffPanel As System.Windows.Forms.Panel
     Friend WithEvents DayOffHenComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx

@@ -7,7 +7,7 @@ Imports Evdadex.DocumentPrint.Entities
 Imports Evdadex.DocumentPrint.Definition
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits Tortalix.Standard.Controls.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents HalfRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx
     Friend WithEvents AllRadioButtonEx As Tortalix.Standard.Controls.RadioButtonEx

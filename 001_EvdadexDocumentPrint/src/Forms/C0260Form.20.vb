@@ -5,7 +5,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits Evdadex.Common.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "変数"
 

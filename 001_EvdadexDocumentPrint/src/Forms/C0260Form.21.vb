@@ -10,7 +10,7 @@ Imports Evdadex
 Namespace Forms
 
 	Partial Public Class C0260Form
-		Inherits ApplicationBaseForm
+		Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "メソッド"
 

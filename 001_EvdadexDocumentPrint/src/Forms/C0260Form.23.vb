@@ -9,7 +9,7 @@ Imports Evdadex.Common.DocumentPrint
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "定数定義"
 #End Region

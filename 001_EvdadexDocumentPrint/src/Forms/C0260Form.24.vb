@@ -22,7 +22,7 @@ Imports Tortalix.Standard.Logging
 Namespace Forms
 
     Partial Public Class C0260Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region " Fields "
 

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0260Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents ChokuShikyuhinHiKanzaiLabelEx1 As Tortalix.Standard.Controls.LabelEx
     Friend WithEvents ChokuShikyuhinHiDenryokuLabelEx1 As Tortalix.Standard.Controls.LabelEx

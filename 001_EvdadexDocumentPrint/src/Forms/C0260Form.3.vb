@@ -15,7 +15,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region " フィールド "
 

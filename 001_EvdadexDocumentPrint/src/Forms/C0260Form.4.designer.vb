@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0260Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents KeihiHoseiKojiPriceHenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
     Friend WithEvents KeihiHoseiIppanHenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx

@@ -21,7 +21,7 @@ Imports Tortalix.Standard.Utilities
 Namespace Forms
 
     Partial Public Class C0260Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         ' 印刷用データセット（帳票に渡すデータ）
 

@@ -17,7 +17,7 @@ Imports Evdadex.Common
 Namespace Forms
 
     Partial Public Class C0260Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "フィールド"
 

@@ -7,7 +7,7 @@ Imports Evdadex.DocumentPrint.Definition
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits Evdadex.Common.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "項目名を作るList"
 

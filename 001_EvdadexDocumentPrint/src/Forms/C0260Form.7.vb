@@ -13,7 +13,7 @@ Imports Evdadex.DocumentPrint.DataOperators
 
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits Tortalix.Standard.Controls.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     '*****************************************************************************
     '* @ClassName     : C0260Form

@@ -15,7 +15,7 @@ Imports Evdadex.DocumentPrint.Definition.DocumentPrintDefinition
 Imports Evdadex.DocumentPrint.Entities
 Namespace Forms
 Partial Public Class C0260Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 
 #Region " コードマスタコンボボックスリスト設定"

@@ -2,7 +2,7 @@ Imports Evdadex.DocumentPrint.Definition.DocumentPrintDefinition
 Imports Evdadex.DocumentPrint.Definition.DocumentPrintDefinition.DocumentPrintConst
 
 Namespace Forms
-Partial Public Class C0260Form : Inherits ApplicationBaseForm
+Partial Public Class C0260Form : Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "コンポーネント定義"
     '---------------------------------------------------------------

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0270Form
-    Inherits Evdadex.Operation.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents HenSekChokuKeihiGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
     Friend WithEvents HenSekChokuKyotuGenbaGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx

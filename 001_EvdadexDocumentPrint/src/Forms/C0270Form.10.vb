@@ -3,7 +3,7 @@ Imports Tortalix.Standard.Utilities
 
 Namespace Forms
 Partial Public Class C0270Form
-    Inherits Tortalix.Standard.Base.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region " Field "
 

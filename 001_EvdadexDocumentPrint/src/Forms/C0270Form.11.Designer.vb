@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0270Form
-    Inherits Tortalix.Standard.Controls.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents SekChokuKyotuGenbaGaiLabelEx1 As Tortalix.Standard.Controls.LabelEx
     Friend WithEvents SekChokuKyotuKasetuGaiLabelEx1 As Tortalix.Standard.Controls.LabelEx

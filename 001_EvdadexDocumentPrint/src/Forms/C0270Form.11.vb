@@ -12,7 +12,7 @@ Imports Evdadex.Common
 Namespace Forms
 
     Partial Public Class C0270Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "Private Methods"
 

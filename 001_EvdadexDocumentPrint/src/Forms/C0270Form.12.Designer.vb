@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0270Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents HenFirstJigyoKeihiGaiLabelEx1 As Tortalix.Standard.Controls.LabelEx
     Friend WithEvents HenFirstJigyoKeihiGaiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx

@@ -11,7 +11,7 @@ Imports Evdadex.Operation
 Namespace Forms
 
     Partial Public Class C0270Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "内訳書 開発"
         ''' <summary>

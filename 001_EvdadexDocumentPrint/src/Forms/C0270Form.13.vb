@@ -14,7 +14,7 @@ Imports Evdadex.Operation
 Namespace Forms
     Partial Public Class C0270Form
 
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "1.コンストラクタ/デストラクタ"
 #Region "2.メンバ定数宣言"

@@ -13,7 +13,7 @@ Imports Tortalix.Standard.BaseClass
 
 Namespace Forms
 Partial Public Class C0270Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "fields"
 #End Region

@@ -1,8 +1,8 @@
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Data
-Imports Ajc.Standard
-Imports Ajc.Standard.Controls.Printing
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard
+Imports Tortalix.Standard.Controls.Printing
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.DocumentPrint.Entities
 Imports Evdadex.DocumentPrint.DataOperators
 Imports Evdadex.Common.DocumentPrint
@@ -10,7 +10,7 @@ Imports Evdadex.DocumentPrint.Definition.DocumentPrintDefinition
 
 Namespace Forms
 Partial Public Class C0270Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "内訳内容"
 

@@ -12,7 +12,7 @@ Imports Tortalix.Standard.Logging
 
 Namespace Forms
 Partial Public Class C0270Form
-  Inherits ApplicationBaseForm
+  Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "Private Method"
     ''' <summary>

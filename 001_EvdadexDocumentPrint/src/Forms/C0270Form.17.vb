@@ -10,7 +10,7 @@ Imports System.Data.Common
 Namespace Forms
 
     Partial Public Class C0270Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "見積書（通常）update"
 

@@ -5,7 +5,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0270Form
-    Inherits Tortalix.Standard.Controls.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "Declares"
 

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Public Class C0270Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     '注意: 以下のプロシージャは Windows フォーム デザイナーで必要です。
     'Windows フォーム デザイナーを使用して変更できます。  
@@ -122,18 +122,18 @@ Partial Public Class C0270Form
         Me.TousyoRakusatuRitsuTextBoxEx.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TousyoRakusatuRitsuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.TousyoRakusatuRitsuTextBoxEx.CallNameLinkingLabel = "TousyoRakusatuRituLabelEx"
-        Me.TousyoRakusatuRitsuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.TousyoRakusatuRitsuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.TousyoRakusatuRitsuTextBoxEx.DecimalPlacesDigits = FontSize
         Me.TousyoRakusatuRitsuTextBoxEx.DefaultValue = "0"
         Me.TousyoRakusatuRitsuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.TousyoRakusatuRitsuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericSign
+        Me.TousyoRakusatuRitsuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericSign
         Me.TousyoRakusatuRitsuTextBoxEx.IntegerPartDigits = 1
         Me.TousyoRakusatuRitsuTextBoxEx.Location = New System.Drawing.Point(723, 142)
         Me.TousyoRakusatuRitsuTextBoxEx.Name = "TousyoRakusatuRitsuTextBoxEx"
         Me.TousyoRakusatuRitsuTextBoxEx.Size = New System.Drawing.Size(140, 20)
         Me.TousyoRakusatuRitsuTextBoxEx.TabIndex = 31
         Me.TousyoRakusatuRitsuTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TousyoRakusatuRitsuTextBoxEx.TextValueType = Ajc.Standard.Controls.TextBoxEx.TextValueTypes.IntegerDot
+        Me.TousyoRakusatuRitsuTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.IntegerDot
         Me.TousyoRakusatuRitsuTextBoxEx.Visible = False
         '
         'TousyoRakusatuRituLabelEx
@@ -408,10 +408,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewOtherIkkatuKeijyoTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewOtherIkkatuKeijyoTextBoxEx.CallNameLinkingLabel = "OtherIkkatuKeijyoLabelEx"
-        Me.HenNewOtherIkkatuKeijyoTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewOtherIkkatuKeijyoTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewOtherIkkatuKeijyoTextBoxEx.DefaultValue = "0"
         Me.HenNewOtherIkkatuKeijyoTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewOtherIkkatuKeijyoTextBoxEx.Location = New System.Drawing.Point(326, 492)
         Me.HenNewOtherIkkatuKeijyoTextBoxEx.MaxLength = 12
         Me.HenNewOtherIkkatuKeijyoTextBoxEx.Name = "HenNewOtherIkkatuKeijyoTextBoxEx"
@@ -424,10 +424,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
-        Me.HenNewOtherShikyuHinHiOtherTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.Location = New System.Drawing.Point(326, 470)
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.MaxLength = 12
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.Name = "HenNewOtherShikyuHinHiOtherTextBoxEx"
@@ -441,10 +441,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewOtherKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewOtherKeihiGaiTextBoxEx.CallNameLinkingLabel = "OtherKeihiGaiLabelEx"
-        Me.HenNewOtherKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewOtherKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewOtherKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.HenNewOtherKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewOtherKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewOtherKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewOtherKeihiGaiTextBoxEx.Location = New System.Drawing.Point(326, 448)
         Me.HenNewOtherKeihiGaiTextBoxEx.MaxLength = 12
         Me.HenNewOtherKeihiGaiTextBoxEx.Name = "HenNewOtherKeihiGaiTextBoxEx"
@@ -457,10 +457,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewOtherGenbaKanriHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewOtherGenbaKanriHiTextBoxEx.CallNameLinkingLabel = "OtherGenbaKanriHiLabelEx"
-        Me.HenNewOtherGenbaKanriHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewOtherGenbaKanriHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewOtherGenbaKanriHiTextBoxEx.DefaultValue = "0"
         Me.HenNewOtherGenbaKanriHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewOtherGenbaKanriHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewOtherGenbaKanriHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewOtherGenbaKanriHiTextBoxEx.Location = New System.Drawing.Point(326, 426)
         Me.HenNewOtherGenbaKanriHiTextBoxEx.MaxLength = 12
         Me.HenNewOtherGenbaKanriHiTextBoxEx.Name = "HenNewOtherGenbaKanriHiTextBoxEx"
@@ -473,10 +473,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewOtherShobunHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewOtherShobunHiTextBoxEx.CallNameLinkingLabel = "OtherShobunHiLabelEx"
-        Me.HenNewOtherShobunHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewOtherShobunHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewOtherShobunHiTextBoxEx.DefaultValue = "0"
         Me.HenNewOtherShobunHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewOtherShobunHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewOtherShobunHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewOtherShobunHiTextBoxEx.Location = New System.Drawing.Point(326, 404)
         Me.HenNewOtherShobunHiTextBoxEx.MaxLength = 12
         Me.HenNewOtherShobunHiTextBoxEx.Name = "HenNewOtherShobunHiTextBoxEx"
@@ -489,10 +489,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewOtherSummaryTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewOtherSummaryTextBoxEx.CallNameLinkingLabel = "OtherSummaryLabelEx"
-        Me.HenNewOtherSummaryTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewOtherSummaryTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewOtherSummaryTextBoxEx.DefaultValue = "0"
         Me.HenNewOtherSummaryTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewOtherSummaryTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewOtherSummaryTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewOtherSummaryTextBoxEx.Location = New System.Drawing.Point(326, 382)
         Me.HenNewOtherSummaryTextBoxEx.MaxLength = 12
         Me.HenNewOtherSummaryTextBoxEx.Name = "HenNewOtherSummaryTextBoxEx"
@@ -516,10 +516,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewJigyoSikyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewJigyoSikyuTextBoxEx.CallNameLinkingLabel = "JigyoSikyuLabelEx"
-        Me.HenNewJigyoSikyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewJigyoSikyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewJigyoSikyuTextBoxEx.DefaultValue = "0"
         Me.HenNewJigyoSikyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewJigyoSikyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewJigyoSikyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewJigyoSikyuTextBoxEx.Location = New System.Drawing.Point(326, 360)
         Me.HenNewJigyoSikyuTextBoxEx.MaxLength = 12
         Me.HenNewJigyoSikyuTextBoxEx.Name = "HenNewJigyoSikyuTextBoxEx"
@@ -543,10 +543,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewJigyoKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewJigyoKeihiGaiTextBoxEx.CallNameLinkingLabel = "JigyoKeihiGaiLabelEx"
-        Me.HenNewJigyoKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewJigyoKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewJigyoKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.HenNewJigyoKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewJigyoKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewJigyoKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewJigyoKeihiGaiTextBoxEx.Location = New System.Drawing.Point(326, 338)
         Me.HenNewJigyoKeihiGaiTextBoxEx.MaxLength = 12
         Me.HenNewJigyoKeihiGaiTextBoxEx.Name = "HenNewJigyoKeihiGaiTextBoxEx"
@@ -570,10 +570,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewJigyoGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewJigyoGenIppanGaiTextBoxEx.CallNameLinkingLabel = "JigyoGenIppanGaiLabelEx"
-        Me.HenNewJigyoGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewJigyoGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewJigyoGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.HenNewJigyoGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewJigyoGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewJigyoGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewJigyoGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(326, 316)
         Me.HenNewJigyoGenIppanGaiTextBoxEx.MaxLength = 12
         Me.HenNewJigyoGenIppanGaiTextBoxEx.Name = "HenNewJigyoGenIppanGaiTextBoxEx"
@@ -596,10 +596,10 @@ Partial Public Class C0270Form
         'HenNewJigyoSonshituBoushiShisetuHiTextBoxEx
         '
         Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.DefaultValue = "0"
         Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.Location = New System.Drawing.Point(326, 294)
         Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.MaxLength = 12
         Me.HenNewJigyoSonshituBoushiShisetuHiTextBoxEx.Name = "HenNewJigyoSonshituBoushiShisetuHiTextBoxEx"
@@ -678,10 +678,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstOtherIkkatuKeijyoTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstOtherIkkatuKeijyoTextBoxEx.CallNameLinkingLabel = "OtherIkkatuKeijyoLabelEx"
-        Me.HenFirstOtherIkkatuKeijyoTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenFirstOtherIkkatuKeijyoTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenFirstOtherIkkatuKeijyoTextBoxEx.DefaultValue = "0"
         Me.HenFirstOtherIkkatuKeijyoTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenFirstOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
         Me.HenFirstOtherIkkatuKeijyoTextBoxEx.Location = New System.Drawing.Point(172, 492)
         Me.HenFirstOtherIkkatuKeijyoTextBoxEx.MaxLength = 12
         Me.HenFirstOtherIkkatuKeijyoTextBoxEx.Name = "HenFirstOtherIkkatuKeijyoTextBoxEx"
@@ -694,10 +694,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
-        Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Zero
+        Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
+        Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericComma
 
     End Sub
 

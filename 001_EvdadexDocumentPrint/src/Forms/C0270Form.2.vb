@@ -15,7 +15,7 @@ Imports Evdadex.Common.DocumentPrint.ExpensesBasic
 Namespace Forms
 
     Partial Public Class C0270Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         'Windows フォーム デザイナーで必要です。
 

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Public Class C0270Form
-    Inherits Evdadex.Operation.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     '注意: 以下のプロシージャは Windows フォーム デザイナーで必要です。
     'Windows フォーム デザイナーを使用して変更できます。  
@@ -23,10 +23,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstOtherKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstOtherKeihiGaiTextBoxEx.CallNameLinkingLabel = "OtherKeihiGaiLabelEx"
-        Me.HenFirstOtherKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenFirstOtherKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenFirstOtherKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.HenFirstOtherKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstOtherKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenFirstOtherKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenFirstOtherKeihiGaiTextBoxEx.Location = New System.Drawing.Point(172, 448)
         Me.HenFirstOtherKeihiGaiTextBoxEx.MaxLength = 12
         Me.HenFirstOtherKeihiGaiTextBoxEx.Name = "HenFirstOtherKeihiGaiTextBoxEx"
@@ -39,10 +39,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstOtherGenbaKanriHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstOtherGenbaKanriHiTextBoxEx.CallNameLinkingLabel = "OtherGenbaKanriHiLabelEx"
-        Me.HenFirstOtherGenbaKanriHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenFirstOtherGenbaKanriHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenFirstOtherGenbaKanriHiTextBoxEx.DefaultValue = "0"
         Me.HenFirstOtherGenbaKanriHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstOtherGenbaKanriHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenFirstOtherGenbaKanriHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenFirstOtherGenbaKanriHiTextBoxEx.Location = New System.Drawing.Point(172, 426)
         Me.HenFirstOtherGenbaKanriHiTextBoxEx.MaxLength = 12
         Me.HenFirstOtherGenbaKanriHiTextBoxEx.Name = "HenFirstOtherGenbaKanriHiTextBoxEx"
@@ -55,10 +55,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstOtherShobunHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstOtherShobunHiTextBoxEx.CallNameLinkingLabel = "OtherShobunHiLabelEx"
-        Me.HenFirstOtherShobunHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenFirstOtherShobunHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenFirstOtherShobunHiTextBoxEx.DefaultValue = "0"
         Me.HenFirstOtherShobunHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstOtherShobunHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenFirstOtherShobunHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenFirstOtherShobunHiTextBoxEx.Location = New System.Drawing.Point(172, 404)
         Me.HenFirstOtherShobunHiTextBoxEx.MaxLength = 12
         Me.HenFirstOtherShobunHiTextBoxEx.Name = "HenFirstOtherShobunHiTextBoxEx"
@@ -71,10 +71,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstOtherSummaryTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstOtherSummaryTextBoxEx.CallNameLinkingLabel = "OtherSummaryLabelEx"
-        Me.HenFirstOtherSummaryTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenFirstOtherSummaryTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenFirstOtherSummaryTextBoxEx.DefaultValue = "0"
         Me.HenFirstOtherSummaryTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstOtherSummaryTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenFirstOtherSummaryTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenFirstOtherSummaryTextBoxEx.Location = New System.Drawing.Point(172, 382)
         Me.HenFirstOtherSummaryTextBoxEx.MaxLength = 12
         Me.HenFirstOtherSummaryTextBoxEx.Name = "HenFirstOtherSummaryTextBoxEx"
@@ -98,10 +98,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstJigyoSikyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstJigyoSikyuTextBoxEx.CallNameLinkingLabel = "JigyoSikyuLabelEx"
-        Me.HenFirstJigyoSikyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenFirstJigyoSikyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenFirstJigyoSikyuTextBoxEx.DefaultValue = "0"
         Me.HenFirstJigyoSikyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstJigyoSikyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenFirstJigyoSikyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenFirstJigyoSikyuTextBoxEx.Location = New System.Drawing.Point(172, 360)
         Me.HenFirstJigyoSikyuTextBoxEx.MaxLength = 12
         Me.HenFirstJigyoSikyuTextBoxEx.Name = "HenFirstJigyoSikyuTextBoxEx"
@@ -125,10 +125,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstJigyoKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstJigyoKeihiGaiTextBoxEx.CallNameLinkingLabel = "JigyoKeihiGaiLabelEx"
-        Me.HenFirstJigyoKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenFirstJigyoKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenFirstJigyoKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.HenFirstJigyoKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstJigyoKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenFirstJigyoKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenFirstJigyoKeihiGaiTextBoxEx.Location = New System.Drawing.Point(172, 338)
         Me.HenFirstJigyoKeihiGaiTextBoxEx.MaxLength = 12
         Me.HenFirstJigyoKeihiGaiTextBoxEx.Name = "HenFirstJigyoKeihiGaiTextBoxEx"
@@ -152,10 +152,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstJigyoGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstJigyoGenIppanGaiTextBoxEx.CallNameLinkingLabel = "JigyoGenIppanGaiLabelEx"
-        Me.HenFirstJigyoGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenFirstJigyoGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenFirstJigyoGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.HenFirstJigyoGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstJigyoGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenFirstJigyoGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenFirstJigyoGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(172, 316)
         Me.HenFirstJigyoGenIppanGaiTextBoxEx.MaxLength = 12
         Me.HenFirstJigyoGenIppanGaiTextBoxEx.Name = "HenFirstJigyoGenIppanGaiTextBoxEx"
@@ -178,10 +178,10 @@ Partial Public Class C0270Form
         'HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx
         '
         Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.DefaultValue = "0"
         Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.Location = New System.Drawing.Point(172, 294)
         Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.MaxLength = 12
         Me.HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx.Name = "HenFirstJigyoSonshituBoushiShisetuHiTextBoxEx"
@@ -260,10 +260,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekOtherIkkatuKeijyoTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekOtherIkkatuKeijyoTextBoxEx.CallNameLinkingLabel = "OtherIkkatuKeijyoLabelEx"
-        Me.HenSekOtherIkkatuKeijyoTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekOtherIkkatuKeijyoTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekOtherIkkatuKeijyoTextBoxEx.DefaultValue = "0"
         Me.HenSekOtherIkkatuKeijyoTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekOtherIkkatuKeijyoTextBoxEx.Location = New System.Drawing.Point(18, 492)
         Me.HenSekOtherIkkatuKeijyoTextBoxEx.MaxLength = 12
         Me.HenSekOtherIkkatuKeijyoTextBoxEx.Name = "HenSekOtherIkkatuKeijyoTextBoxEx"
@@ -276,10 +276,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
-        Me.HenSekOtherShikyuHinHiOtherTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.Location = New System.Drawing.Point(18, 470)
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.MaxLength = 12
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.Name = "HenSekOtherShikyuHinHiOtherTextBoxEx"
@@ -293,10 +293,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekOtherKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekOtherKeihiGaiTextBoxEx.CallNameLinkingLabel = "OtherKeihiGaiLabelEx"
-        Me.HenSekOtherKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekOtherKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekOtherKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.HenSekOtherKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekOtherKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekOtherKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekOtherKeihiGaiTextBoxEx.Location = New System.Drawing.Point(18, 448)
         Me.HenSekOtherKeihiGaiTextBoxEx.MaxLength = 12
         Me.HenSekOtherKeihiGaiTextBoxEx.Name = "HenSekOtherKeihiGaiTextBoxEx"
@@ -309,10 +309,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekOtherGenbaKanriHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekOtherGenbaKanriHiTextBoxEx.CallNameLinkingLabel = "OtherGenbaKanriHiLabelEx"
-        Me.HenSekOtherGenbaKanriHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekOtherGenbaKanriHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekOtherGenbaKanriHiTextBoxEx.DefaultValue = "0"
         Me.HenSekOtherGenbaKanriHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekOtherGenbaKanriHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekOtherGenbaKanriHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekOtherGenbaKanriHiTextBoxEx.Location = New System.Drawing.Point(18, 426)
         Me.HenSekOtherGenbaKanriHiTextBoxEx.MaxLength = 12
         Me.HenSekOtherGenbaKanriHiTextBoxEx.Name = "HenSekOtherGenbaKanriHiTextBoxEx"
@@ -325,10 +325,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekOtherShobunHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekOtherShobunHiTextBoxEx.CallNameLinkingLabel = "OtherShobunHiLabelEx"
-        Me.HenSekOtherShobunHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekOtherShobunHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekOtherShobunHiTextBoxEx.DefaultValue = "0"
         Me.HenSekOtherShobunHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekOtherShobunHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekOtherShobunHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekOtherShobunHiTextBoxEx.Location = New System.Drawing.Point(18, 404)
         Me.HenSekOtherShobunHiTextBoxEx.MaxLength = 12
         Me.HenSekOtherShobunHiTextBoxEx.Name = "HenSekOtherShobunHiTextBoxEx"
@@ -341,10 +341,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekOtherSummaryTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekOtherSummaryTextBoxEx.CallNameLinkingLabel = "OtherSummaryLabelEx"
-        Me.HenSekOtherSummaryTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekOtherSummaryTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekOtherSummaryTextBoxEx.DefaultValue = "0"
         Me.HenSekOtherSummaryTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekOtherSummaryTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekOtherSummaryTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekOtherSummaryTextBoxEx.Location = New System.Drawing.Point(18, 382)
         Me.HenSekOtherSummaryTextBoxEx.MaxLength = 12
         Me.HenSekOtherSummaryTextBoxEx.Name = "HenSekOtherSummaryTextBoxEx"
@@ -368,10 +368,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekJigyoSikyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekJigyoSikyuTextBoxEx.CallNameLinkingLabel = "JigyoSikyuLabelEx"
-        Me.HenSekJigyoSikyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekJigyoSikyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekJigyoSikyuTextBoxEx.DefaultValue = "0"
         Me.HenSekJigyoSikyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekJigyoSikyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekJigyoSikyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekJigyoSikyuTextBoxEx.Location = New System.Drawing.Point(18, 360)
         Me.HenSekJigyoSikyuTextBoxEx.MaxLength = 12
         Me.HenSekJigyoSikyuTextBoxEx.Name = "HenSekJigyoSikyuTextBoxEx"
@@ -395,10 +395,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekJigyoKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekJigyoKeihiGaiTextBoxEx.CallNameLinkingLabel = "JigyoKeihiGaiLabelEx"
-        Me.HenSekJigyoKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekJigyoKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekJigyoKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.HenSekJigyoKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekJigyoKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekJigyoKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekJigyoKeihiGaiTextBoxEx.Location = New System.Drawing.Point(18, 338)
         Me.HenSekJigyoKeihiGaiTextBoxEx.MaxLength = 12
         Me.HenSekJigyoKeihiGaiTextBoxEx.Name = "HenSekJigyoKeihiGaiTextBoxEx"
@@ -422,10 +422,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekJigyoGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekJigyoGenIppanGaiTextBoxEx.CallNameLinkingLabel = "JigyoGenIppanGaiLabelEx"
-        Me.HenSekJigyoGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekJigyoGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekJigyoGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.HenSekJigyoGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekJigyoGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekJigyoGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekJigyoGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(18, 316)
         Me.HenSekJigyoGenIppanGaiTextBoxEx.MaxLength = 12
         Me.HenSekJigyoGenIppanGaiTextBoxEx.Name = "HenSekJigyoGenIppanGaiTextBoxEx"
@@ -448,10 +448,10 @@ Partial Public Class C0270Form
         'HenSekJigyoSonshituBoushiShisetuHiTextBoxEx
         '
         Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.DefaultValue = "0"
         Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.Location = New System.Drawing.Point(18, 294)
         Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.MaxLength = 12
         Me.HenSekJigyoSonshituBoushiShisetuHiTextBoxEx.Name = "HenSekJigyoSonshituBoushiShisetuHiTextBoxEx"
@@ -464,10 +464,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuGenIppanGaiTextBoxEx.CallNameLinkingLabel = "ChokuGenIppanGaiLabelEx"
-        Me.HenNewChokuGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenNewChokuGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenNewChokuGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenNewChokuGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenNewChokuGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(326, 139)
         Me.HenNewChokuGenIppanGaiTextBoxEx.MaxLength = 12
         Me.HenNewChokuGenIppanGaiTextBoxEx.Name = "HenNewChokuGenIppanGaiTextBoxEx"
@@ -601,10 +601,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKanzaiLabelEx"
-        Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.Location = New System.Drawing.Point(326, 271)
         Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.MaxLength = 12
         Me.HenNewChokuShikyuhinHiKanzaiTextBoxEx.Name = "HenNewChokuShikyuhinHiKanzaiTextBoxEx"
@@ -617,10 +617,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKounyuLabelEx"
-        Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.Location = New System.Drawing.Point(326, 249)
         Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.MaxLength = 12
         Me.HenNewChokuShikyuhinHiKounyuTextBoxEx.Name = "HenNewChokuShikyuhinHiKounyuTextBoxEx"
@@ -633,10 +633,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuShikyuhinHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuShikyuhinHiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiLabelEx"
-        Me.HenNewChokuShikyuhinHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenNewChokuShikyuhinHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenNewChokuShikyuhinHiTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuShikyuhinHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuShikyuhinHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenNewChokuShikyuhinHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenNewChokuShikyuhinHiTextBoxEx.Location = New System.Drawing.Point(326, 227)
         Me.HenNewChokuShikyuhinHiTextBoxEx.MaxLength = 12
         Me.HenNewChokuShikyuhinHiTextBoxEx.Name = "HenNewChokuShikyuhinHiTextBoxEx"
@@ -649,10 +649,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.CallNameLinkingLabel = "ChokuMushoKashiKikaiHyoukaLabelEx"
-        Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.Location = New System.Drawing.Point(326, 205)
         Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.MaxLength = 12
         Me.HenNewChokuMushoKashiKikaiHyoukaTextBoxEx.Name = "HenNewChokuMushoKashiKikaiHyoukaTextBoxEx"
@@ -665,10 +665,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuKanzaiHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuKanzaiHiTextBoxEx.CallNameLinkingLabel = "ChokuKanzaiHiLabelEx"
-        Me.HenNewChokuKanzaiHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenNewChokuKanzaiHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenNewChokuKanzaiHiTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuKanzaiHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuKanzaiHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenNewChokuKanzaiHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenNewChokuKanzaiHiTextBoxEx.Location = New System.Drawing.Point(326, 183)
         Me.HenNewChokuKanzaiHiTextBoxEx.MaxLength = 12
         Me.HenNewChokuKanzaiHiTextBoxEx.Name = "HenNewChokuKanzaiHiTextBoxEx"
@@ -681,10 +681,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuKeihiGaiTextBoxEx.CallNameLinkingLabel = "ChokuKeihiGaiLabelEx"
-        Me.HenNewChokuKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.OnDispose
+        Me.HenNewChokuKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenNewChokuKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.HenNewChokuKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.HenNewChokuKeihiGaiTextBoxEx.Location = New System.Drawing.Point(326, 161)
     End Sub
 End Class

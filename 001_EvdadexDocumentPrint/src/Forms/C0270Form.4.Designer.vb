@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Public Class C0270Form
-    Inherits Evdadex.Common.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponentPart4()
@@ -15,10 +15,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuKyotuGenbaGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuKyotuGenbaGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuGenbaGaiLabelEx"
-        Me.HenNewChokuKyotuGenbaGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenNewChokuKyotuGenbaGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenNewChokuKyotuGenbaGaiTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuKyotuGenbaGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenNewChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenNewChokuKyotuGenbaGaiTextBoxEx.Location = New System.Drawing.Point(326, 117)
         Me.HenNewChokuKyotuGenbaGaiTextBoxEx.MaxLength = 12
         Me.HenNewChokuKyotuGenbaGaiTextBoxEx.Name = "HenNewChokuKyotuGenbaGaiTextBoxEx"
@@ -31,10 +31,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuKyotuKasetuGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuKyotuKasetuGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuKasetuGaiLabelEx"
-        Me.HenNewChokuKyotuKasetuGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenNewChokuKyotuKasetuGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenNewChokuKyotuKasetuGaiTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuKyotuKasetuGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenNewChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenNewChokuKyotuKasetuGaiTextBoxEx.Location = New System.Drawing.Point(326, 95)
         Me.HenNewChokuKyotuKasetuGaiTextBoxEx.MaxLength = 12
         Me.HenNewChokuKyotuKasetuGaiTextBoxEx.Name = "HenNewChokuKyotuKasetuGaiTextBoxEx"
@@ -47,10 +47,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuShobunTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuShobunTextBoxEx.CallNameLinkingLabel = "ChokuShobunLabelEx"
-        Me.HenNewChokuShobunTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenNewChokuShobunTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenNewChokuShobunTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuShobunTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuShobunTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenNewChokuShobunTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenNewChokuShobunTextBoxEx.Location = New System.Drawing.Point(326, 73)
         Me.HenNewChokuShobunTextBoxEx.MaxLength = 12
         Me.HenNewChokuShobunTextBoxEx.Name = "HenNewChokuShobunTextBoxEx"
@@ -63,10 +63,10 @@ Partial Public Class C0270Form
         '
         Me.HenNewChokuKouHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenNewChokuKouHiTextBoxEx.CallNameLinkingLabel = "ChokuKouHiLabelEx"
-        Me.HenNewChokuKouHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenNewChokuKouHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenNewChokuKouHiTextBoxEx.DefaultValue = "0"
         Me.HenNewChokuKouHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenNewChokuKouHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenNewChokuKouHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenNewChokuKouHiTextBoxEx.Location = New System.Drawing.Point(326, 51)
         Me.HenNewChokuKouHiTextBoxEx.MaxLength = 12
         Me.HenNewChokuKouHiTextBoxEx.Name = "HenNewChokuKouHiTextBoxEx"
@@ -79,10 +79,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuGenIppanGaiTextBoxEx.CallNameLinkingLabel = "ChokuGenIppanGaiLabelEx"
-        Me.HenFirstChokuGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(172, 139)
         Me.HenFirstChokuGenIppanGaiTextBoxEx.MaxLength = 12
         Me.HenFirstChokuGenIppanGaiTextBoxEx.Name = "HenFirstChokuGenIppanGaiTextBoxEx"
@@ -216,10 +216,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKanzaiLabelEx"
-        Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.Location = New System.Drawing.Point(172, 271)
         Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.MaxLength = 12
         Me.HenFirstChokuShikyuhinHiKanzaiTextBoxEx.Name = "HenFirstChokuShikyuhinHiKanzaiTextBoxEx"
@@ -232,10 +232,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKounyuLabelEx"
-        Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.Location = New System.Drawing.Point(172, 249)
         Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.MaxLength = 12
         Me.HenFirstChokuShikyuhinHiKounyuTextBoxEx.Name = "HenFirstChokuShikyuhinHiKounyuTextBoxEx"
@@ -248,10 +248,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuShikyuhinHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuShikyuhinHiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiLabelEx"
-        Me.HenFirstChokuShikyuhinHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuShikyuhinHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuShikyuhinHiTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuShikyuhinHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuShikyuhinHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuShikyuhinHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuShikyuhinHiTextBoxEx.Location = New System.Drawing.Point(172, 227)
         Me.HenFirstChokuShikyuhinHiTextBoxEx.MaxLength = 12
         Me.HenFirstChokuShikyuhinHiTextBoxEx.Name = "HenFirstChokuShikyuhinHiTextBoxEx"
@@ -264,10 +264,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.CallNameLinkingLabel = "ChokuMushoKashiKikaiHyoukaLabelEx"
-        Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.Location = New System.Drawing.Point(172, 205)
         Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.MaxLength = 12
         Me.HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx.Name = "HenFirstChokuMushoKashiKikaiHyoukaTextBoxEx"
@@ -280,10 +280,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuKanzaiHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuKanzaiHiTextBoxEx.CallNameLinkingLabel = "ChokuKanzaiHiLabelEx"
-        Me.HenFirstChokuKanzaiHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuKanzaiHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuKanzaiHiTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuKanzaiHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuKanzaiHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuKanzaiHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuKanzaiHiTextBoxEx.Location = New System.Drawing.Point(172, 183)
         Me.HenFirstChokuKanzaiHiTextBoxEx.MaxLength = 12
         Me.HenFirstChokuKanzaiHiTextBoxEx.Name = "HenFirstChokuKanzaiHiTextBoxEx"
@@ -296,10 +296,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuKeihiGaiTextBoxEx.CallNameLinkingLabel = "ChokuKeihiGaiLabelEx"
-        Me.HenFirstChokuKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuKeihiGaiTextBoxEx.Location = New System.Drawing.Point(172, 161)
         Me.HenFirstChokuKeihiGaiTextBoxEx.MaxLength = 12
         Me.HenFirstChokuKeihiGaiTextBoxEx.Name = "HenFirstChokuKeihiGaiTextBoxEx"
@@ -312,10 +312,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuGenbaGaiLabelEx"
-        Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.Location = New System.Drawing.Point(172, 117)
         Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.MaxLength = 12
         Me.HenFirstChokuKyotuGenbaGaiTextBoxEx.Name = "HenFirstChokuKyotuGenbaGaiTextBoxEx"
@@ -328,10 +328,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuKasetuGaiLabelEx"
-        Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.Location = New System.Drawing.Point(172, 95)
         Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.MaxLength = 12
         Me.HenFirstChokuKyotuKasetuGaiTextBoxEx.Name = "HenFirstChokuKyotuKasetuGaiTextBoxEx"
@@ -344,10 +344,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuShobunTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuShobunTextBoxEx.CallNameLinkingLabel = "ChokuShobunLabelEx"
-        Me.HenFirstChokuShobunTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuShobunTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuShobunTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuShobunTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuShobunTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuShobunTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuShobunTextBoxEx.Location = New System.Drawing.Point(172, 73)
         Me.HenFirstChokuShobunTextBoxEx.MaxLength = 12
         Me.HenFirstChokuShobunTextBoxEx.Name = "HenFirstChokuShobunTextBoxEx"
@@ -360,10 +360,10 @@ Partial Public Class C0270Form
         '
         Me.HenFirstChokuKouHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenFirstChokuKouHiTextBoxEx.CallNameLinkingLabel = "ChokuKouHiLabelEx"
-        Me.HenFirstChokuKouHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenFirstChokuKouHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenFirstChokuKouHiTextBoxEx.DefaultValue = "0"
         Me.HenFirstChokuKouHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenFirstChokuKouHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenFirstChokuKouHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenFirstChokuKouHiTextBoxEx.Location = New System.Drawing.Point(172, 51)
         Me.HenFirstChokuKouHiTextBoxEx.MaxLength = 12
         Me.HenFirstChokuKouHiTextBoxEx.Name = "HenFirstChokuKouHiTextBoxEx"
@@ -376,10 +376,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuGenIppanGaiTextBoxEx.CallNameLinkingLabel = "ChokuGenIppanGaiLabelEx"
-        Me.HenSekChokuGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(18, 139)
         Me.HenSekChokuGenIppanGaiTextBoxEx.MaxLength = 12
         Me.HenSekChokuGenIppanGaiTextBoxEx.Name = "HenSekChokuGenIppanGaiTextBoxEx"
@@ -513,10 +513,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKanzaiLabelEx"
-        Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.Location = New System.Drawing.Point(18, 271)
         Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.MaxLength = 12
         Me.HenSekChokuShikyuhinHiKanzaiTextBoxEx.Name = "HenSekChokuShikyuhinHiKanzaiTextBoxEx"
@@ -529,10 +529,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKounyuLabelEx"
-        Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.Location = New System.Drawing.Point(18, 249)
         Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.MaxLength = 12
         Me.HenSekChokuShikyuhinHiKounyuTextBoxEx.Name = "HenSekChokuShikyuhinHiKounyuTextBoxEx"
@@ -545,10 +545,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuShikyuhinHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuShikyuhinHiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiLabelEx"
-        Me.HenSekChokuShikyuhinHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuShikyuhinHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuShikyuhinHiTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuShikyuhinHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuShikyuhinHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuShikyuhinHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuShikyuhinHiTextBoxEx.Location = New System.Drawing.Point(18, 227)
         Me.HenSekChokuShikyuhinHiTextBoxEx.MaxLength = 12
         Me.HenSekChokuShikyuhinHiTextBoxEx.Name = "HenSekChokuShikyuhinHiTextBoxEx"
@@ -561,10 +561,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.CallNameLinkingLabel = "ChokuMushoKashiKikaiHyoukaLabelEx"
-        Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.Location = New System.Drawing.Point(18, 205)
         Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.MaxLength = 12
         Me.HenSekChokuMushoKashiKikaiHyoukaTextBoxEx.Name = "HenSekChokuMushoKashiKikaiHyoukaTextBoxEx"
@@ -577,10 +577,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuKanzaiHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuKanzaiHiTextBoxEx.CallNameLinkingLabel = "ChokuKanzaiHiLabelEx"
-        Me.HenSekChokuKanzaiHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuKanzaiHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuKanzaiHiTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuKanzaiHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuKanzaiHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuKanzaiHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuKanzaiHiTextBoxEx.Location = New System.Drawing.Point(18, 183)
         Me.HenSekChokuKanzaiHiTextBoxEx.MaxLength = 12
         Me.HenSekChokuKanzaiHiTextBoxEx.Name = "HenSekChokuKanzaiHiTextBoxEx"
@@ -593,10 +593,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuKeihiGaiTextBoxEx.CallNameLinkingLabel = "ChokuKeihiGaiLabelEx"
-        Me.HenSekChokuKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuKeihiGaiTextBoxEx.Location = New System.Drawing.Point(18, 161)
         Me.HenSekChokuKeihiGaiTextBoxEx.MaxLength = 12
         Me.HenSekChokuKeihiGaiTextBoxEx.Name = "HenSekChokuKeihiGaiTextBoxEx"
@@ -609,10 +609,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuKyotuGenbaGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuKyotuGenbaGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuGenbaGaiLabelEx"
-        Me.HenSekChokuKyotuGenbaGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuKyotuGenbaGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuKyotuGenbaGaiTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuKyotuGenbaGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuKyotuGenbaGaiTextBoxEx.Location = New System.Drawing.Point(18, 117)
         Me.HenSekChokuKyotuGenbaGaiTextBoxEx.MaxLength = 12
         Me.HenSekChokuKyotuGenbaGaiTextBoxEx.Name = "HenSekChokuKyotuGenbaGaiTextBoxEx"
@@ -625,10 +625,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuKyotuKasetuGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuKyotuKasetuGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuKasetuGaiLabelEx"
-        Me.HenSekChokuKyotuKasetuGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuKyotuKasetuGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuKyotuKasetuGaiTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuKyotuKasetuGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuKyotuKasetuGaiTextBoxEx.Location = New System.Drawing.Point(18, 95)
         Me.HenSekChokuKyotuKasetuGaiTextBoxEx.MaxLength = 12
         Me.HenSekChokuKyotuKasetuGaiTextBoxEx.Name = "HenSekChokuKyotuKasetuGaiTextBoxEx"
@@ -641,10 +641,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuShobunTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuShobunTextBoxEx.CallNameLinkingLabel = "ChokuShobunLabelEx"
-        Me.HenSekChokuShobunTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuShobunTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuShobunTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuShobunTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuShobunTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuShobunTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuShobunTextBoxEx.Location = New System.Drawing.Point(18, 73)
         Me.HenSekChokuShobunTextBoxEx.MaxLength = 12
         Me.HenSekChokuShobunTextBoxEx.Name = "HenSekChokuShobunTextBoxEx"
@@ -657,10 +657,10 @@ Partial Public Class C0270Form
         '
         Me.HenSekChokuKouHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.HenSekChokuKouHiTextBoxEx.CallNameLinkingLabel = "ChokuKouHiLabelEx"
-        Me.HenSekChokuKouHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.ValueZero
+        Me.HenSekChokuKouHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.ValueZero
         Me.HenSekChokuKouHiTextBoxEx.DefaultValue = "0"
         Me.HenSekChokuKouHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.HenSekChokuKouHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
+        Me.HenSekChokuKouHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Number
         Me.HenSekChokuKouHiTextBoxEx.Location = New System.Drawing.Point(18, 51)
         Me.HenSekChokuKouHiTextBoxEx.MaxLength = 12
         Me.HenSekChokuKouHiTextBoxEx.Name = "HenSekChokuKouHiTextBoxEx"

@@ -20,7 +20,7 @@ Imports DP = Tortalix.Standard.Controls.DataGridViewPropertyFormatEx
 Namespace Forms
 
     Partial Public Class C0270Form
-        Inherits Evdadex.Operation.Forms.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "CodemasterDataSet"
         '-------------------------------------------------------------------------

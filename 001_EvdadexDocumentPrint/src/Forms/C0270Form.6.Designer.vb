@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0270Form
-    Inherits Ajc.Standard.Controls.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     '''<summary>
     '''デザイナー サポートに必要なメソッドです。
@@ -33,10 +33,10 @@ Partial Class C0270Form
         'NewJigyoSonshituBoushiShisetuHiTextBoxEx
         '
         Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.DefaultValue = "0"
         Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.Location = New System.Drawing.Point(326, 294)
         Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.MaxLength = 12
         Me.NewJigyoSonshituBoushiShisetuHiTextBoxEx.Name = "NewJigyoSonshituBoushiShisetuHiTextBoxEx"
@@ -115,10 +115,10 @@ Partial Class C0270Form
         '
         Me.FirstOtherIkkatuKeijyoTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstOtherIkkatuKeijyoTextBoxEx.CallNameLinkingLabel = "OtherIkkatuKeijyoLabelEx"
-        Me.FirstOtherIkkatuKeijyoTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstOtherIkkatuKeijyoTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstOtherIkkatuKeijyoTextBoxEx.DefaultValue = "0"
         Me.FirstOtherIkkatuKeijyoTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstOtherIkkatuKeijyoTextBoxEx.Location = New System.Drawing.Point(172, 492)
         Me.FirstOtherIkkatuKeijyoTextBoxEx.MaxLength = 12
         Me.FirstOtherIkkatuKeijyoTextBoxEx.Name = "FirstOtherIkkatuKeijyoTextBoxEx"
@@ -131,10 +131,10 @@ Partial Class C0270Form
         '
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
-        Me.FirstOtherShikyuHinHiOtherTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.Location = New System.Drawing.Point(172, 470)
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.MaxLength = 12
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.Name = "FirstOtherShikyuHinHiOtherTextBoxEx"
@@ -148,10 +148,10 @@ Partial Class C0270Form
         '
         Me.FirstOtherKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstOtherKeihiGaiTextBoxEx.CallNameLinkingLabel = "OtherKeihiGaiLabelEx"
-        Me.FirstOtherKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstOtherKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstOtherKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.FirstOtherKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstOtherKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstOtherKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstOtherKeihiGaiTextBoxEx.Location = New System.Drawing.Point(172, 448)
         Me.FirstOtherKeihiGaiTextBoxEx.MaxLength = 12
         Me.FirstOtherKeihiGaiTextBoxEx.Name = "FirstOtherKeihiGaiTextBoxEx"
@@ -164,10 +164,10 @@ Partial Class C0270Form
         '
         Me.FirstOtherGenbaKanriHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstOtherGenbaKanriHiTextBoxEx.CallNameLinkingLabel = "OtherGenbaKanriHiLabelEx"
-        Me.FirstOtherGenbaKanriHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstOtherGenbaKanriHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstOtherGenbaKanriHiTextBoxEx.DefaultValue = "0"
         Me.FirstOtherGenbaKanriHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstOtherGenbaKanriHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstOtherGenbaKanriHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstOtherGenbaKanriHiTextBoxEx.Location = New System.Drawing.Point(172, 426)
         Me.FirstOtherGenbaKanriHiTextBoxEx.MaxLength = 12
         Me.FirstOtherGenbaKanriHiTextBoxEx.Name = "FirstOtherGenbaKanriHiTextBoxEx"
@@ -180,10 +180,10 @@ Partial Class C0270Form
         '
         Me.FirstOtherShobunHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstOtherShobunHiTextBoxEx.CallNameLinkingLabel = "OtherShobunHiLabelEx"
-        Me.FirstOtherShobunHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstOtherShobunHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstOtherShobunHiTextBoxEx.DefaultValue = "0"
         Me.FirstOtherShobunHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstOtherShobunHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstOtherShobunHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstOtherShobunHiTextBoxEx.Location = New System.Drawing.Point(172, 404)
         Me.FirstOtherShobunHiTextBoxEx.MaxLength = 12
         Me.FirstOtherShobunHiTextBoxEx.Name = "FirstOtherShobunHiTextBoxEx"
@@ -196,10 +196,10 @@ Partial Class C0270Form
         '
         Me.FirstOtherSummaryTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstOtherSummaryTextBoxEx.CallNameLinkingLabel = "OtherSummaryLabelEx"
-        Me.FirstOtherSummaryTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstOtherSummaryTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstOtherSummaryTextBoxEx.DefaultValue = "0"
         Me.FirstOtherSummaryTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstOtherSummaryTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstOtherSummaryTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstOtherSummaryTextBoxEx.Location = New System.Drawing.Point(172, 382)
         Me.FirstOtherSummaryTextBoxEx.MaxLength = 12
         Me.FirstOtherSummaryTextBoxEx.Name = "FirstOtherSummaryTextBoxEx"
@@ -223,10 +223,10 @@ Partial Class C0270Form
         '
         Me.FirstJigyoSikyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstJigyoSikyuTextBoxEx.CallNameLinkingLabel = "JigyoSikyuLabelEx"
-        Me.FirstJigyoSikyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstJigyoSikyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstJigyoSikyuTextBoxEx.DefaultValue = "0"
         Me.FirstJigyoSikyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstJigyoSikyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstJigyoSikyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstJigyoSikyuTextBoxEx.Location = New System.Drawing.Point(172, 360)
         Me.FirstJigyoSikyuTextBoxEx.MaxLength = 12
         Me.FirstJigyoSikyuTextBoxEx.Name = "FirstJigyoSikyuTextBoxEx"
@@ -250,10 +250,10 @@ Partial Class C0270Form
         '
         Me.FirstJigyoKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstJigyoKeihiGaiTextBoxEx.CallNameLinkingLabel = "JigyoKeihiGaiLabelEx"
-        Me.FirstJigyoKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstJigyoKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstJigyoKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.FirstJigyoKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstJigyoKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstJigyoKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstJigyoKeihiGaiTextBoxEx.Location = New System.Drawing.Point(172, 338)
         Me.FirstJigyoKeihiGaiTextBoxEx.MaxLength = 12
         Me.FirstJigyoKeihiGaiTextBoxEx.Name = "FirstJigyoKeihiGaiTextBoxEx"
@@ -277,10 +277,10 @@ Partial Class C0270Form
         '
         Me.FirstJigyoGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstJigyoGenIppanGaiTextBoxEx.CallNameLinkingLabel = "JigyoGenIppanGaiLabelEx"
-        Me.FirstJigyoGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstJigyoGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstJigyoGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.FirstJigyoGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstJigyoGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstJigyoGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstJigyoGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(172, 316)
         Me.FirstJigyoGenIppanGaiTextBoxEx.MaxLength = 12
         Me.FirstJigyoGenIppanGaiTextBoxEx.Name = "FirstJigyoGenIppanGaiTextBoxEx"
@@ -303,10 +303,10 @@ Partial Class C0270Form
         'FirstJigyoSonshituBoushiShisetuHiTextBoxEx
         '
         Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.DefaultValue = "0"
         Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.Location = New System.Drawing.Point(172, 294)
         Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.MaxLength = 12
         Me.FirstJigyoSonshituBoushiShisetuHiTextBoxEx.Name = "FirstJigyoSonshituBoushiShisetuHiTextBoxEx"
@@ -385,10 +385,10 @@ Partial Class C0270Form
         '
         Me.SekOtherIkkatuKeijyoTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekOtherIkkatuKeijyoTextBoxEx.CallNameLinkingLabel = "OtherIkkatuKeijyoLabelEx"
-        Me.SekOtherIkkatuKeijyoTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekOtherIkkatuKeijyoTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekOtherIkkatuKeijyoTextBoxEx.DefaultValue = "0"
         Me.SekOtherIkkatuKeijyoTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekOtherIkkatuKeijyoTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekOtherIkkatuKeijyoTextBoxEx.Location = New System.Drawing.Point(18, 492)
         Me.SekOtherIkkatuKeijyoTextBoxEx.MaxLength = 12
         Me.SekOtherIkkatuKeijyoTextBoxEx.Name = "SekOtherIkkatuKeijyoTextBoxEx"
@@ -401,10 +401,10 @@ Partial Class C0270Form
         '
         Me.SekOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
-        Me.SekOtherShikyuHinHiOtherTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.SekOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekOtherShikyuHinHiOtherTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekOtherShikyuHinHiOtherTextBoxEx.Location = New System.Drawing.Point(18, 470)
         Me.SekOtherShikyuHinHiOtherTextBoxEx.MaxLength = 12
         Me.SekOtherShikyuHinHiOtherTextBoxEx.Name = "SekOtherShikyuHinHiOtherTextBoxEx"
@@ -418,10 +418,10 @@ Partial Class C0270Form
         '
         Me.SekOtherKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekOtherKeihiGaiTextBoxEx.CallNameLinkingLabel = "OtherKeihiGaiLabelEx"
-        Me.SekOtherKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekOtherKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekOtherKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.SekOtherKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekOtherKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekOtherKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekOtherKeihiGaiTextBoxEx.Location = New System.Drawing.Point(18, 448)
         Me.SekOtherKeihiGaiTextBoxEx.MaxLength = 12
         Me.SekOtherKeihiGaiTextBoxEx.Name = "SekOtherKeihiGaiTextBoxEx"
@@ -434,10 +434,10 @@ Partial Class C0270Form
         '
         Me.SekOtherGenbaKanriHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekOtherGenbaKanriHiTextBoxEx.CallNameLinkingLabel = "OtherGenbaKanriHiLabelEx"
-        Me.SekOtherGenbaKanriHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekOtherGenbaKanriHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekOtherGenbaKanriHiTextBoxEx.DefaultValue = "0"
         Me.SekOtherGenbaKanriHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekOtherGenbaKanriHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekOtherGenbaKanriHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekOtherGenbaKanriHiTextBoxEx.Location = New System.Drawing.Point(18, 426)
         Me.SekOtherGenbaKanriHiTextBoxEx.MaxLength = 12
         Me.SekOtherGenbaKanriHiTextBoxEx.Name = "SekOtherGenbaKanriHiTextBoxEx"
@@ -450,10 +450,10 @@ Partial Class C0270Form
         '
         Me.SekOtherShobunHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekOtherShobunHiTextBoxEx.CallNameLinkingLabel = "OtherShobunHiLabelEx"
-        Me.SekOtherShobunHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekOtherShobunHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekOtherShobunHiTextBoxEx.DefaultValue = "0"
         Me.SekOtherShobunHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekOtherShobunHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekOtherShobunHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekOtherShobunHiTextBoxEx.Location = New System.Drawing.Point(18, 404)
         Me.SekOtherShobunHiTextBoxEx.MaxLength = 12
         Me.SekOtherShobunHiTextBoxEx.Name = "SekOtherShobunHiTextBoxEx"
@@ -466,10 +466,10 @@ Partial Class C0270Form
         '
         Me.SekOtherSummaryTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekOtherSummaryTextBoxEx.CallNameLinkingLabel = "OtherSummaryLabelEx"
-        Me.SekOtherSummaryTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekOtherSummaryTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekOtherSummaryTextBoxEx.DefaultValue = "0"
         Me.SekOtherSummaryTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekOtherSummaryTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekOtherSummaryTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekOtherSummaryTextBoxEx.Location = New System.Drawing.Point(18, 382)
         Me.SekOtherSummaryTextBoxEx.MaxLength = 12
         Me.SekOtherSummaryTextBoxEx.Name = "SekOtherSummaryTextBoxEx"
@@ -493,10 +493,10 @@ Partial Class C0270Form
         '
         Me.SekJigyoSikyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekJigyoSikyuTextBoxEx.CallNameLinkingLabel = "JigyoSikyuLabelEx"
-        Me.SekJigyoSikyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekJigyoSikyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekJigyoSikyuTextBoxEx.DefaultValue = "0"
         Me.SekJigyoSikyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekJigyoSikyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekJigyoSikyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekJigyoSikyuTextBoxEx.Location = New System.Drawing.Point(18, 360)
         Me.SekJigyoSikyuTextBoxEx.MaxLength = 12
         Me.SekJigyoSikyuTextBoxEx.Name = "SekJigyoSikyuTextBoxEx"
@@ -520,10 +520,10 @@ Partial Class C0270Form
         '
         Me.SekJigyoKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekJigyoKeihiGaiTextBoxEx.CallNameLinkingLabel = "JigyoKeihiGaiLabelEx"
-        Me.SekJigyoKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekJigyoKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekJigyoKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.SekJigyoKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekJigyoKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekJigyoKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekJigyoKeihiGaiTextBoxEx.Location = New System.Drawing.Point(18, 338)
         Me.SekJigyoKeihiGaiTextBoxEx.MaxLength = 12
         Me.SekJigyoKeihiGaiTextBoxEx.Name = "SekJigyoKeihiGaiTextBoxEx"
@@ -547,10 +547,10 @@ Partial Class C0270Form
         '
         Me.SekJigyoGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekJigyoGenIppanGaiTextBoxEx.CallNameLinkingLabel = "JigyoGenIppanGaiLabelEx"
-        Me.SekJigyoGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekJigyoGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekJigyoGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.SekJigyoGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekJigyoGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekJigyoGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekJigyoGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(18, 316)
         Me.SekJigyoGenIppanGaiTextBoxEx.MaxLength = 12
         Me.SekJigyoGenIppanGaiTextBoxEx.Name = "SekJigyoGenIppanGaiTextBoxEx"
@@ -573,10 +573,10 @@ Partial Class C0270Form
         'SekJigyoSonshituBoushiShisetuHiTextBoxEx
         '
         Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.DefaultValue = "0"
         Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.Location = New System.Drawing.Point(18, 294)
         Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.MaxLength = 12
         Me.SekJigyoSonshituBoushiShisetuHiTextBoxEx.Name = "SekJigyoSonshituBoushiShisetuHiTextBoxEx"
@@ -589,10 +589,10 @@ Partial Class C0270Form
         '
         Me.NewChokuGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuGenIppanGaiTextBoxEx.CallNameLinkingLabel = "ChokuGenIppanGaiLabelEx"
-        Me.NewChokuGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.All
+        Me.NewChokuGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.NewChokuGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.NewChokuGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
+        Me.NewChokuGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumberComma
         Me.NewChokuGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(326, 139)
         Me.NewChokuGenIppanGaiTextBoxEx.MaxLength = 12
         Me.NewChokuGenIppanGaiTextBoxEx.Name = "NewChokuGenIppanGaiTextBoxEx"

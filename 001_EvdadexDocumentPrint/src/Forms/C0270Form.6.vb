@@ -14,7 +14,7 @@ Imports Evdadex.Common.DocumentPrint
 Namespace Forms
 
     Partial Public Class C0270Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "private variables"
 

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0270Form
-  Inherits Evdadex.Operation.ApplicationBaseForm
+  Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
   'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
   'Windows フォーム デザイナーを使用して変更できます。  
@@ -21,10 +21,10 @@ Partial Class C0270Form
         '
         Me.NewChokuShikyuhinHiKanzaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuShikyuhinHiKanzaiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKanzaiLabelEx"
-        Me.NewChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuShikyuhinHiKanzaiTextBoxEx.DefaultValue = "0"
         Me.NewChokuShikyuhinHiKanzaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuShikyuhinHiKanzaiTextBoxEx.Location = New System.Drawing.Point(326, 271)
         Me.NewChokuShikyuhinHiKanzaiTextBoxEx.MaxLength = 12
         Me.NewChokuShikyuhinHiKanzaiTextBoxEx.Name = "NewChokuShikyuhinHiKanzaiTextBoxEx"
@@ -37,10 +37,10 @@ Partial Class C0270Form
         '
         Me.NewChokuShikyuhinHiKounyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuShikyuhinHiKounyuTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKounyuLabelEx"
-        Me.NewChokuShikyuhinHiKounyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuShikyuhinHiKounyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuShikyuhinHiKounyuTextBoxEx.DefaultValue = "0"
         Me.NewChokuShikyuhinHiKounyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuShikyuhinHiKounyuTextBoxEx.Location = New System.Drawing.Point(326, 249)
         Me.NewChokuShikyuhinHiKounyuTextBoxEx.MaxLength = 12
         Me.NewChokuShikyuhinHiKounyuTextBoxEx.Name = "NewChokuShikyuhinHiKounyuTextBoxEx"
@@ -53,10 +53,10 @@ Partial Class C0270Form
         '
         Me.NewChokuShikyuhinHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuShikyuhinHiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiLabelEx"
-        Me.NewChokuShikyuhinHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuShikyuhinHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuShikyuhinHiTextBoxEx.DefaultValue = "0"
         Me.NewChokuShikyuhinHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuShikyuhinHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuShikyuhinHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuShikyuhinHiTextBoxEx.Location = New System.Drawing.Point(326, 227)
         Me.NewChokuShikyuhinHiTextBoxEx.MaxLength = 12
         Me.NewChokuShikyuhinHiTextBoxEx.Name = "NewChokuShikyuhinHiTextBoxEx"
@@ -69,10 +69,10 @@ Partial Class C0270Form
         '
         Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.CallNameLinkingLabel = "ChokuMushoKashiKikaiHyoukaLabelEx"
-        Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.DefaultValue = "0"
         Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.Location = New System.Drawing.Point(326, 205)
         Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.MaxLength = 12
         Me.NewChokuMushoKashiKikaiHyoukaTextBoxEx.Name = "NewChokuMushoKashiKikaiHyoukaTextBoxEx"
@@ -85,10 +85,10 @@ Partial Class C0270Form
         '
         Me.NewChokuKanzaiHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuKanzaiHiTextBoxEx.CallNameLinkingLabel = "ChokuKanzaiHiLabelEx"
-        Me.NewChokuKanzaiHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuKanzaiHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuKanzaiHiTextBoxEx.DefaultValue = "0"
         Me.NewChokuKanzaiHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuKanzaiHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuKanzaiHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuKanzaiHiTextBoxEx.Location = New System.Drawing.Point(326, 183)
         Me.NewChokuKanzaiHiTextBoxEx.MaxLength = 12
         Me.NewChokuKanzaiHiTextBoxEx.Name = "NewChokuKanzaiHiTextBoxEx"
@@ -101,10 +101,10 @@ Partial Class C0270Form
         '
         Me.NewChokuKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuKeihiGaiTextBoxEx.CallNameLinkingLabel = "ChokuKeihiGaiLabelEx"
-        Me.NewChokuKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.NewChokuKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuKeihiGaiTextBoxEx.Location = New System.Drawing.Point(326, 161)
         Me.NewChokuKeihiGaiTextBoxEx.MaxLength = 12
         Me.NewChokuKeihiGaiTextBoxEx.Name = "NewChokuKeihiGaiTextBoxEx"
@@ -117,10 +117,10 @@ Partial Class C0270Form
         '
         Me.NewChokuKyotuGenbaGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuKyotuGenbaGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuGenbaGaiLabelEx"
-        Me.NewChokuKyotuGenbaGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuKyotuGenbaGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuKyotuGenbaGaiTextBoxEx.DefaultValue = "0"
         Me.NewChokuKyotuGenbaGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuKyotuGenbaGaiTextBoxEx.Location = New System.Drawing.Point(326, 117)
         Me.NewChokuKyotuGenbaGaiTextBoxEx.MaxLength = 12
         Me.NewChokuKyotuGenbaGaiTextBoxEx.Name = "NewChokuKyotuGenbaGaiTextBoxEx"
@@ -133,10 +133,10 @@ Partial Class C0270Form
         '
         Me.NewChokuKyotuKasetuGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuKyotuKasetuGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuKasetuGaiLabelEx"
-        Me.NewChokuKyotuKasetuGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuKyotuKasetuGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuKyotuKasetuGaiTextBoxEx.DefaultValue = "0"
         Me.NewChokuKyotuKasetuGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuKyotuKasetuGaiTextBoxEx.Location = New System.Drawing.Point(326, 95)
         Me.NewChokuKyotuKasetuGaiTextBoxEx.MaxLength = 12
         Me.NewChokuKyotuKasetuGaiTextBoxEx.Name = "NewChokuKyotuKasetuGaiTextBoxEx"
@@ -149,10 +149,10 @@ Partial Class C0270Form
         '
         Me.NewChokuShobunTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuShobunTextBoxEx.CallNameLinkingLabel = "ChokuShobunLabelEx"
-        Me.NewChokuShobunTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuShobunTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuShobunTextBoxEx.DefaultValue = "0"
         Me.NewChokuShobunTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuShobunTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuShobunTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuShobunTextBoxEx.Location = New System.Drawing.Point(326, 73)
         Me.NewChokuShobunTextBoxEx.MaxLength = 12
         Me.NewChokuShobunTextBoxEx.Name = "NewChokuShobunTextBoxEx"
@@ -165,10 +165,10 @@ Partial Class C0270Form
         '
         Me.NewChokuKouHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.NewChokuKouHiTextBoxEx.CallNameLinkingLabel = "ChokuKouHiLabelEx"
-        Me.NewChokuKouHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.NewChokuKouHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.NewChokuKouHiTextBoxEx.DefaultValue = "0"
         Me.NewChokuKouHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.NewChokuKouHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.NewChokuKouHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.NewChokuKouHiTextBoxEx.Location = New System.Drawing.Point(326, 51)
         Me.NewChokuKouHiTextBoxEx.MaxLength = 12
         Me.NewChokuKouHiTextBoxEx.Name = "NewChokuKouHiTextBoxEx"
@@ -181,10 +181,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuGenIppanGaiTextBoxEx.CallNameLinkingLabel = "ChokuGenIppanGaiLabelEx"
-        Me.FirstChokuGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.FirstChokuGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(172, 139)
         Me.FirstChokuGenIppanGaiTextBoxEx.MaxLength = 12
         Me.FirstChokuGenIppanGaiTextBoxEx.Name = "FirstChokuGenIppanGaiTextBoxEx"
@@ -318,10 +318,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKanzaiLabelEx"
-        Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.DefaultValue = "0"
         Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.Location = New System.Drawing.Point(172, 271)
         Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.MaxLength = 12
         Me.FirstChokuShikyuhinHiKanzaiTextBoxEx.Name = "FirstChokuShikyuhinHiKanzaiTextBoxEx"
@@ -334,10 +334,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuShikyuhinHiKounyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuShikyuhinHiKounyuTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKounyuLabelEx"
-        Me.FirstChokuShikyuhinHiKounyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuShikyuhinHiKounyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuShikyuhinHiKounyuTextBoxEx.DefaultValue = "0"
         Me.FirstChokuShikyuhinHiKounyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuShikyuhinHiKounyuTextBoxEx.Location = New System.Drawing.Point(172, 249)
         Me.FirstChokuShikyuhinHiKounyuTextBoxEx.MaxLength = 12
         Me.FirstChokuShikyuhinHiKounyuTextBoxEx.Name = "FirstChokuShikyuhinHiKounyuTextBoxEx"
@@ -350,10 +350,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuShikyuhinHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuShikyuhinHiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiLabelEx"
-        Me.FirstChokuShikyuhinHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuShikyuhinHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuShikyuhinHiTextBoxEx.DefaultValue = "0"
         Me.FirstChokuShikyuhinHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuShikyuhinHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuShikyuhinHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuShikyuhinHiTextBoxEx.Location = New System.Drawing.Point(172, 227)
         Me.FirstChokuShikyuhinHiTextBoxEx.MaxLength = 12
         Me.FirstChokuShikyuhinHiTextBoxEx.Name = "FirstChokuShikyuhinHiTextBoxEx"
@@ -366,10 +366,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.CallNameLinkingLabel = "ChokuMushoKashiKikaiHyoukaLabelEx"
-        Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.DefaultValue = "0"
         Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.Location = New System.Drawing.Point(172, 205)
         Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.MaxLength = 12
         Me.FirstChokuMushoKashiKikaiHyoukaTextBoxEx.Name = "FirstChokuMushoKashiKikaiHyoukaTextBoxEx"
@@ -382,10 +382,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuKanzaiHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuKanzaiHiTextBoxEx.CallNameLinkingLabel = "ChokuKanzaiHiLabelEx"
-        Me.FirstChokuKanzaiHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuKanzaiHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuKanzaiHiTextBoxEx.DefaultValue = "0"
         Me.FirstChokuKanzaiHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuKanzaiHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuKanzaiHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuKanzaiHiTextBoxEx.Location = New System.Drawing.Point(172, 183)
         Me.FirstChokuKanzaiHiTextBoxEx.MaxLength = 12
         Me.FirstChokuKanzaiHiTextBoxEx.Name = "FirstChokuKanzaiHiTextBoxEx"
@@ -398,10 +398,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuKeihiGaiTextBoxEx.CallNameLinkingLabel = "ChokuKeihiGaiLabelEx"
-        Me.FirstChokuKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuKeihiGaiTextBoxEx.DefaultValue = "0"
         Me.FirstChokuKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuKeihiGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuKeihiGaiTextBoxEx.Location = New System.Drawing.Point(172, 161)
         Me.FirstChokuKeihiGaiTextBoxEx.MaxLength = 12
         Me.FirstChokuKeihiGaiTextBoxEx.Name = "FirstChokuKeihiGaiTextBoxEx"
@@ -414,10 +414,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuKyotuGenbaGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuKyotuGenbaGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuGenbaGaiLabelEx"
-        Me.FirstChokuKyotuGenbaGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuKyotuGenbaGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuKyotuGenbaGaiTextBoxEx.DefaultValue = "0"
         Me.FirstChokuKyotuGenbaGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuKyotuGenbaGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuKyotuGenbaGaiTextBoxEx.Location = New System.Drawing.Point(172, 117)
         Me.FirstChokuKyotuGenbaGaiTextBoxEx.MaxLength = 12
         Me.FirstChokuKyotuGenbaGaiTextBoxEx.Name = "FirstChokuKyotuGenbaGaiTextBoxEx"
@@ -430,10 +430,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuKyotuKasetuGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuKyotuKasetuGaiTextBoxEx.CallNameLinkingLabel = "ChokuKyotuKasetuGaiLabelEx"
-        Me.FirstChokuKyotuKasetuGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuKyotuKasetuGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuKyotuKasetuGaiTextBoxEx.DefaultValue = "0"
         Me.FirstChokuKyotuKasetuGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuKyotuKasetuGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuKyotuKasetuGaiTextBoxEx.Location = New System.Drawing.Point(172, 95)
         Me.FirstChokuKyotuKasetuGaiTextBoxEx.MaxLength = 12
         Me.FirstChokuKyotuKasetuGaiTextBoxEx.Name = "FirstChokuKyotuKasetuGaiTextBoxEx"
@@ -446,10 +446,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuShobunTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuShobunTextBoxEx.CallNameLinkingLabel = "ChokuShobunLabelEx"
-        Me.FirstChokuShobunTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuShobunTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuShobunTextBoxEx.DefaultValue = "0"
         Me.FirstChokuShobunTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuShobunTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuShobunTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuShobunTextBoxEx.Location = New System.Drawing.Point(172, 73)
         Me.FirstChokuShobunTextBoxEx.MaxLength = 12
         Me.FirstChokuShobunTextBoxEx.Name = "FirstChokuShobunTextBoxEx"
@@ -462,10 +462,10 @@ Partial Class C0270Form
         '
         Me.FirstChokuKouHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.FirstChokuKouHiTextBoxEx.CallNameLinkingLabel = "ChokuKouHiLabelEx"
-        Me.FirstChokuKouHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.FirstChokuKouHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.FirstChokuKouHiTextBoxEx.DefaultValue = "0"
         Me.FirstChokuKouHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.FirstChokuKouHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.FirstChokuKouHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.FirstChokuKouHiTextBoxEx.Location = New System.Drawing.Point(172, 51)
         Me.FirstChokuKouHiTextBoxEx.MaxLength = 12
         Me.FirstChokuKouHiTextBoxEx.Name = "FirstChokuKouHiTextBoxEx"
@@ -489,10 +489,10 @@ Partial Class C0270Form
         '
         Me.SekChokuGenIppanGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekChokuGenIppanGaiTextBoxEx.CallNameLinkingLabel = "ChokuGenIppanGaiLabelEx"
-        Me.SekChokuGenIppanGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.SekChokuGenIppanGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.SekChokuGenIppanGaiTextBoxEx.DefaultValue = "0"
         Me.SekChokuGenIppanGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekChokuGenIppanGaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.SekChokuGenIppanGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.SekChokuGenIppanGaiTextBoxEx.Location = New System.Drawing.Point(18, 139)
         Me.SekChokuGenIppanGaiTextBoxEx.MaxLength = 12
         Me.SekChokuGenIppanGaiTextBoxEx.Name = "SekChokuGenIppanGaiTextBoxEx"
@@ -615,10 +615,10 @@ Partial Class C0270Form
         '
         Me.SekChokuShikyuhinHiKanzaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekChokuShikyuhinHiKanzaiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKanzaiLabelEx"
-        Me.SekChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.SekChokuShikyuhinHiKanzaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.SekChokuShikyuhinHiKanzaiTextBoxEx.DefaultValue = "0"
         Me.SekChokuShikyuhinHiKanzaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.SekChokuShikyuhinHiKanzaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.SekChokuShikyuhinHiKanzaiTextBoxEx.Location = New System.Drawing.Point(18, 271)
         Me.SekChokuShikyuhinHiKanzaiTextBoxEx.MaxLength = 12
         Me.SekChokuShikyuhinHiKanzaiTextBoxEx.Name = "SekChokuShikyuhinHiKanzaiTextBoxEx"
@@ -631,10 +631,10 @@ Partial Class C0270Form
         '
         Me.SekChokuShikyuhinHiKounyuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekChokuShikyuhinHiKounyuTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiKounyuLabelEx"
-        Me.SekChokuShikyuhinHiKounyuTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.SekChokuShikyuhinHiKounyuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.SekChokuShikyuhinHiKounyuTextBoxEx.DefaultValue = "0"
         Me.SekChokuShikyuhinHiKounyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.SekChokuShikyuhinHiKounyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.SekChokuShikyuhinHiKounyuTextBoxEx.Location = New System.Drawing.Point(18, 249)
         Me.SekChokuShikyuhinHiKounyuTextBoxEx.MaxLength = 12
         Me.SekChokuShikyuhinHiKounyuTextBoxEx.Name = "SekChokuShikyuhinHiKounyuTextBoxEx"
@@ -647,10 +647,10 @@ Partial Class C0270Form
         '
         Me.SekChokuShikyuhinHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekChokuShikyuhinHiTextBoxEx.CallNameLinkingLabel = "ChokuShikyuhinHiLabelEx"
-        Me.SekChokuShikyuhinHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.SekChokuShikyuhinHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.SekChokuShikyuhinHiTextBoxEx.DefaultValue = "0"
         Me.SekChokuShikyuhinHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekChokuShikyuhinHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.SekChokuShikyuhinHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.SekChokuShikyuhinHiTextBoxEx.Location = New System.Drawing.Point(18, 227)
         Me.SekChokuShikyuhinHiTextBoxEx.MaxLength = 12
         Me.SekChokuShikyuhinHiTextBoxEx.Name = "SekChokuShikyuhinHiTextBoxEx"
@@ -663,10 +663,10 @@ Partial Class C0270Form
         '
         Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.CallNameLinkingLabel = "ChokuMushoKashiKikaiHyoukaLabelEx"
-        Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.DefaultValue = "0"
         Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.Location = New System.Drawing.Point(18, 205)
         Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.MaxLength = 12
         Me.SekChokuMushoKashiKikaiHyoukaTextBoxEx.Name = "SekChokuMushoKashiKikaiHyoukaTextBoxEx"
@@ -679,10 +679,10 @@ Partial Class C0270Form
         '
         Me.SekChokuKanzaiHiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekChokuKanzaiHiTextBoxEx.CallNameLinkingLabel = "ChokuKanzaiHiLabelEx"
-        Me.SekChokuKanzaiHiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.SekChokuKanzaiHiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
         Me.SekChokuKanzaiHiTextBoxEx.DefaultValue = "0"
         Me.SekChokuKanzaiHiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.SekChokuKanzaiHiTextBoxEx.InputCharacterType = Ajc.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
+        Me.SekChokuKanzaiHiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Num
         Me.SekChokuKanzaiHiTextBoxEx.Location = New System.Drawing.Point(18, 183)
         Me.SekChokuKanzaiHiTextBoxEx.MaxLength = 12
         Me.SekChokuKanzaiHiTextBoxEx.Name = "SekChokuKanzaiHiTextBoxEx"
@@ -695,7 +695,7 @@ Partial Class C0270Form
         '
         Me.SekChokuKeihiGaiTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.SekChokuKeihiGaiTextBoxEx.CallNameLinkingLabel = "ChokuKeihiGaiLabelEx"
-        Me.SekChokuKeihiGaiTextBoxEx.ClearType = Ajc.Standard.Controls.Definition.ClearTypes.Decimal
+        Me.SekChokuKeihiGaiTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Decimal
     End Sub
 
 End Class

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0270Form
-    Inherits Common.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents KojiNbrLabelEx As Tortalix.Standard.Controls.LabelEx
     Friend WithEvents KojiGenbaTextBoxEx As Tortalix.Standard.Controls.TextBoxEx

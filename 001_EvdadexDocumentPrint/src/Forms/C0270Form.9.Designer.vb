@@ -1,6 +1,6 @@
 Namespace Forms
     Partial Class C0270Form
-        Inherits Tortalix.Standard.Forms.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         Friend WithEvents HenNewChokuMushoKashiKikaiHyoukaLabelEx1 As Tortalix.Standard.Controls.LabelEx
         Friend WithEvents HenNewChokuKanzaiHiTextBoxEx1 As Tortalix.Standard.Controls.LabelEx

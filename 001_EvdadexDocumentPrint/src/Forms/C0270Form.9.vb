@@ -14,7 +14,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
 Partial Public Class C0270Form
-    Inherits Evdadex.DocumentPrint.Forms.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "画面設定処理"
 

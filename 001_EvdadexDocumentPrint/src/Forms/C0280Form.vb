@@ -22,7 +22,7 @@ Namespace Forms
     ''' machinery. Only after that are the report tables shaped.
     ''' </summary>
     Public Class C0280Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "Enums"
         ''' <summary>

@@ -9,7 +9,7 @@ Imports Evdadex.Operation
 Namespace Forms
 
 Partial Public Class C0290Form
-    Inherits Evdadex.Forms.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' ワーク配列へ経費項目内訳入力された数値をセットする

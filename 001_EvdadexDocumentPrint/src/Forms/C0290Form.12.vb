@@ -18,7 +18,7 @@ Imports Evdadex.Operation
 Namespace Forms
 Partial Public Class C0290Form
 
-    Inherits Evdadex.DocumentPrint.Forms.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "member variables"
 

@@ -7,7 +7,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
     Partial Public Class C0290Form
-        Inherits Tortalix.Standard.Controls.BaseClass.ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         ''' <summary>'標準値内訳データ作成
         ''' 

@@ -6,7 +6,7 @@ Imports Tortalix.Standard.Logging
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Private Function CheckWorkCount(ByVal workCnt As Integer, ByVal edit As Integer) As Boolean
         Try

@@ -13,7 +13,7 @@ Imports Evdadex.DocumentPrint.Entities
 Namespace Forms
 
     Partial Public Class C0290Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "定数"
 

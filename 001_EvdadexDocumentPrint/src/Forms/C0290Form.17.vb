@@ -15,7 +15,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
     Partial Public Class C0290Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
         '初期データ
 

@@ -12,7 +12,7 @@ Imports Evdadex.Operation
 
 Namespace Forms
     Partial Public Class C0290Form
-        Inherits ApplicationBaseForm
+        Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "作成印刷機能(帳票バラバラ)"
 

@@ -13,7 +13,7 @@ Imports Tortalix.Standard.Logging
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region " 定数・変数定義 "
     '初期処理値

@@ -15,7 +15,7 @@ Imports Evdadex.DocumentPrint.Entities
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Private reportData As DataSet = New DataSet
     ' 初期値データ保持クラス

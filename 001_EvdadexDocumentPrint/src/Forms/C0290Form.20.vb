@@ -21,7 +21,7 @@ Imports Evdadex.DocumentPrint.Utility
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "内訳書"
     ''' <summary>

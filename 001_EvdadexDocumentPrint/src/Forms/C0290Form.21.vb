@@ -10,7 +10,7 @@ Imports Evdadex.Common.Context
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "Private Variables"
     ''Phần riêng Dic直工略式書式

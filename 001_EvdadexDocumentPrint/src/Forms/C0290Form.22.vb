@@ -13,7 +13,7 @@ Imports Tortalix.Standard.Utilities
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits Common.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     'di,施工費集計で登録された施工データ
     '仮勘定構成内訳明細書の集計データ

@@ -2,7 +2,7 @@ Imports Tortalix.Standard.Controls
 
 Namespace Forms
 Partial Class C0290Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents ChokuShikyuhinHiKanzaiLabelEx1 As LabelEx
     Friend WithEvents ChokuShikyuhinHiDenryokuLabelEx1 As LabelEx

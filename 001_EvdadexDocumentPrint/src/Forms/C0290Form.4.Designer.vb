@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0290Form
-    Inherits Tortalix.Standard.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     Friend WithEvents KeihiHoseiKojiPriceHenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
     Friend WithEvents KeihiHoseiIppanHenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx

@@ -11,7 +11,7 @@ Imports Evdadex.Common.DocumentPrint.ReportEntities
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "CalcCorrection_Direct"
     ''' <summary>

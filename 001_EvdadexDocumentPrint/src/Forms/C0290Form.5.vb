@@ -1,6 +1,6 @@
-Imports Ajc.Standard.BaseClass
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.BaseClass
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Common
 Imports Evdadex.Common.DocumentPrint
 Imports Evdadex.DocumentPrint.DataOperators
@@ -9,7 +9,7 @@ Imports Evdadex.DocumentPrint.Utilities
 Imports Evdadex.Operation
 
 Namespace Forms
-Partial Public Class C0290Form : Inherits ApplicationBaseForm
+Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     ''' <summary>
     ''' 内訳書の点数および金額項目を再計算する
@@ -62,7 +62,7 @@ Partial Public Class C0290Form : Inherits ApplicationBaseForm
                     ' Only codes starting with "U" or "T" are checked against the master. An empty
                     ' syubetsu_nbr makes Substring throw, and the outer Catch logs and rethrows
                     ' it.
-                    If (Ajc.Standard.CommonFunctions.MatchingValues(commonCode.Substring(0, 1), "U", "T")) Then
+                    If (Tortalix.Standard.CommonFunctions.MatchingValues(commonCode.Substring(0, 1), "U", "T")) Then
                         unitPriceType = Evdadex.Common.Utilities.GetUserUnitPriceType(Parse.ToString(_initData.WorkKubun, False), Parse.ToString(_initData.ConstructionNumber, False), commonCode)
                         If (unitPriceType <> UserCommonCodeDataTypes.SekouTanka AndAlso
                 unitPriceType <> UserCommonCodeDataTypes.SeisakuTanka) Then
@@ -72,7 +72,7 @@ Partial Public Class C0290Form : Inherits ApplicationBaseForm
                             Dim aryDr As DataRow() = dtMeisyo.Select(String.Format("{0} = '{1}' And {2} = '{3}'", "common_code", commonCode.Replace("'", "''"), "taiwa_kumiawase", taiwa_kumiawase.Replace("'", "''")))
                             ' Marume code "3" switches this row to the path that rounds the amount
                             ' and leaves the unit price blank.
-                            If Not Ajc.Standard.CommonFunctions.IsNull(aryDr) AndAlso aryDr.Count > 0 AndAlso aryDr(0).Item("marume_code").ToString = "3" Then
+                            If Not Tortalix.Standard.CommonFunctions.IsNull(aryDr) AndAlso aryDr.Count > 0 AndAlso aryDr(0).Item("marume_code").ToString = "3" Then
                                 kunitanka = True
                             End If
                         End If

@@ -11,7 +11,7 @@ Imports Evdadex.Common.DocumentPrint
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits Tortalix.Standard.BaseClass.Forms.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "private変数"
 

@@ -15,7 +15,7 @@ Imports System.ComponentModel
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits Tortalix.Standard.BaseClass.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "定数宣言"
 #End Region

@@ -1,11 +1,11 @@
-Imports Ajc.Standard.BaseClass
-Imports Ajc.Standard.BaseClass.DataOperation
-Imports Ajc.Standard.CommonFunctions
-Imports Ajc.Standard.Controls
-Imports Ajc.Standard.Controls.Definition
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.BaseClass
+Imports Tortalix.Standard.BaseClass.DataOperation
+Imports Tortalix.Standard.CommonFunctions
+Imports Tortalix.Standard.Controls
+Imports Tortalix.Standard.Controls.Definition
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Common.DataOperators
 Imports Evdadex.Common.Entities
 Imports Evdadex.Common.Utilities
@@ -15,7 +15,7 @@ Imports Evdadex.DocumentPrint.Entities
 
 Namespace Forms
 Partial Public Class C0290Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "コントロール項目"
 

@@ -1,6 +1,6 @@
 Namespace Forms
 Partial Class C0290Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 
     ''' <summary>

@@ -8,7 +8,7 @@ Imports Evdadex.DocumentPrint.Definition
 Namespace Forms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class C0290Form
-    Inherits Evdadex.Common.ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     'Windows フォーム デザイナーで必要です。
     Private components As System.ComponentModel.IContainer

@@ -9,7 +9,7 @@ Namespace Forms
 ''' </summary>
 ''' <remarks></remarks>
 Partial Public Class C0300Form
-    Inherits ApplicationBaseForm
+    Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "定数定義"
     ''' <summary>

@@ -2,8 +2,8 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Data.Common
-Imports Ajc.Standard.BaseClass
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.BaseClass
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Operation
 
 Namespace Utility
@@ -750,7 +750,7 @@ Namespace Utility
 
             Catch excpt As DbException
 
-                Ajc.Standard.Logging.Logger.WriteError(excpt)
+                Tortalix.Standard.Logging.Logger.WriteError(excpt)
                 Throw excpt
 
             End Try

@@ -1,8 +1,8 @@
 Imports System.IO
-Imports Ajc.Standard
-Imports Ajc.Standard.BaseClass.Batch
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard
+Imports Tortalix.Standard.BaseClass.Batch
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 Imports Evdadex.Common
 Imports Evdadex.Systems.Updater.DataOperators
 Imports Evdadex.Systems.Updater.Utility

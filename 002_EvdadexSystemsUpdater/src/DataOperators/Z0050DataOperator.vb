@@ -1,8 +1,8 @@
-Imports Ajc.Standard
-Imports Ajc.Standard.CommonFunctions
-Imports Ajc.Standard.BaseClass.DataOperation
-Imports Ajc.Standard.Data
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard
+Imports Tortalix.Standard.CommonFunctions
+Imports Tortalix.Standard.BaseClass.DataOperation
+Imports Tortalix.Standard.Data
+Imports Tortalix.Standard.Utilities
 Imports System.Configuration
 Imports System.Data
 Imports System.Text

@@ -1,10 +1,10 @@
 Imports System.Runtime.CompilerServices
-Imports Ajc.Standard
-Imports Ajc.Standard.BaseClass
-Imports Ajc.Standard.BaseClass.Batch
-Imports Ajc.Standard.Controls
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard
+Imports Tortalix.Standard.BaseClass
+Imports Tortalix.Standard.BaseClass.Batch
+Imports Tortalix.Standard.Controls
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 
 Namespace My
 

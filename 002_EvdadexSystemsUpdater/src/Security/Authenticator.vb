@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
-Imports Ajc.Standard.Logging
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.Logging
+Imports Tortalix.Standard.Utilities
 Namespace Security
     Public Class Authenticator
         Public Class LoginEntity

@@ -1,4 +1,4 @@
-Imports Ajc.Standard.Utilities
+Imports Tortalix.Standard.Utilities
 Namespace Utility
     Public Class UpdaterUtility
         Public Shared Function GetUpdateSystemVersionData(ByVal row As DataRow) As ModuleInformaion
