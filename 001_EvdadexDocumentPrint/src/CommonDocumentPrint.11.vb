@@ -26,14 +26,14 @@ Partial Public Class CommonDocumentPrint
         ' second digit is outside 1 to 4.
         Try
 
-            Dim kei1 As String = Utility.Substring(keihiKbn, 0, 1)
-            Dim kei2 As String = Utility.Substring(keihiKbn, 1, 1)
-            Dim kei3 As String = Utility.Substring(keihiKbn, 2, 1)
-            Dim kei4 As String = Utility.Substring(keihiKbn, 3, 1)
-            Dim kei5 As String = Utility.Substring(keihiKbn, 4, 1)
-            Dim kei6 As String = Utility.Substring(keihiKbn, 5, 1)
-            Dim kei7 As String = Utility.Substring(keihiKbn, 6, 1)
-            Dim kei8 As String = Utility.Substring(keihiKbn, 7, 1)
+            Dim kei1 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 0, 1)
+            Dim kei2 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 1, 1)
+            Dim kei3 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 2, 1)
+            Dim kei4 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 3, 1)
+            Dim kei5 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 4, 1)
+            Dim kei6 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 5, 1)
+            Dim kei7 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 6, 1)
+            Dim kei8 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 7, 1)
 
 
             ' 運搬No
@@ -100,14 +100,14 @@ Partial Public Class CommonDocumentPrint
         ' a code starting with 2 adds to (himoku,"02") and ("F","42").
         Try
 
-            Dim kei1 As String = Utility.Substring(keihiKbn, 0, 1)
-            Dim kei2 As String = Utility.Substring(keihiKbn, 1, 1)
-            Dim kei3 As String = Utility.Substring(keihiKbn, 2, 1)
-            Dim kei4 As String = Utility.Substring(keihiKbn, 3, 1)
-            Dim kei5 As String = Utility.Substring(keihiKbn, 4, 1)
-            Dim kei6 As String = Utility.Substring(keihiKbn, 5, 1)
-            Dim kei7 As String = Utility.Substring(keihiKbn, 6, 1)
-            Dim kei8 As String = Utility.Substring(keihiKbn, 7, 1)
+            Dim kei1 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 0, 1)
+            Dim kei2 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 1, 1)
+            Dim kei3 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 2, 1)
+            Dim kei4 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 3, 1)
+            Dim kei5 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 4, 1)
+            Dim kei6 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 5, 1)
+            Dim kei7 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 6, 1)
+            Dim kei8 As String = Tortalix.Standard.CommonFunctions.Substring(keihiKbn, 7, 1)
 
             ' 運搬No
             Select Case kei1

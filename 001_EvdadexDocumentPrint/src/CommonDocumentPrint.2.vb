@@ -40,7 +40,7 @@ Partial Public Class CommonDocumentPrint
             ' 合算用
             Dim tmpKouzOrder As Decimal = 0D
 
-            For Each codeKeyPair As KeyValuePair(Of String, String) In headings.Himoku
+            For Each codeKeyPair As KeyValuePair(Of String, String) In headings.n
 
                 '「工事費計(E)」「経費計（F）」 は除く。
                 If codeKeyPair.Key = KOUJIKEI Or codeKeyPair.Key = KEIHIKEI Then

@@ -16,7 +16,7 @@ Partial Public Class CommonDocumentPrint
     ''' <param name="himoku">費目</param>
     ''' <param name="commonTemporaryConstructionCosts">共通仮設工事費及び営業損失経費集計</param>
     ''' <remarks></remarks>
-    Public Shared Overloads Sub CalcKasetsuBussinessLossExpensesCosts(ByRef commonTemporaryConstructionCosts As Tortalix.Standard.Data.Dic4(Of String, String, String, Decimal), ByVal keihiKbn As String,
+    Public Shared Sub CalcKasetsuBussinessLossExpensesCosts(ByRef commonTemporaryConstructionCosts As Dic4(Of String, String, String, Decimal), ByVal keihiKbn As String,
                               ByVal kingaku As Decimal, ByVal himoku As String, ByVal workArea As String)
         ' keihiKbn must be at least 8 characters long, because Substring(2, 6) and
         ' Substring(7, 1) both read index 7. A shorter code or Nothing throws. The columns are
@@ -149,7 +149,7 @@ Partial Public Class CommonDocumentPrint
     ''' <param name="himoku">費目</param>
     ''' <param name="commonTemporaryConstructionCosts">共通仮設工事費及び営業損失経費集計</param>
     ''' <remarks></remarks>
-    Public Shared Overloads Sub CalcKasetsuExpensesCosts(ByRef commonTemporaryConstructionCosts As Tortalix.Standard.Data.Dic3(Of String, String, Decimal), ByVal keihiKbn As String,
+    Public Shared Sub CalcKasetsuExpensesCosts(ByRef commonTemporaryConstructionCosts As Dic3(Of String, String, Decimal), ByVal keihiKbn As String,
                               ByVal kingaku As Decimal, ByVal himoku As String)
         ' keihiKbn must be at least 8 characters long; shorter input or Nothing throws inside
         ' the Try. Every column is also added to the fixed "F" row, which totals across all
@@ -273,7 +273,7 @@ Partial Public Class CommonDocumentPrint
     ''' <param name="himoku">費目</param>
     ''' <param name="commonTemporaryConstructionCosts">共通仮設工事費及び営業損失経費集計</param>
     ''' <remarks></remarks>
-    Public Shared Overloads Sub CalcKasetsuExpensesCosts(ByRef commonTemporaryConstructionCosts As Tortalix.Standard.Data.Dic4(Of String, String, String, Decimal), ByVal keihiKbn As String,
+    Public Shared Sub CalcKasetsuExpensesCosts(ByRef commonTemporaryConstructionCosts As Dic4(Of String, String, String, Decimal), ByVal keihiKbn As String,
                               ByVal kingaku As Decimal, ByVal himoku As String, ByVal workArea As String)
         ' The rules match the Dic3 overload. workArea is the outer key, so each work area
         ' keeps its own himoku rows and its own "F" row. Amounts for different work areas

@@ -40,6 +40,24 @@ Public Class DocumentPrintDefinition
         Hattyu
         ''' <summary>地区補正（コード対照）</summary>
         TikuHosei
+        ''' <summary>会社名</summary>
+        CorpName
+        ''' <summary>単価区分</summary>
+        UnitPriceKubun
+        ''' <summary>居住地補正率</summary>
+        ResidenceRate
+        ''' <summary>部品区分</summary>
+        PartsKbn
+        ''' <summary>グリーン購入適用区分</summary>
+        GreenPriceAppKbn
+        ''' <summary>歩掛適用</summary>
+        BuchakuApp
+        ''' <summary>代理店区分</summary>
+        AgencyKbn
+        ''' <summary>発注機関区分</summary>
+        HatKikanKbn
+        ''' <summary>設定項目</summary>
+        SettingComponents
     End Enum
     ''' <summary>
     ''' 工区
@@ -190,6 +208,30 @@ Public Class DocumentPrintDefinition
         LandImprovement = 3
         ''' <summary>上水道</summary>
         WaterAndSewage = 4
+        ''' <summary>1:端数調整なし</summary>
+        Sei = 1
+        ''' <summary>2:端数調整あり</summary>
+        Chumon = 2
+        ''' <summary>3:端数調整・丸めあり</summary>
+        Han = 3
+        ''' <summary>4:水道（イメージアップ）</summary>
+        Kaikel = 4
+        ''' <summary>1:端数調整なし</summary>
+        FillingUp = 1
+        ''' <summary>2:端数調整あり</summary>
+        CivilEngineeringWorks = 2
+        ''' <summary>3:端数調整あり</summary>
+        Parking = 3
+    End Enum
+
+    ''' <summary>
+    ''' 帳票区分（内訳書）
+    ''' </summary>
+    Friend Enum ReportDiv
+        ''' <summary>1:積算書</summary>
+        AFK = 1
+        ''' <summary>3:内訳書（国）</summary>
+        ALK = 3
     End Enum
 
 

@@ -1,5 +1,5 @@
 Imports Tortalix.Standard.BaseClass.Entities
-Imports Evdadex.Common.Security
+Imports Evdadex.Systems.Updater.Security
 
 Namespace Entities
 

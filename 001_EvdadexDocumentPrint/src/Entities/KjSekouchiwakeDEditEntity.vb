@@ -1,4 +1,4 @@
-Imports Evdadex.Common.Security
+Imports Evdadex.Systems.Updater.Security
 Namespace Entities
 ''' <summary>
 ''' Detail row under a breakdown row. Every settable property starts at an empty string or zero, so

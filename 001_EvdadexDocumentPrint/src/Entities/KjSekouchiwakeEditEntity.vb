@@ -1,4 +1,4 @@
-Imports Evdadex.Common.Security
+Imports Evdadex.Systems.Updater.Security
 Namespace Entities
 ''' <summary>
 ''' Breakdown row that owns detail rows. All settable fields start at an empty string or zero.

@@ -324,8 +324,8 @@ Partial Public Class C0080Form
             Call SetCyosaDetailData1(cDispEntity, detailData)
 
             '経済対策込調査基準価格
-            Dim KousoAri_Tatumi_Kingaku_Min As Decimal = 0
-            Dim KousoAri_Tatumi_Kingaku_Max As Decimal = 0
+            Dim KousoAri_Tatumi_Kingaku_Min As Decimal = KojiKakaku_Min
+            Dim KousoAri_Tatumi_Kingaku_Max As Decimal = KojiKakaku_Max
 
             Dim KousoAriHosei_Min As Decimal = 0
             Dim KousoAriHosei_Max As Decimal = 0
@@ -334,8 +334,8 @@ Partial Public Class C0080Form
             Dim Kozo_Min As Decimal
             Dim Kozo_Max As Decimal
 
-            Dim CyosaKijunKakaku_Tatumi_Kingaku_Min As Decimal = 0
-            Dim CyosaKijunKakaku_Tatumi_Kingaku_Max As Decimal = 0
+            Dim CyosaKijunKakaku_Tatumi_Kingaku_Min As Decimal = KojiKakaku_Min
+            Dim CyosaKijunKakaku_Tatumi_Kingaku_Max As Decimal = KojiKakaku_Max
 
             ' Same rule as the general-overhead rate: empty means 0, and otherwise the percent
             ' text is divided by 100.
@@ -402,7 +402,7 @@ Partial Public Class C0080Form
                 cDispEntity.MaxHosei = (KousoAriHosei * 100).ToString("#0.0000") & " %"
                 cDispEntity.MaxBase = Kozo_Max.ToString("#,##0")
 
-                Call SetCyosaDetailData(cDispEntity, detailData)
+                Call SetCyosaDetailData1(cDispEntity, detailData)
 
             End If
 

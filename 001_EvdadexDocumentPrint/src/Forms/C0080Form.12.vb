@@ -221,9 +221,9 @@ Namespace Forms
                         Dim Genba_ExpenseKei As Decimal
                         Genba_ExpenseKei = 0
 
-                        ' Elements 2 and 10 are added as lump amounts, on top of the rate-based
+                        ' Elements 1 and 10 are added as lump amounts, on top of the rate-based
                         ' common temporary cost.
-                        Genba_ExpenseKei = _MaxExpense(2).TotalExpense + _MaxExpense(FontSize).TotalExpense
+                        Genba_ExpenseKei = _MaxExpense(1).TotalExpense + _MaxExpense(FontSize).TotalExpense
 
                         ' ''共通仮設費率+現場環境費(率伏）
                         If ImageUpComboBoxEx.SelectedValue = "0" Then
@@ -366,7 +366,7 @@ Namespace Forms
                                 End If
                                 SumChokohiMid = _SumChokohi(2) - Kiki_HiChokohiFree
                                 '事業損失は最大（損失計の最大）
-                                _SumJigyoSon(2) = _MaxExpense(2).TotalExpense
+                                _SumJigyoSon(2) = _MaxExpense(1).TotalExpense
                                 '処分費は最小
                                 _SumSyobunhi(2) = _MaxExpense(0).DisposalCost
 

@@ -399,7 +399,7 @@ Partial Public Class C0080Form
             '事業部マスターから施工能力係数を取得し設定する。
             Using opDiv As New DivisionMasterDataOperator(dop)
 
-                Dim dt As DataTable = opDiv.GetDivisionMasterData("2", Me._initData.WorkKubun, effectiveDate, Me._initData.WorkKubun, "")
+                Dim dt As DataTable = opDiv.GetDivisionMasterData("2", Me._initData.WorkKubun, effectiveDate, Me._initData.TypeNbr, "")
 
                 ' An empty result leaves the work-kind list empty, because it was cleared above.
                 If dt.Rows.Count > 0 Then

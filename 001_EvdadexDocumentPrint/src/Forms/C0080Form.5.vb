@@ -308,6 +308,7 @@ Namespace Forms
             _Expense(FontSize).DisposalCost += _Expense(Index).DisposalCost
             _Expense(FontSize).PipeMaterialCost += _Expense(Index).PipeMaterialCost
             _Expense(FontSize).CommonTemporaryEx += _Expense(Index).CommonTemporaryEx
+            _Expense(FontSize).SiteManagementCostsEx += _Expense(Index).SiteManagementCostsEx
             _Expense(FontSize).ExpensesEx += _Expense(Index).ExpensesEx
             _Expense(FontSize).EneralAdministrativeEx += _Expense(Index).EneralAdministrativeEx
             _Expense(FontSize).FreeLoanMachine += _Expense(Index).FreeLoanMachine

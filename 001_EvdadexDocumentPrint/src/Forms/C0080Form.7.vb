@@ -133,7 +133,7 @@ Partial Public Class C0080Form
                 ' The money target and the rate target are set to the same amount for every lookup
                 ' in this method.
                 datent.TargetAmountForRate = datent.TargetAmountForMoney
-                CalcExpenseRatio(_Header, datent, Cost1, datent.TargetAmountForRate, 0)
+                CommonDocumentPrint.CalcExpenseRatio(_Header, datent, Cost1, datent.TargetAmountForRate, 0)
                 ' Rates are stored as Double, while amounts stay Decimal.
                 _Kyotu_Hiritu(pNumber) = CDbl(datent.CostRate)
                 _Kyotu_Ritubun(pNumber) = datent.Costs
@@ -184,7 +184,7 @@ Partial Public Class C0080Form
                     datent.FirstOrChange = CStr(1)
                     datent.TargetAmountForMoney = _GenbaKankyo(pNumber)
                     datent.TargetAmountForRate = datent.TargetAmountForMoney
-                    CalcExpenseRatio(_Header, datent, Cost4, datent.TargetAmountForRate, 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_Header, datent, Cost4, datent.TargetAmountForRate, 0)
                     _Genba_Hiritu(pNumber) = CDbl(datent.CostRate)
                     _Genba_Ritubun(pNumber) = datent.Costs
 
@@ -275,7 +275,7 @@ Partial Public Class C0080Form
                 ' EX amounts, minus machine costs and the maintenance reduction.
                 datent.TargetAmountForMoney = _GenbaKanri(pNumber)
                 datent.TargetAmountForRate = datent.TargetAmountForMoney
-                CalcExpenseRatio(_Header, datent, Cost2, datent.TargetAmountForRate, 0)
+                CommonDocumentPrint.CalcExpenseRatio(_Header, datent, Cost2, datent.TargetAmountForRate, 0)
                 _GenKanri_Hiritu(pNumber) = CDbl(datent.CostRate)
                 _GenKanri_Ritubun(pNumber) = datent.Costs
 
@@ -301,7 +301,7 @@ Partial Public Class C0080Form
                 ' ExpensesEx and EneralAdministrativeEx sums from categories 0–8.
                 datent.TargetAmountForMoney = _IpanKanrihi(pNumber)
                 datent.TargetAmountForRate = datent.TargetAmountForMoney
-                CalcExpenseRatio(_Header, datent, Cost3, datent.TargetAmountForRate, 0)
+                CommonDocumentPrint.CalcExpenseRatio(_Header, datent, Cost3, datent.TargetAmountForRate, 0)
                 _Ipan_Hiritu(pNumber) = CDbl(datent.CostRate)
                 _Ipan_Ritubun(pNumber) = datent.Costs
 
@@ -313,7 +313,7 @@ Partial Public Class C0080Form
                 Dim hosyohiName As String = String.Empty
                 ' GetHosyohi is given the general administration base. It returns the guarantee
                 ' amount and hands back the rate and name through the ByRef arguments.
-                _Keiyaku_Ritubun(pNumber) = GetHosyohi(_Header, _IpanKanrihi(pNumber), hosyohiRate, hosyohiName, "local")
+                _Keiyaku_Ritubun(pNumber) = CommonDocumentPrint.GetHosyohi(_Header, _IpanKanrihi(pNumber), hosyohiRate, hosyohiName, "local")
                 _KeiyakuName = hosyohiName
                 _Keiyaku_Hiritu(pNumber) = CDbl(hosyohiRate)
 
@@ -322,7 +322,7 @@ Partial Public Class C0080Form
                 ' *  工事価格計算
                 ' *********************************
 
-                IPankanrihikeisan(_Header, _KojiGenka(pNumber), _Ipan_Ritubun(pNumber), _Keiyaku_Ritubun(pNumber), _Ipan_Cyosei(pNumber), _KojiKakaku(pNumber), 0, pExpense(9).TotalExpense)
+                CommonDocumentPrint.IPankanrihikeisan(_Header, _KojiGenka(pNumber), _Ipan_Ritubun(pNumber), _Keiyaku_Ritubun(pNumber), _Ipan_Cyosei(pNumber), _KojiKakaku(pNumber), 0, pExpense(9).TotalExpense)
 
                 ratedo.Commit()
 

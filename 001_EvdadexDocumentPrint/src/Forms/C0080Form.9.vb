@@ -212,18 +212,18 @@ Partial Public Class C0080Form
                 ent.MaxKingaku = _MaxExpense(1).TotalExpense.ToString("#,##0")
                 SetMitumoriDetailData1(ent, tMDetail)
 
-                If _MinExpense(1).CommonTemporaryEx <> 0 Then '事業損失防止費（現場管理費対象外）
+                If _MinExpense(1).CommonTemporaryEx <> 0 Then '事業損失防止費（共通仮設費対象外）
                     ent.Indent = 0  'Indent
                     ent.Himoku1 = "" '品目１
                     ' Space(4) indents the sub-item under its parent in the printed text. The
                     ' Indent column stays 0 for every row.
-                    ent.Himoku2 = Space(4) & "現場管理費対象外" '品目２
+                    ent.Himoku2 = Space(4) & "共通仮設費対象外" '品目２
                     ent.Volume = 1 '数量
                     ent.Tani = "式"    '単位
                     ent.MinValue = ""
-                    ent.MinKingaku = _MinExpense(1).SiteManagementCostsEx.ToString("#,##0")
+                    ent.MinKingaku = _MinExpense(1).CommonTemporaryEx.ToString("#,##0")
                     ent.MaxValue = ""
-                    ent.MaxKingaku = _MaxExpense(1).SiteManagementCostsEx.ToString("#,##0")
+                    ent.MaxKingaku = _MaxExpense(1).CommonTemporaryEx.ToString("#,##0")
                     SetMitumoriDetailData1(ent, tMDetail)
 
                 End If

@@ -766,7 +766,7 @@ Public Class C0200Form
     PointPos = InStr(WkNumber, ".")
     If PointPos > 0 Then
       ShisyoEditBuf = Mid(WkNumber, PointPos + 1, Len((WkNumber)) - PointPos)
-      IntegerEditBuf = Left(WkNumber, PointPos - 1)
+      IntegerEditBuf = Strings.Left(WkNumber, PointPos - 1)
     ElseIf PointPos = 0 Then
       IntegerEditBuf = WkNumber
       PointPos = Len(WkNumber)
@@ -782,13 +782,13 @@ Public Class C0200Form
       If DecDigit > 0 Then
         ' Decimals are padded with zeros or cut to DecDigit places, never rounded. With DecDigit
         ' 2, the value 1.5 gives "50" and 1.239 gives "23".
-        ShisyoEditBuf = Left(ShisyoEditBuf + New String("0"c, DecDigit), DecDigit)
+        ShisyoEditBuf = Strings.Left(ShisyoEditBuf + New String("0"c, DecDigit), DecDigit)
       Else
         ShisyoEditBuf = ""
       End If
 
       If ZeroFlg Then
-        IntegerEditBuf = Right(New String("0"c, IntegerDigit - Len(IntegerEditBuf)) & IntegerEditBuf, IntegerDigit)
+        IntegerEditBuf = Strings.Right(New String("0"c, IntegerDigit - Len(IntegerEditBuf)) & IntegerEditBuf, IntegerDigit)
       End If
 
       ' Without "." in EditType the decimal digits are joined straight to the integer digits with
@@ -805,7 +805,7 @@ Public Class C0200Form
         ' one blank is skipped before every third digit, and the blanks later become commas. The
         ' buffer width limits how many grouped digits fit.
         Dim wkstring As String = New String(" "c, 22)
-        IntegerEditBuf = Right(New String(" "c, 22) & IntegerEditBuf, 22)
+        IntegerEditBuf = Strings.Right(New String(" "c, 22) & IntegerEditBuf, 22)
 
         For i As Integer = 0 To IntegerDigit
           If i Mod 3 = 0 Then
@@ -817,7 +817,7 @@ Public Class C0200Form
           ii += 1
         Next i
 
-        IntegerEditBuf = Right(Trim(wkstring), Len(Trim(wkstring)))
+        IntegerEditBuf = Strings.Right(Trim(wkstring), Len(Trim(wkstring)))
 
         ' Every blank left between digit groups becomes a comma, so "1 234" becomes "1,234". Zero
         ' padding is grouped as well, so "001234" becomes "001,234".
@@ -869,9 +869,9 @@ Public Class C0200Form
     Do While InStr(buf, Str1)
       Dim loc As Integer = InStr(buf, Str1)
       If Len(Str2) = 0 OrElse Asc(Str2) = 0 Then
-        buf = Left(buf, loc - 1) + Mid(buf, loc + 1, Len(buf) - loc)
+        buf = Strings.Left(buf, loc - 1) + Mid(buf, loc + 1, Len(buf) - loc)
       Else
-        buf = Left(buf, loc - 1) + Str2 + Mid(buf, loc + Len(Str1), Len(buf) - (loc - Len(Str1) + 1))
+        buf = Strings.Left(buf, loc - 1) + Str2 + Mid(buf, loc + Len(Str1), Len(buf) - (loc - Len(Str1) + 1))
       End If
     Loop
   End Sub

@@ -362,7 +362,7 @@ Partial Public Class C0210Form
 
             ' Only runs for direct works, and only when the current selection is at least the
             ' highest work number found.
-            If KyotuKbn = 0 AndAlso Utilities.Parse.ToInteger(KosyuSuComboBoxEx.SelectedValue, False) >= kousyutbl6 Then
+            If KyotuKbn = 0 AndAlso Tortalix.Standard.Utilities.Parse.ToInteger(KosyuSuComboBoxEx.SelectedValue, False) >= kousyutbl6 Then
                 If kousyutbl0 = 0 Then
                     ' Highest number 1 selects "1", 2 selects "2", and 0 or anything from 3 up
                     ' selects "3", so a table with no work rows selects "3". SelectedIndex and

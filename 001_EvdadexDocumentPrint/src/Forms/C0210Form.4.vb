@@ -145,7 +145,7 @@ Partial Public Class C0210Form
                     wRow("Level") = objcmd("Level")
                     wRow("KOSHU") = ""
                     wRow("KINGAKU") = "0"
-                    wRow("ID") = "I01"
+                    wRow("ID") = "I01" & Guid.NewGuid().ToString()
                     wRow("DISPFLG") = "1"
                     wRow("UNDO") = "1"
                     ' The new row goes at the selected row's own position, which puts it above
@@ -212,7 +212,7 @@ Partial Public Class C0210Form
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub PastedToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PastedToolStripMenuItem.Click
-        Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow - 1).Value
+        Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow).Value
         Dim wRowIndex As Integer = 0
         Dim wRow As DataRow = _DetailData.NewRow
         For Each objcmd As DataRow In _DetailData.Rows
@@ -223,12 +223,13 @@ Partial Public Class C0210Form
                 wRow("Level") = objcmd("Level")
                 wRow("KOSHU") = objcmd("KOSHU")
                 wRow("KINGAKU") = objcmd("KINGAKU")
-                wRow("ID") = "I04"
+                wRow("ID") = "I04" & Guid.NewGuid().ToString()
                 wRow("DISPFLG") = "1"
                 wRow("UNDO") = "4"
-                ' The insert position is the selected grid row index, used as a position in
-                ' _DetailData.
-                _DetailData.Rows.InsertAt(wRow, _GridViewRow)
+                objcmd("UNDO") = "0"
+                ' The new row goes at the selected row's own position in _DetailData (found by its
+                ' ID), which puts it above that row.
+                _DetailData.Rows.InsertAt(wRow, _DetailData.Rows.IndexOf(_DetailData.Select("ID = '" & wStrID & "'")(0)))
                 Exit For
             End If
             wRowIndex = wRowIndex + 1
@@ -259,7 +260,7 @@ Partial Public Class C0210Form
                     wRow("Level") = objcmd("Level")
                     wRow("KOSHU") = objcmd("KOSHU")
                     wRow("KINGAKU") = objcmd("KINGAKU")
-                    wRow("ID") = "I05"
+                    wRow("ID") = "I05" & Guid.NewGuid().ToString()
                     wRow("DISPFLG") = "1"
                     wRow("UNDO") = "5"
                     ' Inserting at wRowIndex + 1 puts the duplicate directly below its source row.

@@ -169,9 +169,9 @@ Partial Public Class C0210Form
                 SetComboAtena("1")
 
                 '保証方法
-                SetCodeMasterComboboxList(ComboboxKinds.Futi, dop, effectiveDate)
+                SetCodeMasterComboboxList(ComboboxKinds.DayOffTou, dop, effectiveDate)
                 '値引方法
-                SetCodeMasterComboboxList(ComboboxKinds.Middle, dop, effectiveDate)
+                SetCodeMasterComboboxList(ComboboxKinds.DayOffHen, dop, effectiveDate)
 
             End Using
 

@@ -123,10 +123,11 @@ Namespace Forms
         Private Sub SaveEstimateDetailData(ByRef ent As List(Of GeneralCivilEngineeringDetailsEntity))
 
             Try
-                ' This reads _DetailData as last built by SetDetailData, so only the rows kept at
-                ' the current level filter are saved. ent is appended to and not cleared, so items
-                ' already in the list stay.
-                For Each row In _DetailData.Rows
+                ' This reads the rows the grid shows (after an edit, WorkTypeCalculation's copy:
+                ' deleted rows left out, group totals and NO recalculated; before any edit,
+                ' _DetailData as last built by SetDetailData). ent is appended to and not cleared,
+                ' so items already in the list stay.
+                For Each row In DirectCast(If(UtiwakeDataGridViewEx.DataSource, _DetailData), DataTable).Rows
                     ''明細内訳書を登録する
 
                     Dim estimateDetailEntity As New GeneralCivilEngineeringDetailsEntity

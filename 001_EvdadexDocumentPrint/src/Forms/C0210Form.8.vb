@@ -14,51 +14,6 @@ Namespace Forms
 Partial Public Class C0210Form
     Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
-    ''' <summary>初期データ</summary>
-    Private _initData As DocumentPrintEntity
-
-    ''' <summary>ヘッダー情報</summary>
-    Private _Header As DocumentPrintEntity
-
-    ''' <summary>単価</summary>
-    Private _TankaRitu As Double
-
-    ''' <summary>代表</summary>
-    Private Const Daihyo = "代表取締役"
-
-    ''' <summary>代理</summary>
-    Private Const Dairi = "代　理　人"
-
-    Friend WithEvents KojiGenbaTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents KojiNameTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents SyohiZeiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents TeityoTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents JikiHoseiTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents MaeKinRituTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents KosyuSuComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
-    Friend WithEvents KeihiRituTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents KyotuKasetuHenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents KyotuKasetuTouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents ImageUpKeiHenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents ImageUpKeiTouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents GenbaKanriHenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents GenbaKanriTouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents IppanKanriHenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents IppanKanriTouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents KoujiKakakuHenTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents KojiKakakuTouTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents HirituTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents DairiNameTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents DaihyoNameTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents DaihyoKatagakiComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
-    Friend WithEvents GyoAddressTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents GyoNameTextBoxEx As Tortalix.Standard.Controls.TextBoxEx
-    Friend WithEvents KeisyoComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
-    Friend WithEvents Atena1ComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
-    Friend WithEvents Atena0ComboBoxEx As Tortalix.Standard.Controls.ComboBoxEx
-    Friend WithEvents KosyuDataGridViewEx As Tortalix.Standard.Controls.DataGridViewEx
-    Friend WithEvents DateTimePickerEx1 As Tortalix.Standard.Controls.DateTimePickerEx
-    Friend WithEvents OutputTraderNameCheckBoxEx As Tortalix.Standard.Controls.CheckBoxEx
 
 #Region "publicメソッド"
 

@@ -106,19 +106,6 @@ Namespace Forms
 
 #Region "経費項目"
 
-        ''' <summary>
-        ''' The members take the implicit Integer values 0 to 3 in the order written. Reordering or
-        ''' inserting a member changes the value of every later member, and with it any stored
-        ''' number, comparison or array index built on them. Japanese identifiers are legal Visual
-        ''' Basic names.
-        ''' </summary>
-        Private Enum ExpenseCategory
-            共通仮設費
-            純工事費
-            現場管理費
-            一般管理費等
-        End Enum
-
 #End Region
 
 #Region "保存時の計算時に使用"

@@ -55,6 +55,9 @@ Partial Public Class C0220Form
 
         ''' <summary>宛先住所1</summary>
         Address1
+
+        ''' <summary>端数</summary>
+        Hasu
     End Enum
 
     ''' <summary>

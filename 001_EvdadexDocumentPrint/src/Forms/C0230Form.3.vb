@@ -444,6 +444,9 @@ Namespace Forms
         ''' </summary>
         ''' <remarks></remarks>
         Private Sub PrintQuotationData()
+            ' SelectMitumoriReport sets ChangeTableOfCommon to 0; it is put back after each print so
+            ' that a second print names its tables as the first did.
+            Dim changeTableOfCommon As Integer = _initData.ChangeTableOfCommon
             Try
 
                 ' InputPrintInformation returns True when errors were found, so True here means
@@ -492,6 +495,7 @@ Namespace Forms
                 ' Finally also runs on the early returns above, so Close is reached even when the
                 ' progress screen was never displayed.
                 ProgressScreen.Close()
+                _initData.ChangeTableOfCommon = changeTableOfCommon
             End Try
         End Sub
 

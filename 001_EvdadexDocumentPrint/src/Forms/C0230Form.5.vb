@@ -402,6 +402,8 @@ Partial Public Class C0230Form
             Dim sonotaCost As Decimal
 
             '追加20130710
+            sonotaCost = constructionOutSourcingAmount       '調査基準価格
+            kyo_imageup = totalFullAmountForMoney            '工事価格
             CulcBaseKingaku(11, sonotaCost, keizaiTai, keizaiKomi)
             If keizaiTai > 0 Then
                 '追加チェック201212
@@ -563,12 +565,12 @@ Partial Public Class C0230Form
             Dim DanYmd As String = String.Empty                                                             '単価適用年月日(単価地域)(元号)
             Dim HokoYmd As String = String.Empty                                                            '価格公表年月日(元号)
 
-            If _workExpensesBasic.TanTekYmd.ToString IsNot Nothing Or _workExpensesBasic.TanTekYmd.ToString IsNot String.Empty Then
+            If _workExpensesBasic.TanTekYmd.ToString IsNot Nothing AndAlso _workExpensesBasic.TanTekYmd.ToString <> String.Empty Then
                 DanYmd = CommonDocumentPrint.ChangeWareki(CStr(CDate(_workExpensesBasic.TanTekYmd.ToString)))             '単価適用年月日(単価地域)(元号)に変換
             End If
 
             If _initData.ChangeTableOfCommon = 0 Then
-                If _workExpensesBasic.PricePublications.ToString IsNot Nothing Or _workExpensesBasic.PricePublications.ToString IsNot String.Empty Then
+                If _workExpensesBasic.PricePublications.ToString IsNot Nothing AndAlso _workExpensesBasic.PricePublications.ToString <> String.Empty Then
                     ' Only the first eight characters of the converted era date are kept, so the
                     ' converted text must be at least that long. Unless ChangeTableOfCommon is 0,
                     ' kakakuYmd stays empty.

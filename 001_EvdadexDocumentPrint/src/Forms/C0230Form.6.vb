@@ -90,9 +90,10 @@ Namespace Forms
                 If rec IsNot Nothing AndAlso rec.Count > 0 Then
                     Dim ent As New ConstructionDetailEntity
                     Dim kingaku As Decimal = 0
-                    ' The pass repeats while the total is not positive. On a zero total the start
-                    ' level moves up by one, and at level 1 the user is warned and the loop stops.
-                    Do While sumKingaku <= 0
+                    ' The pass repeats while the total is zero (a negative total ends it). On a zero
+                    ' total the start level moves up by one, and at level 1 the user is warned and
+                    ' the loop stops.
+                    Do While sumKingaku = 0
                         For Each row As DataRow In rec
                             kingaku = CDec(row("SumKingaku1".ToString))
                             ' Only amounts with a positive remainder below 1000 are passed to TC

@@ -54,7 +54,7 @@ Partial Public Class C0230Form
             End Using
 
             Dim TPflag As Integer = 1
-            Dim _tp As String = ChangeStrings(_workExpensesBasic.WorkKubun, 2)
+            Dim _tp As String = CommonDocumentPrint.ChangeStrings(_workExpensesBasic.WorkKubun, 2)
             ' The factor code is overridden only when fraction adjustment is on and the unit-price
             ' ratio is exactly 1.0. In every other case _tp comes from the work division.
             If (_workExpensesBasic.HasuAdjustment AndAlso _workExpensesBasic.TankaHiritsu = 1.0) Then
@@ -146,15 +146,15 @@ Partial Public Class C0230Form
                     If Substring(keihi_kbn, 0, 1) <> "1" Then
                         If _801name = "6" Then
                             If kbn = 1 Then
-                                CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihi_kbn, kingaku, _801name)
+                                CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihi_kbn, kingaku, _801name)
                             Else
-                                CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihi_kbn, kingaku2, _801name)
+                                CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihi_kbn, kingaku2, _801name)
                             End If
                         Else
                             If kbn = 1 Then
-                                CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihi_kbn, kingaku, _801name)
+                                CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihi_kbn, kingaku, _801name)
                             Else
-                                CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihi_kbn, kingaku2, _801name)
+                                CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihi_kbn, kingaku2, _801name)
                             End If
                         End If
                     Else
@@ -180,9 +180,9 @@ Partial Public Class C0230Form
                                 ' kbn 1 fills table 1 from kingaku. Any other value fills table 2
                                 ' from kingaku2.
                                 If (kbn = 1) Then
-                                    SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction1, value, value1, suryo1, suryo2, dtKasetubreakdownTitle, dtKasetubreakdowndetail, _801name)
+                                    CommonDocumentPrint.SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction1, value, value1, suryo1, suryo2, dtKasetubreakdownTitle, dtKasetubreakdowndetail, _801name)
                                 Else
-                                    SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction2, value, value1, suryo1, suryo2, dtKasetubreakdownTitle, dtKasetubreakdowndetail, _801name)
+                                    CommonDocumentPrint.SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction2, value, value1, suryo1, suryo2, dtKasetubreakdownTitle, dtKasetubreakdowndetail, _801name)
                                 End If
 
                             End If

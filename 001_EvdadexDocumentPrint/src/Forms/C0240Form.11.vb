@@ -116,6 +116,7 @@ Partial Public Class C0240Form
                     _dispExpensesCommon(workAreaCode, Maebarai) = CType(.Rows(19).Cells(workDispCnt).Value, Decimal) ' 前払金保障
                     _dispExpensesCommon(workAreaCode, "42") = CType(.Rows(20).Cells(workDispCnt).Value, Decimal) ' 地代家賃
                     _dispExpensesCommon(workAreaCode, "44") = CType(.Rows(21).Cells(workDispCnt).Value, Decimal) ' 保険料負担
+                    _dispExpensesCommon(workAreaCode, "53") = _dispExpensesCommon(workAreaCode, "44") ' 行21はDispKoukuTabが"53"から表示する
                     _dispExpensesCommon(workAreaCode, "45") = CType(.Rows(22).Cells(workDispCnt).Value, Decimal) ' 厚生福利費
                     _dispExpensesCommon(workAreaCode, "49") = CType(.Rows(23).Cells(workDispCnt).Value, Decimal) ' 機械保証費
                     _dispExpensesCommon(workAreaCode, "54") = CType(.Rows(24).Cells(workDispCnt).Value, Decimal) ' 租税公課

@@ -214,7 +214,7 @@ Partial Public Class C0240Form
             ' must come out in that form. A _workAreaCnt above 10 would look up a key that was
             ' never added, and the lookup would throw.
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 workExpensesEntity = New DocumentPrintEntity
                 workExpensesAll.Add(strCount, workExpensesEntity)
                 rowCount = rowCount + 1
@@ -230,7 +230,7 @@ Partial Public Class C0240Form
             Dim strCount2 As String
             Dim workExpensesEntity2 As DocumentPrintEntity
             Do Until rowCount > 10
-                strCount2 = ChangeStrings(rowCount, 2)
+                strCount2 = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 workExpensesEntity2 = New DocumentPrintEntity
                 workExpenses.Add(strCount2, workExpensesEntity2)
                 rowCount = rowCount + 1
@@ -240,21 +240,21 @@ Partial Public Class C0240Form
             ' Sections with no direct cost are skipped, so their entities keep the values they
             ' were created with and add nothing to the 00 total.
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 '直接工事費が発生している工事区分であれば計算実施
                 If _workAllChoku.Item(kariNo) <> 0 Then
                     'ワーク金額算出
                     Me.ReplaceToWork(cntWorkArea, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
 
                     '直接工事費計算
-                    workExpensesAll(kariNo).TargetAmountForMoney = CulcCommonTempExDisposal(_initData.WorkKubun, _directConstructionCosts, _commonTemporaryConstruction)
+                    workExpensesAll(kariNo).TargetAmountForMoney = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun, _directConstructionCosts, _commonTemporaryConstruction)
 
                     ' CalcDisposalCosts reads OrderOrgan and WorkKubun from this entity, and it
                     ' takes the target just stored in workExpensesAll for the same section. Both
                     ' must be set before the call.
                     workExpenses(kariNo).OrderOrgan = _initData.OrderOrgan
                     workExpenses(kariNo).WorkKubun = _initData.WorkKubun
-                    workExpenses(kariNo).TargetAmountForMoney = CalcDisposalCosts(workExpenses(kariNo), _directConstructionCosts, _commonTemporaryConstruction, workExpensesAll(kariNo).TargetAmountForMoney)
+                    workExpenses(kariNo).TargetAmountForMoney = CommonDocumentPrint.CalcDisposalCosts(workExpenses(kariNo), _directConstructionCosts, _commonTemporaryConstruction, workExpensesAll(kariNo).TargetAmountForMoney)
 
                     ' Key 00 collects the sum over the sections; it is never computed on its own.
                     workExpenses.Item(C_STR_ZERO).TargetAmountForMoney += workExpenses.Item(kariNo).TargetAmountForMoney
@@ -266,7 +266,7 @@ Partial Public Class C0240Form
             Dim workposponeTemporaryExpense As New Dictionary(Of String, DocumentPrintEntity)
             rowCount = 0
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 workExpensesEntity = New DocumentPrintEntity
                 workposponeTemporaryExpense.Add(strCount, workExpensesEntity)
                 rowCount = rowCount + 1
@@ -274,7 +274,7 @@ Partial Public Class C0240Form
 
             ' This pass reads both targets from the loop above, so it must come after it.
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 '直接工事費が発生している工事区分であれば計算実施
                 If _workAllChoku.Item(kariNo) <> 0 Then
                     Console.WriteLine("(標) G1:" & workExpensesAll.Item(kariNo).TargetAmountForMoney & "G2:" & workExpenses.Item(kariNo).TargetAmountForMoney)
@@ -294,14 +294,14 @@ Partial Public Class C0240Form
             ' start once the loop above has covered every section; merging the two loops would
             ' hand early sections a partial total.
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 '直接工事費が発生している工事区分であれば計算実施
                 If _workAllChoku.Item(kariNo) <> 0 Then
                     'ワーク金額算出
                     Me.ReplaceToWork(cntWorkArea, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
 
                     '経費率計算
-                    CalcExpenseRatio(_workExpensesBasic.Item(kariNo), workposponeTemporaryExpense(kariNo), "1", workposponeTemporaryExpense.Item(C_STR_ZERO).TargetAmountForRate, 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic.Item(kariNo), workposponeTemporaryExpense(kariNo), "1", workposponeTemporaryExpense.Item(C_STR_ZERO).TargetAmountForRate, 0)
 
                     ' Costs in 00 is the sum of the section results, not a ratio taken on the
                     ' total.
@@ -313,14 +313,14 @@ Partial Public Class C0240Form
             Dim workSurroundingsExpenses As New Dictionary(Of String, DocumentPrintEntity)(10)
             rowCount = 0
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 workExpensesEntity = New DocumentPrintEntity
                 workSurroundingsExpenses.Add(strCount, workExpensesEntity)
                 rowCount = rowCount + 1
             Loop
 
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 '直接工事費と率計上が発生している工事区分であればここから計算実施
                 '率を抽出して判定するように修正_20130208
                 If _workAllChoku.Item(kariNo) <> 0 And _workExpensesBasic.Item(kariNo).ImageUp > "0" Then
@@ -333,20 +333,20 @@ Partial Public Class C0240Form
                     workSurroundingsExpenses.Item(kariNo).OrderOrgan = _workExpensesBasic(kariNo).OrderOrgan.ToString
                     workSurroundingsExpenses.Item(kariNo).ImageUpForWaterAndSewage = _workExpensesBasic(kariNo).ImageUpForWaterAndSewage
 
-                    workSurroundingsExpenses.Item(kariNo).TargetAmountForMoney = CalcImageUpCostsTargetAmount(workSurroundingsExpenses.Item(kariNo), _directConstructionCosts, _commonTemporaryConstruction)
+                    workSurroundingsExpenses.Item(kariNo).TargetAmountForMoney = CommonDocumentPrint.CalcImageUpCostsTargetAmount(workSurroundingsExpenses.Item(kariNo), _directConstructionCosts, _commonTemporaryConstruction)
                     workSurroundingsExpenses.Item(kariNo).TargetAmountForRate = workSurroundingsExpenses.Item(kariNo).TargetAmountForMoney
                     workSurroundingsExpenses.Item(C_STR_ZERO).TargetAmountForRate += workSurroundingsExpenses.Item(kariNo).TargetAmountForRate
                 End If
             Next
 
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 '直接工事費と率計上が発生している工事区分であればここから計算実施
                 '率を抽出して判定するように修正_20130208
                 If _workAllChoku.Item(kariNo) <> 0 And _workExpensesBasic.Item(kariNo).ImageUp > "0" Then
                     ' The third argument is "4" here, "1" for common temporary and "2" for site
                     ' management. Keep each value with its own loop.
-                    CalcExpenseRatio(_workExpensesBasic(kariNo), workSurroundingsExpenses(kariNo), "4", workSurroundingsExpenses.Item(C_STR_ZERO).TargetAmountForRate, 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(kariNo), workSurroundingsExpenses(kariNo), "4", workSurroundingsExpenses.Item(C_STR_ZERO).TargetAmountForRate, 0)
 
                     workSurroundingsExpenses.Item(C_STR_ZERO).Costs = workSurroundingsExpenses.Item(C_STR_ZERO).Costs + workSurroundingsExpenses.Item(kariNo).Costs
                 End If
@@ -356,7 +356,7 @@ Partial Public Class C0240Form
             Dim worknetTobberyExpenses As New Dictionary(Of String, Decimal)
             rowCount = 0
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 worknetTobberyExpenses.Add(strCount, 0)
                 rowCount = rowCount + 1
             Loop
@@ -365,7 +365,7 @@ Partial Public Class C0240Form
             ' _workAreaCnt gets a common temporary amount. For a section skipped earlier, the G5
             ' and G8 parts come from entities that were never filled.
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 'ワーク金額算出
                 Me.ReplaceToWork(cntWorkArea, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
 
@@ -584,7 +584,7 @@ Partial Public Class C0240Form
             Dim workNetConstructionCosts As New Dictionary(Of String, Decimal)
             rowCount = 0
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 workNetConstructionCosts.Add(strCount, 0)
                 rowCount = rowCount + 1
             Loop
@@ -592,7 +592,7 @@ Partial Public Class C0240Form
             ' There is no direct-cost test here either, so every section up to _workAreaCnt gets a
             ' net cost.
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 ' Net cost is direct cost plus common temporary cost. For example, 1,000,000 +
                 ' 180,000 = 1,180,000.
                 workNetConstructionCosts.Item(kariNo) = Convert.ToDecimal(_workAllChoku.Item(kariNo).ToString()) + worknetTobberyExpenses.Item(kariNo)
@@ -640,14 +640,14 @@ Partial Public Class C0240Form
             Dim workSiteManagementExpense As New Dictionary(Of String, DocumentPrintEntity)
             rowCount = 0
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 workExpensesEntity = New DocumentPrintEntity
                 workSiteManagementExpense.Add(strCount, workExpensesEntity)
                 rowCount = rowCount + 1
             Loop
 
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 '直接工事費が発生している工事区分であれば計算実施
                 If _workAllChoku.Item(kariNo) <> 0 Then
                     'ワーク金額算出
@@ -655,7 +655,7 @@ Partial Public Class C0240Form
 
                     ' The site management target needs G2 from workExpenses and this section's net
                     ' cost, so the loops that fill both must have run first.
-                    workSiteManagementExpense.Item(kariNo).TargetAmountForMoney = Genbakanritaisyogaku(_initData.WorkKubun, workExpenses.Item(kariNo).TargetAmountForMoney, workNetConstructionCosts.Item(kariNo), _directConstructionCosts, _commonTemporaryConstruction, Nothing)
+                    workSiteManagementExpense.Item(kariNo).TargetAmountForMoney = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, workExpenses.Item(kariNo).TargetAmountForMoney, workNetConstructionCosts.Item(kariNo), _directConstructionCosts, _commonTemporaryConstruction, Nothing)
                     workSiteManagementExpense.Item(kariNo).TargetAmountForRate = workSiteManagementExpense.Item(kariNo).TargetAmountForMoney
                     ' As with the other rates, the base in 00 must be complete before the ratio
                     ' loop below runs.
@@ -665,11 +665,11 @@ Partial Public Class C0240Form
 
             ' Two passes for the same reason as above: each ratio needs the full 00 base.
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 '直接工事費が発生している工事区分であれば計算実施
                 If _workAllChoku.Item(kariNo) <> 0 Then
                     '経費率計算
-                    CalcExpenseRatio(_workExpensesBasic.Item(kariNo), workSiteManagementExpense(kariNo), "2", workSiteManagementExpense.Item("00").TargetAmountForRate, 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic.Item(kariNo), workSiteManagementExpense(kariNo), "2", workSiteManagementExpense.Item("00").TargetAmountForRate, 0)
 
                     workSiteManagementExpense("00").Costs = workSiteManagementExpense("00").Costs + workSiteManagementExpense.Item(kariNo).Costs
                 End If
@@ -716,13 +716,13 @@ Partial Public Class C0240Form
             Dim workConstructionCost As New Dictionary(Of String, Decimal)
             rowCount = 0
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 workConstructionCost.Add(strCount, 0)
                 rowCount = rowCount + 1
             Loop
 
             For cntWorkArea = 1 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 ' Cost price is net cost plus site management. For example, 1,180,000 + 220,000 =
                 ' 1,400,000.
                 workConstructionCost.Item(kariNo) = workNetConstructionCosts.Item(kariNo) + workSiteManagementExpense.Item(kariNo).Costs
@@ -773,7 +773,7 @@ Partial Public Class C0240Form
             Dim calcResultFromAverage2 As Decimal = 0D
             rowCount = 0
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 workExpensesEntity = New DocumentPrintEntity
                 workExpenseOfSce.Add(strCount, workExpensesEntity)
                 rowCount = rowCount + 1
@@ -787,10 +787,10 @@ Partial Public Class C0240Form
                 ' There is no direct-cost test here, so every section up to _workAreaCnt adds its
                 ' target to calcResultFromAverage2.
                 For cntWorkArea = 1 To _workAreaCnt
-                    Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                    Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                     'ワーク金額算出
                     Me.ReplaceToWork(cntWorkArea, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
-                    workExpenseOfSce(kariNo).TargetAmountForMoney = CalcGeneralManagementCostAmount(workConstructionCost.Item(kariNo), _directConstructionCosts, _commonTemporaryConstruction, workExpenses(kariNo).TargetAmountForMoney)
+                    workExpenseOfSce(kariNo).TargetAmountForMoney = CommonDocumentPrint.CalcGeneralManagementCostAmount(workConstructionCost.Item(kariNo), _directConstructionCosts, _commonTemporaryConstruction, workExpenses(kariNo).TargetAmountForMoney)
 
                     calcResultFromAverage2 += workExpenseOfSce(kariNo).TargetAmountForMoney
                 Next
@@ -807,7 +807,7 @@ Partial Public Class C0240Form
             Dim cosutomaezaraikeijogakux As New Dictionary(Of String, Decimal)
             rowCount = 0
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 wariaiForIPan.Add(strCount, "")
                 keiyakuHoshoWariaiTax.Add(strCount, 0)
                 keiyakuHoshoKingaku.Add(strCount, 0)
@@ -834,11 +834,11 @@ Partial Public Class C0240Form
                     ' totals end up 0.
                     If Not _workAllChoku.Item(C_STR_ZERO) = 0 Then  '追加 時系列対応
                         For cntWorkArea = 1 To _workAreaCnt
-                            Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                            Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                             If Not _workAllChoku.Item(kariNo) = 0 Then
                                 ' This section's lump-sum amount for code 54 goes into the
                                 ' calculation.
-                                IPankanrihikeisan(_workExpensesBasic(kariNo), workConstructionCost(kariNo), workExpenseOfSce(kariNo).Costs, keiyakuHoshoKingaku(kariNo), ipankanrihiTotalKingaku(kariNo), cosutomaezaraikeijogakux(kariNo), 0D, _dispExpensesCommon(kariNo, "54"))
+                                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(kariNo), workConstructionCost(kariNo), workExpenseOfSce(kariNo).Costs, keiyakuHoshoKingaku(kariNo), ipankanrihiTotalKingaku(kariNo), cosutomaezaraikeijogakux(kariNo), 0D, _dispExpensesCommon(kariNo, "54"))
                             End If
                             ' The sums run for every section, so a skipped section adds the zeros
                             ' it was created with. Once the loop ends, the 00 entries are replaced
@@ -861,7 +861,7 @@ Partial Public Class C0240Form
                     totalIpantodokedetotal = 0D
                     If Not _workAllChoku.Item(C_STR_ZERO) = 0 Then  '追加 時系列対応
                         For cntWorkArea = 1 To _workAreaCnt
-                            Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                            Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                             If Not _workAllChoku.Item(kariNo) = 0 Then
                                 ' Shares the job-wide general administration cost out to this
                                 ' section by its share of the summed targets. For example, 300,000
@@ -876,7 +876,7 @@ Partial Public Class C0240Form
                                 ' shared from a different base.
                                 keiyakuHoshoKingaku(kariNo) = Int(keiyakuHoshoKingaku(C_STR_ZERO) * workExpenseOfSce(kariNo).TargetAmountForMoney / calcResultFromAverage2)
 
-                                IPankanrihikeisan(_workExpensesBasic(kariNo), workConstructionCost(kariNo), workExpenseOfSce(kariNo).Costs, keiyakuHoshoKingaku(kariNo), ipankanrihiTotalKingaku(kariNo), cosutomaezaraikeijogakux(kariNo), 0D, _dispExpensesCommon(kariNo, "54"))
+                                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(kariNo), workConstructionCost(kariNo), workExpenseOfSce(kariNo).Costs, keiyakuHoshoKingaku(kariNo), ipankanrihiTotalKingaku(kariNo), cosutomaezaraikeijogakux(kariNo), 0D, _dispExpensesCommon(kariNo, "54"))
                             End If
                             total += keiyakuHoshoKingaku(kariNo)
                             totalKingaku += ipankanrihiTotalKingaku(kariNo)
@@ -893,7 +893,7 @@ Partial Public Class C0240Form
             ElseIf _workAllChoku.Item(C_STR_ZERO) > 0 Then  '追加 時系列対応
                 Me.ReplaceToWork(0, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
                 GetTotalIpankanrihi(workExpenseOfSce(C_STR_ZERO), keiyakuHoshoKingaku(C_STR_ZERO), keiyakuHoshoWariaiTax(C_STR_ZERO), wariaiForIPan(C_STR_ZERO))
-                IPankanrihikeisan(_workExpensesBasic(C_STR_ZERO), workConstructionCost(C_STR_ZERO), workExpenseOfSce(C_STR_ZERO).Costs, keiyakuHoshoKingaku(C_STR_ZERO), ipankanrihiTotalKingaku(C_STR_ZERO), cosutomaezaraikeijogakux(C_STR_ZERO), 0D, _dispExpensesCommon(C_STR_ZERO, "54"))
+                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(C_STR_ZERO), workConstructionCost(C_STR_ZERO), workExpenseOfSce(C_STR_ZERO).Costs, keiyakuHoshoKingaku(C_STR_ZERO), ipankanrihiTotalKingaku(C_STR_ZERO), cosutomaezaraikeijogakux(C_STR_ZERO), 0D, _dispExpensesCommon(C_STR_ZERO, "54"))
             End If
 
             If _workExpensesBasic(C_STR_ZERO).OrderOrgan.Substring(0, 1) = 1 _
@@ -1126,32 +1126,32 @@ Partial Public Class C0240Form
                 ' The contract price for each column is the amount from the general administration
                 ' step plus code ChangeStrings(24, 2) of _workExpensesCommon1. For example,
                 ' 1,500,000 + 100,000 = 1,600,000.
-                setStandarValuedtDetailEntity.Kingaku00 = cosutomaezaraikeijogakux(C_STR_ZERO) + _workExpensesCommon1.Item("00", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku00 = cosutomaezaraikeijogakux(C_STR_ZERO) + _workExpensesCommon1.Item("00", CommonDocumentPrint.ChangeStrings(24, 2))
                 setStandarValuedtDetailEntity.Hiritsu01 = ""
-                setStandarValuedtDetailEntity.Kingaku01 = cosutomaezaraikeijogakux(C_STR_ONE) + _workExpensesCommon1.Item("01", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku01 = cosutomaezaraikeijogakux(C_STR_ONE) + _workExpensesCommon1.Item("01", CommonDocumentPrint.ChangeStrings(24, 2))
                 setStandarValuedtDetailEntity.Hiritsu02 = ""
-                setStandarValuedtDetailEntity.Kingaku02 = cosutomaezaraikeijogakux(C_STR_TWO) + _workExpensesCommon1.Item("02", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku02 = cosutomaezaraikeijogakux(C_STR_TWO) + _workExpensesCommon1.Item("02", CommonDocumentPrint.ChangeStrings(24, 2))
                 setStandarValuedtDetailEntity.Hiritsu03 = ""
-                setStandarValuedtDetailEntity.Kingaku03 = cosutomaezaraikeijogakux(C_STR_THREE) + _workExpensesCommon1.Item("03", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku03 = cosutomaezaraikeijogakux(C_STR_THREE) + _workExpensesCommon1.Item("03", CommonDocumentPrint.ChangeStrings(24, 2))
                 setStandarValuedtDetailEntity.Hiritsu04 = ""
-                setStandarValuedtDetailEntity.Kingaku04 = cosutomaezaraikeijogakux(C_STR_FOUR) + _workExpensesCommon1.Item("04", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku04 = cosutomaezaraikeijogakux(C_STR_FOUR) + _workExpensesCommon1.Item("04", CommonDocumentPrint.ChangeStrings(24, 2))
                 setStandarValuedtDetailEntity.Hiritsu05 = ""
-                setStandarValuedtDetailEntity.Kingaku05 = cosutomaezaraikeijogakux(C_STR_FIVE) + _workExpensesCommon1.Item("05", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku05 = cosutomaezaraikeijogakux(C_STR_FIVE) + _workExpensesCommon1.Item("05", CommonDocumentPrint.ChangeStrings(24, 2))
             Else
                 setStandarValuedtDetailEntity.Himoku1 = "工事価格"
                 setStandarValuedtDetailEntity.Himoku2 = ""
                 setStandarValuedtDetailEntity.Hiritsu00 = ""
                 setStandarValuedtDetailEntity.Kingaku00 = ""
                 setStandarValuedtDetailEntity.Hiritsu01 = ""
-                setStandarValuedtDetailEntity.Kingaku01 = cosutomaezaraikeijogakux(C_STR_SIX) + _workExpensesCommon1.Item("06", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku01 = cosutomaezaraikeijogakux(C_STR_SIX) + _workExpensesCommon1.Item("06", CommonDocumentPrint.ChangeStrings(24, 2))
                 setStandarValuedtDetailEntity.Hiritsu02 = ""
-                setStandarValuedtDetailEntity.Kingaku02 = cosutomaezaraikeijogakux(C_STR_SEVEN) + _workExpensesCommon1.Item("07", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku02 = cosutomaezaraikeijogakux(C_STR_SEVEN) + _workExpensesCommon1.Item("07", CommonDocumentPrint.ChangeStrings(24, 2))
                 setStandarValuedtDetailEntity.Hiritsu03 = ""
-                setStandarValuedtDetailEntity.Kingaku03 = cosutomaezaraikeijogakux(C_STR_EIGHT) + _workExpensesCommon1.Item("08", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku03 = cosutomaezaraikeijogakux(C_STR_EIGHT) + _workExpensesCommon1.Item("08", CommonDocumentPrint.ChangeStrings(24, 2))
                 setStandarValuedtDetailEntity.Hiritsu04 = ""
-                setStandarValuedtDetailEntity.Kingaku04 = cosutomaezaraikeijogakux(C_STR_NINE) + _workExpensesCommon1.Item("09", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku04 = cosutomaezaraikeijogakux(C_STR_NINE) + _workExpensesCommon1.Item("09", CommonDocumentPrint.ChangeStrings(24, 2))
                 setStandarValuedtDetailEntity.Hiritsu05 = ""
-                setStandarValuedtDetailEntity.Kingaku05 = cosutomaezaraikeijogakux(C_STR_TEN) + _workExpensesCommon1.Item("10", ChangeStrings(24, 2))
+                setStandarValuedtDetailEntity.Kingaku05 = cosutomaezaraikeijogakux(C_STR_TEN) + _workExpensesCommon1.Item("10", CommonDocumentPrint.ChangeStrings(24, 2))
             End If
             SetStandardValueDetailData(setStandarValuedtDetailEntity, dtResult, 5)
 
@@ -1161,7 +1161,7 @@ Partial Public Class C0240Form
             Dim keiyakuHosho_kingaku As New Dictionary(Of String, Decimal)
             rowCount = 0
             Do Until rowCount > 10
-                strCount = ChangeStrings(rowCount, 2)
+                strCount = CommonDocumentPrint.ChangeStrings(rowCount, 2)
                 shouhizei.Add(strCount, 0)
                 keiyakuHosho_kingaku.Add(strCount, 0)
                 rowCount = rowCount + 1
@@ -1172,12 +1172,12 @@ Partial Public Class C0240Form
             ' need not equal the sum of the section taxes. Every column uses the ShohiZei rate of
             ' key 00.
             For cntWorkArea = 0 To _workAreaCnt
-                Dim kariNo As String = ChangeStrings(cntWorkArea, 2)
+                Dim kariNo As String = CommonDocumentPrint.ChangeStrings(cntWorkArea, 2)
                 ' For example, (1,500,000 + 100,000) × 10 / 100 = 160,000 before TC.
-                shouhizei.Item(kariNo) = TC((cosutomaezaraikeijogakux(kariNo) + _workExpensesCommon1.Item(kariNo, ChangeStrings(24, 2))) * _workExpensesBasic.Item(C_STR_ZERO).ShohiZei / 100, 1)
+                shouhizei.Item(kariNo) = OriginalFunctions.TC((cosutomaezaraikeijogakux(kariNo) + _workExpensesCommon1.Item(kariNo, CommonDocumentPrint.ChangeStrings(24, 2))) * _workExpensesBasic.Item(C_STR_ZERO).ShohiZei / 100, 1)
                 ' The contract amount is the price plus its tax. For example, 1,600,000 + 160,000
                 ' = 1,760,000 when TC leaves 160,000 unchanged.
-                keiyakuHosho_kingaku.Item(kariNo) = cosutomaezaraikeijogakux(kariNo) + _workExpensesCommon1.Item(kariNo, ChangeStrings(24, 2)) + shouhizei.Item(kariNo)
+                keiyakuHosho_kingaku.Item(kariNo) = cosutomaezaraikeijogakux(kariNo) + _workExpensesCommon1.Item(kariNo, CommonDocumentPrint.ChangeStrings(24, 2)) + shouhizei.Item(kariNo)
             Next
 
             If _workExpensesBasic(C_STR_ZERO).OrderOrgan.Substring(0, 1) = 1 Then

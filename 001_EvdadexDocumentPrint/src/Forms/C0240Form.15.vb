@@ -597,7 +597,7 @@ ChokuKojikei:
     Private Sub ReplaceToWork(areaCnt As Integer, ByRef directConstructionCosts As Hashtable, ByRef commonTemporaryConstruction As Dic3(Of String, String, Decimal),
                               workAllChoku As Hashtable, workExpensesDirect As Dic3(Of String, String, Decimal), workExpensesCommon As Dic3(Of String, String, Decimal))
 
-        Dim strArea As String = Evdadex.Common.DocumentPrint.CommonDocumentPrint.ChangeStrings(areaCnt, 2)
+        Dim strArea As String = CommonDocumentPrint.ChangeStrings(areaCnt, 2)
         Try
 
             '内訳書計算金額の初期化をまず行う
@@ -658,7 +658,7 @@ ChokuKojikei:
     Private Sub ReplaceToWorkForReport(areaCnt As Integer,
                                        ByRef reportDirectConstructionCosts As Hashtable, ByRef reportCommonTemporaryConstruction As Dic3(Of String, String, Decimal))
 
-        Dim strArea As String = Evdadex.Common.DocumentPrint.CommonDocumentPrint.ChangeStrings(areaCnt, 2)
+        Dim strArea As String = CommonDocumentPrint.ChangeStrings(areaCnt, 2)
         Dim h As New Definition.DocumentPrintDefinition.Himoku
 
         Try

@@ -42,7 +42,7 @@ Namespace Forms
                     Dim kousyu As String = rowChildDetail("KousyuNbr").ToString
                     If kousyu = CStr(1) Then
                         Dim itemKeihi = rowChildDetail("Himoku1").ToString
-                        For Each item In _himokuList.Himokuu
+                        For Each item In _himokuList.n
                             ' Key "8" also matches the label 業務委託料, even when its stored value
                             ' differs.
                             If item.Value = itemKeihi OrElse
@@ -143,7 +143,7 @@ Namespace Forms
                                 dataEdit.Tanka1 = CulcKasetsuStackingCosts(dh, temporaryConstruct, himokuNbr, dop)
                                 dataEdit.Volume1 = checkRow("suryo").ToString
                                 dataEdit.Tani = checkRow("tani_name").ToString
-                                For Each itemHimoku In _himokuList.Himokuu
+                                For Each itemHimoku In _himokuList.n
                                     For Each itemCalckeihi In _calckeihiList.CalcKeihi.Keys
                                         ' Each per-unit amount is scaled by this row's quantity
                                         ' and added to the running totals.
@@ -163,7 +163,7 @@ Namespace Forms
                         End If
                     Next
 
-                    For Each item In _himokuList.Himokuu
+                    For Each item In _himokuList.n
                         For Each itemCalckeihi In _calckeihiList.CalcKeihi.Keys
                             ' The totals become per-unit amounts. CInt rounds to the nearest whole
                             ' number, with halves going to even: 1000 / 3 gives 333. A zero Suryo

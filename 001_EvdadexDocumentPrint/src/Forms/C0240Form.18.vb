@@ -28,7 +28,7 @@ Namespace Forms
             ' to 10. Key "00" holds the running total over all areas, and the other keys hold
             ' individual areas. A _workAreaCnt or areaCnt above 10 therefore raises
             ' KeyNotFoundException. workCnt selects which area's figures are printed.
-            Dim workCnt As String = ChangeStrings(areaCnt, 2)
+            Dim workCnt As String = CommonDocumentPrint.ChangeStrings(areaCnt, 2)
             Try
                 '行数管理
                 Dim DataCounter As Integer = _directConstructionDataCnt + 3
@@ -76,30 +76,30 @@ Namespace Forms
 
                 For j As Integer = 0 To 10
 
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
 
                     Dim _commonTempKen101Entity As New DocumentPrintEntity
                     _commonTempKen.Add(juncnt, _commonTempKen101Entity)
                 Next
 
                 For j As Integer = 0 To 10
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     Dim _commonTempKen101Entity As New DocumentPrintEntity
                     _commonTempKen101.Add(juncnt, _commonTempKen101Entity)
                 Next
 
                 For j As Integer = 1 To _workAreaCnt
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     If _workAllChoku(juncnt) <> 0 Then
                         'ワーク置き換え'
                         ReplaceToWork(j, _directConstructionCosts, _commonTemporaryConstruction _
                                       , _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
-                        _commonTempKen(juncnt).TargetAmountForMoney = CulcCommonTempExDisposal(_initData.WorkKubun, _directConstructionCosts, _commonTemporaryConstruction)
+                        _commonTempKen(juncnt).TargetAmountForMoney = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun, _directConstructionCosts, _commonTemporaryConstruction)
                         _commonTempKen101(juncnt).OrderOrgan = _initData.OrderOrgan
                         ' OrderOrgan has to be set on the entity before it is passed in. The item
                         ' ① target from the line above is also passed in, so the order of these
                         ' three lines matters.
-                        _commonTempKen101(juncnt).TargetAmountForMoney = CalcDisposalCosts(_commonTempKen101(juncnt), _directConstructionCosts, _commonTemporaryConstruction, _commonTempKen(juncnt).TargetAmountForMoney)
+                        _commonTempKen101(juncnt).TargetAmountForMoney = CommonDocumentPrint.CalcDisposalCosts(_commonTempKen101(juncnt), _directConstructionCosts, _commonTemporaryConstruction, _commonTempKen(juncnt).TargetAmountForMoney)
 
                         ' The all-area disposal total counts only areas with non-zero direct cost.
                         _commonTempKen101("00").TargetAmountForMoney += _commonTempKen101(juncnt).TargetAmountForMoney
@@ -107,14 +107,14 @@ Namespace Forms
                 Next
 
                 For j As Integer = 0 To 10
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     Dim _allKeiCollectTaxationEntity As New DocumentPrintEntity
                     _allKeiCollectTaxation.Add(juncnt, _allKeiCollectTaxationEntity)
                 Next
 
                 '全経費での項目①②計上
                 For j As Integer = 1 To _workAreaCnt
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     If _workAllChoku(juncnt) <> 0 Then
                         Console.WriteLine("(県)" & " G1:" & _commonTempKen(juncnt).TargetAmountForMoney & " G2:" & _commonTempKen101(juncnt).TargetAmountForMoney)
                         ' Item ① target is the sum of the common temporary target and the disposal
@@ -130,26 +130,26 @@ Namespace Forms
                 '経費（共通・項目①）
                 For j As Integer = 1 To _workAreaCnt
 
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
 
                     If _workAllChoku(juncnt) <> 0 Then
                         ' The rate is looked up against the all-area total in "00", which is only
                         ' complete once the previous loop has visited every area. That is why
                         ' accumulation and rate calculation are kept in separate loops: merging
                         ' them would apply each area's rate to a partial total.
-                        CalcExpenseRatio(_workExpensesBasic(juncnt), _allKeiCollectTaxation(juncnt), "1", _allKeiCollectTaxation("00").TargetAmountForRate, 0)
+                        CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(juncnt), _allKeiCollectTaxation(juncnt), "1", _allKeiCollectTaxation("00").TargetAmountForRate, 0)
                         _allKeiCollectTaxation("00").Costs += _allKeiCollectTaxation(juncnt).Costs
                     End If
                 Next
 
                 For j As Integer = 0 To 10
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     Dim genbaKankyouEntity As New DocumentPrintEntity
                     _genbaKankyou.Add(juncnt, genbaKankyouEntity)
                 Next
 
                 For j As Integer = 1 To _workAreaCnt
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     ' ImageUp is compared as text, not as a number, so any value that sorts after
                     ' "0" passes. Note that this line uses AndAlso while the matching loop below
                     ' uses And, which evaluates both sides.
@@ -163,7 +163,7 @@ Namespace Forms
                         _genbaKankyou(juncnt).TypeNbr = _workExpensesBasic(juncnt).TypeNbr.ToString
                         _genbaKankyou(juncnt).OrderOrgan = _workExpensesBasic(juncnt).OrderOrgan.ToString
                         _genbaKankyou(juncnt).ImageUpForWaterAndSewage = _workExpensesBasic(juncnt).ImageUpForWaterAndSewage
-                        _genbaKankyou(juncnt).TargetAmountForMoney = CalcImageUpCostsTargetAmount(_genbaKankyou(juncnt), _directConstructionCosts, _commonTemporaryConstruction)
+                        _genbaKankyou(juncnt).TargetAmountForMoney = CommonDocumentPrint.CalcImageUpCostsTargetAmount(_genbaKankyou(juncnt), _directConstructionCosts, _commonTemporaryConstruction)
                         _genbaKankyou(juncnt).TargetAmountForRate = _genbaKankyou(juncnt).TargetAmountForMoney
                         _genbaKankyou("00").TargetAmountForMoney += _genbaKankyou(juncnt).TargetAmountForMoney
                         _genbaKankyou("00").TargetAmountForRate += _genbaKankyou(juncnt).TargetAmountForRate
@@ -171,13 +171,13 @@ Namespace Forms
                 Next
                 '項目②
                 For j As Integer = 1 To _workAreaCnt
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     If _workAllChoku(juncnt) <> 0 And _workExpensesBasic(juncnt).ImageUp > "0" Then
                         ' As with item ①, the rate uses the finished all-area total in
                         ' _genbaKankyou("00"). The condition must select the same areas as the
                         ' loop above, or an area would receive a cost without contributing to the
                         ' total.
-                        CalcExpenseRatio(_workExpensesBasic(juncnt), _genbaKankyou(juncnt), "4", _genbaKankyou("00").TargetAmountForRate, 0)
+                        CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(juncnt), _genbaKankyou(juncnt), "4", _genbaKankyou("00").TargetAmountForRate, 0)
                         _genbaKankyou("00").Costs += _genbaKankyou(juncnt).Costs
                     End If
 
@@ -185,13 +185,13 @@ Namespace Forms
                 '-----------------------------------------------
                 '現場用費
                 For j As Integer = 0 To 10
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     _genyooHi.Add(juncnt, 0)
                 Next
 
                 '現場用費
                 For k As Integer = 1 To _workAreaCnt
-                    Dim juncnt As String = ChangeStrings(k, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(k, 2)
                     'ワーク置き換え'
                     ReplaceToWork(k, _directConstructionCosts, _commonTemporaryConstruction _
                                   , _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
@@ -207,12 +207,12 @@ Namespace Forms
                 Next
 
                 For j As Integer = 0 To 10
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     _junKouItf.Add(juncnt, 0)
                 Next
                 '純工事費（項目①～②の計　工種）
                 For k As Integer = 1 To _workAreaCnt
-                    Dim juncnt As String = ChangeStrings(k, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(k, 2)
                     'ワーク置き換え'
                     ReplaceToWork(k, _directConstructionCosts, _commonTemporaryConstruction _
                                   , _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
@@ -225,7 +225,7 @@ Namespace Forms
                 Next
 
                 For j As Integer = 0 To 10
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     Dim _kouSuuEntity As New DocumentPrintEntity
                     _kouSuu.Add(juncnt, _kouSuuEntity)
                     _kouljiGenka.Add(juncnt, 0)
@@ -233,12 +233,12 @@ Namespace Forms
                 Next
 
                 For k As Integer = 1 To _workAreaCnt
-                    Dim juncnt As String = ChangeStrings(k, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(k, 2)
                     If _workAllChoku(juncnt) <> 0 Then
                         'ワーク置き換え'
                         ReplaceToWork(k, _directConstructionCosts, _commonTemporaryConstruction _
                                       , _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
-                        _genkankei(juncnt) = Genbakanritaisyogaku(_initData.WorkKubun, _commonTempKen101(juncnt).TargetAmountForMoney, _junKouItf(juncnt), _directConstructionCosts, _commonTemporaryConstruction, Nothing)
+                        _genkankei(juncnt) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, _commonTempKen101(juncnt).TargetAmountForMoney, _junKouItf(juncnt), _directConstructionCosts, _commonTemporaryConstruction, Nothing)
                         _kouSuu(juncnt).TargetAmountForMoney = _genkankei(juncnt)
                         _kouSuu(juncnt).TargetAmountForRate = _genkankei(juncnt)
                         _genkankei("00") += _genkankei(juncnt)
@@ -246,37 +246,37 @@ Namespace Forms
                 Next
 
                 For j As Integer = 0 To 10
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     _genyoukanri.Add(juncnt, 0)
                 Next
 
                 For k As Integer = 1 To _workAreaCnt
-                    Dim juncnt As String = ChangeStrings(k, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(k, 2)
                     If _workAllChoku(juncnt) <> 0 Then
                         ' Site management costs are rated against the sum of every area's target
                         ' amount in _genkankei("00"), so this must run after the previous loop has
                         ' finished.
-                        CalcExpenseRatio(_workExpensesBasic(juncnt), _kouSuu(juncnt), "2", _genkankei("00"), 0)
+                        CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(juncnt), _kouSuu(juncnt), "2", _genkankei("00"), 0)
                         _kouljiGenka(juncnt) = _kouSuu(juncnt).Costs '項目④を工事原価と一致させる為の修正
                         _kouljiGenka("00") += _kouSuu(juncnt).Costs
                     End If
                 Next
 
                 For j As Integer = 0 To 10
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     _kouSuuTotal.Add(juncnt, 0)
                 Next
 
                 '工事原価（項目④～⑤の計 工種）
                 For k As Integer = 1 To _workAreaCnt
-                    Dim juncnt As String = ChangeStrings(k, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(k, 2)
                     _kouSuuTotal(juncnt) = _junKouItf(juncnt) + _kouljiGenka(juncnt)
                     _kouSuuTotal("00") += _kouSuuTotal(juncnt)
                     Console.WriteLine("工事原価 ( " & juncnt & " )" & _kouSuuTotal(juncnt) & " = " & _junKouItf(juncnt) & " + " & _kouSuu(juncnt).Costs)
                 Next
 
                 For j As Integer = 0 To 10
-                    Dim juncnt As String = ChangeStrings(j, 2)
+                    Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                     Dim _ippanKanrihiEntity As New DocumentPrintEntity
                     _ippanKanrihi.Add(juncnt, _ippanKanrihiEntity)
                     _ippanKanrihiTotal.Add(juncnt, 0)
@@ -294,11 +294,11 @@ Namespace Forms
                 If _workExpensesBasic("00").OrderOrgan.Substring(0, 1) = 1 Then
 
                     For j As Integer = 1 To _workAreaCnt
-                        Dim juncnt As String = ChangeStrings(j, 2)
+                        Dim juncnt As String = CommonDocumentPrint.ChangeStrings(j, 2)
                         'ワーク置き換え'
                         ReplaceToWork(j, _directConstructionCosts, _commonTemporaryConstruction _
                                       , _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
-                        _ippanKanrihi(juncnt).TargetAmountForMoney = CalcGeneralManagementCostAmount(_kouSuuTotal(juncnt), _directConstructionCosts, _commonTemporaryConstruction, _commonTempKen101(juncnt).TargetAmountForMoney)
+                        _ippanKanrihi(juncnt).TargetAmountForMoney = CommonDocumentPrint.CalcGeneralManagementCostAmount(_kouSuuTotal(juncnt), _directConstructionCosts, _commonTemporaryConstruction, _commonTempKen101(juncnt).TargetAmountForMoney)
                         _ippanKanrihiTotal(juncnt) = _ippanKanrihi(juncnt).TargetAmountForMoney
 
                         _ippanKanrihiTotal("00") += _ippanKanrihi(juncnt).TargetAmountForMoney
@@ -314,7 +314,7 @@ Namespace Forms
                         If _workAllChoku(workCnt) <> 0 Then
                             '一般管理費等取得
                             GetTotalIpankanrihi1(_ippanKanrihi, _tesuryoTotal, _genka, _keisanKeisiki)
-                            IPankanrihikeisan(_workExpensesBasic(workCnt), _kouSuuTotal(workCnt), _ippanKanrihi(workCnt).Costs, _tesuryoTotal(workCnt), _genkatesuryomyou(workCnt), _kougen(workCnt), 0, _dispExpensesCommon(workCnt, "54"))
+                            CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workCnt), _kouSuuTotal(workCnt), _ippanKanrihi(workCnt).Costs, _tesuryoTotal(workCnt), _genkatesuryomyou(workCnt), _kougen(workCnt), 0, _dispExpensesCommon(workCnt, "54"))
                         End If
                     Else
                         If _workAllChoku(workCnt) <> 0 Then
@@ -338,7 +338,7 @@ Namespace Forms
 
                             ' The allocated share is used here in place of
                             ' _ippanKanrihi(workCnt).Costs.
-                            IPankanrihikeisan(_workExpensesBasic(workCnt), _kouSuuTotal(workCnt), _kouzi(workCnt), _tesuryoTotal(workCnt), _genkatesuryomyou(workCnt), _kougen(workCnt), 0, _dispExpensesCommon(workCnt, "54"))
+                            CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workCnt), _kouSuuTotal(workCnt), _kouzi(workCnt), _tesuryoTotal(workCnt), _genkatesuryomyou(workCnt), _kougen(workCnt), 0, _dispExpensesCommon(workCnt, "54"))
 
                         End If
                     End If
@@ -354,7 +354,7 @@ Namespace Forms
                             ReplaceToWork(0, _directConstructionCosts, _commonTemporaryConstruction _
                                           , _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
                             GetTotalIpankanrihi(_ippanKanrihi("00"), _tesuryoTotal("00"), _genka("00"), _keisanKeisiki("00"))
-                            IPankanrihikeisan(_workExpensesBasic("00"), _kouSuuTotal("00"), _ippanKanrihi("00").Costs, _tesuryoTotal("00"), _genkatesuryomyou("00"), _kougen("00"), 0, _dispExpensesCommon("00", "54"))
+                            CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), _kouSuuTotal("00"), _ippanKanrihi("00").Costs, _tesuryoTotal("00"), _genkatesuryomyou("00"), _kougen("00"), 0, _dispExpensesCommon("00", "54"))
 
                         End If
 

@@ -678,6 +678,7 @@ Namespace Forms
                 ' 工事価格
                 'データセットに情報を設定する
                 TOTALS = cost + WSCKIS
+                syouhizei = ConstructionPrice("00") : tWAE7 = TOTALS ' 調査基準価格(県のみ)の工事価格と基礎額（未設定のままでは経済対策率の入力で0除算）
 
                 ce.Indent = 0
                 ce.Himoku1 = "工事価格"

@@ -155,11 +155,11 @@ Namespace Forms
 
                 ' _workExpensesBasic must hold the key "00", or this throws KeyNotFoundException,
                 ' which is logged and rethrown.
-                If _workExpensesBasic("00").TanTekYmd.ToString IsNot Nothing Or
-                    Not _workExpensesBasic("00").TanTekYmd.ToString Is String.Empty Then
+                If _workExpensesBasic("00").TanTekYmd.ToString IsNot Nothing AndAlso
+                    _workExpensesBasic("00").TanTekYmd.ToString <> String.Empty Then
                     ' CDate throws on text that is not a date, and the error goes through the same
                     ' log and rethrow.
-                    tankaYmd = ChangeWareki(CDate(_workExpensesBasic("00").TanTekYmd.ToString))
+                    tankaYmd = CommonDocumentPrint.ChangeWareki(CDate(_workExpensesBasic("00").TanTekYmd.ToString))
                 End If
 
                 drow.Item("font") = FontName
@@ -275,7 +275,7 @@ Namespace Forms
 
             ' Passed as the first argument of every Function_TP call below. The two branches that
             ' follow replace it.
-            Dim strTE As String = ChangeStrings(_workExpensesBasic(areacnt).WorkKubun, 2)
+            Dim strTE As String = CommonDocumentPrint.ChangeStrings(_workExpensesBasic(areacnt).WorkKubun, 2)
 
             ' The default path (attribute_TEprice1 = 1) only reads one Level1 row. The other paths
             ' are used only when HasuAdjustment is set and TankaHiritsu is 1. With adjustLevel

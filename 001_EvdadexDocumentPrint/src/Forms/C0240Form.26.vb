@@ -20,7 +20,7 @@ Namespace Forms
         ''' <summary>コンボボックス一覧取得形状体</summary>
         Private Structure ComboboxListTargets
             ''' <summary>対象コントロール</summary>
-            Public TargetControl As ComboBoxEx
+            Public TargetControl As Tortalix.Standard.Controls.ComboBoxEx
             ''' <summary>空白行挿入有無（省略可）</summary>
             Public IsInsertBlank As Boolean
             ''' <summary>一件目の値（省略可）</summary>
@@ -28,7 +28,7 @@ Namespace Forms
             ''' <summary>一件目の表示項目（省略可）</summary>
             Public FirstDisplay As String
             ''' <summary>コンストラクタ</summary>
-            Public Sub New(ByRef targetControl As ComboBoxEx, Optional isInsertBlank As Boolean = False,
+            Public Sub New(ByRef targetControl As Tortalix.Standard.Controls.ComboBoxEx, Optional isInsertBlank As Boolean = False,
                            Optional firstValue As String = "", Optional firstDisplay As String = "")
                 Me.TargetControl = targetControl
                 Me.IsInsertBlank = isInsertBlank
@@ -250,7 +250,7 @@ Namespace Forms
             Dim surfaceTreatmentConstructionCost As Decimal = 0
             Dim workExpensesClassification As New Definition.DocumentPrintDefinition.Himoku
             Try
-                For Each data In workExpensesClassification.n
+                For Each data As KeyValuePair(Of String, String) In workExpensesClassification.n
                     ' “E（表面処理工事費）”と”F（伐採工事費）”を除く合計
                     If (data.Key = "E" Or data.Key = "F") Then Continue For
                     ' E and F are skipped before this line because Int cannot convert them. Any
@@ -504,7 +504,7 @@ Namespace Forms
 
                 ' 共通コードを指定しない場合 を除外する
                 If Not Parse.ToString(detailRow("meisai_common_code")).Trim.Equals(String.Empty) Then
-                    Select Case GetMasterTypeOfCommonCode(Parse.ToString(detailRow("meisai_common_code")).Trim, True)
+                    Select Case Evdadex.Common.Utilities.GetMasterTypeOfCommonCode(Parse.ToString(detailRow("meisai_common_code")).Trim, True)
                         Case "M"
                             ' A nonzero kadou_kbn1 is shown divided by ten, so 35 gives " t=3.5".
                             If Convert.ToDecimal(detailRow("kadou_kbn1").ToString) = 0 Then

@@ -223,6 +223,7 @@ Partial Public Class C0240Form
             ' skipped and every "00" total stays 0.
             For areaCnt As Integer = 1 To _workAreaCnt
                 Dim paddingCnt As String = areaCnt.ToString().PadLeft(2, Chr(48))
+                _initData.ConstructionNumber = _workExpensesBasic(paddingCnt).ConstructionNumber ' GetDetailData reads this area's rows
 
                 '直工事費集計
                 _workExpensesBasic(paddingCnt).ChangeTableOfCommon = 1

@@ -85,7 +85,7 @@ Partial Public Class C0240Form
 
                         meisyo = row.Item("meisyo").ToString '名称
 
-                        For Each nameAndTotal In _himokuList.Himokus
+                        For Each nameAndTotal In _himokuList.n
 
                             If nameAndTotal.Value = meisyo Then
                                 ' If no heading name matches, zeikomi keeps the code from the

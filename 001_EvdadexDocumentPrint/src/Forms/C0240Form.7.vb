@@ -216,7 +216,7 @@ Partial Public Class C0240Form
             '共通input 支給品費管理
             Me.OtherShikyuHinHiTextBoxEx.Text = _dispExpensesCommon("00", "49").ToString("#,0")
             '共通input 一括計上価格
-            Me.OtherIkkatuKeijyoTextBoxEx.Text = _dispExpensesCommon("00", "14").ToString("#,0")
+            Me.OtherIkkatuKeijyoTextBoxEx.Text = _dispExpensesCommon("00", "54").ToString("#,0")
 
         Catch ex As Exception
             Logger.WriteError(ex)
@@ -231,8 +231,8 @@ Partial Public Class C0240Form
     Private Sub DispKoukuTab(workAreaCnt As Integer, dispExpensesDirect As Dic3(Of String, String, Decimal), ByRef dispExpensesCommon As Dic3(Of String, String, Decimal))
         ' Each call adds this area's amounts onto the "00" totals. The "00" entries must start at
         ' zero, and each area must be shown once per pass, or it is counted twice. The sums are
-        ' read back from the cells just written. The per-area key 54 in row 24 adds into the
-        ' overall key 14, and key 53 in row 21 adds into overall 53.
+        ' read back from the cells just written. The per-area key 54 in row 24 adds into
+        ' overall key 54, and key 53 in row 21 adds into overall 44.
         Try
             Me._eventFlg = True
 
@@ -325,13 +325,13 @@ Partial Public Class C0240Form
             '共通  処分費
             dispExpensesCommon("00", "42") += Me.KoukuDataGridViewEx.Rows(20).Cells(workAreaCnt - 1).Value
             '共通  鑑査費（鑑査費(実績）（京都・送アスベスト））
-            dispExpensesCommon("00", "53") += Me.KoukuDataGridViewEx.Rows(21).Cells(workAreaCnt - 1).Value
+            dispExpensesCommon("00", "44") += Me.KoukuDataGridViewEx.Rows(21).Cells(workAreaCnt - 1).Value
             '共通  現場管理費
             dispExpensesCommon("00", "45") += Me.KoukuDataGridViewEx.Rows(22).Cells(workAreaCnt - 1).Value
             '共通  支給品費管理
             dispExpensesCommon("00", "49") += Me.KoukuDataGridViewEx.Rows(23).Cells(workAreaCnt - 1).Value
             '共通  一括計上価格
-            dispExpensesCommon("00", "14") += Me.KoukuDataGridViewEx.Rows(24).Cells(workAreaCnt - 1).Value
+            dispExpensesCommon("00", "54") += Me.KoukuDataGridViewEx.Rows(24).Cells(workAreaCnt - 1).Value
 
             Me._eventFlg = False
         Catch ex As Exception

@@ -35,6 +35,7 @@ Partial Public Class C0240Form
                 '------------------------------------------------------------------------------------------
                 '　行追加
                 '------------------------------------------------------------------------------------------
+                .Rows.Clear() ' 工事選択・新規のたびに25行を足さない
                 .Rows.Add(ListRowNumber)
                 '------------------------------------------------------------------------------------------
                 '　行名称
@@ -128,7 +129,7 @@ Partial Public Class C0240Form
             '　コンボ項目設定
             '------------------------------------------------------------------------------------------
             Using CodeDataOperator As New Common.DataOperators.CodeDataMasterDataOperator(DatabaseConnectionName)
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.SupplyCost, CodeDataOperator, operateTimeStr)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.ImageUp, CodeDataOperator, operateTimeStr)
             End Using
 
             Using divisionDataOperator As New Common.DataOperators.DivisionMasterDataOperator(DatabaseConnectionName)
@@ -563,20 +564,20 @@ Partial Public Class C0240Form
             Using CodeDataOperator As New Common.DataOperators.CodeDataMasterDataOperator(DatabaseConnectionName)
 
                 '工事種別コンボボックス項目設定
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.ConstructionType, CodeDataOperator, targetYmdString)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Tousyo, CodeDataOperator, targetYmdString)
                 '積算率取得コンボボックス項目設定
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.SekisanritsuKbn, CodeDataOperator, targetYmdString)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.KingakuDispPlace, CodeDataOperator, targetYmdString)
                 '年度コンボボックス項目設定
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Year, CodeDataOperator, targetYmdString)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Hattyu, CodeDataOperator, targetYmdString)
 
                 '派遣期間コンボボックス項目設定
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.DispKikan, CodeDataOperator, targetYmdString)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.RecoveryMethod, CodeDataOperator, targetYmdString)
 
                 '集計元見積区分コンボボックス項目設定
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.DispMitsumoriKbn, CodeDataOperator, targetYmdString)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Title, CodeDataOperator, targetYmdString)
 
                 '実施区分コンボボックス項目設定
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.DispWorkKbn, CodeDataOperator, targetYmdString)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Honorific, CodeDataOperator, targetYmdString)
 
                 '殿アテコンボボックス項目設定
                 SetComboAtena("0")
@@ -584,10 +585,10 @@ Partial Public Class C0240Form
                 SetComboAtena("1")
 
                 '運用対象選択コンボボックス項目設定
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.UnyoSentaku, CodeDataOperator, targetYmdString)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.DayOffTou, CodeDataOperator, targetYmdString)
 
 
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.KojiSelectComboxList, CodeDataOperator, targetYmdString)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.DayOffHen, CodeDataOperator, targetYmdString)
 
 
             End Using

@@ -130,6 +130,7 @@ Partial Public Class C0260Form
                 _dispExpensesCommon(workUnitGuid, Maebarai) = CType(sourceGridEx.Rows(19).Cells(subCnt).Value, Decimal)
                 _dispExpensesCommon(workUnitGuid, "42") = CType(sourceGridEx.Rows(20).Cells(subCnt).Value, Decimal)
                 _dispExpensesCommon(workUnitGuid, "44") = CType(sourceGridEx.Rows(21).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(workUnitGuid, "53") = _dispExpensesCommon(workUnitGuid, "44") ' 行21はDispKoukuTabが"53"から表示する
                 _dispExpensesCommon(workUnitGuid, "45") = CType(sourceGridEx.Rows(22).Cells(subCnt).Value, Decimal)
                 _dispExpensesCommon(workUnitGuid, "49") = CType(sourceGridEx.Rows(23).Cells(subCnt).Value, Decimal)
                 _dispExpensesCommon(workUnitGuid, "54") = CType(sourceGridEx.Rows(24).Cells(subCnt).Value, Decimal)

@@ -201,14 +201,14 @@ Namespace Forms
                 ' exactly these strings, and _workAreaCnt must not exceed 10, or a
                 ' KeyNotFoundException is raised.
                 For jissi As Integer = 0 To 10
-                    Dim code As String = ChangeStrings(jissi, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(jissi, 2)
                     Dim entTemp1 As DocumentPrintEntity = New DocumentPrintEntity()
                     c1Temp.Add(code, entTemp1)
                 Next
                 '（標）G5「環境安全費」の対象金額計算
                 Dim c2Temp As Dictionary(Of String, DocumentPrintEntity) = New Dictionary(Of String, DocumentPrintEntity)
                 For jissi As Integer = 0 To 10
-                    Dim code As String = ChangeStrings(jissi, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(jissi, 2)
                     Dim entTemp1 As DocumentPrintEntity = New DocumentPrintEntity()
                     c2Temp.Add(code, entTemp1)
                 Next
@@ -216,7 +216,7 @@ Namespace Forms
                 ' Their entries keep default values, and those are what the rows later print for
                 ' them. With _workAreaCnt 0, no area is computed at all.
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     If _workAllChoku(code) = 0 Then
 
                     Else
@@ -227,7 +227,7 @@ Namespace Forms
 
                         ' The G9 base is computed first because the G5 calculation below takes it
                         ' as its last argument.
-                        c1Temp(code).TargetAmountForMoney = CulcCommonTempExDisposal(_initData.WorkKubun, _directConstructionCosts, _commonTemporaryConstruction)
+                        c1Temp(code).TargetAmountForMoney = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun, _directConstructionCosts, _commonTemporaryConstruction)
 
                         '//「環境安全費」対象金額計算
 
@@ -235,7 +235,7 @@ Namespace Forms
                         c2Temp(code).WorkKubun = _initData.WorkKubun
                         ' OrderOrgan and WorkKubun are set on the entity before CalcDisposalCosts
                         ' receives it.
-                        c2Temp(code).TargetAmountForMoney = CalcDisposalCosts(c2Temp(code), _directConstructionCosts, _commonTemporaryConstruction, c1Temp(code).TargetAmountForMoney)
+                        c2Temp(code).TargetAmountForMoney = CommonDocumentPrint.CalcDisposalCosts(c2Temp(code), _directConstructionCosts, _commonTemporaryConstruction, c1Temp(code).TargetAmountForMoney)
 
                         '全体の合計を加算する
                         c2Temp("00").TargetAmountForMoney += c2Temp(code).TargetAmountForMoney
@@ -245,12 +245,12 @@ Namespace Forms
                 '（標）共通仮設費率分
                 Dim c4Temp As Dictionary(Of String, DocumentPrintEntity) = New Dictionary(Of String, DocumentPrintEntity)
                 For jissi As Integer = 0 To 10
-                    Dim code As String = ChangeStrings(jissi, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(jissi, 2)
                     Dim entTemp1 As DocumentPrintEntity = New DocumentPrintEntity()
                     c4Temp.Add(code, entTemp1)
                 Next
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     If _workAllChoku(code) = 0 Then
 
                     Else
@@ -265,14 +265,14 @@ Namespace Forms
                 Next
 
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     If _workAllChoku(code) = 0 Then
 
                     Else
                         ' The total Costs in "00" is the sum of the per-area results, not the rate
                         ' applied to the combined base. Column 00 of this row therefore equals the
                         ' sum of the area columns.
-                        CalcExpenseRatio(_workExpensesBasic(code), c4Temp(code), "1", c4Temp(code).TargetAmountForRate, 0)
+                        CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(code), c4Temp(code), "1", c4Temp(code).TargetAmountForRate, 0)
                         c4Temp("00").Costs += c4Temp(code).Costs
                     End If
 
@@ -281,14 +281,14 @@ Namespace Forms
                 ' （標）G6「現場環境改善費」の値を保持する
                 Dim Gizouhyou5kankyou As Dictionary(Of String, DocumentPrintEntity) = New Dictionary(Of String, DocumentPrintEntity)(10)
                 For i As Integer = 0 To 10
-                    Dim Gcode As String = ChangeStrings(i, 2)
+                    Dim Gcode As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     Dim GWork As DocumentPrintEntity = New DocumentPrintEntity()
                     Gizouhyou5kankyou.Add(Gcode, GWork)
                 Next
 
                 '（標）G6「現場環境改善費」の対象金額計算
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     If _workAllChoku(code) = 0 Then
 
                     Else
@@ -301,7 +301,7 @@ Namespace Forms
                         Gizouhyou5kankyou(code).TypeNbr = _workExpensesBasic(code).TypeNbr
                         Gizouhyou5kankyou(code).OrderOrgan = _workExpensesBasic(code).OrderOrgan
                         Gizouhyou5kankyou(code).ImageUpForWaterAndSewage = _workExpensesBasic(code).ImageUpForWaterAndSewage
-                        Gizouhyou5kankyou(code).TargetAmountForMoney = CalcImageUpCostsTargetAmount(Gizouhyou5kankyou(code), _directConstructionCosts, _commonTemporaryConstruction)
+                        Gizouhyou5kankyou(code).TargetAmountForMoney = CommonDocumentPrint.CalcImageUpCostsTargetAmount(Gizouhyou5kankyou(code), _directConstructionCosts, _commonTemporaryConstruction)
                         Gizouhyou5kankyou(code).TargetAmountForRate = Gizouhyou5kankyou(code).TargetAmountForMoney
 
                         '全体の(標)G6「現場環境改善費」の合計を加算する
@@ -311,13 +311,13 @@ Namespace Forms
 
                 ' （標）G6.現場環境改善費
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     ' And does not short-circuit, so ImageUp is read even for zero-cost areas;
                     ' every area key up to _workAreaCnt must exist in _workExpensesBasic. ImageUp
                     ' is compared as a string against "0". Areas that fail either test keep a zero
                     ' cost for 現場環境改善費率分.
                     If _workAllChoku(code) <> 0 And _workExpensesBasic(code).ImageUp > "0" Then
-                        CalcExpenseRatio(_workExpensesBasic(code), Gizouhyou5kankyou(code), "4", Gizouhyou5kankyou(code).TargetAmountForRate, 0)
+                        CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(code), Gizouhyou5kankyou(code), "4", Gizouhyou5kankyou(code).TargetAmountForRate, 0)
                         Gizouhyou5kankyou("00").Costs += Gizouhyou5kankyou(code).Costs
                     End If
                 Next
@@ -325,12 +325,12 @@ Namespace Forms
                 '-------------------  ここから合併後追加  --------------------------
                 Dim dsGKri As Dictionary(Of String, Decimal) = New Dictionary(Of String, Decimal)
                 For i As Integer = 0 To 10
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     dsGKri.Add(code, 0)
                 Next
                 '共通仮設費内訳 = E11共通仮設費 + F11重複カウント額 + 共通仮設費率分 + 現場環境改善費
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
 
                     ' Called for every area here, because E11 and F11 are read from the shared
                     ' array right after it.
@@ -565,14 +565,14 @@ Namespace Forms
                 ' （標）G10純工事費 = G1 + G9(共通仮設費内訳）
                 Dim dsJKoji As Dictionary(Of String, Decimal) = New Dictionary(Of String, Decimal)
                 For i As Integer = 0 To 10
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     dsJKoji.Add(code, 0)
                 Next
                 ' 純工事費 per area = direct cost + G9. For example, 10,000,000 + 650,000 =
                 ' 10,650,000. This loop has no zero-cost skip, so such an area shows only its G9
                 ' amount.
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     dsJKoji(code) = Convert.ToDecimal(_workAllChoku(code).ToString) + dsGKri(code)
                     dsJKoji("00") += dsJKoji(code)
                     Console.WriteLine("純工事費 " & dsJKoji(code) &
@@ -619,14 +619,14 @@ Namespace Forms
                 '（標）現場管理費
                 Dim GizouhyouG8dirG1 As Dictionary(Of String, DocumentPrintEntity) = New Dictionary(Of String, DocumentPrintEntity)
                 For i As Integer = 0 To 10
-                    Dim Gcode As String = ChangeStrings(i, 2)
+                    Dim Gcode As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     Dim GWork As DocumentPrintEntity = New DocumentPrintEntity()
                     GizouhyouG8dirG1.Add(Gcode, GWork)
                 Next
 
                 '（標）「現場管理費」の対象金額計算
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     If _workAllChoku(code) = 0 Then
 
                     Else
@@ -634,7 +634,7 @@ Namespace Forms
 
                         ' The site management base needs both the G5 target and the 純工事費 of the
                         ' same area, so dsJKoji must be complete before this loop.
-                        GizouhyouG8dirG1(code).TargetAmountForMoney = Genbakanritaisyogaku(_initData.WorkKubun, c2Temp(code).TargetAmountForMoney _
+                        GizouhyouG8dirG1(code).TargetAmountForMoney = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, c2Temp(code).TargetAmountForMoney _
                                         , dsJKoji(code), _directConstructionCosts, _commonTemporaryConstruction, Nothing)
                         GizouhyouG8dirG1(code).TargetAmountForRate = GizouhyouG8dirG1(code).TargetAmountForMoney
 
@@ -645,17 +645,17 @@ Namespace Forms
 
                 Dim Gizouhyou8GenbaKanrihiGakuNaiwake As Dictionary(Of String, Decimal) = New Dictionary(Of String, Decimal)
                 For i As Integer = 0 To 10
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     Gizouhyou8GenbaKanrihiGakuNaiwake.Add(code, 0)
                 Next
 
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     If _workAllChoku(code) = 0 Then
 
                     Else
                         ' The total Costs in "00" is again the sum of the area results.
-                        CalcExpenseRatio(_workExpensesBasic(code), GizouhyouG8dirG1(code), "2", GizouhyouG8dirG1(code).TargetAmountForRate, 0)
+                        CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(code), GizouhyouG8dirG1(code), "2", GizouhyouG8dirG1(code).TargetAmountForRate, 0)
                         GizouhyouG8dirG1("00").Costs += GizouhyouG8dirG1(code).Costs
                     End If
                 Next
@@ -697,11 +697,11 @@ Namespace Forms
                 '（標）工事原価 = 純工事費 + 現場管理費
                 Dim GizouhyouKoujiGenka As Dictionary(Of String, Decimal) = New Dictionary(Of String, Decimal)
                 For i As Integer = 0 To 10
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     GizouhyouKoujiGenka.Add(code, 0)
                 Next
                 For i As Integer = 1 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     ' 工事原価 = 純工事費 + 現場管理費. For example, 10,650,000 + 1,200,000 = 11,850,000.
                     GizouhyouKoujiGenka(code) = dsJKoji(code) + GizouhyouG8dirG1(code).Costs
                     GizouhyouKoujiGenka("00") += GizouhyouKoujiGenka(code)
@@ -750,7 +750,7 @@ Namespace Forms
                 ' only on that same path, as the divisor of the shares below.
                 Dim ipanKanrihiTaisyoGakuTotal As Decimal = 0
                 For i As Integer = 0 To 10
-                    Dim Gcode As String = ChangeStrings(i, 2)
+                    Dim Gcode As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     Dim GWork As DocumentPrintEntity = New DocumentPrintEntity()
                     GizouhyouIpanKanrihi.Add(Gcode, GWork)
                 Next
@@ -762,9 +762,9 @@ Namespace Forms
                 ' areas with zero direct cost.
                 If _workExpensesBasic("00").OrderOrgan.Substring(0, 1) = 1 Then
                     For i As Integer = 1 To _workAreaCnt
-                        Dim code As String = ChangeStrings(i, 2)
+                        Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                         ReplaceToWork(i, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
-                        GizouhyouIpanKanrihi(code).TargetAmountForMoney = CalcGeneralManagementCostAmount(GizouhyouKoujiGenka(code), _directConstructionCosts, _commonTemporaryConstruction, c2Temp(code).TargetAmountForMoney)
+                        GizouhyouIpanKanrihi(code).TargetAmountForMoney = CommonDocumentPrint.CalcGeneralManagementCostAmount(GizouhyouKoujiGenka(code), _directConstructionCosts, _commonTemporaryConstruction, c2Temp(code).TargetAmountForMoney)
                         ipanKanrihiTaisyoGakuTotal += GizouhyouIpanKanrihi(code).TargetAmountForMoney
                     Next
                 End If
@@ -777,7 +777,7 @@ Namespace Forms
                 Dim GizouhyouG8ipankanrihiGaku As Dictionary(Of String, Decimal) = New Dictionary(Of String, Decimal)
                 Dim dsRateGaku As Dictionary(Of String, Decimal) = New Dictionary(Of String, Decimal)
                 For i As Integer = 0 To 10
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     GizouhyouG8BeforPayRateNaiwake.Add(code, "")
                     GizouhyouG8ipankanrihiRate.Add(code, 0)
                     GizouhyouKeiyakuHosyouGaku.Add(code, 0)
@@ -800,9 +800,9 @@ Namespace Forms
                         ' GetTotalIpankanrihi1 left in "00".
                         If _workAllChoku("00") <> 0 Then
                             For i As Integer = 1 To _workAreaCnt
-                                Dim code As String = ChangeStrings(i, 2)
+                                Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                                 If _workAllChoku(code) <> 0 Then
-                                    IPankanrihikeisan(_workExpensesBasic(code), GizouhyouKoujiGenka(code),
+                                    CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(code), GizouhyouKoujiGenka(code),
                                              GizouhyouIpanKanrihi(code).Costs, GizouhyouKeiyakuHosyouGaku(code),
                                              GizouhyouG8ipankanrihiGaku(code), dsRateGaku(code), 0, _dispExpensesCommon(code, "54"))
                                 End If
@@ -831,7 +831,7 @@ Namespace Forms
 
                         If _workAllChoku("00") <> 0 Then
                             For i As Integer = 1 To _workAreaCnt
-                                Dim code As String = ChangeStrings(i, 2)
+                                Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                                 If _workAllChoku(code) <> 0 Then
                                     ' Share = Int(total × area base / sum of bases). For example,
                                     ' a total of 1,000,000 with an area base of 3,000,000 out of
@@ -843,7 +843,7 @@ Namespace Forms
                                     ' guarantee. "00" may therefore be overwritten only after the
                                     ' loop ends.
                                     GizouhyouKeiyakuHosyouGaku(code) = Int(GizouhyouKeiyakuHosyouGaku("00") * GizouhyouIpanKanrihi(code).TargetAmountForMoney / ipanKanrihiTaisyoGakuTotal)
-                                    IPankanrihikeisan(_workExpensesBasic(code), GizouhyouKoujiGenka(code),
+                                    CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(code), GizouhyouKoujiGenka(code),
                                              GizouhyouIpanKanrihi(code).Costs, GizouhyouKeiyakuHosyouGaku(code),
                                              GizouhyouG8ipankanrihiGaku(code), dsRateGaku(code), 0, _dispExpensesCommon(code, "54"))
                                 End If
@@ -861,7 +861,7 @@ Namespace Forms
                 ElseIf _workAllChoku("00") > 0 Then
                     ReplaceToWork(0, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
                     GetTotalIpankanrihi(GizouhyouIpanKanrihi("00"), GizouhyouKeiyakuHosyouGaku("00"), GizouhyouG8ipankanrihiRate("00"), GizouhyouG8BeforPayRateNaiwake("00"))
-                    IPankanrihikeisan(_workExpensesBasic("00"), GizouhyouKoujiGenka("00"),
+                    CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), GizouhyouKoujiGenka("00"),
                              GizouhyouIpanKanrihi("00").Costs, GizouhyouKeiyakuHosyouGaku("00"),
                              GizouhyouG8ipankanrihiGaku("00"), dsRateGaku("00"), 0, _dispExpensesCommon("00", "54"))
                 End If
@@ -1156,7 +1156,7 @@ Namespace Forms
                 Dim Shouhizei As Dictionary(Of String, Decimal) = New Dictionary(Of String, Decimal)
                 Dim GizouhyouG1G18no As Dictionary(Of String, Decimal) = New Dictionary(Of String, Decimal)
                 For i As Integer = 0 To 10
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     Shouhizei.Add(code, 0)
                     GizouhyouG1G18no.Add(code, 0)
                 Next
@@ -1165,11 +1165,11 @@ Namespace Forms
                 ' than summed from the areas. Column 00 can therefore differ from the sum of the
                 ' area tax cells.
                 For i As Integer = 0 To _workAreaCnt
-                    Dim code As String = ChangeStrings(i, 2)
+                    Dim code As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     ' Tax = TC(price × ShohiZei / 100, 1), using the "00" rate for every slot. For
                     ' example, 12,000,000 × 10 / 100 = 1,200,000 before TC. The contract total is
                     ' the price plus that tax.
-                    Shouhizei(code) = TC(dsRateGaku(code) * _workExpensesBasic("00").ShohiZei / 100, 1)
+                    Shouhizei(code) = OriginalFunctions.TC(dsRateGaku(code) * _workExpensesBasic("00").ShohiZei / 100, 1)
                     GizouhyouG1G18no(code) = dsRateGaku(code) + Shouhizei(code)
 
                 Next

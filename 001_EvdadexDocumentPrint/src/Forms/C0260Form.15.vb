@@ -80,7 +80,7 @@ Partial Public Class C0260Form
                 ' Every combination of item key and expense key is rounded in place for work type
                 ' 3.
                 For Each x In _himokuList.n
-                    For Each str In _calckeihiList.CalcKeihi.Keys
+                    For Each str As String In _calckeihiList.CalcKeihi.Keys
                         reportDirectConstructionCosts(x.Key & str) = CommonDocumentPrint.LandMarume(_initData.WorkKubun, reportDirectConstructionCosts(x.Key & str))
                     Next
                 Next

@@ -107,7 +107,7 @@ Partial Public Class C0260Form
                 ent.Himoku1 = row("meisyo").ToString
                 ' Item throws KeyNotFoundException if the area key is missing from
                 ' _workExpensesBasic.
-                If _workExpensesBasic.Item(ChangeStrings(areaCnt, 2)).OrderOrgan.ToString = "01" Then
+                If _workExpensesBasic.Item(CommonDocumentPrint.ChangeStrings(areaCnt, 2)).OrderOrgan.ToString = "01" Then
                     ent.Himoku1 = Replace(ent.Himoku1, "一括計上価格", "業務委託料")
                 End If
                 ent.Himoku2 = row("kikaku").ToString
@@ -268,7 +268,7 @@ Partial Public Class C0260Form
     ''' <remarks></remarks>
     Private Sub EditSikyuHinKingaku(ByVal ent As ConstructionDetailEntity, ByRef editRow As DataRow)
         Try
-            Dim resultCode As String = JudgeExpensesCode(ent.KeihiKbn)
+            Dim resultCode As String = CommonDocumentPrint.JudgeExpensesCode(ent.KeihiKbn)
             ' Bounds are exclusive, so the matched codes are 08–11, 28–31, 48–51, 15, 35 and 55.
             ' CInt throws if the judged code is not numeric.
             If (CInt(resultCode) > CInt("07")) AndAlso (CInt(resultCode) < CInt("12")) OrElse _
@@ -314,12 +314,12 @@ Partial Public Class C0260Form
                 For Each row As DataRow In rows
                     ' The unit price is derived again from the rate in the text box, and the
                     ' amount is then derived from that price and the volume.
-                    ent.CulcTanka1 = TrancateNumber(row.Item("Tanka1".ToString()), TankaRateTextBoxEx.Text)
-                    ent.CulcKingaku1 = TrancateNumber(ent.CulcTanka1.ToString, row.Item("Volume1").ToString)
+                    ent.CulcTanka1 = CommonDocumentPrint.TrancateNumber(row.Item("Tanka1".ToString()), TankaRateTextBoxEx.Text)
+                    ent.CulcKingaku1 = CommonDocumentPrint.TrancateNumber(ent.CulcTanka1.ToString, row.Item("Volume1").ToString)
                     If _initData.FirstOrChange = 2 Then
                         ' 前回分も取得する場合
-                        ent.CulcTanka2 = TrancateNumber(row.Item("Tanka2".ToString()), TankaRateTextBoxEx.Text)
-                        ent.CulcKingaku2 = TrancateNumber(ent.CulcTanka2.ToString, row.Item("Volume2").ToString)
+                        ent.CulcTanka2 = CommonDocumentPrint.TrancateNumber(row.Item("Tanka2".ToString()), TankaRateTextBoxEx.Text)
+                        ent.CulcKingaku2 = CommonDocumentPrint.TrancateNumber(ent.CulcTanka2.ToString, row.Item("Volume2").ToString)
                     End If
                     ent.KeihiKbn = row.Item("KeihiKbn").ToString
                     ' 同じNO同士の内訳明細の金額を再計算後の値に変更する

@@ -276,6 +276,7 @@ Partial Public Class C0260Form
             ' total stays 0.
             For l As Integer = 1 To Me._workAreaCnt
                 Dim sIntKa As String = l.ToString.PadLeft(2, "0"c)
+                Me._initData.ConstructionNumber = Me._workExpensesBasic(sIntKa).ConstructionNumber ' GetDetailData reads this area's rows
 
                 Me._workExpensesBasic(sIntKa).ChangeTableOfCommon = 1
                 Me._initData.ChangeTableOfCommon = 1

@@ -60,7 +60,7 @@ Partial Public Class C0260Form
             ' below.
             rowData.Item("TanTekYmd") = ""                                          '積算年月日
             '積算年月日を正規表現
-            If _workExpensesBasic("00").TanTekYmd.ToString() IsNot Nothing Or _workExpensesBasic("00").TanTekYmd.ToString() IsNot String.Empty Then
+            If _workExpensesBasic("00").TanTekYmd.ToString() IsNot Nothing AndAlso _workExpensesBasic("00").TanTekYmd.ToString() <> String.Empty Then
                 ' CDate raises InvalidCastException for text that is not a date, and the Catch
                 ' below only handles ArgumentException, so that error passes up without being
                 ' logged.

@@ -714,6 +714,7 @@ Namespace Forms
 
 				'工事価格
 				Dim ConstructionPrice As Decimal = moneyHoseiKouji + baseMoneyHosei4 + baseMoneyHosei5
+				kaisyuukingakuIpankanritu2Total = WorkKouzixkakaku("00") : kaisyuukingakuIpankanritu3Total = ConstructionPrice ' 調査基準価格(県のみ)の工事価格と基礎額（未設定のままでは経済対策率の入力で0除算）
 				constructionEstimatesEntity.Indent = 0             'インデント
 				constructionEstimatesEntity.Himoku1 = "工事価格"     '項目1
 				constructionEstimatesEntity.Himoku2 = ""           '項目2

@@ -110,30 +110,30 @@ Namespace Forms
                 Call Me.SetReportPath(excelTemplateName, outputFileName, reportCnt)
 
                 ' エクセルのWindowハンドルをクリアする。
-                If _hasExcelWindowList IsNot Nothing Then
+                If CommonDocumentPrint._hasExcelWindowList IsNot Nothing Then
 
                     ' Clearing first keeps window titles from an earlier run out of the
                     ' open-workbook check below.
-                    _hasExcelWindowList.Clear()
+                    CommonDocumentPrint._hasExcelWindowList.Clear()
                 End If
 
                 ' エクセルのWindowハンドルを取得する。
-                If EnumWindows(New EnumExcelWindowsListDelegate(AddressOf GetEnumExcelWindowsList), IntPtr.Zero) Then
+                If CommonDocumentPrint.EnumWindows(New CommonDocumentPrint.EnumExcelWindowsListDelegate(AddressOf CommonDocumentPrint.GetEnumExcelWindowsList), IntPtr.Zero) Then
 
                     '同じエクセルファイル名が存在する場合、起動をキャンセルします。
                     Dim excelBookName As String = outputFileName.Substring(outputFileName.LastIndexOf("\") + 1)
 
-                    For Each Key As IntPtr In _hasExcelWindowList.Keys
+                    For Each Key As IntPtr In CommonDocumentPrint._hasExcelWindowList.Keys
                         ' The title is expected as "<book> - Excel". Replacing the saved notice
                         ' with "Excel" lets such titles match the same way, and subtracting 3
                         ' drops the " - " separator. For "Book1.xlsx - Excel", IndexOf gives 13,
                         ' so the 10 characters before it are the book name. Titles without "Excel"
                         ' give -4 and are passed over.
-                        If _hasExcelWindowList(Key).Replace("保存しました", "Excel").IndexOf("Excel") - 3 > 0 Then
+                        If CommonDocumentPrint._hasExcelWindowList(Key).Replace("保存しました", "Excel").IndexOf("Excel") - 3 > 0 Then
 
                             ' Only file names are compared, not folders, so a workbook with the
                             ' same name open from any folder also cancels the output.
-                            If _hasExcelWindowList(Key).Substring(0, _hasExcelWindowList(Key).Replace("保存しました", "Excel").IndexOf("Excel") - 3) = excelBookName Then
+                            If CommonDocumentPrint._hasExcelWindowList(Key).Substring(0, CommonDocumentPrint._hasExcelWindowList(Key).Replace("保存しました", "Excel").IndexOf("Excel") - 3) = excelBookName Then
                                 MessageBox.Show(String.Format("{0}は開かれています。", outputFileName))
                                 ' Leaves before the template is written, so the workbook Excel
                                 ' holds is neither rewritten nor opened a second time.
@@ -166,6 +166,10 @@ Namespace Forms
 
         End Function
 
+        <DllImport("user32.dll", CharSet:=CharSet.Auto, SetLastError:=True)>
+        Private Shared Function GetWindowThreadProcessId(ByVal hwnd As Integer, ByRef lpdwProcessId As Integer) As Integer
+        End Function
+
         ''' <summary>
         ''' フッタ左側の見出し情報を設定する関数
         ''' </summary>
@@ -192,13 +196,13 @@ Namespace Forms
 
                 '日付出力
                 '単価日付(西暦)
-                If _workExpensesBasic("00").TanTekYmd.ToString IsNot Nothing Or _
-                    _workExpensesBasic("00").TanTekYmd.ToString IsNot String.Empty Then
+                If _workExpensesBasic("00").TanTekYmd.ToString IsNot Nothing AndAlso _
+                    _workExpensesBasic("00").TanTekYmd.ToString <> String.Empty Then
 
                     ' Always read from the "00" entry, which must exist. The text must parse as a
                     ' date, or CDate throws.
                     tankaYmd = _
-                        ChangeWareki(CStr(CDate(_workExpensesBasic("00").TanTekYmd.ToString)))
+                        CommonDocumentPrint.ChangeWareki(CStr(CDate(_workExpensesBasic("00").TanTekYmd.ToString)))
                 End If
 
                 Newrow.Item("font") = FontName
@@ -305,7 +309,7 @@ Namespace Forms
 
 
             'F6 工事区分による単価テーブル種別コードのセット
-            Dim tanTekKbnCode As String = ChangeStrings(_workExpensesBasic(areacnt).WorkKubun, 2)  '単価適用区分 1:昭和5年, 2:平成19年(2019年～2020年3月)種別
+            Dim tanTekKbnCode As String = CommonDocumentPrint.ChangeStrings(_workExpensesBasic(areacnt).WorkKubun, 2)  '単価適用区分 1:昭和5年, 2:平成19年(2019年～2020年3月)種別
             ' areacnt is a two-digit key into _workExpensesBasic and must exist, or the lookup
             ' throws.
             If _workExpensesBasic(areacnt).HasuAdjustment Then

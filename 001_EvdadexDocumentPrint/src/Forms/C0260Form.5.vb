@@ -100,7 +100,7 @@ Namespace Forms
                         ' kousyu_nbr is compared as text, so "1" and "6" must match exactly.
                         If keishuuCode = CStr(JigyouHi) Then
                             Dim nameOfKoshu = row("meisyo").ToString()
-                            For Each keyVluePair In _himokuList.HashTable
+                            For Each keyVluePair In _himokuList.n
                                 ' The first name match wins. If no name matches, KeishuCode keeps
                                 ' its previous value.
                                 If keyVluePair.Value = nameOfKoshu Then

@@ -66,7 +66,7 @@ Partial Public Class C0260Form
                         Dim dataHimoku = dr("meisyo").ToString()
                         ' The first entry whose value equals the item name wins; with no match,
                         ' keihiKbn keeps whatever an earlier row set.
-                        For Each item In _himokuList.Dic
+                        For Each item In _himokuList.n
                             If item.Value = dataHimoku Then
                                 keihiKbn = item.Key
                                 Exit For
@@ -225,7 +225,7 @@ Partial Public Class C0260Form
             OtherGenbaKanriHiTextBoxEx.Text = _dispExpensesCommon("00", "44").ToString("#,0")
             OtherKeihiGaiTextBoxEx.Text = _dispExpensesCommon("00", "45").ToString("#,0")
             OtherShikyuHinHiTextBoxEx.Text = _dispExpensesCommon("00", "49").ToString("#,0")
-            OtherIkkatuKeijyoTextBoxEx.Text = _dispExpensesCommon("00", "14").ToString("#,0")
+            OtherIkkatuKeijyoTextBoxEx.Text = _dispExpensesCommon("00", "54").ToString("#,0")
 
         Catch ex As Exception
             Tortalix.Standard.Logging.Logger.WriteError(ex)
@@ -311,14 +311,14 @@ Partial Public Class C0260Form
             dispExpensesCommon("00", Maebarai) += KoukuDataGridViewEx.Rows(19).Cells(workAreaCnt - 1).Value
 
             dispExpensesCommon("00", "42") += KoukuDataGridViewEx.Rows(20).Cells(workAreaCnt - 1).Value
-            ' Row 21 is filled from and added to key "53". The text box beside it,
-            ' OtherGenbaKanriHiTextBoxEx, shows key "44".
-            dispExpensesCommon("00", "53") += KoukuDataGridViewEx.Rows(21).Cells(workAreaCnt - 1).Value
+            ' Row 21 is filled from key "53" and added to key "44", the key that
+            ' OtherGenbaKanriHiTextBoxEx shows.
+            dispExpensesCommon("00", "44") += KoukuDataGridViewEx.Rows(21).Cells(workAreaCnt - 1).Value
             dispExpensesCommon("00", "45") += KoukuDataGridViewEx.Rows(22).Cells(workAreaCnt - 1).Value
             dispExpensesCommon("00", "49") += KoukuDataGridViewEx.Rows(23).Cells(workAreaCnt - 1).Value
-            ' Row 24 is filled from key "54" but added to key "14", the key
+            ' Row 24 is filled from key "54" and added to the same key, the key
             ' OtherIkkatuKeijyoTextBoxEx shows.
-            dispExpensesCommon("00", "14") += KoukuDataGridViewEx.Rows(24).Cells(workAreaCnt - 1).Value
+            dispExpensesCommon("00", "54") += KoukuDataGridViewEx.Rows(24).Cells(workAreaCnt - 1).Value
 
             ''処理終了
             _eventFlg = False

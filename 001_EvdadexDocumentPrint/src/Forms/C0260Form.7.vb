@@ -70,6 +70,7 @@ Partial Public Class C0260Form
             With KoukuDataGridViewEx
                 ' Adds 25 rows, indices 0–24; the row constants below must stay under
                 ' ListRowNumber.
+                .Rows.Clear() ' 工事選択・新規のたびに25行を足さない
                 .Rows.Add(ListRowNumber)
 
                 .Rows(0).HeaderCell.Value = "地区名"
@@ -162,7 +163,7 @@ Partial Public Class C0260Form
             'II.歩掛・補正値コンボプルダウンの表示内容
 
             Using dataOpe As New CodeDataMasterDataOperator(Me.DatabaseConnectionName)
-                SetCodeMasterComboboxList(ComboboxKinds.Hosei, dataOpe, unitPriceAppYmd)
+                SetCodeMasterComboboxList(ComboboxKinds.ImageUp, dataOpe, unitPriceAppYmd)
             End Using
 
             '区分（工種）コンボプルダウンの表示内容
@@ -366,11 +367,11 @@ Partial Public Class C0260Form
             '工種別直工費MAP初期化
             For i As Integer = 0 To 10
                 '工種別直工費MAP初期化
-                _workAllChoku.Add(ChangeStrings(i, 2), 0)
-                _workAllChoku1.Add(ChangeStrings(i, 2), 0)
-                _workAllChoku2.Add(ChangeStrings(i, 2), 0)
-                _saveAllChoku1.Add(ChangeStrings(i, 2), 0)
-                _saveAllChoku2.Add(ChangeStrings(i, 2), 0)
+                _workAllChoku.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
+                _workAllChoku1.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
+                _workAllChoku2.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
+                _saveAllChoku1.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
+                _saveAllChoku2.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
             Next
             '共通仮設Tableのキーを設定する
             For Each kv As KeyValuePair(Of String, String) In _himokuList.n
@@ -382,7 +383,7 @@ Partial Public Class C0260Form
             Next
 
             For i = 0 To 15
-                Dim num As String = ChangeStrings(i, 2)
+                Dim num As String = CommonDocumentPrint.ChangeStrings(i, 2)
                 _reportDirectConstructionCosts1.Add(num, 0)
                 _reportDirectConstructionCosts2.Add(num, 0)
 
@@ -402,7 +403,7 @@ Partial Public Class C0260Form
                     ' These E and F entries do not depend on the outer item, so they are reset to
                     ' 0 on every pass; the result is the same after the first pass. E and F each
                     ' get 16 keys (20–35 and 40–55).
-                    Dim key As String = ChangeStrings(i, 2)
+                    Dim key As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     _reportCommonTemporaryConstruction1("E", key) = 0
                     '一般管理費(E)対象 Dataをコピー
                     _reportCommonTemporaryConstruction2("E", key) = 0
@@ -411,7 +412,7 @@ Partial Public Class C0260Form
                 '経費対象外 共通仮設工種テーブルを設定する
                 For i As Integer = 40 To 55
 
-                    Dim key As String = ChangeStrings(i, 2)
+                    Dim key As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     _reportCommonTemporaryConstruction1("F", key) = 0
                     '一般管理費(F)対象外 Dataをコピー
                     _reportCommonTemporaryConstruction2("F", key) = 0
@@ -717,22 +718,22 @@ Partial Public Class C0260Form
             Using dataOpe As New CodeDataMasterDataOperator(Me.DatabaseConnectionName)
 
                 '件名については
-                SetCodeMasterComboboxList(ComboboxKinds.DocumentName, dataOpe, refDate)
+                SetCodeMasterComboboxList(ComboboxKinds.Tousyo, dataOpe, refDate)
 
-                SetCodeMasterComboboxList(ComboboxKinds.DocumentNumber, dataOpe, refDate)
+                SetCodeMasterComboboxList(ComboboxKinds.KingakuDispPlace, dataOpe, refDate)
 
-                SetCodeMasterComboboxList(ComboboxKinds.CostEstimationMethodCode, dataOpe, refDate)
+                SetCodeMasterComboboxList(ComboboxKinds.Hattyu, dataOpe, refDate)
                 '区分(工法)
-                SetCodeMasterComboboxList(ComboboxKinds.DivisionOrderKind, dataOpe, refDate)
+                SetCodeMasterComboboxList(ComboboxKinds.RecoveryMethod, dataOpe, refDate)
                 '積上区分
-                SetCodeMasterComboboxList(ComboboxKinds.ItemKind, dataOpe, refDate)
+                SetCodeMasterComboboxList(ComboboxKinds.Title, dataOpe, refDate)
                 '種目区分
-                SetCodeMasterComboboxList(ComboboxKinds.Kind, dataOpe, refDate)
+                SetCodeMasterComboboxList(ComboboxKinds.Honorific, dataOpe, refDate)
                 '宛名
                 SetComboAtena("0")
                 SetComboAtena("1")
-                SetCodeMasterComboboxList(ComboboxKinds.ContractData, dataOpe, refDate)
-                SetCodeMasterComboboxList(ComboboxKinds.DocCondKindCls, dataOpe, refDate)
+                SetCodeMasterComboboxList(ComboboxKinds.DayOffTou, dataOpe, refDate)
+                SetCodeMasterComboboxList(ComboboxKinds.DayOffHen, dataOpe, refDate)
             End Using
 
             '端数処理に使用する項目をコンボボックスに設定

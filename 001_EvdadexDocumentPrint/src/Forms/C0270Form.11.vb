@@ -314,6 +314,36 @@ Namespace Forms
 
         End Sub
 
+        ''' <summary>
+        ''' 基本情報スクリーン表示内容をエンティティに設定
+        ''' （C0240/C0260/C0290 の同名処理を、この画面の項目で行う）
+        ''' </summary>
+        Private Sub SetDisplayHeaderToWork()
+            Try
+                _workExpensesBasic.ConstructionNumber = KojiNbrLabelEx1.Text
+                _workExpensesBasic.KojiName = KojiNameTextBoxEx.Text
+                _workExpensesBasic.KojiPlace = KojiGenbaTextBoxEx.Text
+                _workExpensesBasic.TanTekYmd = EffectDateLabelEx1.Text
+                _workExpensesBasic.ShohiZei = SyohiZeiTextBoxEx.Text
+                _workExpensesBasic.OrderOrgan = HatKikanComboBoxEx.SelectedValue
+                _workExpensesBasic.BeforPayRate = MaeKinRituTextBoxEx.Text
+                _workExpensesBasic.JikiHosei = JikiHoseiTextBoxEx.Text
+                _workExpensesBasic.TeichoHeight = TeityoTextBoxEx.Text
+                _workExpensesBasic.NumberOfChange = KaisuTextBoxEx.Text
+                _workExpensesBasic.Hosyo = HosyoHohoComboBoxEx.SelectedValue
+                _workExpensesBasic.ImageUp = Tortalix.Standard.Utilities.Parse.ToString(ImageUpComboBoxEx.SelectedValue, False)
+                _workExpensesBasic.TyokkinRakusatsuRate = TyokkinRakusatuRitTextBoxEx.Text
+                _workExpensesBasic.WorkKubun = _initData.WorkKubun
+                _workExpensesBasic.WeekCorrectionFirst = Tortalix.Standard.Utilities.Parse.ToString(DayOffTouComboBoxEx.SelectedValue, False)
+                _workExpensesBasic.WeekCorrectionChange = Tortalix.Standard.Utilities.Parse.ToString(DayOffHenComboBoxEx.SelectedValue, False)
+                CommonDocumentPrint.GetSyukyuHosei(_workExpensesBasic)
+                CommonDocumentPrint.GetIctRate(_workExpensesBasic)
+            Catch ex As Exception
+                Logger.WriteError(ex)
+                Throw
+            End Try
+        End Sub
+
 #End Region
 
 

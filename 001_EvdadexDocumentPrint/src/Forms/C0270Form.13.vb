@@ -18,11 +18,6 @@ Namespace Forms
 
 #Region "1.コンストラクタ/デストラクタ"
 #Region "2.メンバ定数宣言"
-        ''' <summary>フォントサイズ</summary>
-        Private Const FontSize As Int32 = 10
-
-        ''設定文言
-        Private Const Setumei As String = "上段：当初　下段：変更"
 #End Region
 #Region "3.メンバ変数宣言"
 #End Region

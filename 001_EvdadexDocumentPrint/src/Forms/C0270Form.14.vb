@@ -453,5 +453,65 @@ Partial Public Class C0270Form
     End Function
 #End Region
 
+    ''' <summary>
+    '''  明細データを作成クラスに移行
+    ''' </summary>
+    Private Function SetDirectDetailData(ByVal rowData As DataRow, ByVal volume As Decimal) As DirectConstructionDataEditEntity
+        Dim detailEntity As New DirectConstructionDataEditEntity
+
+        Try
+            ' Every numeric column goes through ToString and then CInt, CDec or CDbl. A DBNull
+            ' becomes an empty string, which makes these conversions throw, so all numeric columns
+            ' must hold values.
+            detailEntity = New DirectConstructionDataEditEntity With
+                {
+                    .ContractId = rowData("contract_id").ToString,
+                    .WorkKubun = rowData("work_kbn").ToString,
+                    .TypeNbr = rowData("type_nbr").ToString,
+                    .KoujiNbr = Trim(rowData("kouji_nbr").ToString),
+                    .Nbr = Integer.Parse(rowData("nbr").ToString),
+                    .KousyuNbr = CInt(rowData("kousyu_nbr").ToString),
+                    .SyubetsuNbr = Trim(rowData("syubetsu_nbr").ToString),
+                    .Meisyo = rowData("meisyo").ToString,
+                    .Kikaku = rowData("kikaku").ToString,
+                    .Tekiyo1 = rowData("tekiyo1").ToString,
+                    .Tekiyo2 = rowData("tekiyo2").ToString,
+                    .Suryo1 = volume,
+                    .Suryo2 = CDbl(rowData("suryo2").ToString),
+                    .TaniCode = rowData("tani_code").ToString,
+                    .TaniName = rowData("tani_name").ToString,
+                    .KeijyoRitsu = CDec(rowData("keijyo_ritsu").ToString),
+                    .Roumu = CDec(Trim(rowData("roumu").ToString)),
+                    .KeihiKbn = rowData("keihi_kbn").ToString,
+                    .KadouKbn1 = CDec(rowData("kadou_kbn1").ToString),
+                    .KadouKbn2 = CInt(rowData("kadou_kbn2").ToString),
+                    .KadouKbn3 = CInt(rowData("kadou_kbn3").ToString),
+                    .KadouKbn4 = CInt(rowData("kadou_kbn4").ToString),
+                    .TikuCode = rowData("tiku_code").ToString,
+                    .TanTekYmd = rowData("tan_tek_ymd").ToString,
+                    .Tanka = CDbl(rowData("tanka").ToString),
+                    .Kingaku = CDec(rowData("kingaku").ToString),
+                    .Tanka2 = CDbl(rowData("tanka2").ToString),
+                    .Kingaku2 = CDec(rowData("kingaku2").ToString),
+                    .Bikou1 = Trim(rowData("bikou1").ToString),
+                    .Bikou2 = Trim(rowData("bikou2").ToString),
+                    .Bikou3 = Trim(rowData("bikou3").ToString),
+                    .Bikou4 = Trim(rowData("bikou4").ToString),
+                    .TaiwaSentakuJyoken = rowData("taiwa_sentaku_jyoken").ToString,
+                    .TaiwaKumiawase = Trim(rowData("taiwa_kumiawase").ToString),
+                    .TeikyomotoCode = Trim(rowData("teikyomoto_code").ToString)
+                }
+
+        Catch ex As Exception
+            Logger.WriteError(ex)
+            ' Rethrows after logging, so one bad row stops the whole report build instead of
+            ' returning a half-filled entity.
+            Throw
+        End Try
+
+        Return detailEntity
+
+    End Function
+
 End Class
 End Namespace

@@ -83,6 +83,31 @@ Partial Public Class C0270Form
         OtherIkkatuKeijyoPrice = 24
         ''' <summary>支給品費（除く光ケーブル）</summary>
         SuppliesCosts_Special = 25
+        ''' <summary>一括計上価格（一般管理費計算に渡す額。C0270Form.17.vb は 24 と直接書く）</summary>
+        ZenbaraiKin = 24
+    End Enum
+
+    ''' <summary>帳票テーブル分類（CommonDocumentPrint.SetTableName と同じ番号）</summary>
+    Private Enum ReportClass As Integer
+        Header = 1
+        Body_Body = 2
+        Body_Right = 3
+        Footer_Right = 4
+        Footer_Left = 5
+        Body_Body_Origin = 6
+    End Enum
+
+    ''' <summary>帳票出力部（C0260/C0290 の SetTableName(7) と同じ番号）</summary>
+    Private Enum PrintType As Integer
+        Footer = 7
+    End Enum
+
+    ''' <summary>共通仮設の変更テーブル区分</summary>
+    Private Enum CommonChangeTableKbn As Integer
+        ''' <summary>一回変更工事（KU）</summary>
+        IkkaiHenkouKouji = 1
+        ''' <summary>二回以降変更工事（KK）</summary>
+        NikaiIkouHenkouKouji = 2
     End Enum
 
     ''' <summary>フッダーフィールド</summary>

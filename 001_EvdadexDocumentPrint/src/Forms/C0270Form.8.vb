@@ -111,15 +111,15 @@ Partial Public Class C0270Form
                                     ' A zero product skips the post, so rows with no quantity
                                     ' leave the totals untouched.
                                     If quantity * quantity2 <> 0 Then
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionN2, expensesKbn, kingaku2.ToString(), himokuNbr)
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, expensesKbn, kingaku2.ToString(), himokuNbr)
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, expensesKbn, kingaku2.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionN2, expensesKbn, kingaku2.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, expensesKbn, kingaku2.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, expensesKbn, kingaku2.ToString(), himokuNbr)
                                     End If
                                 Else
                                     If quantity * quantity2 <> 0 Then
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionN2, expensesKbn, kingaku2.ToString(), himokuNbr)
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, expensesKbn, kingaku2.ToString(), himokuNbr)
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, expensesKbn, kingaku2.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionN2, expensesKbn, kingaku2.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, expensesKbn, kingaku2.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, expensesKbn, kingaku2.ToString(), himokuNbr)
                                     End If
                                 End If
                             Else
@@ -150,25 +150,25 @@ Partial Public Class C0270Form
                                     If quantity * quantity1 <> 0 Then
                                         ' S totals take the plain amount, while F and T totals
                                         ' take the corrected amount from listtanka.
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS1, expensesKbn, kingaku1.ToString(), himokuNbr)
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionF1, expensesKbn, listtanka(0), himokuNbr)
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT1, expensesKbn, listtanka(0), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS1, expensesKbn, kingaku1.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionF1, expensesKbn, listtanka(0), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT1, expensesKbn, listtanka(0), himokuNbr)
                                     End If
                                     If quantity * quantity2 <> 0 Then
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, expensesKbn, kingaku2.ToString(), himokuNbr)
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionF2, expensesKbn, listtanka(1), himokuNbr)
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, expensesKbn, listtanka(1), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, expensesKbn, kingaku2.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionF2, expensesKbn, listtanka(1), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, expensesKbn, listtanka(1), himokuNbr)
                                     End If
                                 Else
                                     If quantity * quantity1 <> 0 Then
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS1, expensesKbn, kingaku1.ToString(), himokuNbr)
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionF1, expensesKbn, listtanka(0), himokuNbr)
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT1, expensesKbn, listtanka(0), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS1, expensesKbn, kingaku1.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionF1, expensesKbn, listtanka(0), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT1, expensesKbn, listtanka(0), himokuNbr)
                                     End If
                                     If quantity * quantity2 <> 0 Then
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, expensesKbn, kingaku2.ToString(), himokuNbr)
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionF2, expensesKbn, listtanka(1), himokuNbr)
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, expensesKbn, listtanka(1), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, expensesKbn, kingaku2.ToString(), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionF2, expensesKbn, listtanka(1), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, expensesKbn, listtanka(1), himokuNbr)
                                     End If
                                 End If
                             End If

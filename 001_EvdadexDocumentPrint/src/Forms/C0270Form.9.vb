@@ -464,26 +464,26 @@ Partial Public Class C0270Form
 
             ' The shared window list is read right after EnumWindows, so it is emptied first to
             ' keep titles from an earlier print out of the comparison.
-            If Not Evdadex.Common.DocumentPrint.CommonDocumentPrint._hasExcelWindowList Is Nothing Then
-                Evdadex.Common.DocumentPrint.CommonDocumentPrint._hasExcelWindowList.Clear()
+            If Not CommonDocumentPrint._hasExcelWindowList Is Nothing Then
+                CommonDocumentPrint._hasExcelWindowList.Clear()
             End If
 
             ' When EnumWindows returns False, the open-file check is skipped and the workbook is
             ' still written and opened.
-            If Evdadex.Common.DocumentPrint.CommonDocumentPrint.EnumWindows(New Evdadex.Common.DocumentPrint.CommonDocumentPrint.EnumExcelWindowsListDelegate(AddressOf Evdadex.Common.DocumentPrint.CommonDocumentPrint.GetEnumExcelWindowsList), IntPtr.Zero) Then
+            If CommonDocumentPrint.EnumWindows(New CommonDocumentPrint.EnumExcelWindowsListDelegate(AddressOf CommonDocumentPrint.GetEnumExcelWindowsList), IntPtr.Zero) Then
                 ' This takes the text after the last backslash. For example "a\b\report.xlsx"
                 ' gives "report.xlsx", and a path with no backslash is used whole, since
                 ' LastIndexOf gives -1 and the cut starts at 0.
                 OutputExcelFileName = strExcelAllPath.Substring(strExcelAllPath.LastIndexOf("\") + 1)
-                For Each key As IntPtr In Evdadex.Common.DocumentPrint.CommonDocumentPrint._hasExcelWindowList.Keys
+                For Each key As IntPtr In CommonDocumentPrint._hasExcelWindowList.Keys
 
                     ' The file name is cut from each window title by replacing "保存しました" with
                     ' "Excel", finding "Excel", and keeping everything up to 3 characters before
                     ' it. For example, in "report.xlsx - Excel", "Excel" is at 14, so 11
                     ' characters give "report.xlsx". A title without either word gives a negative
                     ' length, and Substring throws.
-                    If Evdadex.Common.DocumentPrint.CommonDocumentPrint._hasExcelWindowList(key).Substring(0, _
-                                                                                                         Evdadex.Common.DocumentPrint.CommonDocumentPrint._hasExcelWindowList(key).Replace("保存しました", _
+                    If CommonDocumentPrint._hasExcelWindowList(key).Substring(0, _
+                                                                                                         CommonDocumentPrint._hasExcelWindowList(key).Replace("保存しました", _
                                                                                                                                                                                          "Excel").IndexOf("Excel") - 3) = _
                         OutputExcelFileName Then
                         ' A matching window means the output file is already open in Excel.

@@ -2419,7 +2419,7 @@ Namespace Forms
                 dt.Rows.Add(dr)
                 reportData.Tables.Add(dt)
 
-            Catch ex As Data.Common.DbException
+            Catch ex As System.Data.Common.DbException
 
                 Logger.WriteError(ex)
                 Throw
@@ -2458,7 +2458,7 @@ Namespace Forms
                 dt.Rows.Add(dr)
                 data.Tables.Add(dt)
 
-            Catch ex As Data.Common.DbException
+            Catch ex As System.Data.Common.DbException
 
                 Logger.WriteError(ex)
                 Throw
@@ -2502,7 +2502,7 @@ Namespace Forms
                 dt.Rows.Add(dr)
                 data.Tables.Add(dt)
 
-            Catch ex As Data.Common.DbException
+            Catch ex As System.Data.Common.DbException
 
                 Logger.WriteError(ex)
                 Throw

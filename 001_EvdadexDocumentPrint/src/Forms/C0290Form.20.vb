@@ -548,7 +548,7 @@ Partial Public Class C0290Form
 
 #End Region
 
-    Private Function GetBreakdownTitleData(ByRef dop As DocumentPrintDataOperator,
+    Private Function GetBreakdownTitleData(ByRef dop As DataOperators.DocumentPrintDataOperator,
                                            ByVal workAreaOp As Integer) As DataTable
         Dim resultTableBreakDownTitle As DataTable = Nothing
         ' The work area number becomes a two-digit key, for example 3 becomes "03"; a missing key
@@ -564,7 +564,7 @@ Partial Public Class C0290Form
         Return resultTableBreakDownTitle
     End Function
 
-    Private Function GetBreakdownDetailData(ByRef dop As DocumentPrintDataOperator,
+    Private Function GetBreakdownDetailData(ByRef dop As DataOperators.DocumentPrintDataOperator,
                                             workAreaOp As Integer) As DataTable
         Dim resultBreakDownDetain As DataTable = Nothing
 

@@ -106,8 +106,8 @@ Partial Public Class C0290Form
                                     listValueSekoutanka.Add(tanka2.ToString)
                                 End If
 
-                                CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2)
-                                CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2)
+                                CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2)
+                                CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2)
                             Else
                                 Dim listValueKingakuHosei As New List(Of Decimal)
                                 Dim listValueTanka As New List(Of String)
@@ -139,12 +139,12 @@ Partial Public Class C0290Form
                                 ' A zero quantity or share adds nothing to either column-one
                                 ' table. S tables get the raw amount, T tables the corrected one.
                                 If quantity1 * CType(hiritu, Double) <> 0 Then
-                                    CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS1, attributionTypeFromCommonCodeForDirectExpenses, kingaku1)
-                                    CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT1, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(0))
+                                    CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS1, attributionTypeFromCommonCodeForDirectExpenses, kingaku1)
+                                    CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT1, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(0))
                                 End If
                                 If quantity2 * CType(hiritu, Double) <> 0 Then
-                                    CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2)
-                                    CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT2, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(1))
+                                    CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2)
+                                    CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT2, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(1))
                                 End If
                             End If
                         Else
@@ -235,13 +235,13 @@ Partial Public Class C0290Form
                                 ' other item goes through the temporary-works routine.
                                 If himokuNbr = "6" Then
                                     If hiritu * quantity2 <> 0 Then
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
                                     End If
                                 Else
                                     If hiritu * quantity2 <> 0 Then
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
 
                                     End If
                                 End If
@@ -277,21 +277,21 @@ Partial Public Class C0290Form
                                     ' tables get the raw amount as text, T tables the corrected
                                     ' Decimal.
                                     If hiritu * quantity1 <> 0 Then
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS1, attributionTypeFromCommonCodeForDirectExpenses, kingaku1.ToString, himokuNbr)
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT1, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(0), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS1, attributionTypeFromCommonCodeForDirectExpenses, kingaku1.ToString, himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT1, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(0), himokuNbr)
                                     End If
                                     If hiritu * quantity2 <> 0 Then
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
-                                        CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(1), himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
+                                        CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(1), himokuNbr)
                                     End If
                                 Else
                                     If hiritu * quantity1 <> 0 Then
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS1, attributionTypeFromCommonCodeForDirectExpenses, kingaku1.ToString, himokuNbr)
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT1, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(0), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS1, attributionTypeFromCommonCodeForDirectExpenses, kingaku1.ToString, himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT1, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(0), himokuNbr)
                                     End If
                                     If hiritu * quantity2 <> 0 Then
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
-                                        CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(1), himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2.ToString, himokuNbr)
+                                        CommonDocumentPrint.CalcReportKasetsuExpensesCostsSekoutanka(_reportCommonTemporaryConstructionT2, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(1), himokuNbr)
                                     End If
                                 End If
                             End If

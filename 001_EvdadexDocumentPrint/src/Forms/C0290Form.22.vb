@@ -435,6 +435,21 @@ Partial Public Class C0290Form
         UchiwakeP
     End Enum
 
+    ''' <summary>帳票パターン（ReportKbn と同じ番号）</summary>
+    Private Enum EnumReportPattern
+        総括第9号様式 = 1
+        細分第15号様式
+        総括第13号様式
+        細分第18号の2様式
+    End Enum
+
+    ''' <summary>工区キー（00:合計、01:1工区）</summary>
+    Private Const KOKU_00 As String = "00"
+    Private Const KOKU_01 As String = "01"
+    ''' <summary>帳票テーブル名の接頭辞（KK:共通仮設、KU:工事）</summary>
+    Private Const PATTERN_WORK_KK As String = "KK"
+    Private Const PATTERN_WORK_KU As String = "KU"
+
 #End Region
 #Region "0003 [ConstantWord] Structure"
     Friend Structure ConstantWord

@@ -230,7 +230,7 @@ Partial Public Class C0290Form
         Dim dic3 As New Dic3(Of String, String, Decimal)
 
         '計上額の項目と科目を定義
-        For Each himoku In _himokuList.Himoku
+        For Each himoku In _himokuList.n
             For Each keihi In _keihiList.Keihi.Keys
                 dic3(himoku.Key, keihi) = 0
             Next
@@ -275,7 +275,7 @@ Partial Public Class C0290Form
 
                     resultDic3 = New Dic3(Of String, String, Decimal)
                     '計上額の項目と科目を定義
-                    For Each himoku In _himokuList.Himoku
+                    For Each himoku In _himokuList.n
                         For Each keihi In _keihiList.Keihi.Keys
                             resultDic3(himoku.Key, keihi) = 0
                         Next
@@ -285,7 +285,7 @@ Partial Public Class C0290Form
 
                     '補正いらんか
                     If resultDic3(himokuNbr, "00") <> 0 Then
-                        For Each himoku In _himokuList.Himoku
+                        For Each himoku In _himokuList.n
                             For Each keihi In _keihiList.Keihi.Keys
                                 dic3(himoku.Key, keihi) += TC(resultDic3(himoku.Key, keihi) / entKjSekouchiwakeD.Suryo, 2)
                             Next
@@ -315,7 +315,7 @@ Partial Public Class C0290Form
         Dim dic3 As New Dic3(Of String, String, Decimal)        '休み補正配列
 
         '計上額の項目と科目を定義
-        For Each himoku In _himokuList.Himoku
+        For Each himoku In _himokuList.n
             For Each keihi In _keihiList.Keihi.Keys
                 dic3(himoku.Key, keihi) = 0
             Next
@@ -347,7 +347,7 @@ Partial Public Class C0290Form
                             Dim resultDic3 As New Dic3(Of String, String, Decimal)
 
                             '計上額の項目と科目を定義
-                            For Each himoku In _himokuList.Himoku
+                            For Each himoku In _himokuList.n
                                 For Each keihi In _keihiList.Keihi.Keys
                                     resultDic3(himoku.Key, keihi) = 0
                                 Next
@@ -369,7 +369,7 @@ Partial Public Class C0290Form
                             resultDic3 = CalcCorrection_Common(entKjSekouchiwakeD, orderOrgan, keijyoRitsu, marumeFlg, himokuNbr)
 
                             '計上額の項目と科目を定義
-                            For Each himoku In _himokuList.Himoku
+                            For Each himoku In _himokuList.n
                                 For Each keihi In _keihiList.Keihi.Keys
                                     dic3(himoku.Key, keihi) += (resultDic3(himoku.Key, keihi) * entKjSekouchiwakeD.Suryo)
                                 Next
@@ -379,9 +379,9 @@ Partial Public Class C0290Form
                             ' Himoku 6 books through the business-loss variant; every other himoku
                             ' uses the temporary-works routine.
                             If himokuNbr = "6" Then
-                                CalcReportBussinessLossKasetsuExpensesCosts(dic3, CStr(dr("keihi_kbn").ToString), CDec(dr("kingaku").ToString), himokuNbr)
+                                CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(dic3, CStr(dr("keihi_kbn").ToString), CDec(dr("kingaku").ToString), himokuNbr)
                             Else
-                                CalcReportKasetsuExpensesCosts(dic3, CStr(dr("keihi_kbn").ToString), CDec(dr("kingaku").ToString), himokuNbr)
+                                CommonDocumentPrint.CalcReportKasetsuExpensesCosts(dic3, CStr(dr("keihi_kbn").ToString), CDec(dr("kingaku").ToString), himokuNbr)
                             End If
 
                     End Select

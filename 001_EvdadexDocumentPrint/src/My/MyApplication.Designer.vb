@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 
-Imports Evdadex.Common.Security
+Imports Evdadex.Systems.Updater.Security
 Imports Evdadex.Common.Forms
 Imports Evdadex.DocumentPrint.Forms
 Imports Evdadex.DocumentPrint.Batch
@@ -25,7 +25,7 @@ Partial Friend Class MyApplication
 
     <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
     Protected Overrides Sub OnCreateMainForm()
-        Me.MainForm = My.Forms.ApplicationBaseForm
+        Me.MainForm = New Global.Evdadex.Systems.Updater.Forms.ApplicationBaseForm
     End Sub
 
 #Region "コントローラプロパティ"

@@ -99,7 +99,7 @@ Partial Public Class PrintConstructionEstimate
 
 
             If entHeader.TanTekYmd.ToString IsNot Nothing AndAlso entHeader.TanTekYmd.ToString <> String.Empty Then
-                _tankaYmd = ChangeWareki(CDate(entHeader.TanTekYmd.ToString))
+                _tankaYmd = CommonDocumentPrint.ChangeWareki(CDate(entHeader.TanTekYmd.ToString))
             End If
             ' The price publication date and the unit-price ratio appear only for report
             ' categories 1 and 3.
@@ -107,7 +107,7 @@ Partial Public Class PrintConstructionEstimate
                 If entHeader.PricePublications.ToString IsNot Nothing AndAlso entHeader.PricePublications.ToString <> String.Empty Then
                     ' Only the first 8 characters of the era-format date are kept. A shorter
                     ' result throws ArgumentOutOfRangeException, which is logged and rethrown.
-                    _kakakuYmd = ChangeWareki(CDate(entHeader.PricePublications.ToString)).ToString.Substring(0, 8)
+                    _kakakuYmd = CommonDocumentPrint.ChangeWareki(CDate(entHeader.PricePublications.ToString)).ToString.Substring(0, 8)
                 End If
             End If
             If _baseParameter.ReportCategory = 1 OrElse _baseParameter.ReportCategory = 3 Then
@@ -304,13 +304,13 @@ Partial Public Class PrintConstructionEstimate
                 _directConstructionCosts2.Add("D" & _key, 0)
             Next _key
 
-            For Each _himoku As KeyValuePair(Of String, String) In _himokuList.Name_
+            For Each _himoku As KeyValuePair(Of String, String) In _himokuList.n
                 For Each _key As String In _calckeihiList.CalcKeihi.Keys
                     _commonTemporaryConstruction1(_himoku.Key, _key) = 0
                 Next _key
             Next _himoku
 
-            For Each _himoku As KeyValuePair(Of String, String) In _himokuList.Name_
+            For Each _himoku As KeyValuePair(Of String, String) In _himokuList.n
                 For Each _key As String In _calckeihiList.CalcKeihi.Keys
                     _commonTemporaryConstruction2(_himoku.Key, _key) = 0
                 Next _key
@@ -326,13 +326,13 @@ Partial Public Class PrintConstructionEstimate
                 _reportDirectConstructionCosts2.Add(_key, 0)
             Next _key
 
-            For Each _himoku As KeyValuePair(Of String, String) In _himokuList.Name_
+            For Each _himoku As KeyValuePair(Of String, String) In _himokuList.n
                 For Each _key As String In _keihiList.Keihi.Keys
                     _reportCommonTemporaryConstruction1(_himoku.Key, _key) = 0
                 Next _key
             Next _himoku
 
-            For Each _himoku As KeyValuePair(Of String, String) In _himokuList.Name_
+            For Each _himoku As KeyValuePair(Of String, String) In _himokuList.n
                 For Each _key As String In _keihiList.Keihi.Keys
                     _reportCommonTemporaryConstruction2(_himoku.Key, _key) = 0
                 Next _key

@@ -423,6 +423,14 @@ Namespace Utility
             Public SupplyCosts_PipeMateria As Decimal
         End Structure
 
+        ''' <summary>
+        ''' 内訳書のシート種類（SetTableNameの区分 1:ヘッダー 2:明細）
+        ''' </summary>
+        Private Enum SheetType As Integer
+            uchiwakeTitle = 1
+            uchiwakeDetail = 2
+        End Enum
+
         Private Enum ReportKbn As Integer
             Mitsumori = 1
             UchiwakeC = 2

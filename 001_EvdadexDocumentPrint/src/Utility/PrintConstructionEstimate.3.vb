@@ -676,7 +676,7 @@ Partial Public Class PrintConstructionEstimate : Implements IDisposable
             If _baseParameter.FirstOrChange = 1 Then
                 ConstractionCosts = entHeader.ConstractionCostsFirst.ToString()
             Else
-                ConstractionCosts = entHeader.CommonTemporaryCostsChange.ToString
+                ConstractionCosts = entHeader.ConstractionCostsChange.ToString
             End If
             '工事価格
             entMi.Indent = 0

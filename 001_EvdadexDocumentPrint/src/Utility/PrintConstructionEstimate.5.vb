@@ -202,7 +202,7 @@ Partial Public Class PrintConstructionEstimate
                 headerDr("HimokuV1") = "'" & entCommonTemporary2.TargetAmountForMoney.ToString("#,0")
                 headerDr("HimokuV2") = "'" & entDisposalExpense2.TargetAmountForMoney.ToString("#,0")
                 headerDr("CalcValue1") = "'" & entDisposalExpense2.TargetAmountForMoney.ToString("#,0")
-                headerDr("CalcFomula1") = headerDr("HimokuV1") & " = " & (entCommonTemporary2.TargetAmountForMoney + entDisposalExpense2.TargetAmountForMoney).ToString("#,0") & " - " & entDisposalExpense2.TargetAmountForMoney.ToString("#,0") & " (処分費対象額 = " & entDisposalExpense1.CalcFomula1 & ")"
+                headerDr("CalcFomula1") = headerDr("HimokuV1") & " = " & (entCommonTemporary2.TargetAmountForMoney + entDisposalExpense2.TargetAmountForMoney).ToString("#,0") & " - " & entDisposalExpense2.TargetAmountForMoney.ToString("#,0") & " (処分費対象額 = " & entDisposalExpense2.CalcFomula1 & ")"
             End If
             ' The header table is added once. A second call on the same reportData would throw
             ' DuplicateNameException, because SK_HEADER is already there.

@@ -47,7 +47,7 @@ Partial Public Class PrintConstructionEstimate
 
             ' tani is passed to Function_TP with every amount. Under the HasuAdjustment condition
             ' it is replaced with "13" for reconstruction work or "12" for adding work.
-            Dim tani As String = ChangeStrings(_baseParameter.WorkKubun, 2)
+            Dim tani As String = CommonDocumentPrint.ChangeStrings(_baseParameter.WorkKubun, 2)
             If _baseParameter.HasuAdjustment AndAlso _baseParameter.TankaHiritsu = 1 Then
                 If _initData.WorkKubun = EstimateDivisions.ReconstructionWork.ToString("D") Then
                     tani = "13"
@@ -66,7 +66,7 @@ Partial Public Class PrintConstructionEstimate
                 Select Case Parse.ToString(row("kousyu_nbr"))
                     Case 1
                         Dim himokuName = row("meisyo").ToString()
-                        For Each key As KeyValuePair(Of String, String) In _himokuList.Items
+                        For Each key As KeyValuePair(Of String, String) In _himokuList.n
                             If key.Value = himokuName Then
                                 himoku = key.Key
                                 Exit For
@@ -129,15 +129,15 @@ Partial Public Class PrintConstructionEstimate
                         If Substring(kingaku1, 0, 1) <> "1" Then
                             If himoku = "6" Then
                                 If kbn = 1 Then
-                                    CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, kingaku1, kingaku, himoku)    '事業損失
+                                    CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, kingaku1, kingaku, himoku)    '事業損失
                                 Else
-                                    CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, kingaku1, kingaku2, himoku)    '事業損失
+                                    CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, kingaku1, kingaku2, himoku)    '事業損失
                                 End If
                             Else
                                 If kbn = 1 Then
-                                    CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, kingaku1, kingaku, himoku)
+                                    CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, kingaku1, kingaku, himoku)
                                 Else
-                                    CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, kingaku1, kingaku2, himoku)
+                                    CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, kingaku1, kingaku2, himoku)
                                 End If
                             End If
                         ElseIf MatchingValues(syubetsuNbr.Substring(0, 1), "U", "T") Then
@@ -157,10 +157,10 @@ Partial Public Class PrintConstructionEstimate
                             End If
 
                             If kbn = 1 Then
-                                SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction1, setubiSyubetsu, taiwaKumiawase, volume1, volume2, title, keihi, himoku)
+                                CommonDocumentPrint.SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction1, setubiSyubetsu, taiwaKumiawase, volume1, volume2, title, keihi, himoku)
 
                             Else
-                                SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction2, setubiSyubetsu, taiwaKumiawase, volume1, volume2, title, keihi, himoku)
+                                CommonDocumentPrint.SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction2, setubiSyubetsu, taiwaKumiawase, volume1, volume2, title, keihi, himoku)
                             End If
                         End If
                     ' Select Case takes the first matching branch. When tmpStr is 1, kousyu 1 rows
@@ -206,9 +206,9 @@ Partial Public Class PrintConstructionEstimate
                             'そのまま
                         Case Else
                             If kbn = 1 Then
-                                _reportCommonTemporaryConstruction1("E", i) = LandMarume(_baseParameter.WorkKubun, _reportCommonTemporaryConstruction1("E", i))
+                                _reportCommonTemporaryConstruction1("E", i) = CommonDocumentPrint.LandMarume(_baseParameter.WorkKubun, _reportCommonTemporaryConstruction1("E", i))
                             Else
-                                _reportCommonTemporaryConstruction2("E", i) = LandMarume(_baseParameter.WorkKubun, _reportCommonTemporaryConstruction2("E", i))
+                                _reportCommonTemporaryConstruction2("E", i) = CommonDocumentPrint.LandMarume(_baseParameter.WorkKubun, _reportCommonTemporaryConstruction2("E", i))
                             End If
                     End Select
                 Next
@@ -219,9 +219,9 @@ Partial Public Class PrintConstructionEstimate
                             'そのまま
                         Case Else
                             If kbn = 1 Then
-                                _reportCommonTemporaryConstruction1("F", i) = LandMarume(_baseParameter.WorkKubun, _reportCommonTemporaryConstruction1("F", i))
+                                _reportCommonTemporaryConstruction1("F", i) = CommonDocumentPrint.LandMarume(_baseParameter.WorkKubun, _reportCommonTemporaryConstruction1("F", i))
                             Else
-                                _reportCommonTemporaryConstruction2("F", i) = LandMarume(_baseParameter.WorkKubun, _reportCommonTemporaryConstruction2("F", i))
+                                _reportCommonTemporaryConstruction2("F", i) = CommonDocumentPrint.LandMarume(_baseParameter.WorkKubun, _reportCommonTemporaryConstruction2("F", i))
                             End If
                     End Select
                 Next
@@ -287,13 +287,13 @@ Partial Public Class PrintConstructionEstimate
             Dim constructionCost As Decimal = 0
             Dim cost As Decimal = 0
 
-            MakeReportKasetsuExpensesSaveTable()
+            CommonDocumentPrint.MakeReportKasetsuExpensesSaveTable()
 
             For Each davinciRow As DataRow In data.Rows
                 If davinciRow("KousyuNbr").ToString = CStr(1) Then
                     meisho = davinciRow("Himoku1").ToString
 
-                    For Each key As KeyValuePair(Of String, String) In _himokuList.Items
+                    For Each key As KeyValuePair(Of String, String) In _himokuList.n
                         ' The outsourcing fee name maps to key 8 even when the list holds a
                         ' different text for that key. An unmatched name keeps the previous row's
                         ' category, or the empty string before any match.

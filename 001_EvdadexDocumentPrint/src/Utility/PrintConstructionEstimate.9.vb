@@ -131,7 +131,7 @@ Namespace Utility
         ''' <param name="row">対象行</param>
         ''' <param name="ent"></param>
         ''' <remarks></remarks>
-        Private Overloads Sub EditTekiyoColumn(ByVal row As DataRow, ByRef ent As ConstructionDetailEntity)
+        Private Sub EditTekiyoColumn(ByVal row As DataRow, ByRef ent As ConstructionDetailEntity)
 
             Try
                 Dim tekiyo1 As String = String.Empty

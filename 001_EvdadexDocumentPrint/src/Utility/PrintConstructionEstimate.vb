@@ -8,7 +8,7 @@ Imports Evdadex.Common.Database
 Imports Evdadex.Common.DataOperators
 Imports Evdadex.Common.DocumentPrint
 Imports Evdadex.Common.Entities
-Imports Evdadex.Common.Security
+Imports Evdadex.Systems.Updater.Security
 Imports Evdadex.DocumentPrint.Definition
 Imports Evdadex.DocumentPrint.Entities
 Imports Evdadex.Operation

@@ -516,7 +516,7 @@ Partial Public Class PrintGeneralReport
 
                 Dim dataName As String = String.Empty
                 Select Case dr("DKbn").ToString
-                    Case "M"
+                    Case "K"
                         dataName = "機械"
                     Case "Z"
                         dataName = "材料"

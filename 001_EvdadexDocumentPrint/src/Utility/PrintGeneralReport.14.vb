@@ -24,6 +24,15 @@ Namespace Utility
             Change = 2
         End Enum
 
+        ''' <summary>
+        ''' 工事データ区分（SetTableNameの区分 5:フッター左 4:フッター右、単価表を出す明細の工種番号）
+        ''' </summary>
+        Private NotInheritable Class HeadKojiDataKbn
+            Public Const KjSekou As Integer = 5
+            Public Const Kanryo As Integer = 4
+            Public Const Syokei As String = "6"
+        End Class
+
         Private Function SetFirstOrChange(ent As DocumentPrintEntity) As String
             Dim returnStr As String = String.Empty
             Try

@@ -41,7 +41,7 @@ Partial Public Class PrintGeneralReport
             End If
 
             Dim kasetuKeihiData As New Dic3(Of String, String, Decimal)
-            Dim reportKasetuSaveTable As DataTable = CommonDocumentPrint.MakeReportKasetsuExpensesSaveTable()
+            Dim reportKasetuSaveTable As Dic3(Of String, String, Decimal) = CommonDocumentPrint.MakeReportKasetsuExpensesSaveTable()
             ' Rows are read in table order. A KousyuNbr 1 row selects the column that every
             ' following KousyuNbr 6 row is added to, until the next KousyuNbr 1 row. A KousyuNbr 1
             ' row whose name matches nothing keeps the previous column.
@@ -50,7 +50,7 @@ Partial Public Class PrintGeneralReport
                 If kousyuNo = CStr(1) Then
                     '科目設定
                     Dim kasetuItem = row("Himoku1").ToString()
-                    For Each hm In _himokuList.nameAndNo
+                    For Each hm In _himokuList.n
                         If hm.Value = kasetuItem Then
                             targetKasetuColumn = hm.Key
                             Exit For
@@ -79,7 +79,7 @@ Partial Public Class PrintGeneralReport
 
             ' For each category, column 00 loses columns 08 to 11 here and column 12 in the next
             ' loop. Example: 00=1000, 08 to 11 = 100, 50, 0, 0, and 12=30 gives 850, then 820.
-            For Each hm In _himokuList.nameAndNo
+            For Each hm In _himokuList.n
                 '⑯現場管理費（調整後）の計算(現場管理費のみ計算を逆にする)
                 reportCommonTemporaryConstruction(hm.Key, "00") = reportCommonTemporaryConstruction(hm.Key, "00") -
                                                                   (reportCommonTemporaryConstruction(hm.Key, "08") +
@@ -90,7 +90,7 @@ Partial Public Class PrintGeneralReport
             Next
             Dim itemCount As Decimal = 0
             '一般管理費（調整後／Final）の計算
-            For Each hm In _himokuList.nameAndNo
+            For Each hm In _himokuList.n
                 itemCount = reportCommonTemporaryConstruction(hm.Key, "00") - reportCommonTemporaryConstruction(hm.Key, "12") '⑰の値を取得して
                 reportCommonTemporaryConstruction(hm.Key, "00") = itemCount
             Next

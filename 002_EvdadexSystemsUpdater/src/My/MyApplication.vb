@@ -95,7 +95,7 @@ Namespace My
                 End If
 
                 If _isAuthenticationFlag Then
-                    Dim authentication As New Evdadex.Common.Security.Authenticator
+                    Dim authentication As New Evdadex.Systems.Updater.Security.Authenticator
 
                     Dim flag As Boolean = True
 

@@ -1,6 +1,8 @@
 Imports System.Data.SqlClient
 Imports Tortalix.Standard.Logging
 Imports Tortalix.Standard.Utilities
+Imports Tortalix.Standard.BaseClass.DataOperation
+Imports Tortalix.Standard.Data
 Namespace Security
     Public Class Authenticator
         Public Class LoginEntity
@@ -44,6 +46,10 @@ Namespace Security
                     _userName = value
                 End Set
             End Property
+
+            Public Property ContractId As String = String.Empty
+
+            Public Property LicenseNumber As String = String.Empty
         End Class
         ''' <summary>
         ''' The default value of this enum is 0, which is Ok, so a declared but unassigned result
@@ -76,7 +82,7 @@ Namespace Security
         ''' <param name="accountId"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Friend Function BatchAuthenticate(ByVal accountId As String) As Boolean
+        Public Function BatchAuthenticate(ByVal accountId As String) As Boolean
             Dim result As Boolean = False
             Dim userData As LoginEntity = Nothing
             Try
@@ -88,6 +94,7 @@ Namespace Security
                 result = PerformAuthenticate(accountId, userData)
                 If result Then
                     My.User.CurrentPrincipal = New UserPrincipal(userData)
+                    Evdadex.Common.EvdadexEnvironment.LoginUserId = userData.Account
                 Else
                     ' Clearing the principal on failure keeps a previously signed-in user from
                     ' surviving a failed attempt.
@@ -105,7 +112,7 @@ Namespace Security
         ''' only if a form type is given. A Nothing accountId throws; with no form type and no match
         ''' the result is False.
         ''' </summary>
-        Friend Function Authenticate(ByVal authenticationFormType As Type, Optional ByVal accountId As String = "") As Boolean
+        Public Function Authenticate(ByVal authenticationFormType As Type, Optional ByVal accountId As String = "") As Boolean
             Dim result As Boolean = False
             Dim userData As LoginEntity = Nothing
             Try
@@ -123,6 +130,7 @@ Namespace Security
 
                 If result Then
                     My.User.CurrentPrincipal = New UserPrincipal(userData)
+                    Evdadex.Common.EvdadexEnvironment.LoginUserId = userData.Account
                 Else
                     My.User.CurrentPrincipal = Nothing
                     Logger.WriteError("認証処理で指定されたアカウントが認証できませんでした。")
@@ -141,11 +149,40 @@ Namespace Security
         ''' <remarks></remarks>
         Friend Function GetAccountInformation(ByVal accountId As String, ByRef accountData As LoginEntity) As AuthenticatorResults
             Dim result As AuthenticatorResults = AuthenticatorResults.DataNotFound
+            ' A password is checked only when the caller hands one in (the login screen); the
+            ' start-up lookup by account ID passes Nothing.
+            Dim password As String = If(accountData Is Nothing, Nothing, accountData.Password)
             ' Cleared first so that on any non-Ok result the caller gets Nothing rather than an
             ' entity from an earlier call.
             accountData = Nothing
 
             Dim entity As DataTable = Nothing
+
+            'ユーザーマスタ(ローカル)からアカウントを取得
+            Using dop As New DataOperator("local")
+                With dop.SelectCommand
+                    .CommandType = CommandType.Text
+                    .CommandText = "Select account_id, password, user_name, account_permissions, contract_id, license_number From ma_user Where account_id = ?AccountId"
+                    .Parameters.Clear()
+                    .Parameters.Add(New DatabaseParameter("@AccountId", DbDataType.VarChar) With {.Value = accountId})
+                End With
+                entity = New DataTable
+                dop.Fill(entity)
+            End Using
+
+            If entity.Rows.Count = 0 Then
+                result = AuthenticatorResults.DataNotFound
+            ElseIf password IsNot Nothing AndAlso Not password.Equals(Parse.ToString(entity.Rows(0)("password"), False)) Then
+                result = AuthenticatorResults.PasswordMismatch
+            Else
+                result = AuthenticatorResults.Ok
+                accountData = New LoginEntity With {.Account = Parse.ToString(entity.Rows(0)("account_id"), False),
+                    .Password = Parse.ToString(entity.Rows(0)("password"), False),
+                    .UserName = Parse.ToString(entity.Rows(0)("user_name"), False),
+                    .AccountPermissions = Parse.ToString(entity.Rows(0)("account_permissions"), False),
+                    .ContractId = Parse.ToString(entity.Rows(0)("contract_id"), False),
+                    .LicenseNumber = Parse.ToString(entity.Rows(0)("license_number"), False)}
+            End If
 
             If entity IsNot Nothing Then
                 entity.Dispose()
