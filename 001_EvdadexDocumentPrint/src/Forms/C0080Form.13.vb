@@ -270,9 +270,9 @@ Namespace Forms
                         _JunKojihi(1) = _SumChokohi(1) + _SumKyotuhi(1)
 
                         ' Site-management base: the actual disposal amounts are swapped for the
-                        ' limited one, the row 0–8 exclusion and fixed amounts are added, and the
+                        ' limited one, the row 0–8 exclusions are taken off, the fixed amounts added, and the
                         ' Shunoji pipe half is removed.
-                        _GenbaKanri(1) = _JunKojihi(1) - _SumSyobunhi(1) - bbbHalf + _SyobunKeihi(1) + keijyoGaikaiAll + teigakuKeihiAll - Minkyoutuhi3_
+                        _GenbaKanri(1) = _JunKojihi(1) - _SumSyobunhi(1) - bbbHalf + _SyobunKeihi(1) - keijyoGaikaiAll + teigakuKeihiAll - Minkyoutuhi3_
 
                         '現場管理費率
                         If Genmurouhourikanrihiritsu <> _GenbaKanri(1) Then
@@ -492,7 +492,7 @@ Namespace Forms
                             'Ⅰ.⑱
                             _JunKojihi(1) = _SumChokohi(1) + _SumKyotuhi(1)
 
-                            _GenbaKanri(1) = _JunKojihi(1) - _SumSyobunhi(1) - bbbHalf + _SyobunKeihi(1) + keijyoGaikaiAll + teigakuKeihiAll - Minkyoutuhi3_
+                            _GenbaKanri(1) = _JunKojihi(1) - _SumSyobunhi(1) - bbbHalf + _SyobunKeihi(1) - keijyoGaikaiAll + teigakuKeihiAll - Minkyoutuhi3_
 
                             '現場管理費率
                             If Genmurouhourikanrihiritsu <> _GenbaKanri(1) Then

@@ -427,7 +427,7 @@ Partial Public Class C0080Form
                 _KojiGenka(1) = _JunKojihi(1) + _GenKanri_Ritubun(1)
 
                 '一般管理費等
-                _IpanKanrihi(1) = _KojiGenka(1) - _SumSyobunhi(1) - Min + _SyobunKeihi(1) - sum_IppangaiJyutaku + sum_kyotu_sizai
+                _IpanKanrihi(1) = _KojiGenka(1) - _SumSyobunhi(1) - Min + _SyobunKeihi(1) - sum_IppangaiJyutaku
 
                 '一般管理費等_割合、一般管理費等_率分の計算
                 entity = New DocumentPrintEntity

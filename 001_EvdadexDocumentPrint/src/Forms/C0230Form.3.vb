@@ -577,11 +577,11 @@ Namespace Forms
                     inputerror.Add(Me.CpcIppanTextBoxEx.Name, Me.CheckPriceCorrectionLabelEx.Text, String.Format("{0}は{1}を入力して下さい。", Me.CheckPriceCorrectionLabelEx.Text, "0以上100以下"))
                     Me.CpcIppanTextBoxEx.InputErrorFlag = Tortalix.Standard.Controls.Definition.InputErrorFlags.Error
                 End If
-                If Me.CpcLumpSumTextBoxEx.Text > 100 Then
+                If Me.CpcLumpSumTextBoxEx.Text.Length > 0 AndAlso Me.CpcLumpSumTextBoxEx.Text > 100 Then
                     inputerror.Add(Me.CpcLumpSumTextBoxEx.Name, Me.CheckPriceCorrectionLabelEx.Text, String.Format("{0}は{1}を入力して下さい。", Me.CheckPriceCorrectionLabelEx.Text, "0以上100以下"))
                     Me.CpcLumpSumTextBoxEx.InputErrorFlag = Tortalix.Standard.Controls.Definition.InputErrorFlags.Error
                 End If
-                If Me.CpcEconomyTextBoxEx.Text > 100 Then
+                If Me.CpcEconomyTextBoxEx.Text.Length > 0 AndAlso Me.CpcEconomyTextBoxEx.Text > 100 Then
                     inputerror.Add(Me.CpcEconomyTextBoxEx.Name, Me.CheckPriceCorrectionLabelEx.Text, String.Format("{0}は{1}を入力して下さい。", Me.CheckPriceCorrectionLabelEx.Text, "0以上100以下"))
                     Me.CpcEconomyTextBoxEx.InputErrorFlag = Tortalix.Standard.Controls.Definition.InputErrorFlags.Error
                 End If
