@@ -1,3 +1,5 @@
+Imports Evdadex.Common.Forms
+Imports Evdadex.Systems.Updater.Security
 Imports Xunit
 
 ''' <summary>
@@ -64,6 +66,39 @@ Public Class UpdaterTests
         ' The file on disk is not the cloud's version: the flag is cleared, the version stays.
         Assert.Equal("0.0.0.1", rows.Rows(1)("version"))
         Assert.Equal("0", rows.Rows(1)("version_update_flg"))
+    End Sub
+
+    ''' <summary>Screen mode: an account that the lookup does not find opens the sign-in dialog, and what the person types there decides.</summary>
+    <Theory>
+    <InlineData("pw", True)>
+    <InlineData("bad", False)>
+    Public Sub ScreenSignInFallsBackToTheDialog(password As String, expected As Boolean)
+        Dim messages As New List(Of String)
+        Dim signedIn As Boolean
+        Using timer As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each form As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                           Dim login = TryCast(form, LoginForm)
+                                           If login IsNot Nothing AndAlso login.AccountTextBox.Text = "" Then
+                                               login.AccountTextBox.Text = "u1"
+                                               login.PasswordTextBox.Text = password
+                                               login.BeginInvoke(New Action(AddressOf login.LoginButton.PerformClick))
+                                           ElseIf login Is Nothing AndAlso form.Modal Then
+                                               messages.Add(form.Text)
+                                               form.Close()
+                                           End If
+                                       Next
+                                   End Sub
+            timer.Start()
+            signedIn = New Authenticator().Authenticate(GetType(LoginForm), "nobody")
+        End Using
+
+        Assert.Equal(expected, signedIn)
+        If expected Then
+            Assert.Equal("L01", CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber)
+        Else
+            Assert.Equal({"ログイン"}, messages)
+        End If
     End Sub
 
 End Class

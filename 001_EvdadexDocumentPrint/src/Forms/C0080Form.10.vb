@@ -240,10 +240,10 @@ Partial Public Class C0080Form
             ' 一括計上価格
             Dim itikatuRitu As Decimal = 0
             Dim itikatu_Rituhosei As Decimal = 0
-            ' Without a lump-sum standard no row is printed and itikatu_Rituhosei stays 0, so the
-            ' construction price total is unaffected. The row prints Standard, but the adjustment
+            ' Without a lump-sum total no row is printed and itikatu_Rituhosei stays 0, so the
+            ' construction price total is unaffected. The row prints TotalExpense, and the adjustment
             ' is applied to TotalExpense.
-            If Not (_Expense(9).Standard = 0) Then
+            If Not (_Expense(9).TotalExpense = 0) Then
 
                 CulcBaseKingaku(10, _Expense(9).TotalExpense, itikatuRitu, itikatu_Rituhosei)
 
@@ -252,7 +252,7 @@ Partial Public Class C0080Form
                 cye.Himoku2 = ""
                 cye.Volume = 1
                 cye.Tani = "式"
-                cye.Kingaku = _Expense(9).Standard.ToString("#,##0")
+                cye.Kingaku = _Expense(9).TotalExpense.ToString("#,##0")
                 cye.Hosei = (itikatuRitu * 100).ToString("#0.00") & " %"
                 cye.BaseKingaku = itikatu_Rituhosei
                 SetCyosaDetailData(cye, detailTable)

@@ -249,9 +249,9 @@ Partial Public Class C0080Form
 
             '一括
             Ikkatu_Tatumi_Base = 0
-            ' The lump-sum row appears only when category 9 has a positive Standard. Otherwise
+            ' The lump-sum row appears only when category 9 has a positive total. Otherwise
             ' Ikkatu_Tatumi_Base stays 0 and adds nothing to the construction price.
-            If _Expense(9).Standard > 0 Then
+            If _Expense(9).TotalExpense > 0 Then
 
                 Call CulcBaseKingaku(10, _Expense(9).TotalExpense, IkkatuHosei_Min, Ikkatu_Tatumi_Base)
 

@@ -260,7 +260,7 @@ Partial Public Class C0080Form
                 End If
 
                 '************************現場管理費
-                _GenbaKanri(pNumber) = _JunKojihi(pNumber) - _SumSyobunhi(pNumber) - d_kasan(pNumber) + _SyobunKeihi(pNumber) + kasansum - genbahi - kojikakakusub
+                _GenbaKanri(pNumber) = _JunKojihi(pNumber) - _SumSyobunhi(pNumber) - d_kasan(pNumber) + _SyobunKeihi(pNumber) - kasansum + genbahi - kojikakakusub
 
                 ' *********************************
                 ' * '現場管理費（率）

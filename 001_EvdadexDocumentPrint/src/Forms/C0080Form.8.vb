@@ -436,8 +436,7 @@ Partial Public Class C0080Form
             WentityDetail.Tekiyo = ""
             SetMitumoriDetailData(WentityDetail, prmDt)
 
-            ' The test is on Standard, but the amount printed is TotalExpense.
-            If _Expense(9).Standard > 0 Then
+            If _Expense(9).TotalExpense > 0 Then
                 WentityDetail.Indent = 0
                 WentityDetail.Himoku1 = "一括計上価格"
                 WentityDetail.Himoku2 = ""

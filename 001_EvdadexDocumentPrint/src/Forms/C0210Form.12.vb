@@ -376,7 +376,7 @@ Namespace Forms
                             If dt_Img.Rows(i).Item(1) = 0 Then
                                 oyaRowCount = i
                                 kojiKei = 0
-                                For j As Integer = i To dt_Img.Rows.Count - 1
+                                For j As Integer = i + 1 To dt_Img.Rows.Count - 1
                                     If dt_Img.Rows(j).Item(1) = 1 Then
                                         wk = dt_Img.Rows(j).Item(3)
                                         kojiKei += wk
@@ -387,9 +387,6 @@ Namespace Forms
                                 Next
                                 kpkKei += kojiKei
                                 kotaiPriKei += kojiKei
-                                ' Leaving the loop here also skips the numbering below for this
-                                ' row and every row after it.
-                                Exit For
                             End If
 
                     End Select

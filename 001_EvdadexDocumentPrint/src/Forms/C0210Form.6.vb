@@ -254,15 +254,12 @@ Namespace Forms
                     Throw ex
                 End Try
             End Using
-            ' The grid is bound only when rows exist. An empty result leaves the earlier list on
-            ' screen.
+            ' An empty result is bound too, so the list no longer shows a deleted estimate.
             If ret IsNot Nothing Then
-                If ret.Rows.Count > 0 Then
                     '内訳書一覧
                     '工事データグリッドに表示
                     Me.KojiDataGridViewEx.DataSource = ret
 
-                End If
             End If
 
         End Sub

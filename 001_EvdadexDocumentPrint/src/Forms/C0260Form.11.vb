@@ -119,8 +119,8 @@ Partial Public Class C0260Form
                 dr("AreaHosei5") = _workExpensesBasic.Item("05").TikuHoseiName
                 dr("ImageUp5") = _workExpensesBasic.Item("05").ImageUpName
             Else
-                dr("Title") = "合 併 工 事 積 算 書"
-                dr("Tousyo") = "(当 初)"
+                dr("Title") = "点 在 積 算 書（一般管理費のみ合算）"
+                dr("Tousyo") = If(FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.first, "(当 初)", String.Format("第{0}回変更", StrConv(KaisuTextBoxEx.Text, VbStrConv.Wide))) ' 1頁目と同じ表題・当初/変更
                 dr("KojiNo") = "'" & _workExpensesBasic.Item("00").ConstructionNumber
                 dr("KojiName") = _workExpensesBasic.Item("00").KojiName
                 dr("KojiBasho") = _workExpensesBasic.Item("00").KojiPlace

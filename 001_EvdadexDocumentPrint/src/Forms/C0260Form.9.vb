@@ -543,8 +543,7 @@ Namespace Forms
                                 If tableDetails.Rows.Count > 0 Then
                                     For Each detailRow As DataRow In tableDetails.Rows
                                         Dim indent As Integer = Parse.ToInteger(detailRow("Indent"))
-                                        Dim roundCode As Integer = Parse.ToInteger(detailRow("RoundCode"))
-                                        If indent = 6 AndAlso roundCode = 3 Then
+                                        If indent = 6 AndAlso Parse.ToInteger(detailRow("RoundCode")) = 3 Then ' 県内訳の表(KU_DETAILS)にRoundCode列はない: Indent 6の行だけ読む
                                             ' 単価が表示されないようにする。
                                             detailRow("Tanka1") = String.Empty
                                             detailRow("Tanka2") = String.Empty

@@ -320,10 +320,12 @@ Namespace Forms
         ''' </summary>
         Private Sub SetDisplayHeaderToWork()
             Try
+                ' 画面にない項目（工種・年度・単価適用日など）は工事データから（C0290 と同じ）
+                _workExpensesBasic = SetConstructionBaseInformation(construction)
                 _workExpensesBasic.ConstructionNumber = KojiNbrLabelEx1.Text
+                _workExpensesBasic.FirstOrChange = TosyoHenkoComboBoxEx.SelectedValue
                 _workExpensesBasic.KojiName = KojiNameTextBoxEx.Text
                 _workExpensesBasic.KojiPlace = KojiGenbaTextBoxEx.Text
-                _workExpensesBasic.TanTekYmd = EffectDateLabelEx1.Text
                 _workExpensesBasic.ShohiZei = SyohiZeiTextBoxEx.Text
                 _workExpensesBasic.OrderOrgan = HatKikanComboBoxEx.SelectedValue
                 _workExpensesBasic.BeforPayRate = MaeKinRituTextBoxEx.Text

@@ -32,8 +32,8 @@ Namespace Forms
         Private Function GetCodeMasterDataList(ByRef dop As CodeDataMasterDataOperator, ByVal codeId As String,
                                                Optional codekey As String = Nothing) As DataTable
             Dim dt As DataTable = Nothing
-            ' Only CodeId is set on the entity used for the lookup.
-            Dim ety As New CodeDataEntity With {.CodeId = codeId}
+            ' コードkey(任意)も検索条件にする
+            Dim ety As New CodeDataEntity With {.CodeId = codeId, .CodeKey = codekey}
             Try
                 dt = dop.GetCodeDataMasterData(ety)
 
@@ -481,12 +481,12 @@ Namespace Forms
                         _rakusatuRate1 = CDbl(data.Rows(0).Item("rakusatu_kingaku1")) / CDbl(data.Rows(0).Item("yotei_kingaku1"))
                         _rakusatuRate = _rakusatuRate1
                         ' 直近の落札率4桁表示にする
-                        If _rakusatuRate1.ToString().Length - InStr(_rakusatuRate1.ToString(), ".") > FontSize Then
-                            ' Cuts the rate to FontSize digits after the point without rounding.
+                        If _rakusatuRate1.ToString().Length - InStr(_rakusatuRate1.ToString(), ".") > 4 Then
+                            ' Cuts the rate to 4 digits after the point without rounding.
                             ' InStr gives the 1-based position of the point, so the kept length is
-                            ' that position plus FontSize. With FontSize 4, "0.912345" has the
+                            ' that position plus 4: "0.912345" has the
                             ' point at 2, so 6 characters are kept and it becomes "0.9123".
-                            TyokkinRakusatuRitTextBoxEx.Text = CStr(_rakusatuRate1).Substring(0, FontSize + InStr(_rakusatuRate1.ToString(), "."))
+                            TyokkinRakusatuRitTextBoxEx.Text = CStr(_rakusatuRate1).Substring(0, 4 + InStr(_rakusatuRate1.ToString(), "."))
                         Else
                             TyokkinRakusatuRitTextBoxEx.Text = CStr(_rakusatuRate1)
                         End If

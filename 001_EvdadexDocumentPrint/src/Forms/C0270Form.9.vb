@@ -587,7 +587,7 @@ Partial Public Class C0270Form
                 inputerror.Add(TyokkinRakusatuRitTextBoxEx.Name, TyokkinRakusatuRituLabelEx.Text, _
                                String.Format("{0}は{1}を入力して下さい。", "落札率", "0.6以上1.0以下"))
 
-                TousyoRakusatuRitsuTextBoxEx.InputErrorFlag = InputErrorFlags.Display
+                TyokkinRakusatuRitTextBoxEx.InputErrorFlag = InputErrorFlags.Display
 
             End If
 

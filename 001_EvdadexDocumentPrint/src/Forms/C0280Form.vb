@@ -767,7 +767,8 @@ Namespace Forms
                 _ent.KadouKbn4 = CType(packsekoDetailData("kadou_kbn4").ToString(), Integer)
                 _ent.Tanka = CType(packsekoDetailData("tanka").ToString(), Double)
                 _ent.Kingaku = CType(packsekoDetailData("kingaku").ToString(), Decimal)
-                _ent.Tanka2 = 0.0
+                ' 内訳明細の単価は一つだけなので、変更工事（単価２を使う）でも同じ単価にする（0 では金額が 0 になる）
+                _ent.Tanka2 = _ent.Tanka
                 _ent.Kingaku2 = New Decimal(0)
                 _ent.Bikou1 = packsekoDetailData("bikou1").ToString()
                 _ent.Bikou2 = packsekoDetailData("bikou2").ToString()
@@ -1843,6 +1844,8 @@ Namespace Forms
 
                     Me._reportData.Tables.Add(MakeHeaderDataMain(rowHead("DKbn").ToString()))
                     Dim tableCount As Integer = 1
+                    ' 区分ごとに前行のキーを戻す（前の区分の最終行と同じコードの先頭行を飛ばさない）
+                    commonCodeK = String.Empty
                     sortNoK = String.Format("{0}_DETAILS", rowHead("DKbn"))
                     Dim dt As DataTable = _tempData.Tables(TempDetail).Clone
                     dt.TableName = sortNoK
@@ -1898,7 +1901,8 @@ Namespace Forms
                             End If
                             dr("Tekiyo1") = tekiyo1
 
-                            Dim filter As String = "CommonCode = '" & rowCommon("CommonCode").ToString() & "' and "
+                            ' 同じコードでも区分（機械・材料・労務・支給品）が違う行は合算しない
+                            Dim filter As String = "DKbn = '" & rowCommon("DKbn").ToString() & "' and CommonCode = '" & rowCommon("CommonCode").ToString() & "' and "
                             If Parse.ToString(rowCommon("DKbn"), False).Trim.Equals("K") Then
                                 filter &= "Roumu = '" & rowCommon("Roumu").ToString() & "' and KadouKbn1 = '" & rowCommon("KadouKbn1").ToString() & "' and KadouKbn2 = '" & rowCommon("KadouKbn2").ToString() & "' and KadouKbn3 = '" & rowCommon("KadouKbn3").ToString() & "' and KadouKbn4 = '" & rowCommon("KadouKbn4").ToString() & "' and TeikyomotoCode = '" & rowCommon("TeikyomotoCode").ToString() & "' "
                             Else

@@ -254,7 +254,7 @@ Partial Public Class C0290Form
             JigyoSikyuTextBoxEx.Text = _dispExpensesCommonT2("00", "29").ToString("#,0") '実動原価（上記に対する消費税）
             OtherSummaryTextBoxEx.Text = _dispExpensesCommonT2("00", "40").ToString("#,0") 'その他（前払い）
             OtherShobunHiTextBoxEx.Text = _dispExpensesCommonT2("00", "42").ToString("#,0") 'その他（処分費）
-            OtherGenbaKanriHiTextBoxEx.Text = _dispExpensesCommonT2("00", "44").ToString("#,0") 'その他（現場管理費）
+            OtherGenbaKanriHiTextBoxEx.Text = _dispExpensesCommonT2("00", "53").ToString("#,0") 'その他（現場管理費） 書込みキー "53"（グリッド21行と同じ）
             OtherKeihiGaiTextBoxEx.Text = _dispExpensesCommonT2("00", "45").ToString("#,0") 'その他（計上）
             OtherShikyuHinHiTextBoxEx.Text = _dispExpensesCommonT2("00", "49").ToString("#,0") 'その他（支給品費）
             OtherIkkatuKeijyoTextBoxEx.Text = _dispExpensesCommonT2("00", "14").ToString("#,0") 'その他（一括計上）

@@ -37,7 +37,7 @@ Partial Public Class C0290Form
                 ' The header assignments below address rows 0 to 24, so at least ListRowNumber
                 ' rows must exist. Rows.Add appends, so calling this on a grid that already has
                 ' rows adds 25 more.
-                .Rows.Add(Me.ListRowNumber)
+                If .Rows.Count < Me.ListRowNumber Then .Rows.Add(Me.ListRowNumber)
                 ' 行のヘッダーに項目設定
                 .Rows(0).HeaderCell.Value = "地区名"
                 ' 変更行追加対応
@@ -111,7 +111,7 @@ Partial Public Class C0290Form
                 'コードマスタ入力項目用
                 'コンボボックス設定
                 Using codeData As New CodeDataMasterDataOperator(DatabaseConnectionName)
-                    SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.SettingComponents, codeData, workItemName)
+                    SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.ImageUp, codeData, workItemName)
                 End Using
             End If
             '--追加 2023改良　2024/8/16   End
@@ -181,7 +181,7 @@ Partial Public Class C0290Form
                 'コードマスタ入力項目用
                 'コンボボックス設定
                 Using codeData As New CodeDataMasterDataOperator(DatabaseConnectionName)
-                    SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.SettingComponents, codeData, workItemName)
+                    SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.ImageUp, codeData, workItemName)
                 End Using
             End If
             '--追加 2023改良　2024/8/16   End
@@ -590,17 +590,17 @@ Partial Public Class C0290Form
             'コンボボックス設定
             Using codeData As New CodeDataMasterDataOperator(DatabaseConnectionName)
                 '会社名
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.CorpName, codeData, nowDateTime)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Tousyo, codeData, nowDateTime)
                 '設計区分
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.UnitPriceKubun, codeData, nowDateTime)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.KingakuDispPlace, codeData, nowDateTime)
                 '見取比
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.ResidenceRate, codeData, nowDateTime)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Hattyu, codeData, nowDateTime)
                 '官積区分
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.PartsKbn, codeData, nowDateTime)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.RecoveryMethod, codeData, nowDateTime)
                 'グリーン価格適用
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.GreenPriceAppKbn, codeData, nowDateTime)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Title, codeData, nowDateTime)
                 '歩掛適用
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.BuchakuApp, codeData, nowDateTime)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Honorific, codeData, nowDateTime)
 
                 '宛名１
                 SetComboAtena("0")
@@ -608,9 +608,9 @@ Partial Public Class C0290Form
                 SetComboAtena("1")
 
                 '機関名
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.AgencyKbn, codeData, nowDateTime)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.DayOffTou, codeData, nowDateTime)
                 '発注機関区分
-                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.HatKikanKbn, codeData, nowDateTime)
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.DayOffHen, codeData, nowDateTime)
             End Using
             ' _comboChangeFlg is raised only after every list, including this one, is filled.
             SetHasuCombo()

@@ -258,7 +258,9 @@ Partial Public Class C0290Form
             listItems.Add(New ComboBoxEx.ComboListItem(1, "イメージアップ有"))
 
             Dim dt As New DataTable
-            dt.Rows.Add(listItems.ToArray)
+            ' 列のない表には行を追加できないため、code_key/name1 の列を作って一行ずつ追加する
+            dt.Columns.Add("code_key") : dt.Columns.Add("name1")
+            For Each item In listItems : dt.Rows.Add(CStr(item.Value), item.Text) : Next
 
             For i = 0 To 9
                 Dim uCell As New DataGridViewComboBoxCell

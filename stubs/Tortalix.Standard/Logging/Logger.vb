@@ -12,7 +12,7 @@ Namespace Tortalix.Standard.Logging
         Private ReadOnly _lock As New Object
 
         ''' <summary>ログファイルを置くフォルダ (実行ファイルのフォルダの logs).</summary>
-        Public ReadOnly Property LogDirectory As String
+        Private ReadOnly Property LogDirectory As String
             Get
                 Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "logs")
             End Get
