@@ -64,25 +64,4 @@ Public Module TestEnvironment
         End Using
     End Function
 
-    ''' <summary>
-    ''' While a screen's job runs in the test, answers every modal dialog it opens (message boxes,
-    ''' error screens) by closing it, and keeps the captions and texts shown.
-    ''' </summary>
-    Public Function AnswerDialogs(action As Action) As List(Of String)
-        Dim shown As New List(Of String)
-        Using timer As New Windows.Forms.Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each form As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                                           If form.Modal Then
-                                               shown.Add(form.Text & ": " & String.Join(" ", form.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
-                                               form.Close()
-                                           End If
-                                       Next
-                                   End Sub
-            timer.Start()
-            action()
-        End Using
-        Return shown
-    End Function
-
 End Module

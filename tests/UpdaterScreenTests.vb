@@ -25,15 +25,15 @@ Public Class UpdaterScreenTests
 
     ''' <summary>Opens the screen as the program does and presses 実行; returns the lines it showed.</summary>
     Private Shared Function PressExecute() As String()
-        Dim form As Z0050Form = CType(TransferForms.InitialzieMainForm(GetType(Z0050Form), "0050"), Z0050Form)
-        Try
-            form.Show()
-            Dim dialogs = AnswerDialogs(Sub() form.ExecuteButton.PerformClick())
-            Assert.Empty(dialogs)
-            Return form.LogListBox.Items.Cast(Of String)().ToArray()
-        Finally
-            form.Dispose()
-        End Try
+        Dim log As String() = Nothing
+        Dim dialogs = WithScreens(Sub()
+                                      Dim form As Z0050Form = CType(TransferForms.InitialzieMainForm(GetType(Z0050Form), "0050"), Z0050Form)
+                                      form.Show()
+                                      form.ExecuteButton.PerformClick()
+                                      log = form.LogListBox.Items.Cast(Of String)().ToArray()
+                                  End Sub)
+        Assert.Empty(dialogs)
+        Return log
     End Function
 
     <Fact>

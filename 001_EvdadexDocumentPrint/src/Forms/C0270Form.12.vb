@@ -336,6 +336,8 @@ Namespace Forms
                             Case DisplayItemNo.JigyoGenIppanGai
                                 dispName = "現場・一般対象外"
                             Case DisplayItemNo.JigyoKeihiGai
+                                dispName = "経費対象外"
+                            Case DisplayItemNo.JigyoSikyuHinHi
                                 dispName = "支給品又は無償貸与機械"
                             Case DisplayItemNo.Other
                                 dispName = "運搬～営繕費"
