@@ -1948,7 +1948,7 @@ Namespace Forms
                     Dim strDKbn As String = String.Empty
                     Select Case rowHead("DKbn").ToString()
 
-                        Case "M"
+                        Case "M", "K" ' 機械は区分 "K" で集計される
                             strDKbn = "機械"
 
                         Case "Z"

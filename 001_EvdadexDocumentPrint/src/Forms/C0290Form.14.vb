@@ -1018,6 +1018,8 @@ Namespace Forms
                 ' dicIppanHihoken("00"), and once from GenPanKanriCostT1 into dicKosuT1("00").
                 dicIppanHihoken("00") = CommonDocumentPrint.GetHosyohi(_workExpensesBasic("00"), GenPanKanriCost, KosuRate, HosyoText, DatabaseConnectionName)
                 dicKosuT1("00") = CommonDocumentPrint.GetHosyohi(_workExpensesBasic("00"), GenPanKanriCostT1, KosuRateT1, HosyoTextT1, DatabaseConnectionName)
+                ' 契約保証費の名称・率（印刷する dicHosyohi/dicKosu に入れる）
+                dicHosyohi("00") = HosyoTextT1 : dicKosu("00") = KosuRateT1
 
                 '一般管理費等計算
                 _workExpensesBasic("00").FirstOrChange = CStr(1)
