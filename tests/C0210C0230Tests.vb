@@ -177,9 +177,13 @@ Public Class C0210C0230Tests
                                   Choose(screen, 2, screen.DeleteRowToolStripMenuItem)
                                   screen.KojiNameTextBoxEx.Text = "保存工事"
                                   screen.SaveButton.PerformClick()
+                                  screen.KojiNameTextBoxEx.Text = "二つ目"
                                   screen.SaveButton.PerformClick()
                                   Dim list = screen.KojiDataGridViewEx
                                   Assert.Equal({"00005", "00006", "00007"}, Numbers(list))
+                                  Assert.Equal({"保存工事", "二つ目"}, Query("local", "Select KoujiName From pr_kouji_h Where KoujiNbr In ('00006', '00007') Order By KoujiNbr").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+                                  Assert.Equal({"1: 直接工事費:1000000", "2:  道路改良:1000000", "1: 仮設工:200000", "2:  仮囲い:200000"},
+                                               Query("local", "Select ""Level"", Koshu, Kingaku From pr_uchiwakeT Where KoujiNbr = '00006' Order By Nbr").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & r(2)).ToArray())
 
                                   DoubleClick(list, 0, 1)
                                   screen.DelButton.PerformClick()
@@ -189,9 +193,6 @@ Public Class C0210C0230Tests
 
         Assert.Equal(2, messages.Where(Function(m) m.EndsWith("工事を保存します。")).Count())
         Assert.Single(messages, Function(m) m.EndsWith("工事を削除します。"))
-        Assert.Equal("保存工事", Query("local", "Select KoujiName From pr_kouji_h Where KoujiNbr = '00007'").Rows(0)(0))
-        Assert.Equal({"1: 直接工事費:1000000", "2:  道路改良:1000000", "1: 仮設工:200000", "2:  仮囲い:200000"},
-                     Query("local", "Select ""Level"", Koshu, Kingaku From pr_uchiwakeT Where KoujiNbr = '00007' Order By Nbr").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & r(2)).ToArray())
         Assert.Equal(0L, Query("local", "Select Count(*) From pr_kouji_h Where KoujiNbr = '00006'").Rows(0)(0))
         Assert.Equal(0L, Query("local", "Select Count(*) From pr_uchiwakeT Where KoujiNbr = '00006'").Rows(0)(0))
     End Sub
@@ -207,6 +208,8 @@ Public Class C0210C0230Tests
 
         Dim messages = WithOk(Sub()
                                   Dim screen = OpenC0210()
+                                  ' Typed in, as a person does: no item of the list chosen.
+                                  screen.Atena0ComboBoxEx.SelectedIndex = -1
                                   screen.Atena0ComboBoxEx.Text = "港区長"
                                   screen.DateTimePickerEx1.Value = New Date(2024, 5, 1)
                                   screen.PrintButton.PerformClick()

@@ -6,6 +6,14 @@ Imports Evdadex.DocumentPrint.Forms
 Imports Evdadex.Systems.Updater.Security
 Imports Tortalix.Standard.Utilities
 
+''' <summary>
+''' C0240 (合併積算) and C0260 (点在見積書（一般管理費のみ合算）) as C0190 opens them, with 工事選択
+''' (C0250) answered as a person does: K001 (ReportTestData.MakeConstruction) in area 1 and K002 in
+''' area 2. The data are moved to contract 1, as C0250's list binds the contract as a number.
+''' K001: 直接工事費 1,000,000, 共通仮設費 積上げ 1,000,000. K002: 直接工事費 2,000,000 (表層工 400 m2
+''' at 5,000), 積上げ 500,000. 共通仮設費率 12 % up to 1,500,000 and 8 % above 1,800,000 of its base;
+''' 現場管理費 20 %, 一般管理費 5 %, 契約保証費 0.1 %, 消費税 8 %.
+''' </summary>
 Public Class C0240C0260Tests
 
     Public Sub New()
@@ -14,13 +22,17 @@ Public Class C0240C0260Tests
             Execute("local", "Update " & table & " Set contract_id = '1'")
         Next
         Execute("local", "Insert Into kj_kouji_h_edit (contract_id, work_kbn, type_nbr, kouji_nbr, kouji_kbn, hatyu, kouji_name, kouji_basyo, kurai, kousyu, keihi_ritsu, tiku_hosei, image_up, jiki_hosei, takasa, kaijyo_hosei, maebarai, hosyou, tiku_code, tan_tek_ymd, tan_tek_ymd2, sakusei, shohi_zei, shukyu_flag, shukyu_flag2, ict_flag, ict_flag2, yotei_kingaku1, rakusatu_kingaku1, productivity_years, costs_years, machine_years, prefectures_code)
-            Select contract_id, work_kbn, type_nbr, 'K002', kouji_kbn, hatyu, '県道舗装工事', '東京都港区', kurai, kousyu, keihi_ritsu, tiku_hosei, image_up, jiki_hosei, takasa, kaijyo_hosei, maebarai, hosyou, tiku_code, tan_tek_ymd, tan_tek_ymd2, '2024/05/01', shohi_zei, shukyu_flag, shukyu_flag2, ict_flag, ict_flag2, yotei_kingaku1, rakusatu_kingaku1, productivity_years, costs_years, machine_years, prefectures_code From kj_kouji_h_edit Where kouji_nbr = 'K001'")
+            Select contract_id, work_kbn, type_nbr, 'K002', kouji_kbn, hatyu, '県道舗装工事', '東京都港区', kurai, kousyu, keihi_ritsu, tiku_hosei, image_up, jiki_hosei, takasa, kaijyo_hosei, maebarai, hosyou, tiku_code, tan_tek_ymd, tan_tek_ymd2, sakusei, shohi_zei, shukyu_flag, shukyu_flag2, ict_flag, ict_flag2, yotei_kingaku1, rakusatu_kingaku1, productivity_years, costs_years, machine_years, prefectures_code
+            From kj_kouji_h_edit Where kouji_nbr = 'K001'")
         For Each table As String In {"kj_uchiwake_d_edit", "kj_uchiwake_k_edit"}
+            Dim direct As Boolean = table = "kj_uchiwake_d_edit"
             Execute("local", "Insert Into " & table & " (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
-                ('1', '1', '01', 'K002', 1, 1, '', @p0, '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, @p1, 0, @p1, '0', ''),
-                ('1', '1', '01', 'K002', 2, 2, '', @p2, '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, @p1, 0, @p1, '0', '')",
-                If(table = "kj_uchiwake_d_edit", "直接工事費", "運搬費"), If(table = "kj_uchiwake_d_edit", 2000000, 500000), If(table = "kj_uchiwake_d_edit", "舗装", "運搬"))
+                ('1', '1', '01', 'K002', 1, 1, '', @p0, '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, @p2, 0, @p2, '0', ''),
+                ('1', '1', '01', 'K002', 2, 2, '', @p1, '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, @p2, 0, @p2, '0', ''),
+                ('1', '1', '01', 'K002', 3, 6, 'M001', '表層工', '密粒度', @p3, @p3, 'M2', 'm2', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 5000, @p2, 5000, @p2, '0', '')",
+                If(direct, "直接工事費", "運搬費"), If(direct, "舗装", "運搬"), If(direct, 2000000, 500000), If(direct, 400, 100))
         Next
+        Execute("local", "Update ma_expens_rate Set smallest_target_money = 1500000, maximum_value = 12, biggest_target_money = 1800000, mimium_value = 8 Where identity_id = '1'")
         Execute("local", "Insert Into ma_code_data (user_code, user_code_eda, code_id, code_key, apply_date_start, apply_date_end, name1, item1) Values
             ('000000000', '00', 'ZZA01008', '1', '1900/01/01', '9999/12/31', '当初', ''),
             ('000000000', '00', 'ZZA01008', '2', '1900/01/01', '9999/12/31', '変更', ''),
@@ -33,175 +45,269 @@ Public Class C0240C0260Tests
         Execute("local", "Insert Into pr_atena (AtenaKbn, AtenaNbr, AtenaName) Values ('0', '1', '東京都知事'), ('1', '1', '千代田区長')")
     End Sub
 
+#Region "C0240 の画面"
+
     <Fact>
-    Public Sub Explore()
-        Dim log As New List(Of String)
+    Public Sub C0240OpensWithTheConstructionAndEveryListFilled()
         Dim messages = Run(Sub()
-                               Dim screen = Open(Of C0240Form)()
-                               log.Add("Text=" & screen.Text)
-                               For Each c As Control In All(screen)
-                                   If TypeOf c Is ComboBox Then log.Add(c.Name & " items=" & CType(c, ComboBox).Items.Count & " text=" & c.Text)
-                               Next
-                               Answer({"K001", "K002"})
-                               screen.KojiSelectButton.PerformClick()
-                               For i = 0 To screen.KoukuDataGridViewEx.Rows.Count - 1
-                                   Dim r = screen.KoukuDataGridViewEx.Rows(i)
-                                   log.Add(i & " " & CStr(r.HeaderCell.Value) & ": " & String.Join(" | ", Enumerable.Range(0, 3).Select(Function(j) CStr(r.Cells(j).FormattedValue))))
-                               Next
-                               For Each c As Control In All(screen)
-                                   If TypeOf c Is TextBox Then log.Add(c.Name & "=" & c.Text)
-                               Next
-                               log.Add("Label=" & screen.KojiNbrLabelEx2.Text)
+                               Dim screen = CType(Open("C0240"), C0240Form)
+                               Assert.Equal("Evdadex - [ 一般土木 ] 合併積算", screen.Text)
+                               Assert.Equal({"市道改良工事", "東京都千代田区", "8", "東京建設株式会社"},
+                                            {screen.KojiNameTextBoxEx.Text, screen.KojiPlaceTextBoxEx.Text, screen.ConsumptionTaxTextBoxEx.Text, screen.TraderNameTextBoxEx.Text})
+                               ' Each list from its code master rows, the construction's own value chosen.
+                               Assert.Equal({"当初", "国土交通省", "建退共", "代表取締役", "殿", "対象外", "対象外", "円"},
+                                            {screen.FirstOrChangeComboBoxEx.Text, screen.HatKikanComboBoxEx.Text, screen.HosyoComboBoxEx.Text, screen.DaihyoKatagakiComboBoxEx.Text,
+                                             screen.KeisyoComboBoxEx.Text, screen.DayOffTouComboBoxEx.Text, screen.DayOffHenComboBoxEx.Text, screen.DispKuraiComboBoxEx.Text})
+                               Assert.Equal(2, screen.HatKikanComboBoxEx.Items.Count)
+                               Assert.Contains("東京都知事", Items(screen.Atena0ComboBoxEx))
+                               Assert.Contains("千代田区長", Items(screen.Atena1ComboBoxEx))
+                               Assert.Equal({"97", "90", "90", "68"}, {screen.CpcChokuTextBoxEx.Text, screen.CpcKasetuTextBoxEx.Text, screen.CpcGenbaTextBoxEx.Text, screen.CpcIppanTextBoxEx.Text})
                            End Sub)
-        log.AddRange(messages.Select(Function(m) "MSG " & m))
-        File.WriteAllLines("/tmp/c0240dump.txt", log)
+        Assert.Empty(messages)
     End Sub
 
     <Fact>
-    Public Sub ExplorePrints()
-        Dim log As New List(Of String)
+    Public Sub C0240SelectionFillsEachAreasColumnAndTheMergedTotals()
         Dim messages = Run(Sub()
-                               Dim screen = Open(Of C0240Form)()
-                               Answer({"K001", "K002"})
+                               Dim screen = CType(Open("C0240"), C0240Form)
+                               Answer("K001", "K002")
                                screen.KojiSelectButton.PerformClick()
-                               screen.StandardPrintButton.PerformClick()
-                               screen.StandardPriceButton.PerformClick()
-                               screen.UchiwakeCButton.PerformClick()
-                               screen.UchiwakePButton.PerformClick()
+                               Dim grid = screen.KoukuDataGridViewEx
+                               Assert.Equal("K001,K002", screen.KojiNbrLabelEx2.Text)
+                               Assert.Equal({"東京地区", "東京地区", ""}, Enumerable.Range(0, 3).Select(Function(j) CStr(grid.Rows(0).Cells(j).Value)))
+                               Assert.Equal({1000000D, 2000000D, 0D}, Column(grid, 4))      ' 全体直工費: each area's own rows
+                               Assert.Equal({1000000D, 500000D, 0D}, Column(grid, 19))     ' 運搬費～現場環境改善費計 (積上げ)
+                               Assert.Equal("3,000,000", screen.ChokuKouHiTextBoxEx.Text)
+                               Assert.Equal("1,500,000", screen.OtherSummaryTextBoxEx.Text)
+
+                               ' 閉じる: nothing chosen, the screen back to its defaults.
+                               AnswerThenClose("K002")
+                               screen.KojiSelectButton.PerformClick()
+                               Assert.Equal("999", screen.KojiNbrLabelEx2.Text)
+                               Assert.Equal({0D, 0D, 0D}, Column(grid, 4))
+                               Assert.Equal(25, grid.Rows.Count)
                            End Sub)
-        log.AddRange(messages.Select(Function(m) "MSG " & m))
-        For Each f In Directory.GetFiles(Path.Combine(BinDirectory, "Output"), "*.xlsx", SearchOption.AllDirectories)
-            log.Add("FILE " & f)
-            Using book As New XLWorkbook(f)
-                For Each sh In book.Worksheets
-                    log.Add(" SHEET " & sh.Name)
-                    For Each c In sh.CellsUsed()
-                        If Not c.IsEmpty() Then log.Add("  " & c.Address.ColumnLetter & c.Address.RowNumber & "=" & c.GetString())
-                    Next
-                Next
-            End Using
-        Next
-        File.WriteAllLines("/tmp/c0240prints.txt", log)
+        Assert.Empty(messages)
     End Sub
 
     <Fact>
-    Public Sub ExploreControls()
-        Dim log As New List(Of String)
+    Public Sub C0240EditsRecalculateAndSwitchAsTheControlsSay()
         Dim messages = Run(Sub()
-                               Dim screen = Open(Of C0240Form)()
-                               For Each c As Control In All(screen)
-                                   If TypeOf c Is TextBox OrElse TypeOf c Is Label Then log.Add("OPEN " & c.Name & "=" & c.Text)
-                               Next
-                               Answer({"K001", "K002"})
+                               Dim screen = CType(Open("C0240"), C0240Form)
+                               Answer("K001", "K002")
                                screen.KojiSelectButton.PerformClick()
+
                                screen.KoukuDataGridViewEx.Rows(4).Cells(1).Value = 2500000
-                               log.Add("EDIT choku=" & screen.ChokuKouHiTextBoxEx.Text & " g40=" & screen.OtherSummaryTextBoxEx.Text)
+                               Assert.Equal("3,500,000", screen.ChokuKouHiTextBoxEx.Text)
                                screen.KoukuDataGridViewEx.Rows(19).Cells(0).Value = 700000
-                               log.Add("EDIT2 choku=" & screen.ChokuKouHiTextBoxEx.Text & " g40=" & screen.OtherSummaryTextBoxEx.Text)
+                               Assert.Equal("1,200,000", screen.OtherSummaryTextBoxEx.Text)
+
+                               ' 発注機関 04: 一括計上価格 and 一般管理費等 75; 01: 業務委託料 and 68.
                                screen.HatKikanComboBoxEx.SelectedValue = "04"
-                               log.Add("HAT04 " & screen.OtherIkkatuKeijyoLabelEx.Text & " " & screen.CpcGItakuLabelEx.Text & " " & screen.CpcIppanTextBoxEx.Text & " " & CStr(screen.KoukuDataGridViewEx.Rows(24).HeaderCell.Value))
+                               Assert.Equal({"一括計上価格", "一括計上価格", "75"}, {screen.OtherIkkatuKeijyoLabelEx.Text, CStr(screen.KoukuDataGridViewEx.Rows(24).HeaderCell.Value), screen.CpcIppanTextBoxEx.Text})
                                screen.HatKikanComboBoxEx.SelectedValue = "01"
-                               log.Add("HAT01 " & screen.OtherIkkatuKeijyoLabelEx.Text & " " & screen.CpcGItakuLabelEx.Text & " " & screen.CpcIppanTextBoxEx.Text & " " & CStr(screen.KoukuDataGridViewEx.Rows(24).HeaderCell.Value))
+                               Assert.Equal({"業務委託料", "業務委託料", "68"}, {screen.OtherIkkatuKeijyoLabelEx.Text, CStr(screen.KoukuDataGridViewEx.Rows(24).HeaderCell.Value), screen.CpcIppanTextBoxEx.Text})
+
                                screen.NyusatuYMDDateTimePickerEx.Value = New Date(2024, 4, 1)
-                               log.Add("DATE " & screen.NyusatuYMDDateTimePickerEx.CustomFormat & " / " & screen.NyusatuYMDDateTimePickerEx.Text)
-                               screen.NyusatuYMDDateTimePickerEx.Value = New Date(2019, 4, 1)
-                               log.Add("DATE " & screen.NyusatuYMDDateTimePickerEx.CustomFormat & " / " & screen.NyusatuYMDDateTimePickerEx.Text)
+                               Assert.Equal("令和 06年04月01日", screen.NyusatuYMDDateTimePickerEx.Text)
+
                                screen.CpcChokuTextBoxEx.Text = "50"
                                screen.NewButton.PerformClick()
-                               log.Add("NEW rows=" & screen.KoukuDataGridViewEx.Rows.Count)
-                               For Each c As Control In All(screen)
-                                   If TypeOf c Is TextBox OrElse TypeOf c Is ComboBox Then log.Add("NEW " & c.Name & "=" & c.Text)
-                               Next
-                               log.Add("NEW label=" & screen.KojiNbrLabelEx2.Text & " g=" & CStr(screen.KoukuDataGridViewEx.Rows(4).Cells(0).FormattedValue))
-                               Answer({"K001", "K002"})
-                               screen.KojiSelectButton.PerformClick()
-                               Answer({"K002"}, True)
-                               screen.KojiSelectButton.PerformClick()
-                               log.Add("CLOSE label=" & screen.KojiNbrLabelEx2.Text & " g=" & CStr(screen.KoukuDataGridViewEx.Rows(4).Cells(0).FormattedValue) & " choku=" & screen.ChokuKouHiTextBoxEx.Text & " rows=" & screen.KoukuDataGridViewEx.Rows.Count)
-                               screen.StandardPriceButton.PerformClick()
-                               screen.TankaRateTextBoxEx.Text = "10"
-                               screen.StandardPrintButton.PerformClick()
-                               log.Add("ERRWIN " & String.Join(";", Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Text = "入力エラー").SelectMany(Function(f) f.Controls.OfType(Of ListBox)().Single().Items.Cast(Of String)())))
-                               screen.TankaRateTextBoxEx.Text = ""
-                               screen.KojiNameTextBoxEx.Text = ""
-                               screen.StandardPrintButton.PerformClick()
-                               log.Add("ERRWIN " & String.Join(";", Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Text = "入力エラー").SelectMany(Function(f) f.Controls.OfType(Of ListBox)().Single().Items.Cast(Of String)())))
-                               screen.TankaRateTextBoxEx.Text = "1"
-                               screen.KojiNameTextBoxEx.Text = "x"
-                               screen.CpcChokuTextBoxEx.Text = "101"
-                               screen.StandardPrintButton.PerformClick()
-                               log.Add("ERRWIN " & String.Join(";", Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Text = "入力エラー").SelectMany(Function(f) f.Controls.OfType(Of ListBox)().Single().Items.Cast(Of String)())))
+                               Assert.Equal({"999", "40", "8", "97"}, {screen.KojiNbrLabelEx2.Text, screen.BeforPayRateTextBoxEx.Text, screen.ConsumptionTaxTextBoxEx.Text, screen.CpcChokuTextBoxEx.Text})
+                               Assert.Equal({0D, 0D, 0D}, Column(screen.KoukuDataGridViewEx, 4))
                            End Sub)
-        log.AddRange(messages.Select(Function(m) "MSG " & m))
-        File.WriteAllLines("/tmp/c0240controls.txt", log)
+        Assert.Empty(messages)
+    End Sub
+
+    ''' <summary>Each check ends in its line of the 入力エラー window, and no report is written.</summary>
+    <Theory>
+    <InlineData("KojiNameTextBoxEx", "", "工事名: 工事名を入力してください。")>
+    <InlineData("TankaRateTextBoxEx", "", "単価比率: 単価比率を入力してください。")>
+    <InlineData("TankaRateTextBoxEx", "10", "単価比率: 単価比率は0.1以上9.999以下を入力して下さい。")>
+    <InlineData("CpcChokuTextBoxEx", "101", "調査基準価格補正値: 調査基準価格補正値は0.1以上9.999以下を入力して下さい。")>
+    Public Sub C0240InputChecksEndInTheMessageTheCodeShows(box As String, value As String, message As String)
+        Dim errors As String() = Nothing
+        Dim messages = Run(Sub()
+                               Dim screen = Open("C0240")
+                               Answer("K001", "K002")
+                               Find(Of Button)(screen, "KojiSelectButton").PerformClick()
+                               Find(Of TextBox)(screen, box).Text = value
+                               Find(Of Button)(screen, "StandardPrintButton").PerformClick()
+                               errors = Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Text = "入力エラー").Controls.OfType(Of ListBox)().Single().Items.Cast(Of String)().ToArray()
+                           End Sub)
+        Assert.Empty(messages)
+        Assert.Equal({message}, errors)
+        Assert.False(Directory.Exists(OutputDirectory))
     End Sub
 
     <Fact>
-    Public Sub ExploreC0260()
-        Dim log As New List(Of String)
-        Execute("local", "Delete From ma_expens_rate Where identity_id = '1'")
-        Execute("local", "Insert Into ma_expens_rate (identity_id, work_division, type_number, costs_name_code, division_number, smallest_target_money, maximum_value, variable_a, variable_b, variable_c, mimium_value, biggest_target_money, variable_ua, variable_ub, variable_la, variable_lb, calculation_method, apply_date_start, apply_date_end) Values
-            ('1', '1', '01', '', '01', 1500000, 12, 0, 0, 0, 8, 1800000, 0, 0, 0, 0, '0', '2024/04/01', '9999/12/31')")
-        Dim messages = Run(Sub()
-                               Dim screen = Open(Of C0240Form)()
-                               Answer({"K001", "K002"})
-                               screen.KojiSelectButton.PerformClick()
-                               screen.TankaRateTextBoxEx.Text = "2"
-                               screen.StandardPrintButton.PerformClick()
-                               screen.Dispose()
-                               Dim s2 = Open(Of C0260Form)()
-                               log.Add("TEXT " & s2.Text)
-                               s2.StandardPriceButton.PerformClick()
-                               Answer({"K001", "K002"})
-                               s2.KojiSelectButton.PerformClick()
-                               log.Add("C0260 choku=" & s2.ChokuKouHiTextBoxEx.Text & " g40=" & s2.OtherSummaryTextBoxEx.Text & " label=" & s2.KojiNbrLabelEx2.Text)
-                               s2.StandardPrintButton.PerformClick()
-                               s2.StandardPriceButton.PerformClick()
-                               s2.UchiwakeCButton.PerformClick()
-                               s2.UchiwakePButton.PerformClick()
-                           End Sub)
-        log.AddRange(messages.Select(Function(m) "MSG " & m))
-        For Each f In Directory.GetFiles(Path.Combine(BinDirectory, "Output"), "*.xlsx", SearchOption.AllDirectories)
-            log.Add("FILE " & f)
-            Using book As New XLWorkbook(f)
-                For Each sh In book.Worksheets
-                    log.Add(" SHEET " & sh.Name)
-                    For Each c In sh.CellsUsed()
-                        If Not c.IsEmpty() AndAlso c.Address.RowNumber > 18 Then log.Add("  " & c.Address.ColumnLetter & c.Address.RowNumber & "=" & c.GetString())
-                    Next
-                Next
-            End Using
-        Next
-        File.WriteAllLines("/tmp/c0260prints.txt", log)
+    Public Sub SurveyBasePriceWithNoConstructionChosenSaysTheDirectCostIsZero()
+        Dim messages = Run(Sub() Find(Of Button)(Open("C0240"), "StandardPriceButton").PerformClick())
+        Assert.Equal({": 全体直工費がゼロです。"}, messages)
+        Assert.False(Directory.Exists(OutputDirectory))
     End Sub
 
-    Private Shared Function All(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(All(c)))
-    End Function
+#End Region
 
-    Private _answer As String()
-    Private _answerClose As Boolean
+#Region "印刷 (C0240 と C0260)"
 
-    Private Sub Answer(picks As String(), Optional close As Boolean = False)
-        _answer = picks
-        _answerClose = close
+    ''' <summary>
+    ''' 標準値印刷: one page of areas 1-5 and their merged column. C0240 takes 共通仮設費率 on the
+    ''' merged base (3,000,000: 8 % in both areas), C0260 on each area's own base (1,000,000: 12 %,
+    ''' 2,000,000: 8 %); 一般管理費 and 契約保証費 on the merged 工事原価 in both.
+    ''' </summary>
+    <Theory>
+    <InlineData("C0240", "合併工事積算書(1工区～5工区)", "8.00 %", 80000, 5688000, 5970000)>
+    <InlineData("C0260", "点在積算書(1工区～5工区)", "12.00 %", 120000, 5736000, 6020000)>
+    Public Sub StandardPrintWritesEachAreaAndTheMergedColumn(form As String, report As String, rate1 As String, rateAmount1 As Decimal, cost As Decimal, price As Decimal)
+        Dim messages = Run(Sub() Print(form, "StandardPrintButton"))
+
+        Assert.Empty(messages)
+        Using book = OpenReport(report)
+            Dim sheet = book.Worksheets.First()
+            Assert.Equal({3000000D, 1000000D, 2000000D}, Amounts(sheet, "直接工事費", "D", "F", "H"))
+            Assert.Equal({rate1, "8.00 %"}, {Text(sheet, "共通仮設費率分", "E"), Text(sheet, "共通仮設費率分", "G")})
+            Assert.Equal({rateAmount1, 160000D}, Amounts(sheet, "共通仮設費率分", "F", "H"))
+            Assert.Equal({1000000D + rateAmount1, 660000D}, Amounts(sheet, "共通仮設費", "F", "H"))
+            Assert.Equal({cost}, Amounts(sheet, "工事原価", "D"))
+            Assert.Equal({cost / 1000}, Amounts(sheet, "契約保証費", "D"))          ' 0.1 % of the merged 工事原価
+            ' 工事原価 + 一般管理費 5 % + 契約保証費, cut to 10,000 yen (発注 01); 消費税 8 % on top.
+            Assert.Equal({price, price * 8 / 100, price * 108 / 100}, {Amounts(sheet, "工事価格", "D")(0), Amounts(sheet, "消費税", "D")(0), Amounts(sheet, "請負工事費", "D")(0)})
+        End Using
     End Sub
 
     ''' <summary>
-    ''' Runs SCREENS as WithScreens does, but answers 工事選択 (C0250Form) as a person would with the
-    ''' picks set by Answer: each construction's row selected and 選択（N工区） pressed, then 確定 (or 閉じる).
+    ''' 調査基準価格印刷: each item times its 補正値, summed; held to 92 % of 工事価格 above it
+    ''' (default 補正値) and to 75 % below it (all 50). With an Economy rate a 県のみ line adds it to
+    ''' the sum (50 % * 1.1) and holds that the same way.
+    ''' </summary>
+    <Theory>
+    <InlineData("C0240", "合併工事積算書（調査基準価格）", "97", "", "92.0000 %", 5492400)>
+    <InlineData("C0240", "合併工事積算書（調査基準価格）", "50", "10", "75.0000 %", 4477500)>
+    <InlineData("C0260", "点在積算書（調査基準価格）", "97", "", "92.0000 %", 5538400)>
+    Public Sub SurveyBasePriceIsHeldWithin75To92Percent(form As String, report As String, correction As String, economy As String, percent As String, basePrice As Decimal)
+        Dim messages = Run(Sub()
+                               Dim screen = Open(form)
+                               Answer("K001", "K002")
+                               Find(Of Button)(screen, "KojiSelectButton").PerformClick()
+                               If correction <> "97" Then
+                                   For Each box In {"CpcChokuTextBoxEx", "CpcKasetuTextBoxEx", "CpcGenbaTextBoxEx", "CpcIppanTextBoxEx"}
+                                       Find(Of TextBox)(screen, box).Text = correction
+                                   Next
+                               End If
+                               If economy <> "" Then Find(Of TextBox)(screen, "CpcEconomyTextBoxEx").Text = economy
+                               Find(Of Button)(screen, "StandardPriceButton").PerformClick()
+                           End Sub)
+
+        Assert.Empty(messages)
+        Using book = OpenReport(report)
+            Dim sheet = book.Worksheets.First()
+            Assert.Equal({3000000D, CDec(correction) * 30000}, Amounts(sheet, "直接工事費", "E", "G"))
+            Assert.Equal(percent, Text(sheet, "調査基準価格", "F"))
+            Assert.Equal({basePrice}, Amounts(sheet, "調査基準価格", "G"))
+            If economy <> "" Then Assert.Equal({basePrice}, Amounts(sheet, "調査基準価格(県のみ)", "G"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 内訳書印刷（国）: one file an area with its own lines and rates; area 1 (本工事) also carries
+    ''' the merged 工事原価, 一般管理費等, 工事価格 and 消費税, area 2 ends at its own 工事原価.
+    ''' </summary>
+    <Theory>
+    <InlineData("C0240", "合併工事内訳書（国）", 80000, 5688000, 5970000)>
+    <InlineData("C0260", "点在積算書（国）", 120000, 5736000, 6020000)>
+    Public Sub NationalBreakdownWritesOneFileAnArea(form As String, report As String, rateAmount1 As Decimal, cost As Decimal, price As Decimal)
+        Dim messages = Run(Sub() Print(form, "UchiwakeCButton"))
+
+        Assert.Empty(messages)
+        Using book = OpenReport(report & "_1工区")
+            Dim written As String() = Lines(book.Worksheets.First(), "J")
+            Assert.Contains("掘削工=1000000", written)
+            Assert.Equal({"共通仮設費（率計上）=" & rateAmount1, "純工事費=" & (2000000 + rateAmount1), "現場管理費=" & (400000 + rateAmount1 / 5),
+                          "工事原価=" & cost, "一般管理費等=" & (price - cost), "工事価格=" & price, "消費税相当額=" & price * 8 / 100, "工事費計=" & price * 108 / 100},
+                         written.SkipWhile(Function(l) Not l.StartsWith("共通仮設費（率計上）")))
+        End Using
+        Using book = OpenReport(report & "_2工区")
+            Dim written As String() = Lines(book.Worksheets.First(), "J")
+            Assert.Contains("表層工=2000000", written)
+            Assert.Equal({"共通仮設費（率計上）=160000", "純工事費=2660000", "現場管理費=532000", "工事原価=3192000"},
+                         written.SkipWhile(Function(l) Not l.StartsWith("共通仮設費（率計上）")))
+        End Using
+        Assert.Equal(2, Directory.GetFiles(OutputDirectory, "*" & report & "*").Length)
+    End Sub
+
+    ''' <summary>
+    ''' 内訳書印刷（県）: one file an area, each amount one digit a column, only the 工種 up to 工種数
+    ''' (2: 表層工 and 掘削工 left out), 工事原価 and what follows as in the national one.
+    ''' </summary>
+    <Theory>
+    <InlineData("C0240", "合併工事内訳書（県）", 80000, 5688000, 5970000)>
+    <InlineData("C0260", "点在積算書（県）", 120000, 5736000, 6020000)>
+    Public Sub PrefecturalBreakdownWritesOneFileAnArea(form As String, report As String, rateAmount1 As Decimal, cost As Decimal, price As Decimal)
+        Dim messages = Run(Sub() Print(form, "UchiwakePButton"))
+
+        Assert.Empty(messages)
+        Using book = OpenReport(report & "_1工区")
+            Dim written As String() = DigitLines(book.Worksheets.First())
+            Assert.Equal({"直接工事費=1000000", "道路改良=1000000", "直接工事費=1000000", "共通仮設費計=" & (1000000 + rateAmount1), "純工事費=" & (2000000 + rateAmount1),
+                          "現場管理費=" & (400000 + rateAmount1 / 5), "工事原価=" & cost, "一般管理費等=" & (price - cost), "工事価格=" & price}, written)
+        End Using
+        Using book = OpenReport(report & "_2工区")
+            Assert.Equal({"直接工事費=2000000", "舗装=2000000", "直接工事費=2000000", "共通仮設費計=660000", "純工事費=2660000", "現場管理費=532000", "工事原価=3192000"},
+                         DigitLines(book.Worksheets.First()))
+        End Using
+    End Sub
+
+#End Region
+
+#Region "合算の決まり"
+
+    ''' <summary>
+    ''' With 単価比率 not 1 each area is summed again from its own construction's lines (unit price
+    ''' times the ratio, cut to the yen, times quantity) and the merged column is their sum.
+    ''' </summary>
+    <Theory>
+    <InlineData("C0240", "合併工事積算書(1工区～5工区)")>
+    <InlineData("C0260", "点在積算書(1工区～5工区)")>
+    Public Sub UnitPriceRatioResumsEachAreaFromItsOwnLines(form As String, report As String)
+        Dim messages = Run(Sub()
+                               Dim screen = Open(form)
+                               Answer("K001", "K002")
+                               Find(Of Button)(screen, "KojiSelectButton").PerformClick()
+                               Find(Of TextBox)(screen, "TankaRateTextBoxEx").Text = "0.5"
+                               Find(Of Button)(screen, "StandardPrintButton").PerformClick()
+                           End Sub)
+
+        Assert.Empty(messages)
+        Using book = OpenReport(report)
+            Dim sheet = book.Worksheets.First()
+            Assert.Equal({1500000D, 500000D, 1000000D}, Amounts(sheet, "直接工事費", "D", "F", "H"))   ' 100 m3 * 5,000 and 400 m2 * 2,500
+            For Each item In {"共通仮設費", "純工事費", "現場管理費", "工事原価"}
+                Dim area = Amounts(sheet, item, "D", "F", "H")
+                Assert.Equal(area(0), area(1) + area(2))
+            Next
+        End Using
+    End Sub
+
+#End Region
+
+#Region "画面の操作"
+
+    ''' <summary>
+    ''' Runs SCREENS while a timer closes each message box (and returns what they said) and answers
+    ''' 工事選択 (C0250) as set by Answer; then disposes every window.
     ''' </summary>
     Private Function Run(screens As Action) As List(Of String)
         Dim messages As New List(Of String)
-        Dim answering As Form = Nothing
+        Dim answered As Form = Nothing
         Using timer As New Timer With {.Interval = 200}
             AddHandler timer.Tick, Sub()
                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
                                            If TypeOf box Is C0250Form Then
-                                               If box Is answering Then Continue For
-                                               answering = box
-                                               Dim dialog = CType(box, C0250Form)
-                                               dialog.BeginInvoke(New Action(Sub() AnswerC0250(dialog)))
+                                               If box IsNot answered Then
+                                                   answered = box
+                                                   box.BeginInvoke(New Action(Sub() AnswerC0250(CType(box, C0250Form))))
+                                               End If
                                                Continue For
                                            End If
                                            Dim text = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -222,28 +328,101 @@ Public Class C0240C0260Tests
         Return messages
     End Function
 
+    Private _picks As String()
+    Private _close As Boolean
+
+    ''' <summary>How the next 工事選択 is answered: PICKS for areas 1, 2, ..., then 確定.</summary>
+    Private Sub Answer(ParamArray picks As String())
+        _picks = picks
+        _close = False
+    End Sub
+
+    ''' <summary>As Answer, then 閉じる instead of 確定.</summary>
+    Private Sub AnswerThenClose(ParamArray picks As String())
+        _picks = picks
+        _close = True
+    End Sub
+
+    ''' <summary>A person's answer: the construction's row clicked, then 選択（N工区）, for each pick; then 確定 or 閉じる.</summary>
     Private Sub AnswerC0250(dialog As C0250Form)
         Dim buttons = {dialog.Sel1Button, dialog.Sel2Button, dialog.Sel3Button}
-        For i = 0 To _answer.Length - 1
-            Dim row = dialog.KojiSelDataGridViewEx.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value) = _answer(i))
+        For i As Integer = 0 To _picks.Length - 1
+            Dim pick = _picks(i)
+            Dim row = dialog.KojiSelDataGridViewEx.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value) = pick)
             dialog.KojiSelDataGridViewEx.CurrentCell = row.Cells(0)
             row.Selected = True
             buttons(i).PerformClick()
         Next
-        If _answerClose Then dialog.CloseButton.PerformClick() Else dialog.ConfirmButton.PerformClick()
+        If _close Then dialog.CloseButton.PerformClick() Else dialog.ConfirmButton.PerformClick()
     End Sub
 
-    ''' <summary>C0190 as the program opens it for user1's K001, with RADIO checked and 実行 pressed; returns the screen it opened.</summary>
-    Private Function Open(Of T As Form)() As T
+    ''' <summary>
+    ''' C0190 as the program opens it for "user1 1 01 K001 NONE 2024", the option of FORM (C0240
+    ''' 工事見積書（合併積算）, C0260 点在見積書（一般管理費のみ合併積算）) checked and 実行 pressed; the screen it opened.
+    ''' </summary>
+    Private Shared Function Open(form As String) As Form
         Assert.True(New Authenticator().BatchAuthenticate("user1"))
         Dim entity As New DocumentPrintEntity With {
             .LicenseNumber = CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber,
             .WorkKubun = "1", .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
         Dim menu = CType(TransferForms.InitialzieMainForm(GetType(C0190Form), entity), C0190Form)
         menu.Show()
-        If GetType(T) Is GetType(C0240Form) Then menu.MituGappeiRadioButtonEx.Checked = True Else menu.MituIppanGappeiRadioButtonEx.Checked = True
+        If form = "C0240" Then menu.MituGappeiRadioButtonEx.Checked = True Else menu.MituIppanGappeiRadioButtonEx.Checked = True
         menu.ExecuteButton.PerformClick()
-        Return OpenScreen(Of T)()
+        Return Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Name = form & "Form")
     End Function
+
+    ''' <summary>FORM opened, K001 and K002 chosen, BUTTON pressed.</summary>
+    Private Sub Print(form As String, button As String)
+        Dim screen = Open(form)
+        Answer("K001", "K002")
+        Find(Of Button)(screen, "KojiSelectButton").PerformClick()
+        Find(Of Button)(screen, button).PerformClick()
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(screen As Form, name As String) As T
+        Return CType(screen.Controls.Find(name, True).Single(), T)
+    End Function
+
+    Private Shared Function Items(box As ComboBox) As String()
+        Return box.Items.Cast(Of Object)().Select(Function(item) box.GetItemText(item)).ToArray()
+    End Function
+
+    ''' <summary>The amounts in row ROW of the 1～10工区 grid, areas 1 to 3.</summary>
+    Private Shared Function Column(grid As DataGridView, row As Integer) As Decimal()
+        Return Enumerable.Range(0, 3).Select(Function(j) CDec(grid.Rows(row).Cells(j).Value)).ToArray()
+    End Function
+
+#End Region
+
+#Region "帳票の読み取り"
+
+    ''' <summary>The amounts in COLUMNS of the first row whose item (column A, or B for a sub-item) is ITEM.</summary>
+    Private Shared Function Amounts(sheet As IXLWorksheet, item As String, ParamArray columns As String()) As Decimal()
+        Dim row = ItemRow(sheet, item)
+        Return columns.Select(Function(c) CDec(row.Cell(c).GetString())).ToArray()
+    End Function
+
+    Private Shared Function Text(sheet As IXLWorksheet, item As String, column As String) As String
+        Return ItemRow(sheet, item).Cell(column).GetString()
+    End Function
+
+    Private Shared Function ItemRow(sheet As IXLWorksheet, item As String) As IXLRow
+        Return sheet.RowsUsed().First(Function(r) r.Cell(1).GetString() = item OrElse r.Cell(2).GetString() = item)
+    End Function
+
+    ''' <summary>"item=amount" for each detail line (item in column A, amount in COLUMN), in order.</summary>
+    Private Shared Function Lines(sheet As IXLWorksheet, column As String) As String()
+        Return sheet.RowsUsed().Where(Function(r) Not r.Cell(1).IsEmpty() AndAlso IsNumeric(r.Cell(column).GetString())).
+            Select(Function(r) r.Cell(1).GetString() & "=" & CDec(r.Cell(column).GetString())).ToArray()
+    End Function
+
+    ''' <summary>"item=amount" for each line of the prefectural sheet, whose amount stands one digit a column in B to M.</summary>
+    Private Shared Function DigitLines(sheet As IXLWorksheet) As String()
+        Return sheet.RowsUsed().Where(Function(r) Not r.Cell(1).IsEmpty() AndAlso IsNumeric(String.Concat(Enumerable.Range(2, 12).Select(Function(c) r.Cell(c).GetString())).Trim())).
+            Select(Function(r) r.Cell(1).GetString() & "=" & CDec(String.Concat(Enumerable.Range(2, 12).Select(Function(c) r.Cell(c).GetString())).Replace(" ", ""))).ToArray()
+    End Function
+
+#End Region
 
 End Class

@@ -204,10 +204,6 @@ Namespace Global.Evdadex.Common
         Public Const NUM_3 As Integer = 3
         Public Const NUM_4 As Integer = 4
         Public Const NUM_5 As Integer = 5
-        Public Const NUM_6 As Integer = 6
-        Public Const NUM_7 As Integer = 7
-        Public Const NUM_8 As Integer = 8
-        Public Const NUM_9 As Integer = 9
         Public Const NUM_10 As Integer = 10
         Public Const NUM_11 As Integer = 11
 

@@ -40,24 +40,6 @@ Public Class DocumentPrintDefinition
         Hattyu
         ''' <summary>地区補正（コード対照）</summary>
         TikuHosei
-        ''' <summary>会社名</summary>
-        CorpName
-        ''' <summary>単価区分</summary>
-        UnitPriceKubun
-        ''' <summary>居住地補正率</summary>
-        ResidenceRate
-        ''' <summary>部品区分</summary>
-        PartsKbn
-        ''' <summary>グリーン購入適用区分</summary>
-        GreenPriceAppKbn
-        ''' <summary>歩掛適用</summary>
-        BuchakuApp
-        ''' <summary>代理店区分</summary>
-        AgencyKbn
-        ''' <summary>発注機関区分</summary>
-        HatKikanKbn
-        ''' <summary>設定項目</summary>
-        SettingComponents
     End Enum
     ''' <summary>
     ''' 工区
