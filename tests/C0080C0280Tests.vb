@@ -62,7 +62,7 @@ Public Class C0080C0280Tests
                 ' 直接工事費: the 工種 line's total, and the 処分費 of the 諸経費 line (keihi_kbn 2...).
                 Assert.Equal({"1,000,000", "50,000"}, {screen.ZentaiTyokuTextBoxEx.Text, screen.SyobunTyokuTextBoxEx.Text})
                 ' 共通仮設費: 運搬費 into その他 with its 現場管理費対象外 line (keihi_kbn 42...).
-                Assert.Equal({"1,000,001", "30,000"}, {screen.SonotaTumiTextBoxEx.Text, screen.GenGaiTumiTextBoxEx.Text})
+                Assert.Equal({"1,000,000", "30,000"}, {screen.SonotaTumiTextBoxEx.Text, screen.GenGaiTumiTextBoxEx.Text})
                 Assert.Equal({"300,000", "200,000"}, {screen.JigyoSonBouTextBoxEx.Text, screen.IkkatuKeijoTumiTextBoxEx.Text})
                 ' 調査基準価格の補正値: the defaults, 一般 55 for 発注 below 10, 一括 92 as a lump sum exists.
                 Assert.Equal({"97", "90", "90", "55", "92"},
@@ -94,7 +94,7 @@ Public Class C0080C0280Tests
             Assert.Equal(2520000D, amount("工事原価"))
             Assert.Equal(2520D, amount("契約保証費"))
             ' 2,520,000 + 126,000 + 2,520 = 2,648,520 cut to 2,640,000; 一般管理費 takes the difference.
-            Assert.Equal(2640001D, amount("工事価格"))
+            Assert.Equal(2640000D, amount("工事価格"))
             Assert.Equal(117480D, amount("一般管理費"))
             Assert.Equal("調整前126,000", sheet.Cell("G30").GetString())
             Assert.Equal(2851200D, amount("請負工事費"))
@@ -120,7 +120,7 @@ Public Class C0080C0280Tests
             Dim sheet = book.Worksheet("工事見積書")
             Assert.Equal("2,500,000", sheet.Cell("B10").GetString())
             Dim min = Column(sheet, 16, "F"), max = Column(sheet, 16, "H")
-            Assert.Equal({900202D, 1090000D, 1990201D, 398000D, 2388201D, 109411D, 2388D, 2500000D, 200000D, 2700000D},
+            Assert.Equal({900201D, 1090000D, 1990201D, 398000D, 2388201D, 109411D, 2388D, 2500000D, 200000D, 2700000D},
                          {"直接工事費", "共通仮設費", "純工事費", "現場管理費", "工事原価", "一般管理費", "契約保証費", "工事価格", "消費税", "請負工事費"}.Select(Function(k) max(k)).ToArray())
             Assert.InRange(min("直接工事費"), 890000D, max("直接工事費"))
             Assert.Equal(min("純工事費"), min("直接工事費") + min("共通仮設費"))
@@ -142,7 +142,7 @@ Public Class C0080C0280Tests
         Using book = OpenReport("工事見積書（調査基準価格）")
             Dim sheet = book.Worksheet("工事見積書")
             Assert.Equal("工 事 見 積 書（調査基準価格）(当 初)", sheet.Cell("B3").GetString())
-            Assert.Equal({"直接工事費|1000000|97.00 %|970001", "共通仮設費等|1100000|90.00 %|990000", "現場管理費|420000|90.00 %|378000",
+            Assert.Equal({"直接工事費|1000000|97.00 %|970000", "共通仮設費等|1100000|90.00 %|990000", "現場管理費|420000|90.00 %|378000",
                           "一般管理費等|120000|55.00 %|66000", "工事価格|2640000|91.06 %|2404000", "調査基準価格|2640000|91.0606 %|2404000"},
                          {19, 20, 22, 24, 25, 26}.Select(Function(r) String.Join("|", {If(sheet.Cell(r, 1).IsEmpty(), sheet.Cell(r, 2), sheet.Cell(r, 1)).GetString(),
                                                                                         sheet.Cell(r, 5).GetString(), sheet.Cell(r, 6).GetString(), sheet.Cell(r, 7).GetString()})).ToArray())
@@ -168,7 +168,7 @@ Public Class C0080C0280Tests
             Dim sheet = book.Worksheet("工事見積書")
             Dim max = Column(sheet, 16, "J"), min = Column(sheet, 16, "G")
             ' 900,201 * 97 % + 1,090,000 * 90 % + 398,000 * 90 % + (2,500,000 - 2,388,201) * 55 %, each cut to the yen.
-            Assert.Equal({873195D, 981000D, 358200D, 61489D, 2273883D},
+            Assert.Equal({873194D, 981000D, 358200D, 61489D, 2273883D},
                          {"直接工事費", "共通仮設費等", "現場管理費", "一般管理費等", "調査基準価格"}.Select(Function(k) max(k)).ToArray())
             Assert.Equal("90.9553 %", sheet.Cell(Row(sheet, 16, "調査基準価格"), "I").GetString())
             Assert.Equal(min("調査基準価格"), min("直接工事費") + min("共通仮設費等") + min("現場管理費") + min("一般管理費等"))
@@ -212,7 +212,7 @@ Public Class C0080C0280Tests
             End Sub)
 
         Assert.Empty(messages)
-        Assert.Equal({2498000D, 2500000D, 2500000D, 2501000D}, prices)
+        Assert.Equal({2499000D, 2500000D, 2500000D, 2501000D}, prices)
     End Sub
 
     ''' <summary>
@@ -239,17 +239,222 @@ Public Class C0080C0280Tests
         Using book = OpenReport("工事見積書（調査基準価格）")
             Dim sheet = book.Worksheet("工事見積書")
             If planned = "" Then
-                Assert.Equal(CDec(expected + 1), CDec(sheet.Cell(Row(sheet, 19, "調査基準価格"), "G").GetString()))
+                Assert.Equal(CDec(expected), CDec(sheet.Cell(Row(sheet, 19, "調査基準価格"), "G").GetString()))
             Else
                 Dim line = Row(sheet, 16, "調査基準価格")
-                Assert.Equal({CDec(expected + 1), CDec(expected)}, {CDec(sheet.Cell(line, "G").GetString()), CDec(sheet.Cell(line, "J").GetString())})
+                Assert.Equal({CDec(expected), CDec(expected)}, {CDec(sheet.Cell(line, "G").GetString()), CDec(sheet.Cell(line, "J").GetString())})
             End If
         End Using
     End Sub
 
 #End Region
 
-#Region "C0080 の補助"
+
+#Region "C0280 ジョブ"
+
+    ''' <summary>
+    ''' C0280 as C0190 opens it: the title of the work kind and the 印刷区分 list of the KJP01007 entries in
+    ''' force today, in code order.
+    ''' </summary>
+    <Fact>
+    Public Sub C0280OpeningListsThePrintKindsOfKJP01007()
+        Execute("local", "Insert Into ma_code_data (user_code, user_code_eda, code_id, code_key, apply_date_start, apply_date_end, name1, item1) Values
+            ('000000000', '00', 'KJP01007', '9', '1900/01/01', '2000/03/31', '廃止した区分', '')")
+
+        Dim messages = WithScreens(
+            Sub()
+                Dim screen = OpenC0280()
+                Assert.Equal("Evdadex - [ 一般土木 ] 使用資材一覧表", screen.Text)
+                Assert.Equal("使用資材一覧表|使用資材一覧表,資材明細書_1,資材明細書_2,資材明細書_3", Choice(screen.PrintKbnComboBoxEx))
+            End Sub)
+
+        Assert.Empty(messages)
+    End Sub
+
+    ''' <summary>
+    ''' 印刷 of kind 1: every level-6 line expanded down to its leaves (TA001 with TB001 nested in it,
+    ''' the package P001, the shared set C001; the supplied line as it is), one sheet a block, each code
+    ''' merged within its block only, with the block's total.
+    ''' </summary>
+    <Fact>
+    Public Sub C0280PrintKind1ListsTheMaterialsLabourAndMachineryOfEveryLine()
+        AddMaterialLines()
+
+        Dim messages = Print(1)
+
+        Assert.Empty(messages)
+        Using book = OpenReport("使用資材一覧表")
+            Assert.Equal({"機械", "材料", "労務", "支給品"}, book.Worksheets.Select(Function(s) s.Name).ToArray())
+            Assert.Equal({"市道改良工事", "東京地区"}, {book.Worksheet("材料").Cell("B7").GetString(), book.Worksheet("材料").Cell("B6").GetString()})
+            ' TA001 1.2 h + C001 0.5 h * 2.
+            Assert.Equal({"M001 2.2 60000 132000"}, Lines(book.Worksheet("機械")))
+            ' Z001: TA001 0.5 m3 + C001 0.2 m3 * 2 (the supplied Z001 stays apart); Z002: P001 1.2 m3 * 50 / 10.
+            Assert.Equal({"Z001 0.9 15000 13500", "Z002 6 4000 24000"}, Lines(book.Worksheet("材料")))
+            ' R001: TA001 2.5 + TB001 0.1 * 1 / 10; R002: P001 0.05 * 50 / 10.
+            Assert.Equal({"R001 2.51 20000 50200", "R002 0.25 25000 6250"}, Lines(book.Worksheet("労務")))
+            Assert.Equal({"Z001 2 15000 30000"}, Lines(book.Worksheet("支給品")))
+            Assert.Equal({132000D, 37500D, 56450D, 30000D},
+                         {"機械費合計", "材料費合計", "労務費合計", "支給品費合計"}.Select(Function(t) Total(book, t)).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 印刷 of kinds 2-4: the 資材明細書 with the 直接工事費 headings down to the chosen depth, under each
+    ''' heading of that depth the leaves of its lines by block (材料, 支給品, 労務, 機械) with the block
+    ''' subtotals, the first heading the sum of all, then 共通仮設費積上分 and the 共通仮設費 headings.
+    ''' </summary>
+    <Theory>
+    <InlineData(2, "直接工事費 425950|材料費 37500|支給品費 30000|労務費 56450|機械費 132000|共通仮設費積上分 1000000|運搬費")>
+    <InlineData(3, "直接工事費 425950|道路改良 1000000|材料費 37500|支給品費 30000|労務費 56450|機械費 132000|共通仮設費積上分 1000000|運搬費")>
+    <InlineData(4, "直接工事費 425950|道路改良 1000000|土工 600000|材料費 7500|労務費 50200|機械費 72000|舗装工 400000|材料費 30000|支給品費 30000|労務費 6250|機械費 60000|共通仮設費積上分 1000000|運搬費")>
+    Public Sub C0280PrintKinds2To4WriteTheStatementAtTheirDepth(kind As Integer, expected As String)
+        AddMaterialLines()
+
+        Dim messages = Print(kind)
+
+        Assert.Empty(messages)
+        Using book = OpenReport("資材明細書_" & (kind - 1))
+            Dim sheet = book.Worksheet("工事内訳書")
+            ' The headings and subtotals (the leaves, numbered 001..., left out).
+            Dim rows = Enumerable.Range(13, sheet.LastRowUsed().RowNumber() - 12).
+                Select(Function(r) ((sheet.Cell(r, "A").GetString() & sheet.Cell(r, "B").GetString()).Trim(" "c, "　"c) & " " & sheet.Cell(r, "G").GetString()).Trim()).
+                Where(Function(line) line <> "" AndAlso Not Char.IsDigit(line(0))).ToArray()
+            Assert.Equal(expected.Split("|"c), rows)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "C0280 規則"
+
+    ''' <summary>A level-6 line without 種別番号 stops the print with a message, and nothing is written.</summary>
+    <Fact>
+    Public Sub C0280PrintStopsAtALineWithoutItsTypeCode()
+        AddDetailLine("kj_uchiwake_d_edit", 4, 6, "型枠工", "10000000", 10000)
+
+        Dim messages = Print(1)
+
+        Assert.Equal({"単価算出: 4番の種別コードは設定されていません。"}, messages)
+        Assert.False(Directory.Exists(OutputDirectory))
+    End Sub
+
+    ''' <summary>
+    ''' The expense class of a line decides its block and sign: 支給品 (65000101) into 支給品 as it is,
+    ''' 現場発生品 (44000000) into its code's block taken off, 標準 into its code's block.
+    ''' </summary>
+    <Theory>
+    <InlineData("65000101", "支給品費合計", 30000)>
+    <InlineData("44000000", "材料費合計", -30000)>
+    <InlineData("10000000", "材料費合計", 30000)>
+    Public Sub C0280TheExpenseClassOfALineDecidesItsBlockAndSign(keihiKbn As String, block As String, amount As Integer)
+        Execute("local", "Delete From kj_uchiwake_d_edit Where nbr = 3")
+        Execute("local", "Delete From kj_uchiwake_k_edit Where nbr = 3")
+        AddDetailLine("kj_uchiwake_d_edit", 3, 6, "生コンクリート", keihiKbn, 30000, "Z001", 2, 15000)
+
+        Dim messages = Print(1)
+
+        Assert.Empty(messages)
+        Using book = OpenReport("使用資材一覧表")
+            Assert.Equal(1, book.Worksheets.Count)
+            Assert.Equal(CDec(amount), Total(book, block))
+        End Using
+    End Sub
+
+#End Region
+
+#Region "C0280 の補助"
+
+    ''' <summary>
+    ''' 直接工事費 of K001 as 直接工事費 / 道路改良 / 土工 (TA001 100 m3) and 舗装工 (the package P001
+    ''' 50 m2, the shared set C001 2 式, and 2 m3 of Z001 supplied); TA001 also holds 0.5 m3 of Z001.
+    ''' </summary>
+    Private Shared Sub AddMaterialLines()
+        Execute("local", "Update kj_uchiwake_d_edit Set nbr = 4 Where nbr = 3")
+        AddDetailLine("kj_uchiwake_d_edit", 3, 3, "土工", "10000000", 600000)
+        AddDetailLine("kj_uchiwake_d_edit", 5, 3, "舗装工", "10000000", 400000)
+        AddDetailLine("kj_uchiwake_d_edit", 6, 6, "路盤工", "10000000", 0, "P001", 50)
+        AddDetailLine("kj_uchiwake_d_edit", 7, 6, "共通セット", "10000000", 0, "C001", 2)
+        AddDetailLine("kj_uchiwake_d_edit", 8, 6, "生コンクリート(支給)", "65000101", 30000, "Z001", 2, 15000)
+        Execute("local", "Insert Into kj_sekouchiwake_edit (contract_id, work_kbn, type_nbr, kouji_nbr, hatyu, uchiwake_id, common_code, common_code_master_kbn, meisyo, suryo, tani_code, tani_name, tiku_code, tan_tek_ymd, roumu, taiwa_kumiawase, tokyo_tanka_flag, hiyo_shubetsu) Values
+            ('C001', '1', '01', 'K001', '01', 3, 'P001', 'P', '路盤工', 10, 'M2', 'm2', '01', '2024/04/01', 1, 0, 0, '1'),
+            ('C001', '1', '01', 'K001', '01', 4, 'C001', 'C', '共通セット', 1, 'SHIKI', '式', '01', '2024/04/01', 1, 0, 0, '1')")
+        Execute("local", "Insert Into kj_sekouchiwake_d_edit (contract_id, work_kbn, type_nbr, kouji_nbr, uchiwake_id, uchiwake_shosai_id, meisai_gyo_nbr, common_code, meisai_common_code, meisyo, kikaku, tekiyo, suryo, tani_code, tani_name, tanka, kingaku, keijyo_ritsu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, teikyomoto_code, taiwa_kumiawase) Values
+            ('C001', '1', '01', 'K001', 1, 4, 4, 'TA001', 'Z001', '生コンクリート', '18-8-40', '', 0.5, 'M3', 'm3', 15000, 7500, 1, '10000000', '0', '0', '0', '0', '', 0),
+            ('C001', '1', '01', 'K001', 3, 1, 1, 'P001', 'Z002', '砕石', 'RC-40', '', 1.2, 'M3', 'm3', 4000, 4800, 1, '10000000', '0', '0', '0', '0', '', 0),
+            ('C001', '1', '01', 'K001', 3, 2, 2, 'P001', 'R002', '特殊作業員', '', '', 0.05, 'NIN', '人', 25000, 1250, 1, '10000000', '0', '0', '0', '0', '', 0),
+            ('C001', '1', '01', 'K001', 4, 1, 1, 'C001', 'M001', 'バックホウ運転', '0.8m3', '', 0.5, 'HR', 'h', 60000, 30000, 1, '10000000', '0', '0', '0', '0', '', 0),
+            ('C001', '1', '01', 'K001', 4, 2, 2, 'C001', 'Z001', '生コンクリート', '18-8-40', '', 0.2, 'M3', 'm3', 15000, 3000, 1, '10000000', '0', '0', '0', '0', '', 0)")
+    End Sub
+
+    ''' <summary>
+    ''' C0190 as the program opens it for "user1 1 01 K001 NONE 2024", 使用資材一覧表 chosen and 実行
+    ''' pressed: the C0280 it opens, with the 印刷区分 of KJP01007.
+    ''' </summary>
+    Private Shared Function OpenC0280() As C0280Form
+        Execute("local", "Insert Into ma_code_data (user_code, user_code_eda, code_id, code_key, apply_date_start, apply_date_end, name1, item1) Values
+            ('000000000', '00', 'KJP01007', '1', '1900/01/01', '9999/12/31', '使用資材一覧表', ''),
+            ('000000000', '00', 'KJP01007', '2', '1900/01/01', '9999/12/31', '資材明細書_1', ''),
+            ('000000000', '00', 'KJP01007', '3', '1900/01/01', '9999/12/31', '資材明細書_2', ''),
+            ('000000000', '00', 'KJP01007', '4', '1900/01/01', '9999/12/31', '資材明細書_3', '')")
+        Assert.True(New Authenticator().BatchAuthenticate("user1"))
+        Dim entity As New DocumentPrintEntity With {
+            .LicenseNumber = CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber,
+            .WorkKubun = "1", .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
+        Dim menu = CType(TransferForms.InitialzieMainForm(GetType(C0190Form), entity), C0190Form)
+        menu.Show()
+        menu.ShizaiRadioButtonEx.Checked = True
+        menu.ExecuteButton.PerformClick()
+        Return OpenScreen(Of C0280Form)()
+    End Function
+
+    ''' <summary>Opens C0280, chooses 印刷区分 KIND and presses 印刷; returns the messages shown.</summary>
+    Private Shared Function Print(kind As Integer) As List(Of String)
+        Dim m = WithScreens(
+            Sub()
+                Dim screen = OpenC0280()
+                screen.PrintKbnComboBoxEx.SelectedValue = kind.ToString()
+                screen.PrintButton.PerformClick()
+            End Sub)
+        Out("kind " & kind & " messages " & String.Join(" | ", m))
+        Dump()
+        Return m
+    End Function
+
+    ''' <summary>"code volume unit-price amount" of each detail line of a block sheet (from row 13, with a code in M).</summary>
+    Private Shared Function Lines(sheet As IXLWorksheet) As String()
+        Return Enumerable.Range(13, sheet.LastRowUsed().RowNumber() - 12).Where(Function(r) sheet.Cell(r, "M").GetString() <> "").
+            Select(Function(r) String.Join(" ", sheet.Cell(r, "M").GetString(), CDec(sheet.Cell(r, "D").GetString()).ToString("0.##"),
+                                           CDec(sheet.Cell(r, "F").GetString()).ToString("0"), CDec(sheet.Cell(r, "G").GetString()).ToString("0"))).ToArray()
+    End Function
+
+    ''' <summary>The last amount in the row of the cell that reads TITLE (a block total), anywhere in the book.</summary>
+    Private Shared Function Total(book As XLWorkbook, title As String) As Decimal
+        Dim cell = book.Worksheets.SelectMany(Function(s) s.CellsUsed()).First(Function(c) c.GetString() = title)
+        Return CDec(cell.Worksheet.Row(cell.Address.RowNumber).CellsUsed().Last().GetString())
+    End Function
+
+#End Region
+
+    Private Shared Sub Dump()
+        If Not Directory.Exists(OutputDirectory) Then Return
+        For Each f In Directory.GetFiles(OutputDirectory)
+            Out("##### " & f)
+            Using book As New XLWorkbook(f)
+                For Each sh In book.Worksheets
+                    Out("=== " & sh.Name)
+                    For Each r In sh.RowsUsed()
+                        Out(r.RowNumber() & ": " & String.Join(" | ", r.CellsUsed().Select(Function(c) c.Address.ColumnLetter & "=" & c.GetString())))
+                    Next
+                Next
+            End Using
+        Next
+    End Sub
+
+    Private Shared Sub Out(s As String)
+        File.AppendAllText("/tmp/c0080x/out.txt", s & vbLf)
+    End Sub
+
+#Region "補助"
 
     ''' <summary>
     ''' C0080 as the program opens it for "user1 1 01 K001 c0080form 2024": signed in, with the data of
@@ -266,9 +471,10 @@ Public Class C0080C0280Tests
     End Function
 
     ''' <summary>A line of K001's 直接工事費 (kj_uchiwake_d_edit) or 共通仮設費 (kj_uchiwake_k_edit).</summary>
-    Private Shared Sub AddDetailLine(table As String, nbr As Integer, kousyu As Integer, meisyo As String, keihiKbn As String, kingaku As Decimal)
+    Private Shared Sub AddDetailLine(table As String, nbr As Integer, kousyu As Integer, meisyo As String, keihiKbn As String, kingaku As Decimal,
+                                     Optional syubetsu As String = "", Optional suryo As Decimal = 1, Optional tanka As Decimal = 0)
         Execute("local", "Insert Into " & table & " (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
-            ('C001', '1', '01', 'K001', @p0, @p1, '', @p2, '', 1, 1, 'SHIKI', '式', 1, 1, @p3, '0', '0', '0', '0', '01', '2024/04/01', 0, @p4, 0, @p4, '0', '')", nbr, kousyu, meisyo, keihiKbn, kingaku)
+            ('C001', '1', '01', 'K001', @p0, @p1, @p5, @p2, '', @p6, @p6, 'SHIKI', '式', 1, 1, @p3, '0', '0', '0', '0', '01', '2024/04/01', @p7, @p4, @p7, @p4, '0', '')", nbr, kousyu, meisyo, keihiKbn, kingaku, syubetsu, suryo, tanka)
     End Sub
 
     ''' <summary>"chosen|item,item..." of a list.</summary>

@@ -300,7 +300,8 @@ Public Class C0210C0230Tests
 
         Assert.Contains(listed.Concat(messages), Function(m) m.Contains(expected))
         Assert.DoesNotContain(messages, Function(m) m.Contains("エラーが発生しました"))
-        Assert.False(Directory.Exists(OutputDirectory))
+        ' The report folder may be made before the refusal; no report is written in it.
+        Assert.False(Directory.Exists(OutputDirectory) AndAlso Directory.GetFiles(OutputDirectory).Any())
     End Sub
 
 #End Region

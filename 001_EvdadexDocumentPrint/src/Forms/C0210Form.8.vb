@@ -507,9 +507,9 @@ Partial Public Class C0210Form
             '内訳明細書　タイトル部作成処理
             MakeUchiwakeDataTitle(ds)
 
-            '明細部の作成となる数量の開始と終了の設定
+            '明細部の作成となる数量の開始と終了の設定（直接工事費がなければ出力しない）
 
-            MakePrintDetal(dt)
+            If Not MakePrintDetal(dt) Then Exit Sub
 
             '内訳明細書　明細部作成処理()
             MakeUchiwakeDataDetailMain(ds, dt)

@@ -6,6 +6,7 @@
 '   Select [Distinct] Top n ... -> Select [Distinct] ... Limit n
 '   Delete * From               -> Delete From
 '   &                           -> ||  (Access joins strings with &)
+'   a + b [+ c ...] of columns  -> AccessPlus(a, b, ...)  (Access's + joins texts and adds numbers)
 '   Left(...)                   -> "Left"(...)  (Left is a keyword in SQLite)
 '   Default NOW()               -> Default (datetime('now','localtime'))   (DDL)
 '   Alter Table t Add Constraint k Primary Key (c) -> Create Unique Index k On t (c)   (DDL)
@@ -32,6 +33,7 @@ Namespace Tortalix.Standard.BaseClass.DataOperation
                 SqliteFunction.RegisterFunction(GetType(AccessFormatFunction))
                 SqliteFunction.RegisterFunction(GetType(AccessLeftFunction))
                 SqliteFunction.RegisterFunction(GetType(AccessNowFunction))
+                SqliteFunction.RegisterFunction(GetType(AccessPlusFunction))
                 _functionsRegistered = True
             End SyncLock
         End Sub
@@ -142,6 +144,7 @@ Namespace Tortalix.Standard.BaseClass.DataOperation
         Private ReadOnly _top As New Regex("^(\s*Select\s+(?:Distinct\s+)?)Top\s+(\d+)\s+", RegexOptions.IgnoreCase)
         Private ReadOnly _deleteAll As New Regex("^(\s*Delete)\s+\*\s+(From\b)", RegexOptions.IgnoreCase)
         Private ReadOnly _defaultNow As New Regex("\bDefault\s+Now\s*\(\s*\)", RegexOptions.IgnoreCase)
+        Private ReadOnly _columnPlus As New Regex("(?<![\w.'""?@:])([A-Za-z_][\w.]*(?:\s*\+\s*[A-Za-z_][\w.]*)+)(?![\w.(])")
         Private ReadOnly _addPrimaryKey As New Regex("^\s*Alter\s+Table\s+(\S+)\s+Add\s+Constraint\s+(\S+)\s+Primary\s+Key\s*(\(.*\))\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
 
         ''' <summary>文の形の違い (Top, Delete *, Default NOW(), Add Constraint Primary Key) を変換します.</summary>
@@ -152,6 +155,7 @@ Namespace Tortalix.Standard.BaseClass.DataOperation
             End If
             sql = _deleteAll.Replace(sql, "$1 $2")
             sql = _defaultNow.Replace(sql, "Default (datetime('now','localtime'))")
+            sql = _columnPlus.Replace(sql, Function(plus) "AccessPlus(" & String.Join(", ", plus.Value.Split("+"c).Select(Function(operand) operand.Trim())) & ")")
             m = _addPrimaryKey.Match(sql)
             If m.Success Then
                 sql = String.Format("Create Unique Index {0} On {1} {2}", m.Groups(2).Value, m.Groups(1).Value, m.Groups(3).Value)
@@ -204,6 +208,19 @@ Namespace Tortalix.Standard.BaseClass.DataOperation
         Public Overrides Function Invoke(args As Object()) As Object
             If args(0) Is Nothing OrElse TypeOf args(0) Is DBNull Then Return DBNull.Value
             Return Convert.ToString(args(0), CultureInfo.InvariantCulture)
+        End Function
+    End Class
+
+    ''' <summary>Access の + : Null があれば Null、すべて数値なら和、そうでなければ文字列の連結.</summary>
+    <SqliteFunction(Name:="AccessPlus", Arguments:=-1, FuncType:=FunctionType.Scalar)>
+    Friend Class AccessPlusFunction
+        Inherits SqliteFunction
+        Public Overrides Function Invoke(args As Object()) As Object
+            If args.Any(Function(value) value Is Nothing OrElse TypeOf value Is DBNull) Then Return DBNull.Value
+            If args.All(Function(value) TypeOf value Is Long OrElse TypeOf value Is Double) Then
+                Return args.Sum(Function(value) Convert.ToDouble(value, CultureInfo.InvariantCulture))
+            End If
+            Return String.Concat(args.Select(Function(value) Convert.ToString(value, CultureInfo.InvariantCulture)))
         End Function
     End Class
 
