@@ -16,7 +16,7 @@ Public Class C0080C0280Tests
 
     Public Sub New()
         MakeConstruction()
-        ' 当初/変更 (kouji_kbn), イメージアップ (image_up), 週休2日 (shukyu_flag) and 使用資材の印刷区分.
+        ' 当初/変更 (kouji_kbn), イメージアップ (image_up) and 週休2日 (shukyu_flag).
         Execute("local", "Insert Into ma_code_data (user_code, user_code_eda, code_id, code_key, apply_date_start, apply_date_end, name1, item1) Values
             ('000000000', '00', 'ZZA01008', '1', '1900/01/01', '9999/12/31', '当初', ''),
             ('000000000', '00', 'ZZA01008', '2', '1900/01/01', '9999/12/31', '変更', ''),
@@ -249,7 +249,6 @@ Public Class C0080C0280Tests
 
 #End Region
 
-
 #Region "C0280 ジョブ"
 
     ''' <summary>
@@ -299,14 +298,15 @@ Public Class C0080C0280Tests
     End Sub
 
     ''' <summary>
-    ''' 印刷 of kinds 2-4: the 資材明細書 with the 直接工事費 headings down to the chosen depth, under each
-    ''' heading of that depth the leaves of its lines by block (材料, 支給品, 労務, 機械) with the block
-    ''' subtotals, the first heading the sum of all, then 共通仮設費積上分 and the 共通仮設費 headings.
+    ''' 印刷 of kinds 2-4: the 資材明細書 with the 直接工事費 headings down to the chosen depth; under each
+    ''' heading of that depth the leaves of its lines by block (材料, 支給品, 労務, 機械), each block with its
+    ''' subtotal and its codes merged; the first heading the sum of all; then 共通仮設費積上分 and the
+    ''' 共通仮設費 headings.
     ''' </summary>
     <Theory>
-    <InlineData(2, "直接工事費 425950|材料費 37500|支給品費 30000|労務費 56450|機械費 132000|共通仮設費積上分 1000000|運搬費")>
-    <InlineData(3, "直接工事費 425950|道路改良 1000000|材料費 37500|支給品費 30000|労務費 56450|機械費 132000|共通仮設費積上分 1000000|運搬費")>
-    <InlineData(4, "直接工事費 425950|道路改良 1000000|土工 600000|材料費 7500|労務費 50200|機械費 72000|舗装工 400000|材料費 30000|支給品費 30000|労務費 6250|機械費 60000|共通仮設費積上分 1000000|運搬費")>
+    <InlineData(2, "直接工事費 255950|材料費 37500|001 生コンクリート 0.9 13500|002 砕石 6 24000|支給品費 30000|001 生コンクリート(支給) 2 30000|労務費 56450|001 普通作業員 2.51 50200|002 特殊作業員 0.25 6250|機械費 132000|001 バックホウ運転 2.2 132000|共通仮設費積上分 1000000|運搬費")>
+    <InlineData(3, "直接工事費 255950|道路改良 1000000|材料費 37500|001 生コンクリート 0.9 13500|002 砕石 6 24000|支給品費 30000|001 生コンクリート(支給) 2 30000|労務費 56450|001 普通作業員 2.51 50200|002 特殊作業員 0.25 6250|機械費 132000|001 バックホウ運転 2.2 132000|共通仮設費積上分 1000000|運搬費")>
+    <InlineData(4, "直接工事費 255950|道路改良 1000000|土工 600000|材料費 7500|001 生コンクリート 0.5 7500|労務費 50200|001 普通作業員 2.51 50200|機械費 72000|001 バックホウ運転 1.2 72000|舗装工 400000|材料費 30000|001 生コンクリート 0.4 6000|002 砕石 6 24000|支給品費 30000|001 生コンクリート(支給) 2 30000|労務費 6250|001 特殊作業員 0.25 6250|機械費 60000|001 バックホウ運転 1 60000|共通仮設費積上分 1000000|運搬費")>
     Public Sub C0280PrintKinds2To4WriteTheStatementAtTheirDepth(kind As Integer, expected As String)
         AddMaterialLines()
 
@@ -314,12 +314,7 @@ Public Class C0080C0280Tests
 
         Assert.Empty(messages)
         Using book = OpenReport("資材明細書_" & (kind - 1))
-            Dim sheet = book.Worksheet("工事内訳書")
-            ' The headings and subtotals (the leaves, numbered 001..., left out).
-            Dim rows = Enumerable.Range(13, sheet.LastRowUsed().RowNumber() - 12).
-                Select(Function(r) ((sheet.Cell(r, "A").GetString() & sheet.Cell(r, "B").GetString()).Trim(" "c, "　"c) & " " & sheet.Cell(r, "G").GetString()).Trim()).
-                Where(Function(line) line <> "" AndAlso Not Char.IsDigit(line(0))).ToArray()
-            Assert.Equal(expected.Split("|"c), rows)
+            Assert.Equal(expected.Split("|"c), StatementRows(book.Worksheet("工事内訳書")))
         End Using
     End Sub
 
@@ -339,14 +334,14 @@ Public Class C0080C0280Tests
     End Sub
 
     ''' <summary>
-    ''' The expense class of a line decides its block and sign: 支給品 (65000101) into 支給品 as it is,
-    ''' 現場発生品 (44000000) into its code's block taken off, 標準 into its code's block.
+    ''' The expense class of a level-6 line decides its block and sign: 支給品 (65000101) into 支給品 as it
+    ''' is, 現場発生品 (44000000) into its code's block taken off, 標準 into its code's block.
     ''' </summary>
     <Theory>
-    <InlineData("65000101", "支給品費合計", 30000)>
-    <InlineData("44000000", "材料費合計", -30000)>
-    <InlineData("10000000", "材料費合計", 30000)>
-    Public Sub C0280TheExpenseClassOfALineDecidesItsBlockAndSign(keihiKbn As String, block As String, amount As Integer)
+    <InlineData("65000101", "支給品", "Z001 2 15000 30000")>
+    <InlineData("44000000", "材料", "Z001 2 15000 -30000")>
+    <InlineData("10000000", "材料", "Z001 2 15000 30000")>
+    Public Sub C0280TheExpenseClassOfALineDecidesItsBlockAndSign(keihiKbn As String, block As String, expected As String)
         Execute("local", "Delete From kj_uchiwake_d_edit Where nbr = 3")
         Execute("local", "Delete From kj_uchiwake_k_edit Where nbr = 3")
         AddDetailLine("kj_uchiwake_d_edit", 3, 6, "生コンクリート", keihiKbn, 30000, "Z001", 2, 15000)
@@ -355,8 +350,8 @@ Public Class C0080C0280Tests
 
         Assert.Empty(messages)
         Using book = OpenReport("使用資材一覧表")
-            Assert.Equal(1, book.Worksheets.Count)
-            Assert.Equal(CDec(amount), Total(book, block))
+            Assert.Equal({block}, book.Worksheets.Select(Function(s) s.Name).ToArray())
+            Assert.Equal({expected}, Lines(book.Worksheet(block)))
         End Using
     End Sub
 
@@ -409,15 +404,12 @@ Public Class C0080C0280Tests
 
     ''' <summary>Opens C0280, chooses 印刷区分 KIND and presses 印刷; returns the messages shown.</summary>
     Private Shared Function Print(kind As Integer) As List(Of String)
-        Dim m = WithScreens(
+        Return WithScreens(
             Sub()
                 Dim screen = OpenC0280()
                 screen.PrintKbnComboBoxEx.SelectedValue = kind.ToString()
                 screen.PrintButton.PerformClick()
             End Sub)
-        Out("kind " & kind & " messages " & String.Join(" | ", m))
-        Dump()
-        Return m
     End Function
 
     ''' <summary>"code volume unit-price amount" of each detail line of a block sheet (from row 13, with a code in M).</summary>
@@ -427,6 +419,21 @@ Public Class C0080C0280Tests
                                            CDec(sheet.Cell(r, "F").GetString()).ToString("0"), CDec(sheet.Cell(r, "G").GetString()).ToString("0"))).ToArray()
     End Function
 
+    ''' <summary>"item volume amount" of each row of a statement sheet from row 13 (volume and amount where the row has them).</summary>
+    Private Shared Function StatementRows(sheet As IXLWorksheet) As String()
+        Dim rows As New List(Of String)
+        For r As Integer = 13 To sheet.LastRowUsed().RowNumber()
+            Dim item = sheet.Cell(r, "A").GetString().Trim(" "c, "　"c)
+            If item = "" Then item = sheet.Cell(r, "B").GetString().Trim(" "c, "　"c)
+            If item = "" Then Continue For
+            Dim parts As New List(Of String) From {item}
+            If Not sheet.Cell(r, "D").IsEmpty() Then parts.Add(CDec(sheet.Cell(r, "D").GetString()).ToString("0.##"))
+            If Not sheet.Cell(r, "G").IsEmpty() Then parts.Add(sheet.Cell(r, "G").GetString())
+            rows.Add(String.Join(" ", parts))
+        Next
+        Return rows.ToArray()
+    End Function
+
     ''' <summary>The last amount in the row of the cell that reads TITLE (a block total), anywhere in the book.</summary>
     Private Shared Function Total(book As XLWorkbook, title As String) As Decimal
         Dim cell = book.Worksheets.SelectMany(Function(s) s.CellsUsed()).First(Function(c) c.GetString() = title)
@@ -434,25 +441,6 @@ Public Class C0080C0280Tests
     End Function
 
 #End Region
-
-    Private Shared Sub Dump()
-        If Not Directory.Exists(OutputDirectory) Then Return
-        For Each f In Directory.GetFiles(OutputDirectory)
-            Out("##### " & f)
-            Using book As New XLWorkbook(f)
-                For Each sh In book.Worksheets
-                    Out("=== " & sh.Name)
-                    For Each r In sh.RowsUsed()
-                        Out(r.RowNumber() & ": " & String.Join(" | ", r.CellsUsed().Select(Function(c) c.Address.ColumnLetter & "=" & c.GetString())))
-                    Next
-                Next
-            End Using
-        Next
-    End Sub
-
-    Private Shared Sub Out(s As String)
-        File.AppendAllText("/tmp/c0080x/out.txt", s & vbLf)
-    End Sub
 
 #Region "補助"
 

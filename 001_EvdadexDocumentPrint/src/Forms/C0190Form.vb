@@ -171,7 +171,7 @@ Namespace Forms
                                         Exit Sub
                                     Else
                                         '諸経費一律499の場合のチェック
-                                        If dt.Rows(0).Item("kousyu_name").ToString() = "081" Then
+                                        If dt.Rows(0).Item("kousyu").ToString() = "081" Then
                                             Call MessageBox.Show("諸経費一律は変更経費積算はできません。", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                             Exit Sub
                                         End If
@@ -196,7 +196,7 @@ Namespace Forms
                                         Exit Sub
                                     Else
                                         '諸経費一律499の場合のチェック
-                                        If dt.Rows(0).Item("kousyu_name").ToString() = "081" Then
+                                        If dt.Rows(0).Item("kousyu").ToString() = "081" Then
                                             Call MessageBox.Show("諸経費一律は変更経費積算はできません。", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                             Exit Sub
                                         End If

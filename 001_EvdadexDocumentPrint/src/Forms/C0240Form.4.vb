@@ -89,7 +89,7 @@ Partial Public Class C0240Form
                     If data.Rows.Count > 0 Then
                         ' A uniform overhead ("081") record cannot be used for change estimates,
                         ' so the screen is closed after the message.
-                        If data.Rows(0).Item("kousyu_name").ToString() = "081" Then
+                        If data.Rows(0).Item("kousyu").ToString() = "081" Then
                             MessageBox.Show("諸経費一律は変更経費積算はできません。")
                             Me.Close()
                         End If

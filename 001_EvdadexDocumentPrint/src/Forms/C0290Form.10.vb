@@ -104,6 +104,8 @@ Partial Public Class C0290Form
             ' 2, so the count becomes 3. ReportPrint and PrintReport read this count.
             _workAreaCnt += 1
             Call DispAllTab()
+            ' 転記完了後はグリッド編集で再計算する
+            _initDispFlg = False
         Catch ex As Exception
             Logger.WriteError(ex)
             Throw ex

@@ -58,7 +58,7 @@ Partial Public Class C0290Form
                 _workExpensesDirectT2(areacode, 11) = dgvEx.Rows(11).Cells(ix).Value
 
                 'その他共通
-                _workExpensesCommonT2(areacode, 12) = dgvEx.Rows(12).Cells(ix).Value
+                _workExpensesDirectT2(areacode, 12) = dgvEx.Rows(12).Cells(ix).Value
                 _workExpensesDirectT2(areacode, 13) = dgvEx.Rows(13).Cells(ix).Value
                 _workExpensesDirectT2(areacode, 14) = dgvEx.Rows(14).Cells(ix).Value
                 _workExpensesCommonT2(areacode, 15) = dgvEx.Rows(15).Cells(ix).Value

@@ -384,8 +384,8 @@ Namespace Forms
                     _dispExpensesCommonT2(areaId, "29") = 0
                     _dispExpensesCommonT2(areaId, Maebarai) = 0
                     _dispExpensesCommonT2(areaId, "42") = 0
-                    _dispExpensesCommonT2(areaId, "13") = 0
-                    _dispExpensesCommonT2(areaId, "05") = 0
+                    _dispExpensesCommonT2(areaId, "53") = 0
+                    _dispExpensesCommonT2(areaId, "45") = 0
                     _dispExpensesCommonT2(areaId, "49") = 0
                     _dispExpensesCommonT2(areaId, "14") = 0
                 Next
