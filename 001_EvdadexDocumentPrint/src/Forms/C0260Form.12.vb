@@ -823,7 +823,7 @@ Namespace Forms
                         ' 0). It is then shared out to the areas in proportion to each area's
                         ' general management base.
                         ReplaceToWork(0, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
-                        GetTotalIpankanrihi(GizouhyouIpanKanrihi("00"), GizouhyouKeiyakuHosyouGaku("00"), GizouhyouG8ipankanrihiRate("00"), GizouhyouG8BeforPayRateNaiwake("00"))
+                        GetTotalIpankanrihi(GizouhyouIpanKanrihi("00"), GizouhyouKeiyakuHosyouGaku("00"), GizouhyouG8ipankanrihiRate("00"), GizouhyouG8BeforPayRateNaiwake("00"), GizouhyouKoujiGenka("00"))
                         '経費計
                         Dim keiyakuHosyouGakuTotal As Decimal = 0
                         Dim ipankanrihiGakuTotal As Decimal = 0
@@ -860,7 +860,7 @@ Namespace Forms
                     End If
                 ElseIf _workAllChoku("00") > 0 Then
                     ReplaceToWork(0, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
-                    GetTotalIpankanrihi(GizouhyouIpanKanrihi("00"), GizouhyouKeiyakuHosyouGaku("00"), GizouhyouG8ipankanrihiRate("00"), GizouhyouG8BeforPayRateNaiwake("00"))
+                    GetTotalIpankanrihi(GizouhyouIpanKanrihi("00"), GizouhyouKeiyakuHosyouGaku("00"), GizouhyouG8ipankanrihiRate("00"), GizouhyouG8BeforPayRateNaiwake("00"), GizouhyouKoujiGenka("00"))
                     CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), GizouhyouKoujiGenka("00"),
                              GizouhyouIpanKanrihi("00").Costs, GizouhyouKeiyakuHosyouGaku("00"),
                              GizouhyouG8ipankanrihiGaku("00"), dsRateGaku("00"), 0, _dispExpensesCommon("00", "54"))

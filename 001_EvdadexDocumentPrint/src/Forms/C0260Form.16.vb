@@ -331,7 +331,7 @@ Partial Public Class C0260Form
 
                     If _workAllChoku(areaNbr) <> 0 Then
                         ReplaceToWork(0, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
-                        GetTotalIpankanrihi(genJyouhoumeisaiData("00"), genbaKanritsuIndirect("00"), serviceCost("00"), dispExpensesIndirect("00"))
+                        GetTotalIpankanrihi(genJyouhoumeisaiData("00"), genbaKanritsuIndirect("00"), serviceCost("00"), dispExpensesIndirect("00"), genkaTotalCostsAmount("00"))
                         ' Both "00" values are split below by this area's share of the general
                         ' management target and truncated by Int, e.g. 300,000 × 200,000 / 600,000
                         ' = 100,000. If generalCost("00") is 0 the Decimal division throws
@@ -353,7 +353,7 @@ Partial Public Class C0260Form
                     '共通(00行)
                     ReplaceToWork(0, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
 
-                    GetTotalIpankanrihi(genJyouhoumeisaiData("00"), genbaKanritsuIndirect("00"), serviceCost("00"), dispExpensesIndirect("00"))
+                    GetTotalIpankanrihi(genJyouhoumeisaiData("00"), genbaKanritsuIndirect("00"), serviceCost("00"), dispExpensesIndirect("00"), genkaTotalCostsAmount("00"))
 
                     CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), genkaTotalCostsAmount("00"), genJyouhoumeisaiData("00").Costs, genbaKanritsuIndirect("00"), generalMngCost("00"), estimateSum("00"), 0, _dispExpensesCommon("00", "54"))
                 End If

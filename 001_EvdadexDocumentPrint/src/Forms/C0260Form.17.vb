@@ -657,7 +657,7 @@ Partial Public Class C0260Form
                         ' workAreaCntStr. Both are restored at the end.
                         _workExpensesBasic("00").FirstOrChange = 1
 
-                        GetTotalIpankanrihi(repFukukin25("00"), repFukukin32a("00"), repFukukin31("00"), repFukukin30("00"))
+                        GetTotalIpankanrihi(repFukukin25("00"), repFukukin32a("00"), repFukukin31("00"), repFukukin30("00"), costs1List("00"))
 
                         repFukukin29("00") = repFukukin25("00").Costs
 
@@ -683,7 +683,7 @@ Partial Public Class C0260Form
 
                             _workExpensesBasic("00").FirstOrChange = 2
 
-                            GetTotalIpankanrihi(repFukukin26("00"), repFukukin37("00"), repFukukin36("00"), repFukukin35("00"))
+                            GetTotalIpankanrihi(repFukukin26("00"), repFukukin37("00"), repFukukin36("00"), repFukukin35("00"), costs2List("00"))
                             repFukukin32("00") = repFukukin26("00").Costs
 
                             ' The changed amounts are split the same way, with repFukukin28("00")
@@ -711,7 +711,7 @@ Partial Public Class C0260Form
 
                     _workExpensesBasic("00").FirstOrChange = 1
 
-                    GetTotalIpankanrihi(repFukukin25("00"), repFukukin32a("00"), repFukukin31("00"), repFukukin30("00"))
+                    GetTotalIpankanrihi(repFukukin25("00"), repFukukin32a("00"), repFukukin31("00"), repFukukin30("00"), costs1List("00"))
 
                     ' CInt("00") is 0, the slot that summed every 一括計上価格 or 業務委託料 amount in the
                     ' copy loop.
@@ -726,7 +726,7 @@ Partial Public Class C0260Form
 
                         _workExpensesBasic("00").FirstOrChange = 2
 
-                        GetTotalIpankanrihi(repFukukin26("00"), repFukukin37("00"), repFukukin36("00"), repFukukin35("00"))
+                        GetTotalIpankanrihi(repFukukin26("00"), repFukukin37("00"), repFukukin36("00"), repFukukin35("00"), costs2List("00"))
 
                         CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), costs2List("00"), repFukukin26("00").Costs, repFukukin37("00"), repFukukin38("00"), repFukukin39("00"), 0, SouKatuTotal2(CInt("00")))
                     End If

@@ -577,7 +577,7 @@ Namespace Forms
 							Call GetTotalIpankanrihi(entGeneralManagementCosts("00"),
 												   hosyouTotal,
 												   WorkIpankanrihi_0("00"),
-												   workEtctext("00"))
+												   workEtctext("00"), KoujiGenkakyukingakuBase("00"))
 
 							For declWork = 1 To _workAreaCnt Step 1
 
@@ -633,7 +633,7 @@ Namespace Forms
 						Call GetTotalIpankanrihi(entGeneralManagementCosts("00"),
 											   WorkIpankanrihi_1("00"),
 											   WorkIpankanrihi_0("00"),
-											   workEtctext("00"))
+											   workEtctext("00"), KoujiGenkakyukingakuBase("00"))
 
 
 						CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"),

@@ -19,10 +19,12 @@ Partial Public Class C0260Form
     ''' <param name="contractIndemnifyCostTargetAmount">契約保証費（対象額）</param>
     ''' <param name="contractIndemnifyRate">契約保証費（率）</param>
     ''' <param name="contractIndemnifyName">契約保証費（名称）</param>
+    ''' <param name="koujiGenka">工事原価（各工区の工事原価の合計）</param>
     Private Sub GetTotalIpankanrihi(ByRef entGeneralManagementCosts As DocumentPrintEntity,
                                     ByRef contractIndemnifyCostTargetAmount As Decimal,
                                     ByRef contractIndemnifyRate As Decimal,
-                                    ByRef contractIndemnifyName As String)
+                                    ByRef contractIndemnifyName As String,
+                                    ByVal koujiGenka As Decimal)
 
         ' The ByRef entity must already exist, because only its fields are assigned. The three
         ' contract guarantee arguments are filled by GetHosyohi at the end.
@@ -149,11 +151,10 @@ Partial Public Class C0260Form
 
             '一般管理費の対象額
             entGeneralManagementCosts.FirstOrChange = CStr(1)
-            ' The target is built from totalKingaku, so this must run after the site-management
-            ' block. For example, D11 1,000,000 plus E/F "11" amounts of 50,000 and 30,000 plus
-            ' costs of 120,000 and 5,000 gives 1,205,000; adding 80,000 site-management costs
-            ' gives 1,285,000.
-            entGeneralManagementCosts.TargetAmountForMoney = CommonDocumentPrint.CalcGeneralManagementCostAmount(totalKingaku,
+            ' 点在見積書（一般管理費のみ合併）: 共通仮設費・現場管理費は工区ごとに算出するため、一般管理費の
+            ' 対象額は各工区の工事原価の合計（koujiGenka）から求める。以前は合併額で率を取り直した
+            ' totalKingaku を使い、印刷する工事原価と食い違っていた（一般管理費・契約保証費がずれた）。
+            entGeneralManagementCosts.TargetAmountForMoney = CommonDocumentPrint.CalcGeneralManagementCostAmount(koujiGenka,
                                                                                                                  _directConstructionCosts,
                                                                                                                  _commonTemporaryConstruction,
                                                                                                                  entgeneralManagementCostSubtotal.
