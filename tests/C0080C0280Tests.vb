@@ -434,10 +434,10 @@ Public Class C0080C0280Tests
         Return rows.ToArray()
     End Function
 
-    ''' <summary>The last amount in the row of the cell that reads TITLE (a block total), anywhere in the book.</summary>
+    ''' <summary>The amount under the cell that reads TITLE (a block total), anywhere in the book.</summary>
     Private Shared Function Total(book As XLWorkbook, title As String) As Decimal
         Dim cell = book.Worksheets.SelectMany(Function(s) s.CellsUsed()).First(Function(c) c.GetString() = title)
-        Return CDec(cell.Worksheet.Row(cell.Address.RowNumber).CellsUsed().Last().GetString())
+        Return CDec(cell.CellBelow().GetString())
     End Function
 
 #End Region

@@ -2352,9 +2352,9 @@ Namespace Forms
                                     End If
 
                                     ' "Nbr > heading - 1" includes the heading's own number. The
-                                    ' sums take every row with this code in the range, across all
-                                    ' blocks.
-                                    Dim filterChildRe As String = "CommonCode = '" & row("CommonCode").ToString() & "' And Nbr > " & CType(dtHimokuKbn.Rows(i).Item("Nbr").ToString(), Integer) - 1 & " And Nbr < " & indexLevel
+                                    ' sums take the rows with this code in the range, within this
+                                    ' row's block (区分).
+                                    Dim filterChildRe As String = "DKbn = '" & row("DKbn").ToString() & "' And CommonCode = '" & row("CommonCode").ToString() & "' And Nbr > " & CType(dtHimokuKbn.Rows(i).Item("Nbr").ToString(), Integer) - 1 & " And Nbr < " & indexLevel
                                     Dim drChildRe As DataRow() = dtHimokuKbn.Select(filterChildRe)
                                     addNbr = addNbr + 1
                                     If row(UtiwakeFieldC0280.KousyuNbr) = DocumentPrintDefinition.KousyuLevelNumber.Level6 Then
