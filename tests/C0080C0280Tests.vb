@@ -391,14 +391,7 @@ Public Class C0080C0280Tests
             ('000000000', '00', 'KJP01007', '2', '1900/01/01', '9999/12/31', '資材明細書_1', ''),
             ('000000000', '00', 'KJP01007', '3', '1900/01/01', '9999/12/31', '資材明細書_2', ''),
             ('000000000', '00', 'KJP01007', '4', '1900/01/01', '9999/12/31', '資材明細書_3', '')")
-        Assert.True(New Authenticator().BatchAuthenticate("user1"))
-        Dim entity As New DocumentPrintEntity With {
-            .LicenseNumber = CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber,
-            .WorkKubun = "1", .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
-        Dim menu = CType(TransferForms.InitialzieMainForm(GetType(C0190Form), entity), C0190Form)
-        menu.Show()
-        menu.ShizaiRadioButtonEx.Checked = True
-        menu.ExecuteButton.PerformClick()
+        OpenFromC0190(Function(menu) menu.ShizaiRadioButtonEx)
         Return OpenScreen(Of C0280Form)()
     End Function
 

@@ -53,7 +53,7 @@ Public Class C0210C0230Tests
         Execute("local", "Insert Into pr_kouji_h (KoujiNbr, KoujiName, KoujiBasyo, Hatyu, KousyuNbr, TypeNbr, MotoKoujiNbr, Tax, TanTekYmd) Values ('00001', '保存した工事', '港区芝', '01', '01', '01', 'K001', 8, '令和06年04月01日')")
         Execute("local", "Insert Into pr_uchiwakeT (KoujiNbr, Nbr, ""Level"", Koshu, Kingaku) Values ('00001', 1, 1, ' 直接工事費', 300000), ('00001', 2, 2, '  舗装', 300000)")
 
-        WithOk(Sub()
+        WithScreens(pressOk:=True, screens:=Sub()
                    Dim screen = OpenC0210()
                    Dim list = screen.KojiDataGridViewEx
                    Assert.Equal({"00001:保存した工事"}, list.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(0).Value & ":" & r.Cells(1).Value).ToArray())
@@ -84,7 +84,7 @@ Public Class C0210C0230Tests
     Public Sub MenuStepsChangeTheLinesAndTheGroupTotals(steps As String, expected As String, total As String)
         AddLines()
 
-        Dim messages = WithOk(Sub()
+        Dim messages = WithScreens(pressOk:=True, screens:=Sub()
                                   Dim screen = OpenC0210()
                                   For Each [step] As String In steps.Split(" "c)
                                       Dim parts = [step].Split("@"c)
@@ -105,7 +105,7 @@ Public Class C0210C0230Tests
     <InlineData(0, False, True, True, True)>
     <InlineData(1, True, False, False, False)>
     Public Sub TheMenuAndTheAmountCellFollowTheLevelOfTheRow(row As Integer, levelUp As Boolean, levelDown As Boolean, deleteWorkType As Boolean, amountReadOnly As Boolean)
-        WithOk(Sub()
+        WithScreens(pressOk:=True, screens:=Sub()
                    Dim screen = OpenC0210()
                    Click(screen.UtiwakeDataGridViewEx, 3, row)
                    Click(screen.UtiwakeDataGridViewEx, 3, row)
@@ -118,7 +118,7 @@ Public Class C0210C0230Tests
     Public Sub AnEditedAmountAndAMasterWorkTypeChangeTheLineAndTheTotals()
         AddLines()
 
-        WithOk(Sub()
+        WithScreens(pressOk:=True, screens:=Sub()
                    Dim screen = OpenC0210()
                    Dim grid = screen.UtiwakeDataGridViewEx
                    Click(grid, 3, 2)
@@ -141,7 +141,7 @@ Public Class C0210C0230Tests
     Public Sub WorkTypeCountChoosesTheLevelsShown(index As Integer, expected As String)
         AddLines()
 
-        WithOk(Sub()
+        WithScreens(pressOk:=True, screens:=Sub()
                    Dim screen = OpenC0210()
                    screen.KosyuSuComboBoxEx.SelectedIndex = index
                    Assert.Equal(expected.Split(","c), Lines(screen).Select(Function(l) l.Split(":"c)(1)).ToArray())
@@ -151,7 +151,7 @@ Public Class C0210C0230Tests
     ''' <summary>工種の端数調整 reloads the construction: the lines come back as stored, edits dropped.</summary>
     <Fact>
     Public Sub FractionAdjustmentReloadsTheStoredLines()
-        WithOk(Sub()
+        WithScreens(pressOk:=True, screens:=Sub()
                    Dim screen = OpenC0210()
                    Click(screen.UtiwakeDataGridViewEx, 3, 1)
                    screen.UtiwakeDataGridViewEx.Item(3, 1).Value = "10"
@@ -172,7 +172,7 @@ Public Class C0210C0230Tests
         AddLines()
         Execute("local", "Insert Into pr_kouji_h (KoujiNbr, KoujiName, TypeNbr, MotoKoujiNbr) Values ('00005', '前の工事', '01', 'K001')")
 
-        Dim messages = WithOk(Sub()
+        Dim messages = WithScreens(pressOk:=True, screens:=Sub()
                                   Dim screen = OpenC0210()
                                   Choose(screen, 2, screen.DeleteRowToolStripMenuItem)
                                   screen.KojiNameTextBoxEx.Text = "保存工事"
@@ -206,7 +206,7 @@ Public Class C0210C0230Tests
     Public Sub PrintWritesTheBreakdownAndKeepsATypedAddressee()
         AddLines()
 
-        Dim messages = WithOk(Sub()
+        Dim messages = WithScreens(pressOk:=True, screens:=Sub()
                                   Dim screen = OpenC0210()
                                   ' Typed in, as a person does: no item of the list chosen.
                                   screen.Atena0ComboBoxEx.SelectedIndex = -1
@@ -238,7 +238,7 @@ Public Class C0210C0230Tests
     Public Sub PrintScalesEachLineByTheRatioAndCutsItAtTheChosenUnit(unit As Integer, line1 As Integer, line2 As Integer, direct As Integer)
         AddLines()
 
-        WithOk(Sub()
+        WithScreens(pressOk:=True, screens:=Sub()
                    Dim screen = OpenC0210()
                    screen.HirituTextBoxEx.Text = "0.9555"
                    screen.KosyuLevelComboBoxEx.SelectedIndex = unit
@@ -254,7 +254,7 @@ Public Class C0210C0230Tests
     ''' <summary>宛名削除 removes the chosen addressee (seeded from KJP01002) from pr_atena and the list.</summary>
     <Fact>
     Public Sub DeleteAddresseeRemovesItFromTheTableAndTheList()
-        WithOk(Sub()
+        WithScreens(pressOk:=True, screens:=Sub()
                    Dim screen = OpenC0210()
                    Assert.Equal(3, screen.Atena0ComboBoxEx.Items.Count)     ' blank, 東京都知事, 千代田区長
                    screen.Atena0ComboBoxEx.SelectedValue = "00001"
@@ -272,7 +272,7 @@ Public Class C0210C0230Tests
     <InlineData(2019, 4, 30, "平成 31年MM月dd日 ")>
     <InlineData(2024, 5, 1, "令和 06年MM月dd日 ")>
     Public Sub PrintDateShowsTheEraOfTheDate(year As Integer, month As Integer, day As Integer, expected As String)
-        WithOk(Sub()
+        WithScreens(pressOk:=True, screens:=Sub()
                    Dim screen = OpenC0210()
                    screen.DateTimePickerEx1.Value = New Date(year, month, day)
                    Assert.Equal(expected, screen.DateTimePickerEx1.CustomFormat)
@@ -291,7 +291,7 @@ Public Class C0210C0230Tests
         If change <> "" Then Execute("local", change)
         Dim listed As String() = {}
 
-        Dim messages = WithOk(Sub()
+        Dim messages = WithScreens(pressOk:=True, screens:=Sub()
                                   Dim screen = OpenC0210()
                                   screen.KojiNameTextBoxEx.Text = name
                                   screen.PrintButton.PerformClick()
@@ -381,18 +381,6 @@ Public Class C0210C0230Tests
 
 #Region "画面"
 
-    ''' <summary>C0190 as the program opens it for "user1 1 01 K001 NONE 2024", its radio OPTION chosen and 実行 pressed.</summary>
-    Private Shared Sub OpenFromC0190(choose As Func(Of C0190Form, RadioButton))
-        Assert.True(New Authenticator().BatchAuthenticate("user1"))
-        Dim entity As New DocumentPrintEntity With {
-            .LicenseNumber = CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber,
-            .WorkKubun = "1", .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
-        Dim menu = CType(TransferForms.InitialzieMainForm(GetType(C0190Form), entity), C0190Form)
-        menu.Show()
-        choose(menu).Checked = True
-        menu.ExecuteButton.PerformClick()
-    End Sub
-
     Private Shared Function OpenC0210() As C0210Form
         OpenFromC0190(Function(menu) menu.TeisyutuYouUchiRadioButtonEx)
         Return OpenScreen(Of C0210Form)()
@@ -447,34 +435,6 @@ Public Class C0210C0230Tests
         grid.CurrentCell = grid.Item(column, row)
         GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(column, row)})
     End Sub
-
-    ''' <summary>
-    ''' Like ReportTestData.WithScreens, but answers each message box with its OK button (C0210 asks
-    ''' OK/Cancel before every step; closing the box would count as Cancel).
-    ''' </summary>
-    Private Shared Function WithOk(screens As Action) As List(Of String)
-        Dim messages As New List(Of String)
-        Using timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                                           Dim text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                           messages.Add(box.Text & ": " & If(text Is Nothing, "", CStr(text.GetValue(box))))
-                                           Dim ok = box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK")
-                                           If ok IsNot Nothing Then ok.PerformClick() Else box.Close()
-                                       Next
-                                   End Sub
-            timer.Start()
-            Try
-                screens()
-            Finally
-                timer.Stop()
-                For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    open.Dispose()
-                Next
-            End Try
-        End Using
-        Return messages
-    End Function
 
     ''' <summary>The amount of KU_DETAILS row ROW: its full-width digits in columns B to M read as one number.</summary>
     Private Shared Function Amount(sheet As IXLWorksheet, row As Integer) As Decimal

@@ -298,34 +298,15 @@ Public Class C0240C0260Tests
     ''' 工事選択 (C0250) as set by Answer; then disposes every window.
     ''' </summary>
     Private Function Run(screens As Action) As List(Of String)
-        Dim messages As New List(Of String)
         Dim answered As Form = Nothing
-        Using timer As New Timer With {.Interval = 200}
-            AddHandler timer.Tick, Sub()
-                                       For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                                           If TypeOf box Is C0250Form Then
-                                               If box IsNot answered Then
-                                                   answered = box
-                                                   box.BeginInvoke(New Action(Sub() AnswerC0250(CType(box, C0250Form))))
-                                               End If
-                                               Continue For
-                                           End If
-                                           Dim text = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                           messages.Add(box.Text & ": " & If(text Is Nothing, "", CStr(text.GetValue(box))))
-                                           box.Close()
-                                       Next
-                                   End Sub
-            timer.Start()
-            Try
-                screens()
-            Finally
-                timer.Stop()
-                For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    open.Dispose()
-                Next
-            End Try
-        End Using
-        Return messages
+        Return WithScreens(screens, Function(box)
+                                        If TypeOf box IsNot C0250Form Then Return False
+                                        If box IsNot answered Then
+                                            answered = box
+                                            box.BeginInvoke(New Action(Sub() AnswerC0250(CType(box, C0250Form))))
+                                        End If
+                                        Return True
+                                    End Function)
     End Function
 
     Private _picks As String()
@@ -361,14 +342,7 @@ Public Class C0240C0260Tests
     ''' 工事見積書（合併積算）, C0260 点在見積書（一般管理費のみ合併積算）) checked and 実行 pressed; the screen it opened.
     ''' </summary>
     Private Shared Function Open(form As String) As Form
-        Assert.True(New Authenticator().BatchAuthenticate("user1"))
-        Dim entity As New DocumentPrintEntity With {
-            .LicenseNumber = CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber,
-            .WorkKubun = "1", .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
-        Dim menu = CType(TransferForms.InitialzieMainForm(GetType(C0190Form), entity), C0190Form)
-        menu.Show()
-        If form = "C0240" Then menu.MituGappeiRadioButtonEx.Checked = True Else menu.MituIppanGappeiRadioButtonEx.Checked = True
-        menu.ExecuteButton.PerformClick()
+        OpenFromC0190(Function(menu) If(form = "C0240", menu.MituGappeiRadioButtonEx, menu.MituIppanGappeiRadioButtonEx))
         Return Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Name = form & "Form")
     End Function
 

@@ -94,15 +94,4 @@ Public Class StartTests
         End Using
     End Function
 
-    ''' <summary>C0190 as the program opens it for "user1 1 01 K001 NONE 2024" (MyApplication.SetFormInitalizeData), shown.</summary>
-    Private Function OpenC0190() As C0190Form
-        Assert.True(New Authenticator().BatchAuthenticate("user1"))
-        Dim entity As New DocumentPrintEntity With {
-            .LicenseNumber = CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber,
-            .WorkKubun = "1", .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
-        Dim menu = CType(TransferForms.InitialzieMainForm(GetType(C0190Form), entity), C0190Form)
-        menu.Show()
-        Return menu
-    End Function
-
 End Class
