@@ -53,13 +53,16 @@ Public Class UpdaterScreenTests
         Assert.Equal({1L, 2L}, Query("local", "Select management_id From ma_various_alter_manager Order By management_id").Rows.Cast(Of DataRow)().Select(Function(r) CLng(r(0))).ToArray())
     End Sub
 
-    <Fact>
-    Public Sub ExecuteDownloadsChangedMastersAndAppliesDeletions()
+    ''' <summary>A master taken before gets the rows changed since (by primary key); one never taken is replaced whole.</summary>
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub ExecuteDownloadsChangedMastersAndAppliesDeletions(takenBefore As Boolean)
         For Each db In {"local", "cloud"}
             Execute(db, "Create Table ma_sample (code text Primary Key, name text, update_date datetime)")
         Next
         Execute("local", "Insert Into ma_sample Values ('A', 'old', '2026-01-01 00:00:00'), ('B', 'gone', '2026-01-05 00:00:00')")
-        Execute("local", "Insert Into ma_update_management (master_name, master_id, master_update) Values ('見本', 'ma_sample', '2026-01-01 00:00:00')")
+        If takenBefore Then Execute("local", "Insert Into ma_update_management (master_name, master_id, master_update) Values ('見本', 'ma_sample', '2026-01-01 00:00:00')")
         Execute("cloud", "Insert Into ma_sample Values ('A', 'new', '2026-02-01 00:00:00'), ('C', 'added', '2026-02-01 00:00:00')")
         Execute("cloud", "Insert Into ma_update_management (master_name, master_id, master_update) Values ('見本', 'ma_sample', '2026-02-01 00:00:00')")
         Execute("cloud", "Insert Into ma_delete_management (master_name, master_id, create_date, update_date) Values ('見本', 'ma_sample', '2026-01-05 00:00:00', '2026-02-01 00:00:00')")
