@@ -25,8 +25,8 @@ Namespace Global.Evdadex.Common.DataOperators
         ''' <param name="prefecturesCode">都道府県コード</param>
         ''' <param name="effectiveDate">有効日 yyyy/MM/dd（空なら条件にしない）</param>
         ''' <param name="areaCode">地区コード（空なら条件にしない）</param>
-        ''' <param name="areaCodeFrom">地区コード範囲の開始（空なら条件にしない）</param>
-        ''' <param name="areaCodeTo">地区コード範囲の終了（空なら条件にしない）</param>
+        ''' <param name="areaCodeFrom">呼び出し元はすべて空を渡す（条件にしない）</param>
+        ''' <param name="areaCodeTo">呼び出し元はすべて空を渡す（条件にしない）</param>
         ''' <returns>地区データ（area_code, area_name ほか、地区コード順）</returns>
         Public Function GetAreaMasterData(ByVal prefecturesCode As String, ByVal effectiveDate As String, ByVal areaCode As String,
                                           ByVal areaCodeFrom As String, ByVal areaCodeTo As String) As DataTable
@@ -43,14 +43,6 @@ Namespace Global.Evdadex.Common.DataOperators
             If Not String.IsNullOrEmpty(areaCode) Then
                 commandText.Append("   And area_code = ?AreaCode ")
                 Me.SelectCommand.Parameters.Add(New DatabaseParameter("@AreaCode", DbDataType.VarChar) With {.Value = areaCode})
-            End If
-            If Not String.IsNullOrEmpty(areaCodeFrom) Then
-                commandText.Append("   And area_code >= ?AreaCodeFrom ")
-                Me.SelectCommand.Parameters.Add(New DatabaseParameter("@AreaCodeFrom", DbDataType.VarChar) With {.Value = areaCodeFrom})
-            End If
-            If Not String.IsNullOrEmpty(areaCodeTo) Then
-                commandText.Append("   And area_code <= ?AreaCodeTo ")
-                Me.SelectCommand.Parameters.Add(New DatabaseParameter("@AreaCodeTo", DbDataType.VarChar) With {.Value = areaCodeTo})
             End If
             If Not String.IsNullOrEmpty(effectiveDate) Then
                 commandText.Append("   And apply_date_start <= ?EffectiveDate ")
