@@ -220,7 +220,7 @@ Public Class C0210C0230Tests
             Dim sheet = book.Worksheet("工事内訳書")
             Assert.Equal({"港区長", "東京都港区芝1-1", "東京建設株式会社", "代表取締役", "山田太郎", "市道改良工事", "東京都千代田区"},
                          {"B3", "B5", "B6", "B15", "B7", "B9", "B14"}.Select(Function(c) sheet.Cell(c).GetString()).ToArray())
-            Assert.Equal(New Date(2024, 5, 1), sheet.Cell("B12").GetDateTime())
+            Assert.Equal("令和06年05月01日", sheet.Cell("B12").GetString())
             Assert.Equal({"直接工事費:1500000:８８．２４", "道路改良:1000000:５８．８２", "舗装:500000:２９．４１", "仮設工:200000:１１．７６", "仮囲い:200000:１１．７６", "直接工事費:1700000:１００．００"},
                          Enumerable.Range(20, 6).Select(Function(r) Trim(sheet.Cell(r, 1).GetString()) & ":" & Amount(sheet, r) & ":" & sheet.Cell(r, 14).GetString()).ToArray())
         End Using

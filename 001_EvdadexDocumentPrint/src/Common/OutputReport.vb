@@ -250,13 +250,13 @@ Namespace Global.Evdadex.Common.DocumentPrint
         End Function
 
         ''' <summary>
-        ''' セルに値を書く（先頭が ' の文字列は印を除いて文字列として書く）
+        ''' セルに値を書く（文字列は作られたとおりの文字列として書く。先頭の ' は印として除く）
         ''' </summary>
         Private Shared Sub SetCellValue(ByVal cell As IXLCell, ByVal value As Object)
             If value Is Nothing OrElse IsDBNull(value) Then
                 cell.Value = String.Empty
-            ElseIf TypeOf value Is String AndAlso CStr(value).StartsWith("'") Then
-                cell.SetValue(Of String)(CStr(value).Substring(1))
+            ElseIf TypeOf value Is String Then
+                cell.SetValue(Of String)(If(CStr(value).StartsWith("'"), CStr(value).Substring(1), CStr(value)))
                 cell.DataType = XLDataType.Text
             Else
                 cell.Value = value
