@@ -318,6 +318,26 @@ Public Class C0080C0280Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 印刷 of kind 4 (depth 3): each heading lists its own lines, also a code that the heading above
+    ''' ended with (M001, the last line under 土工 and the only one under 舗装工).
+    ''' </summary>
+    <Fact>
+    Public Sub C0280PrintKind4ListsUnderEachHeadingItsOwnLines()
+        Execute("local", "Update kj_uchiwake_d_edit Set nbr = 4 Where nbr = 3")
+        AddDetailLine("kj_uchiwake_d_edit", 3, 3, "土工", "10000000", 1000000)
+        AddDetailLine("kj_uchiwake_d_edit", 5, 3, "舗装工", "10000000", 60000)
+        AddDetailLine("kj_uchiwake_d_edit", 6, 6, "バックホウ運転", "10000000", 60000, "M001", 1, 60000)
+
+        Dim messages = Print(4)
+
+        Assert.Empty(messages)
+        Using book = OpenReport("資材明細書_3")
+            Assert.Equal("直接工事費 182200|道路改良 1000000|土工 1000000|労務費 50200|001 普通作業員 2.51 50200|機械費 72000|001 バックホウ運転 1.2 72000|舗装工 60000|機械費 60000|001 バックホウ運転 1 60000|共通仮設費積上分 1000000|運搬費".Split("|"c),
+                         StatementRows(book.Worksheet("工事内訳書")))
+        End Using
+    End Sub
+
 #End Region
 
 #Region "C0280 規則"

@@ -465,8 +465,8 @@ Partial Public Class PrintGeneralReport
                         Else
                             FilterList = FilterList & "Roumu = '" & row("Roumu").ToString & "' and TeikyomotoCode = '" & row("TeikyomotoCode").ToString & "' "
 
-                            ' Only SK adds DKbn to the filter.
-                            If Parse.ToString(row("DKbn"), False).Trim.Equals("SK") Then
+                            ' SK and Z add DKbn to the filter, so supplied rows stay out of the bought line.
+                            If Parse.ToString(row("DKbn"), False).Trim.Equals("SK") OrElse Parse.ToString(row("DKbn"), False).Trim.Equals("Z") Then
                                 FilterList = FilterList & " and DKbn = '" & Parse.ToString(row("DKbn"), False).Trim & "' "
                             End If
 
