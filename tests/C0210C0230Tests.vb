@@ -148,6 +148,21 @@ Public Class C0210C0230Tests
                End Sub)
     End Sub
 
+    ''' <summary>1工種: after an edit 全体直工費 is the sum of the level-1 lines (as the print takes it), and 工事保存 stores it.</summary>
+    <Fact>
+    Public Sub OneWorkTypeKeepsTheDirectCostAfterAnEditAndSavesIt()
+        WithScreens(pressOk:=True, screens:=Sub()
+                   Dim screen = OpenC0210()
+                   screen.KosyuSuComboBoxEx.SelectedIndex = 2
+                   Click(screen.UtiwakeDataGridViewEx, 3, 0)
+                   screen.UtiwakeDataGridViewEx.Item(3, 0).Value = "3,100,000"
+                   Assert.Equal("3,100,000", screen.TyokuAllTextBoxEx.Text)
+                   screen.SaveButton.PerformClick()
+               End Sub)
+
+        Assert.Equal(3100000L, CLng(Query("local", "Select Chokkohi From pr_kouji_h").Rows(0)(0)))
+    End Sub
+
     ''' <summary>工種の端数調整 reloads the construction: the lines come back as stored, edits dropped.</summary>
     <Fact>
     Public Sub FractionAdjustmentReloadsTheStoredLines()
@@ -248,6 +263,26 @@ Public Class C0210C0230Tests
         Using book = OpenReport("K001_工事費内訳書")
             Dim sheet = book.Worksheet("工事内訳書")
             Assert.Equal({line1, line2, direct}, {21, 22, 25}.Select(Function(r) CInt(Amount(sheet, r))).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>3工種: each line is scaled by 単価比率 once, and its groups (levels 2 and 1) sum the scaled lines.</summary>
+    <Fact>
+    Public Sub PrintOfThreeWorkTypesScalesEachLineOnce()
+        AddLines()
+
+        WithScreens(pressOk:=True, screens:=Sub()
+                   Dim screen = OpenC0210()
+                   screen.KosyuSuComboBoxEx.SelectedIndex = 1
+                   screen.HirituTextBoxEx.Text = "0.9555"
+                   screen.KosyuLevelComboBoxEx.SelectedIndex = 2
+                   screen.PrintButton.PerformClick()
+               End Sub)
+
+        Using book = OpenReport("K001_工事費内訳書")
+            Dim sheet = book.Worksheet("工事内訳書")
+            Assert.Equal({"直接工事費:382000:１００．００", "道路改良:382000:１００．００", "路盤工:382000:１００．００"},
+                         Enumerable.Range(20, 3).Select(Function(r) Trim(sheet.Cell(r, 1).GetString()) & ":" & Amount(sheet, r) & ":" & sheet.Cell(r, 14).GetString()).ToArray())
         End Using
     End Sub
 

@@ -149,20 +149,15 @@ Partial Public Class C0210Form
                                 totalCheckbox = 0
                                 For cntBase As Integer = idx + 1 To dt.Rows.Count - 1
                                     If dt.Rows(cntBase).Item(1) = 3 Then
-                                        If _Header.WorkKubun = 3 Then
-                                            kihonkei = OriginalFunctions.RO(dt.Rows(cntBase).Item(3) * _TankaRitu, _HasuAdjustment)
-                                        Else
-                                            kihonkei = OriginalFunctions.TC(dt.Rows(cntBase).Item(3) * _TankaRitu, _HasuAdjustment)
-                                        End If
-                                        dt.Rows(cntBase).Item(3) = kihonkei
+                                        kihonkei = dt.Rows(cntBase).Item(3)
                                         totalCheckbox += kihonkei
                                     Else
                                         Exit For
                                     End If
                                 Next
-                                ' Level-2 subtotals are not added to wkChoku or totalChike,
-                                ' because the level-3 rows under them were already counted in the
-                                ' enclosing level-1 total.
+                                ' Level-2 subtotals sum the level-3 rows as the level-1 pass rated
+                                ' them, and are not added to wkChoku or totalChike, because those
+                                ' rows were already counted in the enclosing level-1 total.
                                 dt.Rows(adj).Item(3) = totalCheckbox
                             Else
                             End If

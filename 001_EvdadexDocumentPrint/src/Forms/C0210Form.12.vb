@@ -373,7 +373,12 @@ Namespace Forms
                             End If
 
                         Case 2  '2:工区施工計
-                            If dt_Img.Rows(i).Item(1) = 0 Then
+                            ' Without 項目 the level-1 rows are the lines themselves, as CalcDetail takes them.
+                            If Not _HimokuAri AndAlso dt_Img.Rows(i).Item(1) = 1 Then
+                                wk = dt_Img.Rows(i).Item(3)
+                                kotaiPriKei += wk
+                                dt_Img.Rows(i).Item(3) = wk.ToString("#,##0")
+                            ElseIf _HimokuAri AndAlso dt_Img.Rows(i).Item(1) = 0 Then
                                 oyaRowCount = i
                                 kojiKei = 0
                                 For j As Integer = i + 1 To dt_Img.Rows.Count - 1
