@@ -2280,11 +2280,11 @@ Namespace Forms
                             Dim filterTemp As String = "Nbr > " & CType(dtHimokuKbn.Rows(i).Item("Nbr").ToString(), Integer) & " And Nbr < " & indexLevel
                             Dim rowTemps As DataRow() = dtHimokuKbn.Select(filterTemp, SortTemp)
                             Dim dKbnOld As String = String.Empty
-                            sortNoK = String.Empty
                             Dim detailNbr As Integer = 0
                             For Each row As DataRow In rowTemps
                                 If row("DKbn").ToString() <> dKbnOld Then
                                     detailNbr = 0
+                                    sortNoK = String.Empty
                                     Dim dr1 As DataRow = dt.NewRow()
                                     Dim keihi As String = String.Empty
 
