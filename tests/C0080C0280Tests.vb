@@ -247,6 +247,30 @@ Public Class C0080C0280Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 調査基準価格(県のみ) 経済対策込: the survey price raised by the 経済対策 rate, then held within 75-92 %
+    ''' of the 工事価格 (or of the planned price) as the 調査基準価格 row above it.
+    ''' </summary>
+    <Theory>
+    <InlineData("", "1", 2428040)>          ' E0002: 2,404,000 * 1.01, 91.97 % of 2,640,000
+    <InlineData("2500000", "5", 2300000)>   ' E0006: 2,273,883 * 1.05 = 2,387,577, held at 92 % of 2,500,000
+    Public Sub TheEconomyRowRaisesTheSurveyPriceWithinTheBand(planned As String, economy As String, expected As Integer)
+        Dim messages = WithScreens(
+            Sub()
+                Dim screen = OpenC0080()
+                screen.YoteiKakakuTextBoxEx.Text = planned
+                screen.CpcEconomyTextBoxEx.Text = economy
+                screen.TyousaButton.PerformClick()
+            End Sub)
+
+        Assert.Empty(messages)
+        Using book = OpenReport("工事見積書（調査基準価格）")
+            Dim sheet = book.Worksheet("工事見積書")
+            Dim line = Row(sheet, 16, "調査基準価格(県のみ)")
+            Assert.All(If(planned = "", {"G"}, {"G", "J"}), Sub(letter) Assert.Equal(CDec(expected), CDec(sheet.Cell(line, letter).GetString())))
+        End Using
+    End Sub
+
 #End Region
 
 #Region "C0280 ジョブ"

@@ -110,7 +110,7 @@ Partial Public Class CommonDocumentPrint
     ''' 処分費等(D2 + F2)が（共通仮設費対象額 + 処分費等）の3%以下ならその額、超えれば3%（上限3千万円）。
     ''' 発注機関11・12は 3 × 対象額 / 97 を上限とする。計算式を ent.CalcFomula1 に残す。
     ''' </summary>
-    ''' <param name="ent">IN:発注機関・工事区分 OUT:CalcFomula1</param>
+    ''' <param name="ent">IN:発注機関 OUT:CalcFomula1</param>
     ''' <param name="directConstructionCosts">直接工事費</param>
     ''' <param name="commonTemporaryConstruction">共通仮設工事</param>
     ''' <param name="baseAmount">共通仮設費対象額（処分費除く）</param>
@@ -136,11 +136,8 @@ Partial Public Class CommonDocumentPrint
                 ElseIf disposal / whole <= 0.03D Then
                     result = disposal
                     ent.CalcFomula1 = disposal.ToString("#,0")
-                ElseIf ent.WorkKubun = 1 Then
-                    result = TC(whole * 0.03D, 1)
-                    ent.CalcFomula1 = whole.ToString("#,0") & " × 3%"
                 Else
-                    result = TC(whole * 0.03D, -2)
+                    result = TC(whole * 0.03D, 1)
                     ent.CalcFomula1 = whole.ToString("#,0") & " × 3%"
                 End If
             End If

@@ -318,17 +318,17 @@ Partial Public Class C0080Form
 
                 If Not (PriceRoundUpCheckBoxEx1.Checked) Then
 
-                    If economyHosei / _tmpKojiKakaku > (StandardMax / 100) Then
-                        economyHosei = TC(_tmpKojiKakaku * StandardMax / 100, 1)
-                    ElseIf economyHosei / _tmpKojiKakaku < (StandardMin / 100) Then
-                        economyHosei = TC(_tmpKojiKakaku * StandardMin / 100, 1)
+                    If economyHosei / _KojiKakaku(0) > (StandardMax / 100) Then
+                        economyHosei = TC(_KojiKakaku(0) * StandardMax / 100, 1)
+                    ElseIf economyHosei / _KojiKakaku(0) < (StandardMin / 100) Then
+                        economyHosei = TC(_KojiKakaku(0) * StandardMin / 100, 1)
                     End If
                 Else
 
-                    If economyHosei / _tmpKojiKakaku > (StandardMax / 100) Then
-                        economyHosei = RU(_tmpKojiKakaku * StandardMax / 100, 1)
-                    ElseIf economyHosei / _tmpKojiKakaku < (StandardMin / 100) Then
-                        economyHosei = RU(_tmpKojiKakaku * StandardMin / 100, 1)
+                    If economyHosei / _KojiKakaku(0) > (StandardMax / 100) Then
+                        economyHosei = RU(_KojiKakaku(0) * StandardMax / 100, 1)
+                    ElseIf economyHosei / _KojiKakaku(0) < (StandardMin / 100) Then
+                        economyHosei = RU(_KojiKakaku(0) * StandardMin / 100, 1)
                     End If
                 End If
 

@@ -324,8 +324,8 @@ Partial Public Class C0080Form
             Call SetCyosaDetailData1(cDispEntity, detailData)
 
             '経済対策込調査基準価格
-            Dim KousoAri_Tatumi_Kingaku_Min As Decimal = KojiKakaku_Min
-            Dim KousoAri_Tatumi_Kingaku_Max As Decimal = KojiKakaku_Max
+            Dim KousoAri_Tatumi_Kingaku_Min As Decimal = _KojiKakaku(1)
+            Dim KousoAri_Tatumi_Kingaku_Max As Decimal = _KojiKakaku(2)
 
             Dim KousoAriHosei_Min As Decimal = 0
             Dim KousoAriHosei_Max As Decimal = 0
@@ -334,8 +334,8 @@ Partial Public Class C0080Form
             Dim Kozo_Min As Decimal
             Dim Kozo_Max As Decimal
 
-            Dim CyosaKijunKakaku_Tatumi_Kingaku_Min As Decimal = KojiKakaku_Min
-            Dim CyosaKijunKakaku_Tatumi_Kingaku_Max As Decimal = KojiKakaku_Max
+            Dim CyosaKijunKakaku_Tatumi_Kingaku_Min As Decimal = _KojiKakaku(1)
+            Dim CyosaKijunKakaku_Tatumi_Kingaku_Max As Decimal = _KojiKakaku(2)
 
             ' Same rule as the general-overhead rate: empty means 0, and otherwise the percent
             ' text is divided by 100.
@@ -353,7 +353,7 @@ Partial Public Class C0080Form
             ' a negative rate adds no row.
             If KousoAriHosei > 0 Then
 
-                Call CulcBaseKingaku(11, KousoAri_Tatumi_Kingaku_Min, KousoAriHosei, Kozo_Min)
+                Call CulcBaseKingaku(11, KojiKakaku_Min, KousoAriHosei, Kozo_Min)
                 ' The unchecked box clamps with TC and the checked box with RU. The band limits
                 ' are the same in both branches.
                 If Not Me.PriceRoundUpCheckBoxEx1.Checked Then
@@ -365,7 +365,7 @@ Partial Public Class C0080Form
                         Kozo_Min = TC(CyosaKijunKakaku_Tatumi_Kingaku_Min * CyousaKijunKakaku_Per_Min / 100, 1)
                     End If
 
-                    Call CulcBaseKingaku(11, KousoAri_Tatumi_Kingaku_Max, KousoAriHosei, Kozo_Max)
+                    Call CulcBaseKingaku(11, KojiKakaku_Max, KousoAriHosei, Kozo_Max)
 
                     If (Kozo_Max / KousoAri_Tatumi_Kingaku_Max) > CyousaKijunKakaku_Per_Max / 100 Then
                         Kozo_Max = TC(KousoAri_Tatumi_Kingaku_Max * CyousaKijunKakaku_Per_Max / 100, 1)
@@ -379,7 +379,7 @@ Partial Public Class C0080Form
                         Kozo_Min = RU(CyosaKijunKakaku_Tatumi_Kingaku_Min * CyousaKijunKakaku_Per_Min / 100, 1)
                     End If
 
-                    Call CulcBaseKingaku(11, KousoAri_Tatumi_Kingaku_Max, KousoAriHosei, Kozo_Max)
+                    Call CulcBaseKingaku(11, KojiKakaku_Max, KousoAriHosei, Kozo_Max)
 
                     If (Kozo_Max / KousoAri_Tatumi_Kingaku_Max) > CyousaKijunKakaku_Per_Max / 100 Then
                         Kozo_Max = RU(KousoAri_Tatumi_Kingaku_Max * CyousaKijunKakaku_Per_Max / 100, 1)
@@ -395,10 +395,10 @@ Partial Public Class C0080Form
                 cDispEntity.Himoku2 = "経済対策込" & (1 + KousoAriHosei).ToString("#.000")
                 cDispEntity.Volume = 1
                 cDispEntity.Tani = "式"
-                cDispEntity.MinKingaku = KousoAri_Tatumi_Kingaku_Min.ToString("#,##0")
+                cDispEntity.MinKingaku = KojiKakaku_Min.ToString("#,##0")
                 cDispEntity.MinHosei = (KousoAriHosei * 100).ToString("#0.0000") & " %"
                 cDispEntity.MinBase = Kozo_Min.ToString("#,##0")
-                cDispEntity.MaxKingaku = KousoAri_Tatumi_Kingaku_Max.ToString("#,##0")
+                cDispEntity.MaxKingaku = KojiKakaku_Max.ToString("#,##0")
                 cDispEntity.MaxHosei = (KousoAriHosei * 100).ToString("#0.0000") & " %"
                 cDispEntity.MaxBase = Kozo_Max.ToString("#,##0")
 
