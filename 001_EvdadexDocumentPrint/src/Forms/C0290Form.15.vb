@@ -227,7 +227,7 @@ Partial Public Class C0290Form
             ' The count is turned into full-width characters, so "3" prints as "（第３回変更）".
             row("Tousyo") = "（第" & StrConv(KaisuTextBoxEx.Text, VbStrConv.Wide) & "回変更）"
             row("FirstOrChange") = "上段：当初　下段：変更"
-            row("Name") = DirectCast(DaihyoKatagakiComboBoxEx, ComboBox).SelectedText
+            row("Name") = DaihyoKatagakiComboBoxEx.Text
             row("Name1") = OwnerNameTextBoxEx.Text
 
             table.Rows.Add(row)

@@ -356,6 +356,24 @@ Namespace Forms
 
                 Next
 
+                ClearWorkTableT2()
+
+            Catch ex As Exception
+
+                Logger.WriteError(ex)
+                Throw (ex)
+
+            End Try
+
+        End Sub
+        ''' <summary>
+        ''' ビジネスオブジェクトの初期化(変更)
+        ''' </summary>
+        ''' <remarks></remarks>
+        Private Sub ClearWorkTableT2()
+
+            Try
+
                 _workExpensesDirectT2.Clear()
                 _workExpensesCommonT2.Clear()
                 _workAllChokuT2.Clear()

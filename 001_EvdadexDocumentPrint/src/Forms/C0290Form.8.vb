@@ -429,7 +429,7 @@ Partial Public Class C0290Form
 
             '工費入力情報格納用テーブル&地区補正作成テーブル初期化
             '工費内訳表示テーブル初期化
-            ClearWorkTableT()
+            ClearWorkTableT2()
             ClearDispTable()
 
             ' The work tables are cleared first, then refilled from the grid, and only then
