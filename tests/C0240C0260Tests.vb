@@ -258,6 +258,55 @@ Public Class C0240C0260Tests
         End Using
     End Sub
 
+    ''' <summary>The first 標準値印刷 after K002's 全体直工費 is made 2,500,000 in the grid prints it.</summary>
+    <Theory>
+    <InlineData("C0240", "合併工事積算書(1工区～5工区)")>
+    <InlineData("C0260", "点在積算書(1工区～5工区)")>
+    Public Sub FirstPrintAfterAGridEditPrintsTheEditedGrid(form As String, report As String)
+        Dim messages = Run(Sub()
+                               Dim screen = Open(form)
+                               Answer("K001", "K002")
+                               Find(Of Button)(screen, "KojiSelectButton").PerformClick()
+                               Find(Of DataGridView)(screen, "KoukuDataGridViewEx").Rows(4).Cells(1).Value = 2500000
+                               Find(Of Button)(screen, "StandardPrintButton").PerformClick()
+                           End Sub)
+
+        Assert.Empty(messages)
+        Using book = OpenReport(report)
+            Dim sheet = book.Worksheets.First()
+            Assert.Equal({3500000D, 1000000D, 2500000D}, Amounts(sheet, "直接工事費", "D", "F", "H"))
+            Assert.Equal({200000D}, Amounts(sheet, "共通仮設費率分", "H"))
+        End Using
+    End Sub
+
+    ''' <summary>工事名, 消費税 10, 前払金率 40 and 発注機関 04 (東京都) set on the screen reach E0003 and E0004.</summary>
+    <Theory>
+    <InlineData("C0240", "合併工事積算書(1工区～5工区)", "合併工事積算書（調査基準価格）")>
+    <InlineData("C0260", "点在積算書(1工区～5工区)", "点在積算書（調査基準価格）")>
+    Public Sub HeaderEditsOnTheScreenReachThePrints(form As String, standard As String, survey As String)
+        Dim messages = Run(Sub()
+                               Dim screen = Open(form)
+                               Answer("K001", "K002")
+                               Find(Of Button)(screen, "KojiSelectButton").PerformClick()
+                               Find(Of TextBox)(screen, "KojiNameTextBoxEx").Text = "県道改良工事"
+                               Find(Of TextBox)(screen, "ConsumptionTaxTextBoxEx").Text = "10"
+                               Find(Of TextBox)(screen, "BeforPayRateTextBoxEx").Text = "40"
+                               Find(Of Tortalix.Standard.Controls.ComboBoxEx)(screen, "HatKikanComboBoxEx").SelectedValue = "04"
+                               Find(Of Button)(screen, "StandardPrintButton").PerformClick()
+                               Find(Of Button)(screen, "StandardPriceButton").PerformClick()
+                           End Sub)
+
+        Assert.Empty(messages)
+        Using book = OpenReport(standard)
+            Dim sheet = book.Worksheets.First()
+            Assert.Equal({"県道改良工事", "前払金率40%", "10.00 %"}, {sheet.Cell("B6").GetString(), Text(sheet, "一般管理費", "B"), Text(sheet, "消費税", "C")})
+        End Using
+        Using book = OpenReport(survey)
+            Dim sheet = book.Worksheets.First()
+            Assert.Equal({"県道改良工事", "東京都", "40"}, {sheet.Cell("B5").GetString(), sheet.Cell("B7").GetString(), sheet.Cell("B12").GetString()})
+        End Using
+    End Sub
+
 #End Region
 
 #Region "合算の決まり"

@@ -153,8 +153,6 @@ Namespace Forms
                         _workAllChoku2("00") += _workAllChoku2.Item(reportCnt)
                         '全体直工費を優先する配列にワークの値をコピーしておく
                         _saveAllChoku1.Item("00") = _workAllChoku1.Item("00")
-                        ' The sums are also kept in the save sets, so that ReportPrint can put
-                        ' them back when the unit-price rate is 1.
                         _saveAllChoku2.Item("00") = _workAllChoku2.Item("00")
 
                     End If
@@ -450,6 +448,7 @@ Namespace Forms
                 If Not Me.CheckSyubetsuCode("") Then Return
 
                 '画面の設定値をワークへ搬送
+                Me.SetDisplayHeaderToWork()
                 Me.SetDisplayToWork()
 
                 '新第５単価=1 ならば表示値から計算する
@@ -465,9 +464,6 @@ Namespace Forms
                     _dispExpensesCommon1 = _saveExpensesCommon1
                     _dispExpensesDirect2 = _saveExpensesDirect2
                     _dispExpensesCommon2 = _saveExpensesCommon2
-                    '全体直工費を優先する配列にワークの値をコピーしておく
-                    _workAllChoku1 = _saveAllChoku1
-                    _workAllChoku2 = _saveAllChoku2
                 End If
 
                 '新規か変更かにより、適用する集計配列を設定する
@@ -661,6 +657,7 @@ Namespace Forms
                 _workExpensesBasic("00").TanTekYmd = UnitPriceAppYmdLabelEx4.Text
                 _workExpensesBasic("00").ShohiZei = ConsumptionTaxTextBoxEx.Text
                 _workExpensesBasic("00").OrderOrgan = HatKikanComboBoxEx.SelectedValue
+                _workExpensesBasic("00").OrderOrganName = HatKikanComboBoxEx.Text
                 _workExpensesBasic("00").BeforPayRate = BeforPayRateTextBoxEx.Text
                 _workExpensesBasic("00").JikiHosei = JikiHoseiTextBoxEx.Text
                 _workExpensesBasic("00").TeichoHeight = TeichoHeightTextBoxEx.Text

@@ -391,6 +391,7 @@ Namespace Forms
                         Exit Sub
                     End If
 
+                    SetDisplayHeaderToWork()
                     SetDisplayToWork()
 
 
@@ -403,9 +404,6 @@ Namespace Forms
 
                         _dispExpensesDirect2 = _saveExpensesDirect2
                         _dispExpensesCommon2 = _saveExpensesCommon2
-
-                        _workAllChoku1 = _saveAllChoku1
-                        _workAllChoku2 = _saveAllChoku2
                     End If
 
 
@@ -575,6 +573,7 @@ Namespace Forms
 
                 '経費関連
                 _workExpensesBasic("00").OrderOrgan = CStr(HatKikanComboBoxEx.SelectedValue)
+                _workExpensesBasic("00").OrderOrganName = HatKikanComboBoxEx.Text
                 _workExpensesBasic("00").BeforPayRate = CInt(BeforPayRateTextBoxEx.Text)
                 _workExpensesBasic("00").JikiHosei = CInt(JikiHoseiTextBoxEx.Text)
                 _workExpensesBasic("00").TeichoHeight = CInt(TeichoHeightTextBoxEx.Text)
