@@ -249,7 +249,7 @@ Partial Public Class C0240Form
                     '直接工事費計算
                     workExpensesAll(kariNo).TargetAmountForMoney = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun, _directConstructionCosts, _commonTemporaryConstruction)
 
-                    ' CalcDisposalCosts reads OrderOrgan and WorkKubun from this entity, and it
+                    ' CalcDisposalCosts reads OrderOrgan from this entity, and it
                     ' takes the target just stored in workExpensesAll for the same section. Both
                     ' must be set before the call.
                     workExpenses(kariNo).OrderOrgan = _initData.OrderOrgan
