@@ -151,9 +151,6 @@ Namespace Forms
                         ' CheckSyubetsuCode adds nothing and leaves _workAreaCnt unchanged.
                         _workAllChoku1("00") += _workAllChoku1.Item(reportCnt)
                         _workAllChoku2("00") += _workAllChoku2.Item(reportCnt)
-                        '全体直工費を優先する配列にワークの値をコピーしておく
-                        _saveAllChoku1.Item("00") = _workAllChoku1.Item("00")
-                        _saveAllChoku2.Item("00") = _workAllChoku2.Item("00")
 
                     End If
                 Next

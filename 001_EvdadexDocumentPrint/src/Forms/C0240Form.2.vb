@@ -210,16 +210,6 @@ Partial Public Class C0240Form
     ''' </remarks>
     Private _workAllChoku1 As New Hashtable
 
-    ''' <summary>
-    ''' 総直接工事単価計データを保存するワークエリア　(1回目考査分) 保存用
-    ''' </summary>
-    ''' <remarks>
-    ''' Dictionary Key
-    ''' KEY1:項目コード
-    ''' データ:総直接工事単価 Decimal
-    ''' </remarks>
-    Private _saveAllChoku1 As New Hashtable
-
 
     ''' <summary>
     ''' 各費目ワーク（直接工事費）（2回目考査分）
@@ -240,16 +230,6 @@ Partial Public Class C0240Form
     ''' データ:総直接工事単価 Decimal
     ''' </remarks>
     Private _workAllChoku2 As New Hashtable
-
-    ''' <summary>
-    ''' 総直接工事単価計データを保存するワークエリア　(2回目考査分) 保存用
-    ''' </summary>
-    ''' <remarks>
-    ''' Dictionary Key
-    ''' KEY1:項目コード
-    ''' データ:総直接工事単価 Decimal
-    ''' </remarks>
-    Private _saveAllChoku2 As New Hashtable
 
     ''' <summary>
     ''' 科目追加時に使用するワークエリア使用カウント

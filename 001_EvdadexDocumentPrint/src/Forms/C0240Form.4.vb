@@ -454,14 +454,12 @@ Partial Public Class C0240Form
                     ' the last pass produced.
                     Me._workAllChoku1(strAreaCnt) = Me._reportDirectConstructionCosts1("00")
                     Me._saveExpensesDirect1 = Me._dispExpensesDirect1
-                    Me._saveAllChoku1(strAreaCnt) = Me._workAllChoku1(strAreaCnt)
                     If Me.FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                         '印刷するコントロールを設定
                         Me.SetDispExpensesTableDirect(strAreaCnt, Me._reportDirectConstructionCosts2, Me._dispExpensesDirect2)
 
                         Me._workAllChoku2(strAreaCnt) = Me._reportDirectConstructionCosts2("00")
                         Me._saveExpensesDirect2 = Me._dispExpensesDirect2
-                        Me._saveAllChoku2(strAreaCnt) = Me._workAllChoku2(strAreaCnt)
                     End If
 
                     selectedDt.Dispose()

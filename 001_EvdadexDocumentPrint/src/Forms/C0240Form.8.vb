@@ -306,13 +306,10 @@ Partial Public Class C0240Form
             Next
 
             For j = 0 To 10
-                ' Keys 0 to 10 give 11 entries per table. The work and backup tables share the
-                ' same keys.
+                ' Keys 0 to 10 give 11 entries per table.
                 _workAllChoku.Add(CommonDocumentPrint.ChangeStrings(j, 2), 0)
                 _workAllChoku1.Add(CommonDocumentPrint.ChangeStrings(j, 2), 0)
                 _workAllChoku2.Add(CommonDocumentPrint.ChangeStrings(j, 2), 0)
-                _saveAllChoku1.Add(CommonDocumentPrint.ChangeStrings(j, 2), 0)
-                _saveAllChoku2.Add(CommonDocumentPrint.ChangeStrings(j, 2), 0)
 
             Next
 

@@ -252,9 +252,6 @@ Partial Public Class C0260Form
                 Me._workAllChoku1.Item(addKey) = 0
                 Me._workAllChoku2.Item(addKey) = 0
 
-                Me._saveAllChoku1.Item(addKey) = 0
-                Me._saveAllChoku2.Item(addKey) = 0
-
                 ' For each area, direct cost keys run from 0 to 15, and common cost keys run from
                 ' 20 to 35 and from 40 to 55.
                 For directCnt As Integer = 0 To 15

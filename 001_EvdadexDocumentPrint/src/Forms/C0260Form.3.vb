@@ -190,13 +190,11 @@ Partial Public Class C0260Form
 
                     Me._workAllChoku1(areaCntStr) = Me._reportDirectConstructionCosts1("00")
                     Me._saveExpensesDirect1 = Me._dispExpensesDirect1
-                    Me._saveAllChoku1(areaCntStr) = Me._workAllChoku1(areaCntStr)
 
                     If Me.FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
                         SetDispExpensesTableDirect(areaCntStr, _reportDirectConstructionCosts2, _dispExpensesDirect2)
                         Me._workAllChoku2(areaCntStr) = Me._reportDirectConstructionCosts2("00")
                         Me._saveExpensesDirect2 = Me._dispExpensesDirect2
-                        Me._saveAllChoku2(areaCntStr) = Me._workAllChoku2(areaCntStr)
                     End If
 
                     uchiwakeTotalTbl.Dispose()

@@ -370,8 +370,6 @@ Partial Public Class C0260Form
                 _workAllChoku.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
                 _workAllChoku1.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
                 _workAllChoku2.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
-                _saveAllChoku1.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
-                _saveAllChoku2.Add(CommonDocumentPrint.ChangeStrings(i, 2), 0)
             Next
             '共通仮設Tableのキーを設定する
             For Each kv As KeyValuePair(Of String, String) In _himokuList.n

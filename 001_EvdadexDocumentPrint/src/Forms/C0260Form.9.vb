@@ -147,8 +147,6 @@ Namespace Forms
                         '全体直工費（1回目_2回目）
                         _workAllChoku1("00") = _workAllChoku1("00") + _workAllChoku1(rekey)
                         _workAllChoku2("00") = _workAllChoku2("00") + _workAllChoku2(rekey)
-                        _saveAllChoku1("00") = _workAllChoku1("00")
-                        _saveAllChoku2("00") = _workAllChoku2("00")
 
                     End If
                 Next

@@ -75,15 +75,9 @@ Partial Public Class C0260Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
     Private _workExpensesDirect1 As Dic3(Of String, String, Decimal) = New Dic3(Of String, String, Decimal)()                                            ' ワークエリア（直接工事費諸雑費）
     Private _workExpensesCommon1 As Dic3(Of String, String, Decimal) = New Dic3(Of String, String, Decimal)()                                            ' ワークエリア（共通仮設費雑費）
     Private _workAllChoku1 As New Hashtable()                                                         ' 内訳表（作成情報）（内訳として全直工種行の値を保持するワークエリア)
-    Private _saveAllChoku1 As New Hashtable()                                                         ' 内訳表（作成情報）（内訳として全直工種行の値を保持するワークエリア)
     Private _workExpensesDirect2 As Dic3(Of String, String, Decimal) = New Dic3(Of String, String, Decimal)()                                            ' ワークエリア（直接工事費諸雑費）
     Private _workExpensesCommon2 As Dic3(Of String, String, Decimal) = New Dic3(Of String, String, Decimal)()                                            ' ワークエリア（共通仮設費雑費）
     Private _workAllChoku2 As New Hashtable()                                                         ' 内訳表（作成情報）（内訳として全直工種行の値を保持するワークエリア)
-    ''' <summary>
-    ''' This is the "2" counterpart of _saveAllChoku1, following the same 1/2 pairing used by the
-    ''' other work areas.
-    ''' </summary>
-    Private _saveAllChoku2 As New Hashtable()
 
     Private _workAreaCnt As Integer = 0                                                                     ' ワークエリアカウント(全直作業員)
 
