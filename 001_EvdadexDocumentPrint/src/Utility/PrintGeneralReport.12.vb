@@ -466,7 +466,7 @@ Partial Public Class PrintGeneralReport
                             FilterList = FilterList & "Roumu = '" & row("Roumu").ToString & "' and TeikyomotoCode = '" & row("TeikyomotoCode").ToString & "' "
 
                             ' SK and Z add DKbn to the filter, so supplied rows stay out of the bought line.
-                            If Parse.ToString(row("DKbn"), False).Trim.Equals("SK") OrElse Parse.ToString(row("DKbn"), False).Trim.Equals("Z") Then
+                            If {"SK", "Z"}.Contains(Parse.ToString(row("DKbn"), False).Trim) Then
                                 FilterList = FilterList & " and DKbn = '" & Parse.ToString(row("DKbn"), False).Trim & "' "
                             End If
 
