@@ -64,8 +64,8 @@ Namespace Batch
 
                 '初期処理
                 If InitializeLocal() = False Then
-                    ' Only a rejected argument set sets -2; exceptions while printing are logged
-                    ' and leave the exit code as it is.
+                    ' A rejected argument set, an unknown template or an exception while printing
+                    ' sets -2.
                     System.Environment.ExitCode = -2
                     Exit Sub
                 End If
@@ -77,29 +77,44 @@ Namespace Batch
 
                         Dim unitPriceBreakdown As New Utility.PrintConstructionPackage(_estimateDivision, _estimateType, _constructionNumber, _breakdownId, _documentId)
 
-                        unitPriceBreakdown.ReportPrint()
-                        unitPriceBreakdown.Dispose()
+                        Try
+                            unitPriceBreakdown.ReportPrint()
+                        Finally
+                            unitPriceBreakdown.Dispose()
+                        End Try
 
                     Case "T0001_ReportTemplate.xlsx"
 
                         Dim unitPriceBreakdown As New Utility.PrintUnitPriceStatement(_estimateDivision, _estimateType, _constructionNumber, _breakdownId, _documentId)
 
-                        unitPriceBreakdown.ReportPrint()
-                        unitPriceBreakdown.Dispose()
+                        Try
+                            unitPriceBreakdown.ReportPrint()
+                        Finally
+                            unitPriceBreakdown.Dispose()
+                        End Try
 
                     Case "E0001_ReportTemplate.xlsx"
 
 
                         Dim constructionEstimate As New Utility.PrintConstructionEstimate(_estimateDivision, _estimateType, _constructionNumber, _documentId, _expenseYear, 0)
 
-                        constructionEstimate.ReportPrint(Nothing)
-                        constructionEstimate.Dispose()
+                        Try
+                            constructionEstimate.ReportPrint(Nothing)
+                        Finally
+                            constructionEstimate.Dispose()
+                        End Try
+
+                    Case Else
+
+                        Logger.WriteError(Messenger.GetMessage(Messenger.MessageNumbers.ERR0013, "帳票ID"))
+                        System.Environment.ExitCode = -2
 
                 End Select
 
             Catch ex As Exception
 
                 Logger.WriteError(ex)
+                System.Environment.ExitCode = -2
 
             Finally
 
