@@ -272,7 +272,7 @@ Partial Public Class CommonDocumentPrint
             End Select
 
             Select Case keihiKbn
-                Case "50110101", "70000101"
+                Case "50110101"
                     commonTemporaryConstructionCosts(workArea, himoku, "08") = commonTemporaryConstructionCosts(workArea, himoku, "08") + kingaku
                     commonTemporaryConstructionCosts(workArea, "F", "08") = commonTemporaryConstructionCosts(workArea, "F", "08") + kingaku
                     purFlg = True
