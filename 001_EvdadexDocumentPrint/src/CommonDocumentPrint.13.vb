@@ -178,13 +178,13 @@ Partial Public Class CommonDocumentPrint
                 flag = True
             End If
             '変更START '##1_09製造間接費一般管理費按分経費内訳　変更START
-            If keihiKbn = "50000101" OrElse keihiKbn = "70000101" Then
+            If Not flag AndAlso (keihiKbn = "50000101" OrElse keihiKbn = "70000101") Then
                 commonTemporaryConstructionCosts(himoku, "08") += kingaku
                 commonTemporaryConstructionCosts("E", "28") += kingaku
                 flag = True
             End If
             '変更START '##1_09製造間接費一般管理費按分経費内訳　変更START
-            If keihiKbn.Substring(0, 1) = "6" OrElse keihiKbn = "70000101" Then
+            If (keihiKbn.Substring(0, 1) = "6" AndAlso keihiKbn <> "6") OrElse keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(himoku, "09") += kingaku
                 commonTemporaryConstructionCosts("E", "29") += kingaku
                 flag = True
