@@ -82,9 +82,9 @@ Partial Public Class CommonDocumentPrint
     ''' <remarks></remarks>
     Public Shared Function Log10(ByVal X As Double) As Double
 
-        ' X of 0 gives negative infinity and negative X gives NaN. The division can land a bit
-        ' off, so 1000 may give just under 3.
-        Dim result As Double = Math.Log(X) / Math.Log(10)
+        ' X of 0 gives negative infinity and negative X gives NaN. Exact powers of ten, such as
+        ' 1000, give exact results.
+        Dim result As Double = Math.Log10(X)
 
         Return result
 
