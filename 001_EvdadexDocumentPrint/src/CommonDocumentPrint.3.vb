@@ -161,7 +161,7 @@ Partial Public Class CommonDocumentPrint
                             ent.Himoku5 = "対象額"
                             ent.HimokuV5 = targetAmountForRate.ToString("#,0")
                             ent.CalcValue2 = ent.CostRate
-                            ent.CalcFomula2 = CDec(sKeihiRatio1.MaximumValue)
+                            ent.CalcFomula2 = CDec(sKeihiRatio1.MimiumValue)
                         Case "4"
                             ent.CostRate = sKeihiRatio1.MimiumValue
                             ent.Himoku3 = "A"
@@ -171,7 +171,7 @@ Partial Public Class CommonDocumentPrint
                             ent.Himoku5 = "対象額"
                             ent.HimokuV5 = targetAmountForRate.ToString("#,0")
                             ent.CalcValue2 = ent.CostRate
-                            ent.CalcFomula2 = CDec(sKeihiRatio1.MaximumValue)
+                            ent.CalcFomula2 = CDec(sKeihiRatio1.MimiumValue)
                     End Select
 
                 Case Else       '最小～最大対象額までの間の場合
@@ -454,7 +454,7 @@ Partial Public Class CommonDocumentPrint
                 If tempStr1.Equals("+") Then
                     ' An override above 999 is taken as a money amount rather than a percentage.
                     If wCostKeihi > 999 Then
-                        ent.CostRate = ent.RateAssignment
+                        ent.RateAssignment = ent.CostRate
                         Select Case identityIdCode
                             Case "3"
                                 ent.Costs = (TC(ent.TargetAmountForRate * ent.RateAssignment / 100, 1)) + wCostKeihi
@@ -492,9 +492,9 @@ Partial Public Class CommonDocumentPrint
                     End If
                 ElseIf tempStr1.Equals("*") Then
                     If wCostKeihi > 999 Then
-                        ' On this path Costs is not recalculated and keeps the value it had on
-                        ' entry.
+                        ' On this path the specified amount becomes Costs directly.
                         ent.RateAssignment = wCostKeihi
+                        ent.Costs = wCostKeihi
                         ent.CalcFomula2 = "(" & ent.CalcFomula2 & ")" & "金額指定" & wHoseiName
                     Else
                         ent.CostRate = wCostKeihi
