@@ -437,7 +437,7 @@ Partial Public Class CommonDocumentPrint
                             entCDetail.Volume1 = dr("suryo").ToString()
                             entCDetail.Tani = dr("tani_name").ToString()
 
-                            ret = TrancateNumber(entD.Suryo, entD.Tanka)
+                            ret = TrancateNumber(entD.Suryo, entCDetail.Tanka1)
 
                             'add start 2020.08.04 車両操作正対応
                             '費用区分ごとに加算する
