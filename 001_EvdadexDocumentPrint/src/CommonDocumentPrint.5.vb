@@ -148,6 +148,7 @@ Partial Public Class CommonDocumentPrint
                             ' total becomes this row's unit price. The recursion ends only when a
                             ' breakdown has no "T" rows, so breakdowns must not refer back to one
                             ' another.
+                            tmpStackExpensesCosts = MakeReportExpensesSaveTable()
                             _conDetailEnt.Tanka1 = CalcReportStackingCosts(_entIndH, tmpStackExpensesCosts, dop)
                             _conDetailEnt.Volume1 = dr.Item("suryo").ToString
                             _conDetailEnt.Tani = dr.Item("tani_name").ToString
@@ -272,7 +273,7 @@ Partial Public Class CommonDocumentPrint
 
                         '通常計算
                         '取得した明細行の数量、単価の積をトランケートしてから加算する
-                        _itemResult = CType(entD.Suryo * entD.Tanka, Decimal)
+                        _itemResult = CType(Int(entD.Suryo * entD.Tanka), Decimal)
 
                         '経費区分コードの科目判定
                         '各科目に計算結果を加算する
