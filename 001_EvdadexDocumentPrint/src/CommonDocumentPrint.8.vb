@@ -175,7 +175,8 @@ Partial Public Class CommonDocumentPrint
             If keihiKbn.Substring(0, 1) = "2" And keihiKbn.Substring(2, 6) = "000000" Then
 
                 '直接工事費計“D2”
-                directConstructionCosts.Item(workArea, "D2") = kingaku
+                kingakuCalc = directConstructionCosts.Item(workArea, "D2")
+                directConstructionCosts.Item(workArea, "D2") = kingakuCalc + kingaku
 
                 flg = True
             End If
@@ -214,7 +215,8 @@ Partial Public Class CommonDocumentPrint
             If keihiKbn.Substring(5, 1) = "1" Then
 
                 '直接工事費計“D6”
-                directConstructionCosts.Item(workArea, "D6") = kingaku
+                kingakuCalc = directConstructionCosts.Item(workArea, "D6")
+                directConstructionCosts.Item(workArea, "D6") = kingakuCalc + kingaku
 
                 flg = True
             End If
@@ -223,7 +225,8 @@ Partial Public Class CommonDocumentPrint
             If keihiKbn.Substring(6, 1) = "1" Then
 
                 '直接工事費計“D7”
-                directConstructionCosts.Item(workArea, "D7") = kingaku
+                kingakuCalc = directConstructionCosts.Item(workArea, "D7")
+                directConstructionCosts.Item(workArea, "D7") = kingakuCalc + kingaku
 
                 flg = True
             End If
@@ -232,7 +235,8 @@ Partial Public Class CommonDocumentPrint
             If keihiKbn.Substring(7, 1) = "1" Then
 
                 '直接工事費計“D8”
-                directConstructionCosts.Item(workArea, "D8") = kingaku
+                kingakuCalc = directConstructionCosts.Item(workArea, "D8")
+                directConstructionCosts.Item(workArea, "D8") = kingakuCalc + kingaku
 
                 flg = True
             End If
