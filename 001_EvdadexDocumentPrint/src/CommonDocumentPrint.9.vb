@@ -49,7 +49,7 @@ Partial Public Class CommonDocumentPrint
                 Dim uchiwakeSuryo As Double
                 uchiwakeDetailRows = breakdownDetailData.Select(searchKey)
                 uchiwakeSuryo = Parse.ToDouble(uchiwakeTitleRows(0)("suryo"), False)
-                If Not CommonFunctions.IsNull(uchiwakeDetailRows) AndAlso uchiwakeDetailRows.Count > 0 Then
+                If Not CommonFunctions.IsNull(uchiwakeDetailRows) AndAlso uchiwakeDetailRows.Count > 0 AndAlso uchiwakeSuryo <> 0 Then
                     For Each row As DataRow In uchiwakeDetailRows
                         Dim suryo As Double = 0
                         Dim tanka As Double = Parse.ToDouble(row("tanka"), False)
