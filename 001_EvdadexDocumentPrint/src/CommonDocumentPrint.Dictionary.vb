@@ -71,6 +71,8 @@ Public Class Dic4(Of TK1, TK2, TK3, TV)
                 Return Me.defaultvalue
             ElseIf (Not Me(a1).ContainsKey(a2)) And Not Me.DefaultValue Is Nothing Then
                 Return Me.defaultvalue
+            ElseIf (Not Me(a1)(a2).ContainsKey(a3)) And Not Me.DefaultValue Is Nothing Then
+                Return Me.defaultvalue
             Else
                 Return MyBase.Item(a1)(a2)(a3)
             End If
