@@ -623,10 +623,11 @@ Partial Public Class CommonDocumentPrint
 
          Select Case hoseisyu
             Case "*"
-               ' The text after the sign is converted to Decimal before IsNumeric runs, so
-               ' non-numeric text throws here and is logged and rethrown.
-               Dim hoseiType As Decimal = Trim(Hosei.Substring(1, cnt - 1))
-               If IsNumeric(hoseiType) Then
+               ' The text after the sign is checked with IsNumeric before it is converted to
+               ' Decimal, so non-numeric text gives an empty result.
+               Dim hoseiText As String = Trim(Hosei.Substring(1, cnt - 1))
+               If IsNumeric(hoseiText) Then
+                  Dim hoseiType As Decimal = CDec(hoseiText)
                   '補正値'（単位％小数点第1位まで有効）
                   If hoseiType < 0 Or hoseiType > 3 Then
                      buf = ""
@@ -637,9 +638,10 @@ Partial Public Class CommonDocumentPrint
                   buf = ""
                End If
             Case "-"
-               Dim hoseiType As Decimal = Trim(Hosei.Substring(1, cnt - 1))
+               Dim hoseiText As String = Trim(Hosei.Substring(1, cnt - 1))
                '補正値・２桁数値
-               If IsNumeric(hoseiType) Then
+               If IsNumeric(hoseiText) Then
+                  Dim hoseiType As Decimal = CDec(hoseiText)
                   buf = RO(Keihi - hoseiType, 3)
                   ' A result of 0 or below falls back to the unchanged rate. For example, 5
                   ' with "-7" returns 5.
@@ -650,8 +652,9 @@ Partial Public Class CommonDocumentPrint
                   buf = ""
                End If
             Case "+"
-               Dim hoseiType As Decimal = Trim(Hosei.Substring(1, cnt - 1))
-               If IsNumeric(hoseiType) Then
+               Dim hoseiText As String = Trim(Hosei.Substring(1, cnt - 1))
+               If IsNumeric(hoseiText) Then
+                  Dim hoseiType As Decimal = CDec(hoseiText)
                   '0<=補正値<100
                   If hoseiType >= 0 And hoseiType < 100 Then
                      buf = RO(Keihi + hoseiType, 3)
