@@ -514,7 +514,7 @@ Partial Public Class CommonDocumentPrint
             Catch ex As Exception
                 Throw
             Finally
-                resultDataTable.Dispose()
+                If resultDataTable IsNot Nothing Then resultDataTable.Dispose()
             End Try
         Catch ex As Exception
             Logger.WriteError(ex)
