@@ -58,7 +58,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1507,11 +1507,11 @@ Namespace DataOperators
             Dim commandText As New StringBuilder
             ' Only the b columns are returned; nothing from a reaches the caller.
             commandText.Append("Select b.* ")
-            commandText.Append(String.Format("From {0}_ma_construction_package_tokyo as a",
+            commandText.Append(String.Format("From {0}_ma_construction_package_tokyo as a ",
                                              If(ent.ChangeMasterOfUser, "us", "ma")))
-            commandText.Append(String.Format("JOIN on {0}_machine as b ",
+            commandText.Append(String.Format("INNER JOIN {0}_machine as b ",
                                              If(ent.ChangeMasterOfUser, "us", "ma")))
-            commandText.Append(" (a.common_code = b.common_code) ")
+            commandText.Append(" ON (a.common_code = b.common_code) ")
             commandText.Append("Where a.package_config_unit_name = ?PackageConfigUnitName ")
             If ent.ChangeMasterOfUser Then
                 commandText.Append("  and b.contract_id = ?ConstractId ")
