@@ -154,7 +154,7 @@ Namespace Forms
 
                         '現場代理人
                         '排他チェック⑧改修IG(発注者割返-23.2.22)
-                        If _Header.OrderOrgan = "12" Or _Header.OrderOrgan = "13" Then
+                        If _Header.OrderOrgan = "12" Then
                             _SumChokohi(1) = TC(konkaiKingakuMin + Minkyoutuhi, -2)
                         ElseIf _Header.OrderOrgan = "13" Then
                             _SumChokohi(1) = RO(konkaiKingakuMin + Minkyoutuhi, -2) '排他チェック⑧改修IG(発注者割返-23.3.2)
@@ -379,13 +379,13 @@ Namespace Forms
                         konkaiKingakuMin = (End2 + Start2) / 2
 
                         ' This body repeats the first loop's price calculation, except for Int
-                        ' around the split disposal amount and row 9's Standard in the final call.
+                        ' around the split disposal amount.
                         ' A formula change has to be made in both loops.
                         Do While osm < times   '回数
 
                             '現場代理人
                             '排他チェック⑧改修IG(発注者割返-23.2.22)
-                            If _Header.OrderOrgan = "12" Or _Header.OrderOrgan = "13" Then
+                            If _Header.OrderOrgan = "12" Then
 
                                 _SumChokohi(1) = TC(konkaiKingakuMin + Minkyoutuhi, -2)
 
@@ -535,7 +535,7 @@ Namespace Forms
                             End If
 
                             'Ⅰ.㉙
-                            CommonDocumentPrint.IPankanrihikeisan(_Header, _KojiGenka(1), _Ipan_Ritubun(1), _Keiyaku_Ritubun(1), _Ipan_Cyosei(1), _KojiKakaku(1), 0, _Expense(9).Standard)
+                            CommonDocumentPrint.IPankanrihikeisan(_Header, _KojiGenka(1), _Ipan_Ritubun(1), _Keiyaku_Ritubun(1), _Ipan_Cyosei(1), _KojiKakaku(1), 0, _Expense(9).TotalExpense)
 
                             ' When the cost repeats without an exact price match, End2 is raised
                             ' to the repeated cost, or by one decrement if it already equals it,
