@@ -66,11 +66,16 @@ Partial Public Class C0080Form
     ''' <remarks></remarks>
     Private Sub HyojyunButton_Click(sender As Object, e As EventArgs) Handles HyojyunButton.Click
 
-        ' Empty input prints with a planned price of 0. Non-numeric text makes CDec throw before
-        ' printing.
+        ' Empty input prints with a planned price of 0. Non-numeric text shows a message and
+        ' does not print.
         If Not Me.YoteiKakakuTextBoxEx.Text.Equals(String.Empty) Then
             ' The value is stored in the field before the print call runs.
-            Me._YoteiKakaku = CDec(Trim(Me.YoteiKakakuTextBoxEx.Text))
+            Try
+                Me._YoteiKakaku = CDec(Trim(Me.YoteiKakakuTextBoxEx.Text))
+            Catch ex As InvalidCastException
+                System.Windows.Forms.MessageBox.Show("予定価格は数値で入力して下さい")
+                Exit Sub
+            End Try
         Else
             Me._YoteiKakaku = 0
         End If
@@ -85,10 +90,15 @@ Partial Public Class C0080Form
     ''' <remarks></remarks>
     Private Sub TyousaButton_Click(sender As Object, e As EventArgs) Handles TyousaButton.Click
 
-        ' Empty input prints with a planned price of 0. Non-numeric text makes CDec throw before
-        ' printing.
+        ' Empty input prints with a planned price of 0. Non-numeric text shows a message and
+        ' does not print.
         If Not Me.YoteiKakakuTextBoxEx.Text.Equals(String.Empty) Then
-            Me._YoteiKakaku = CDec(Trim(Me.YoteiKakakuTextBoxEx.Text))
+            Try
+                Me._YoteiKakaku = CDec(Trim(Me.YoteiKakakuTextBoxEx.Text))
+            Catch ex As InvalidCastException
+                System.Windows.Forms.MessageBox.Show("予定価格は数値で入力して下さい")
+                Exit Sub
+            End Try
         Else
             Me._YoteiKakaku = 0
         End If
