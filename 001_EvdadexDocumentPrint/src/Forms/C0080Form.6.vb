@@ -111,9 +111,8 @@ Namespace Forms
                      Dim ConstData2 As DataTable = ConstView2.ToTable
                      If ConstData2.Rows.Count > 0 Then
                         ' The original KoshuNo is passed, so nested rows add into the same slot as
-                        ' their parent. The parent's tan_suryo becomes the child's Suryo. Example:
-                        ' parent 4 and child 2 give a child factor of 2.
-                        SumConstructionBreakdown(WKoshuNo, Constdata, tan_suryo, ConstData2)
+                        ' their parent. The running Suryo becomes the child's Suryo.
+                        SumConstructionBreakdown(WKoshuNo, Constdata, Suryo, ConstData2)
                      End If
                   End If
                End If
