@@ -91,7 +91,7 @@ Namespace Forms
 
         Private Sub ExecuteButton_Click(sender As Object, e As EventArgs) Handles ExecuteButton.Click
             ' The wait cursor is always reset because any exception from the print call is
-            ' swallowed below, after ShowConstructionInputForm has logged it.
+            ' caught and shown below, after ShowConstructionInputForm has logged it.
             Me.UseWaitCursor = True
             '実行ボタンクリック
             Try
@@ -99,6 +99,7 @@ Namespace Forms
 
             Catch ex As Exception
                 ' エラーが発生しても処理続行
+                Call MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             Me.UseWaitCursor = False
 
@@ -164,7 +165,7 @@ Namespace Forms
                                 Case HenkouRadioButtonEx.Checked
                                     ' The string is compared with the number 1, so VB converts it
                                     ' to a number first: "1" and "01" both match. A non-numeric
-                                    ' value throws, which is logged below and then ignored by the
+                                    ' value throws, which is logged below and then shown by the
                                     ' execute button.
                                     If dt.Rows(0).Item("kouji_kbn").ToString() = 1 Then
                                         Call MessageBox.Show("工事区分が当初の工事の変更経費積算はできません。", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
