@@ -147,10 +147,12 @@ Public Class C0200Form
 
       ' WorkKubun must parse as an integer EstimateDivisions value. Its name fills {0} in the form
       ' title.
-      Dim workKubun As EstimateDivisions = CType(Integer.Parse(_initData.WorkKubun.ToString()), EstimateDivisions)
-      Dim strWorkKubun As String = EstimateDivisionNames.GetValue(workKubun.ToString)
+      If _initData IsNot Nothing Then
+        Dim workKubun As EstimateDivisions = CType(Integer.Parse(_initData.WorkKubun.ToString()), EstimateDivisions)
+        Dim strWorkKubun As String = EstimateDivisionNames.GetValue(workKubun.ToString)
 
-      Me.Text = String.Format(Me.Text, strWorkKubun)
+        Me.Text = String.Format(Me.Text, strWorkKubun)
+      End If
 
       '各コンボボックスにデータをセット
       SetComboBoxListItems()
@@ -539,7 +541,7 @@ Public Class C0200Form
         _initData.ImageUpForWaterAndSewage = 1
       End If
 
-      Dim printConstructionEstimate As PrintConstructionEstimate =
+      Using printConstructionEstimate As PrintConstructionEstimate =
       New PrintConstructionEstimate(_initData.WorkKubun,
                                     _initData.TypeNbr,
                                     _initData.ConstructionNumber,
@@ -547,7 +549,8 @@ Public Class C0200Form
                                     CInt("0"),
                                     CInt(_initData.FirstOrChange))
 
-      printConstructionEstimate.ReportPrint(entity)
+        printConstructionEstimate.ReportPrint(entity)
+      End Using
 
       reportData.Dispose()
 
