@@ -217,13 +217,13 @@ Partial Public Class C0210Form
                 kojihiMarume = 0
                 genbaKanriRitsu = 0
                 ipanhiRitsu = 0
-                If KeihiRituTextBoxEx.Text > 0 Then
+                If IsNumeric(KeihiRituTextBoxEx.Text) AndAlso KeihiRituTextBoxEx.Text > 0 Then
                     kojihi = 0
                     tcKojihi = 0
                     tcKoujihi4 = 0
                     genbaKanri = _GenbaKanri
                     '工事価格（諸経費率)
-                    OpnKanriHi = genbaKanri * Int(KeihiRituTextBoxEx.Text) / 100
+                    OpnKanriHi = genbaKanri * CDec(KeihiRituTextBoxEx.Text) / 100
                     dataR = data.NewRow
                     ' tcKoujihi4 is always zero here, so this sum is the net cost plus the
                     ' rate-based overhead.
