@@ -268,7 +268,7 @@ Partial Public Class C0210Form
                                 Dim dblSuryo1 As Double = rowDetailData("suryo1")
                                 ' Only codes starting with U or T look up a breakdown; an empty
                                 ' code skips the lookup.
-                                If Not strSyubetu_Nbr.Equals(String.Empty) Then
+                                If Not strSyubetu_Nbr.Trim.Equals(String.Empty) Then
                                     If Tortalix.Standard.CommonFunctions.MatchingValues(strSyubetu_Nbr.Trim.Substring(0, 1), {"U", "T"}) Then
                                         Dim dv_ut As DataView
                                         dv_ut = New DataView(ConstData)
@@ -298,6 +298,7 @@ Partial Public Class C0210Form
                     _Expense(FontSize).DisposalCost += _Expense(i).DisposalCost
                     _Expense(FontSize).PipeMaterialCost += _Expense(i).PipeMaterialCost
                     _Expense(FontSize).CommonTemporaryEx += _Expense(i).CommonTemporaryEx
+                    _Expense(FontSize).SiteManagementCostsEx += _Expense(i).SiteManagementCostsEx
                     _Expense(FontSize).ExpensesEx += _Expense(i).ExpensesEx
                     _Expense(FontSize).EneralAdministrativeEx += _Expense(i).EneralAdministrativeEx
                     _Expense(FontSize).FreeLoanMachine += _Expense(i).FreeLoanMachine
@@ -309,6 +310,7 @@ Partial Public Class C0210Form
                     _saveExpense(FontSize).DisposalCost += _Expense(i).DisposalCost
                     _saveExpense(FontSize).PipeMaterialCost += _Expense(i).PipeMaterialCost
                     _saveExpense(FontSize).CommonTemporaryEx += _Expense(i).CommonTemporaryEx
+                    _saveExpense(FontSize).SiteManagementCostsEx += _Expense(i).SiteManagementCostsEx
                     _saveExpense(FontSize).ExpensesEx += _Expense(i).ExpensesEx
                     _saveExpense(FontSize).EneralAdministrativeEx += _Expense(i).EneralAdministrativeEx
                     _saveExpense(FontSize).FreeLoanMachine += _Expense(i).FreeLoanMachine
