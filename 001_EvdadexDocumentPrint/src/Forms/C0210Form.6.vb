@@ -417,7 +417,7 @@ Namespace Forms
                     obj2.Item("General") = Me._Expense(1).EneralAdministrativeEx.ToString("#,##0")
                     obj2.Item("Expense") = Me._Expense(1).ExpensesEx.ToString("#,##0")
                     obj2.Item("Supplies") = Me._Expense(1).SupplyCosts_General.ToString("#,##0")
-                    obj2.Item("Transportation") = CDec(Me._Expense(2).TotalExpense.ToString("#,##0"))
+                    obj2.Item("Transportation") = Me._Expense(2).TotalExpense.ToString("#,##0")
                     obj2.Item("Preparation") = Me._Expense(3).TotalExpense.ToString("#,##0")
                     obj2.Item("Technical") = Me._Expense(4).TotalExpense.ToString("#,##0")
                     obj2.Item("Service") = Me._Expense(5).TotalExpense.ToString("#,##0")
