@@ -170,10 +170,10 @@ Namespace Forms
                     result(0) = ope.DeleteGeneralCivilEngineering(estimateentity)
                     result(1) = ope.DeleteGeneralCivilEngineeringDetails(detailData)
 
-                    ' The transaction commits only if both deletes removed at least one row. A
-                    ' header with no detail rows, or detail rows with no header, is rolled back
-                    ' and stays stored.
-                    If result(0) > 0 AndAlso result(1) > 0 Then
+                    ' The transaction commits if either delete removed at least one row. A
+                    ' header with no detail rows, or detail rows with no header, is still
+                    ' removed.
+                    If result(0) > 0 OrElse result(1) > 0 Then
                         ope.Commit()
                     Else
                         ope.Rollback()
