@@ -255,10 +255,13 @@ Partial Public Class C0210Form
                             ' count is the upper bound when no later row of the same KousyuNbr
                             ' exists.
                             Dim filter As String = "KousyuNbr = " & TmpKousyuNum + 1 & " and " & Min & " < Nbr and " & "Nbr < " & Middle
-                            ' DataTable.Compute returns DBNull when no row matches, and that value
-                            ' is then written to Kingaku.
+                            ' DataTable.Compute returns DBNull when no row matches, and the row
+                            ' then keeps its own amounts.
                             SumKingaku = data.Compute("Sum(SumKingaku)", filter)
-                            data.Rows(index).Item("Kingaku") = SumKingaku
+                            If Not IsDBNull(SumKingaku) Then
+                                data.Rows(index).Item("Kingaku") = SumKingaku
+                                data.Rows(index).Item("SumKingaku") = SumKingaku
+                            End If
 
                         End If
                         Exit Select
