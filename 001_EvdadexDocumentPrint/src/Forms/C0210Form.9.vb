@@ -293,7 +293,7 @@ SKP_1:
             _Expense(1).SupplyCosts_General = OriginalFunctions.TC(_Expense(1).SupplyCosts_General, _HasuAdjustment)
             _Expense(1).EneralAdministrativeEx = OriginalFunctions.TC(_Expense(1).EneralAdministrativeEx, _HasuAdjustment)
             '標準
-            _Expense(1).Standard = OriginalFunctions.TC(_Expense(1).ExpensesEx, _HasuAdjustment) - _Expense(1).CommonTemporaryEx - _
+            _Expense(1).Standard = OriginalFunctions.TC(_Expense(1).TotalExpense, _HasuAdjustment) - _Expense(1).CommonTemporaryEx - _
                                     _Expense(1).SiteManagementCostsEx - _Expense(1).ExpensesEx - _Expense(1).EneralAdministrativeEx
             '運搬費計
             'すべてが入力されている物とする
