@@ -340,6 +340,12 @@ Partial Public Class C0220Form
             ECGenbaLabelEx.Enabled = True
             ECGenbaFirstTextBoxEx.Enabled = True
             ECGenbaCngTextBoxEx.Enabled = True
+            ECIppanLabelEx.Enabled = True
+            ECIppanFirstTextBoxEx.Enabled = True
+            ECIppanCngTextBoxEx.Enabled = True
+            ECKojiLabelEx.Enabled = True
+            ECKojiFirstTextBoxEx.Enabled = True
+            ECKojiCngTextBoxEx.Enabled = True
         End If
 
         ' The guarantee input is enabled for every category and item.
