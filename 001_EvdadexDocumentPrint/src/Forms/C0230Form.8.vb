@@ -105,10 +105,10 @@ Partial Public Class C0230Form
                         If _801name = "6" Then
                             If kbn = 1 Then
                                 _reportCommonTemporaryConstruction1(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
-                                _reportCommonTemporaryConstruction1("E", "20") += _reportCommonTemporaryConstruction1(_801name, "00")
+                                _reportCommonTemporaryConstruction1("E", "20") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                             Else
                                 _reportCommonTemporaryConstruction2(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
-                                _reportCommonTemporaryConstruction2("E", "20") += _reportCommonTemporaryConstruction2(_801name, "00")
+                                _reportCommonTemporaryConstruction2("E", "20") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                             End If
                         Else
 
@@ -124,10 +124,10 @@ Partial Public Class C0230Form
 
                                 If kbn = 1 Then
                                     _reportCommonTemporaryConstruction1(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
-                                    _reportCommonTemporaryConstruction1("F", "40") += _reportCommonTemporaryConstruction1(_801name, "00")
+                                    _reportCommonTemporaryConstruction1("F", "40") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                                 Else
                                     _reportCommonTemporaryConstruction2(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
-                                    _reportCommonTemporaryConstruction2("F", "40") += _reportCommonTemporaryConstruction2(_801name, "00")
+                                    _reportCommonTemporaryConstruction2("F", "40") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                                 End If
                             End If
                         End If
