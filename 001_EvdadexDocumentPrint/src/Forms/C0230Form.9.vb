@@ -278,8 +278,9 @@ Namespace Forms
                 ent.Volume1 = quantity
                 ' Unit price is the breakdown's total amount divided by the breakdown title's
                 ' quantity. For example, amount 50000 over suryo 10 gives 5000. A suryo of zero
-                ' gives Infinity or NaN here rather than an exception.
-                Dim kingaku As Double = Parse.ToDouble(detailRow("kingaku"), False) / Parse.ToDouble(titleRow("suryo"), False)
+                ' gives a unit price of zero.
+                Dim titleSuryo As Double = Parse.ToDouble(titleRow("suryo"), False)
+                Dim kingaku As Double = If(titleSuryo = 0, 0, Parse.ToDouble(detailRow("kingaku"), False) / titleSuryo)
                 ent.Tanka1 = kingaku.ToString
                 ' The amount is scaled to the item's quantity. For example, 5000 times quantity 3
                 ' gives 15000.
