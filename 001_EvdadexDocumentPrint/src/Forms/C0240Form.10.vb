@@ -64,7 +64,7 @@ Namespace Forms
                     ' built with PadLeft in SetConstructionBaseInformation, and "00" is reserved
                     ' for the whole job.
                     Dim reportCnt As String = CommonDocumentPrint.ChangeStrings(cntWork + 1, 2)
-                    If CheckSyubetsuCode(dataTable.Rows(0).Item("kouji_name")) Then
+                    If dataTable Is Nothing OrElse dataTable.Rows.Count = 0 OrElse CheckSyubetsuCode(dataTable.Rows(0).Item("kouji_name")) Then
                         'データ取得成功の場合、工事内容データへ転送
                         If Not dataTable Is Nothing AndAlso dataTable.Rows.Count > 0 Then
                             ' Only the first selected record fills the header panels, the
@@ -439,7 +439,7 @@ Namespace Forms
                 '入力チェック
                 If Me.InputPrintInformation() Then Return
                 '工種区分未設定の場合の処理
-                If KoukuDataGridViewEx.Rows(4).Cells(1).Equals(String.Empty) Then Return
+                If Convert.ToString(KoukuDataGridViewEx.Rows(4).Cells(1).Value).Equals(String.Empty) Then Return
                 '種別コードのチェック
                 '処理区分のチェック
                 If Not Me.CheckSyubetsuCode("") Then Return
