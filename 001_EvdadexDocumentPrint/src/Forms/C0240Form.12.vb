@@ -373,7 +373,7 @@ Partial Public Class C0240Form
 
                     If _workExpensesBasic(iWorkKubun).FirstOrChange = 1 Then
                         ' On this path the amount text is not padded, so an empty amount is caught
-                        ' by the check below. The padded texts on the other paths are never empty.
+                        ' by the check below. The padded texts on the other paths are trimmed there.
                         rate = dr.Item("Kingaku2").ToString()
                     Else
                         If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.first Then
@@ -384,7 +384,7 @@ Partial Public Class C0240Form
                     End If
 
                     Dim intImporteConcept As Decimal = 0.0
-                    If (Not rate.ToString.Equals(String.Empty)) Then intImporteConcept = rate
+                    If (Not rate.ToString.Trim().Equals(String.Empty)) Then intImporteConcept = rate
 
                     ' The rate is the row amount as a percentage of the category's direct total in
                     ' _workAllChoku, formatted with two decimals and converted to full-width
