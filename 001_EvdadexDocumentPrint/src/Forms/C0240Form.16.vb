@@ -404,8 +404,8 @@ Namespace Forms
             Try
                 '第一回目の場合
                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.first Then
-                    SetChokuKeihiFirstOrChange(2, _directConstructionCosts1, data)
-                    SetReportChokuKeihiFirstOrChange(2, _reportDirectConstructionCosts1, data)
+                    SetChokuKeihiFirstOrChange(1, _directConstructionCosts1, data)
+                    SetReportChokuKeihiFirstOrChange(1, _reportDirectConstructionCosts1, data)
 
                 Else
                     '第二回めの場合
@@ -498,7 +498,7 @@ Namespace Forms
                 Dim c11Str As String = String.Empty
                 Dim sumKingakuStr As String = String.Empty
 
-                If koujiKbn = koujiKbn.First() Then
+                If koujiKbn = CStr(DocumentPrintDefinition.KoujiKbn.first) Then
                     sumKingakuStr = "SumKingaku1"
                 Else
                     sumKingakuStr = "SumKingaku2"
