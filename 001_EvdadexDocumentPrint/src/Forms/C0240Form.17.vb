@@ -140,6 +140,7 @@ Namespace Forms
                                 dataEdit.KeihiKbn = checkRow("keihi_kbn").ToString
                                 ' The nested call fills temporaryConstruct with the child's
                                 ' per-unit amounts.
+                                temporaryConstruct = CommonDocumentPrint.MakeKasetsuExpensesSaveTable()
                                 dataEdit.Tanka1 = CulcKasetsuStackingCosts(dh, temporaryConstruct, himokuNbr, dop)
                                 dataEdit.Volume1 = checkRow("suryo").ToString
                                 dataEdit.Tani = checkRow("tani_name").ToString
