@@ -454,7 +454,7 @@ Partial Public Class C0240Form
                     fieldOverheadRate1(wArea) = fieldOverheadExpenses1(wArea).RateAssignment
                     fieldOverheadCosts1(wArea) = fieldOverheadExpenses1(wArea).Costs
 
-                    fieldOverheadCosts1("00") = fieldOverheadCosts1("00") + fieldOverheadRate1(wArea)
+                    fieldOverheadCosts1("00") = fieldOverheadCosts1("00") + fieldOverheadCosts1(wArea)
                 End If
                 If Me.FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
                     '工事費代価がある場合
@@ -535,7 +535,7 @@ Partial Public Class C0240Form
                     End If
                     If Me.FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
                         '工事費代価がある場合
-                        If Me._workAllChoku1(wArea) <> 0 Then
+                        If Me._workAllChoku2(wArea) <> 0 Then
                             ReplaceToWork(i, _directConstructionCosts2, _commonTemporaryConstruction2,
                                       Me._workAllChoku2, Me._dispExpensesDirect2, Me._dispExpensesCommon2)
                             KoujiKakakuCostsAmount2(wArea) = CommonDocumentPrint.CalcGeneralManagementCostAmount(
