@@ -463,6 +463,10 @@ Namespace Forms
                             ' backKousyuNbr still becomes 6 for the next row.
                             If String.IsNullOrEmpty(comp) Then
                                 Console.WriteLine("経費区分変換エラー :" & data.Rows(i)("KeihiKbn").ToString)
+                                If backKousyuNbr < 6 Then
+                                    sumKingaku = 0
+                                    keihiKbn = 0
+                                End If
                                 Exit Select
                             End If
                             ' backKousyuNbr holds the level of the row just below this one. A
