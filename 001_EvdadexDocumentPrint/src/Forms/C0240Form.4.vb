@@ -92,6 +92,7 @@ Partial Public Class C0240Form
                         If data.Rows(0).Item("kousyu").ToString() = "081" Then
                             MessageBox.Show("諸経費一律は変更経費積算はできません。")
                             Me.Close()
+                            Return
                         End If
                         'パラメータ設定
                         Me._initData.FirstOrChange = data.Rows(0).Item("kouji_kbn").ToString()
