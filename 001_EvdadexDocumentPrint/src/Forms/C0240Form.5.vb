@@ -355,13 +355,7 @@ Namespace Forms
                                                                                  CommonTemporaryConstruction("3", "05") +
                                                                                  CommonTemporaryConstruction("4", "05") +
                                                                                  CommonTemporaryConstruction("5", "05") +
-                                                                                 CommonTemporaryConstruction("7", "05") +
-                                                                                 CommonTemporaryConstruction("0", "05") +
-                                                                                 CommonTemporaryConstruction("1", "05") +
-                                                                                 CommonTemporaryConstruction("2", "05") +
-                                                                                 CommonTemporaryConstruction("3", "05") +
-                                                                                 CommonTemporaryConstruction("4", "05") +
-                                                                                 CommonTemporaryConstruction("5", "05") +
+                                                                                 CommonTemporaryConstruction("6", "05") +
                                                                                  CommonTemporaryConstruction("7", "05")         '現場落し
 
                 _dispExpensesCommon(workArea, CommonDocumentPrint.ChangeStrings(23, 2)) = CommonTemporaryConstruction("0", "09") +
