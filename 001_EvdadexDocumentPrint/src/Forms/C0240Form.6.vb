@@ -284,7 +284,7 @@ Partial Public Class C0240Form
                             _reportCommonTemporaryConstruction1.Item(zeikomi, "00") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
                             ''補償費（前・現）
                             '20年度切り替え時にF：補償費に加算
-                            _reportCommonTemporaryConstruction1.Item("F", Maebarai) += _reportCommonTemporaryConstruction1.Item(zeikomi, "00")
+                            _reportCommonTemporaryConstruction1.Item("F", Maebarai) += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
 
                             If FirstOrChangeComboBoxEx.SelectedValue =
                                DocumentPrintDefinition.KoujiKbn.change Then '2014/09/04 追加
@@ -293,7 +293,7 @@ Partial Public Class C0240Form
                                     OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                                 ''補償費（前・現）　２０年度切替時にF：補償費に加算
                                 _reportCommonTemporaryConstruction2.Item("F", Maebarai) +=
-                                    _reportCommonTemporaryConstruction2.Item(zeikomi, "00")
+                                    OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                             End If
                         End If
                     End If
