@@ -335,6 +335,7 @@ Partial Public Class C0240Form
 
             Me._eventFlg = False
         Catch ex As Exception
+            Me._eventFlg = False
             Logger.WriteError(ex)
             Throw ex
         End Try
