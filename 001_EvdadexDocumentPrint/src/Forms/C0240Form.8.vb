@@ -400,7 +400,7 @@ Partial Public Class C0240Form
 
             ReportPrint()
 
-        Catch ex As ArgumentException
+        Catch ex As Exception
             ExceptionScreen.Display(ex)
         End Try
     End Sub
