@@ -245,7 +245,11 @@ Partial Public Class C0240Form
                 New ComboBoxEx.ComboListItem(0, "イメージアップなし"),
                 New ComboBoxEx.ComboListItem(1, "イメージアップ有")}
             Dim dt As New DataTable()
-            dt.Rows.Add(item.ToArray())
+            dt.Columns.Add("code_key")
+            dt.Columns.Add("name1")
+            For Each listItem In item
+                dt.Rows.Add(CStr(listItem.Value), listItem.Text)
+            Next
             For counter = 0 To 9
                 Dim kouCell As New DataGridViewComboBoxCell()
                 kouCell.DataSource = dt
