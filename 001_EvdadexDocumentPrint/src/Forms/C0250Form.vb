@@ -363,6 +363,7 @@ Public Class C0250Form
                                 End If
 
                                 If MessageBox.Show(String.Format("{0}が{1}と同じ番号です。", errMsgTitle, errMsgArea), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error) = vbOK Then
+                                    Exit Sub
                                 Else
                                     Exit Sub
                                 End If
@@ -390,7 +391,7 @@ Public Class C0250Form
                             errMsgArea = ConstantText.Honkouji
 
                             If MessageBox.Show(String.Format("{0}が選択されていません。先に{1}を選択してください。", errMsgTitle, errMsgArea), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error) = vbOK Then
-                                Continue For
+                                Exit Sub
                             Else
                                 Exit Sub
                             End If
@@ -416,6 +417,7 @@ Public Class C0250Form
                                 End If
 
                                 If MessageBox.Show(String.Format("{0}が選択されていません。先に{1}を選択してください。", errMsgTitle, errMsgArea), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error) = vbOK Then
+                                    Exit Sub
                                 Else
                                     Exit Sub
                                 End If
@@ -443,14 +445,14 @@ Public Class C0250Form
                             End If
 
                             If MessageBox.Show(String.Format("{0}が{1}と同じ番号です。", errMsgTitle, errMsgArea), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error) = vbOK Then
-                                Continue For
+                                Exit Sub
                             Else
                                 Exit Sub
                             End If
                         End If
-                        ' Key "1" always ends in Continue For above, so only areas 2 to 10 reach
-                        ' here. The selected area's own earlier value is skipped, so picking the
-                        ' same number again for the same area is not a duplicate.
+                        ' Key "1" always ends in Continue For or Exit Sub above, so only areas
+                        ' 2 to 10 reach here. The selected area's own earlier value is skipped, so
+                        ' picking the same number again for the same area is not a duplicate.
                         If kouku1Chk = (CInt(Kouku) <> CInt(selektedArea)) Then
 
                             If _selKoujiNbr(Kouku) <> selektedNbr Then
@@ -466,6 +468,7 @@ Public Class C0250Form
                             End If
 
                             If MessageBox.Show(String.Format("{0}が{1}と同じ番号です。", errMsgTitle, errMsgArea), "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error) = vbOK Then
+                                Exit Sub
                             Else
                                 Exit Sub
                             End If
