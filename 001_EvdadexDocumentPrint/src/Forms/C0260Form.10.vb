@@ -164,7 +164,7 @@ Partial Public Class C0260Form
         Catch exp As Exception
             ' The error is logged and rethrown, so the caller still sees the failure.
             Logger.WriteError(exp)
-            Throw exp
+            Throw
 
         End Try
     End Sub
@@ -459,7 +459,7 @@ Partial Public Class C0260Form
 
                     Dim dKingaku As Decimal = 0
                     ' An empty amount counts as 0.
-                    If Not numberKingaku.ToString().Equals(String.Empty) Then
+                    If Not numberKingaku.Trim().Equals(String.Empty) Then
                         dKingaku = CType(numberKingaku, Decimal)
                     End If
 
