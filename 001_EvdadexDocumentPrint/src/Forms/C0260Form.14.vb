@@ -472,17 +472,20 @@ Partial Public Class C0260Form
             If Me.FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.first Then
                 '第一
                 columnKingaku1 = data.Compute("Sum(SumKingaku2)", commonTemporaryConstructionCriteria)
+                If CommonFunctions.IsNull(columnKingaku1) Then columnKingaku1 = 0D
                 Me._reportDirectConstructionCosts1.Item("00") = columnKingaku1
                 Me._dispExpensesDirect1.Item(areaStr, "00") = CType(columnKingaku1, Decimal)
                 Me._workAllChoku1.Item(areaStr) = columnKingaku1
             Else
                 columnKingaku1 = data.Compute("Sum(SumKingaku1)", commonTemporaryConstructionCriteria)
+                If CommonFunctions.IsNull(columnKingaku1) Then columnKingaku1 = 0D
                 Me._reportDirectConstructionCosts1.Item("00") = columnKingaku1
                 Me._dispExpensesDirect1.Item(areaStr, "00") = CType(columnKingaku1, Decimal)
                 Me._workAllChoku1.Item(areaStr) = columnKingaku1
 
                 '第二
                 columnKingaku2 = data.Compute("Sum(SumKingaku2)", commonTemporaryConstructionCriteria)
+                If CommonFunctions.IsNull(columnKingaku2) Then columnKingaku2 = 0D
                 Me._reportDirectConstructionCosts2.Item("00") = columnKingaku2
                 Me._dispExpensesDirect2.Item(areaStr, "00") = CType(columnKingaku2, Decimal)
 
@@ -545,9 +548,9 @@ Partial Public Class C0260Form
 
                 For Each landRow As DataRow In calcDetailLandRows
                     If landRow("nbr") >= _minDataNbr And landRow("nbr") <= _maxDataNbr Then
-                        ' This always reads SumKingaku1, whatever column kbn selected for the
+                        ' This reads the same column that kbn selected for the
                         ' other keys.
-                        directConstructionCosts.Item("D11") += CommonDocumentPrint.LandMarume(Me._initData.WorkKubun, CType(landRow("SumKingaku1"), Decimal))
+                        directConstructionCosts.Item("D11") += CommonDocumentPrint.LandMarume(Me._initData.WorkKubun, CType(landRow(kingaku), Decimal))
                     End If
                 Next
 
