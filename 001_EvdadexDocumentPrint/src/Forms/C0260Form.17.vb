@@ -71,13 +71,13 @@ Partial Public Class C0260Form
                     If row("Himoku1").ToString().Contains("一括計上価格") Or row("Himoku1").ToString().Contains("業務委託料") Then
 
                         ' The first character of OrderOrgan for "00" must be a digit, or CDbl
-                        ' throws. When it is 1, amounts are kept per area at index areaCnt, and a
-                        ' later matching row overwrites an earlier one. Otherwise they are added
+                        ' throws. When it is 1, amounts are added together per area at index
+                        ' areaCnt. Otherwise they are added
                         ' together at index 0, the slot read by the areaCnt = 1 branches further
                         ' down.
                         If CDbl(_workExpensesBasic("00").OrderOrgan.Substring(0, 1)) = 1 Then
-                            SouKatuTotal1(areaCnt) = CLng(row("SumKingaku1"))
-                            SouKatuTotal2(areaCnt) = CLng(row("SumKingaku2"))
+                            SouKatuTotal1(areaCnt) += CLng(row("SumKingaku1"))
+                            SouKatuTotal2(areaCnt) += CLng(row("SumKingaku2"))
                         Else
                             SouKatuTotal1(0) += row("SumKingaku1")
                             SouKatuTotal2(0) += row("SumKingaku2")
