@@ -371,7 +371,7 @@ Partial Public Class C0260Form
                     Case CInt(DocumentPrintDef.KousyuLevelNumber.Level6)
                         ' The row below is not a detail row, so this is the lowest detail row of
                         ' its group and the running totals restart from it.
-                        If CInt(levelUpper) < CInt(DocumentPrintDef.KousyuLevelNumber.Level6) Then
+                        If CInt(levelUpper) <> CInt(DocumentPrintDef.KousyuLevelNumber.Level6) Then
                             ' 工事が内訳明細時の場合
                             If data.Rows(i).Item("KeihiKbn").ToString > "07" Then
                                 ' 経費区分が07以降の場合
