@@ -117,7 +117,7 @@ Namespace Forms
                 While (workKousyuArray Is Nothing OrElse workKousyuArray.Count <= 0)
 
                     posFlg = posFlg - 1
-                    If posFlg = 1 Then
+                    If posFlg <= 1 Then
                         MsgBox("工種位置を確認してください。", MsgBoxStyle.Exclamation, "工種位置チェック")
                         Exit While
                     End If
@@ -141,8 +141,8 @@ Namespace Forms
                     '作業費基礎導出
                     Dim constructionDetail As New ConstructionDetailEntity
                     Dim iSumKingaku As Decimal = 0
-                    ' This repeats until the rounded total is positive. A zero total steps posFlg
-                    ' down, and when it reaches 1 a warning is shown and the loop ends.
+                    ' This repeats until the rounded total is positive. A zero or negative total
+                    ' steps posFlg down, and when it reaches 1 a warning is shown and the loop ends.
                     While (sumKingaku <= 0)
 
                         For Each workKousyuArrayrow As DataRow In workKousyuArray
@@ -178,7 +178,7 @@ Namespace Forms
                             End If
                         Next
 
-                        If (sumKingaku = 0) Then
+                        If (sumKingaku <= 0) Then
                             If posFlg = 1 Then
                                 MsgBox("工種位置を確認してください。", MsgBoxStyle.Exclamation, "工種位置チェック")
                                 Exit While
@@ -408,6 +408,10 @@ Namespace Forms
                             ' still set to 6 for it below.
                             If String.IsNullOrEmpty(keihiKbn) Then
                                 System.Console.WriteLine("経費区分変換エラー :" & data.Rows(recordNbr)("KeihiKbn").ToString)
+                                If middleNbr < 6 Then
+                                    kingaku1 = 0
+                                    kingaku2 = 0
+                                End If
                                 Exit Select
                             End If
 
