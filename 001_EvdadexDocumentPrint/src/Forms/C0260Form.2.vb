@@ -137,6 +137,7 @@ Partial Public Class C0260Form
                     If constructionDataTable.Rows(0)("kousyu_name").ToString = "081" Then
                         MessageBox.Show("諸経費一律は変更経費積算はできません。")
                         Me.Close()
+                        Return
                     End If
 
                     ' Only the first row supplies the job type, the order kind and the ordering
