@@ -242,6 +242,7 @@ Partial Public Class C0260Form
                         entGeneralManagementCosts.Item(s).FirstOrChange = 1
                         entGeneralManagementCosts.Item(s).TargetAmountForMoney = CommonDocumentPrint.CalcGeneralManagementCostAmount(kojigenka(s), _directConstructionCosts, _commonTemporaryConstruction, gentakei(s).TargetAmountForMoney)
                         entGeneralManagementCosts.Item(s).TargetAmountForRate = entGeneralManagementCosts.Item(s).TargetAmountForMoney
+                        entGeneralManagementCosts("00").TargetAmountForMoney += entGeneralManagementCosts(s).TargetAmountForMoney
                         entGeneralManagementCosts("00").TargetAmountForRate += entGeneralManagementCosts(s).TargetAmountForRate
                         ' この計算だけで、一般管理費の対象額・定額等が算出される。純工事費に準ずるもの・定額等も、工事原価に準ずるもの・定額等も同額になる。
                         ippankanrihi(s) = entGeneralManagementCosts.Item(s).TargetAmountForMoney
