@@ -160,9 +160,9 @@ Namespace Forms
 
                     Dim workSumKingaku1 As Decimal = 0
 
-                    ' Exits once the rounded total is positive, or when the total is zero and
+                    ' Exits once the rounded total is nonzero, or when the total is zero and
                     ' KousyuSu is already at the floor for the table.
-                    Do While sumKin <= 0
+                    Do While sumKin = 0
 
                         For Each row As DataRow In rowsForConsumption
 
@@ -462,9 +462,7 @@ Namespace Forms
 
                 dispExpensesCommon(workArea, CommonDocumentPrint.ChangeStrings(22, 2)) = CommonTemporaryConstruction("0", "05") + CommonTemporaryConstruction("1", "05") +
                     CommonTemporaryConstruction("2", "05") + CommonTemporaryConstruction("3", "05") + CommonTemporaryConstruction("4", "05") + CommonTemporaryConstruction("5", "05") +
-                    CommonTemporaryConstruction("7", "05") +
-                    CommonTemporaryConstruction("0", "05") + CommonTemporaryConstruction("1", "05") + CommonTemporaryConstruction("2", "05") + CommonTemporaryConstruction("3", "05") +
-                    CommonTemporaryConstruction("4", "05") + CommonTemporaryConstruction("5", "05") + CommonTemporaryConstruction("7", "05")
+                    CommonTemporaryConstruction("6", "05") + CommonTemporaryConstruction("7", "05")
 
                 dispExpensesCommon(workArea, CommonDocumentPrint.ChangeStrings(23, 2)) = CommonTemporaryConstruction("0", "09") + CommonTemporaryConstruction("1", "09") +
                     CommonTemporaryConstruction("2", "09") + CommonTemporaryConstruction("3", "09") + CommonTemporaryConstruction("4", "09") + CommonTemporaryConstruction("5", "09") +
