@@ -300,7 +300,7 @@ Partial Public Class C0260Form
             End If
 
             'ユーザーデータ
-            userData.Dispose()
+            If userData IsNot Nothing Then userData.Dispose()
             userData = Nothing
 
         Catch ex As Exception
@@ -653,9 +653,9 @@ Partial Public Class C0260Form
     ByVal e As KeyPressEventArgs)
 
         Try
-            ' Only 0–9 pass; minus signs, decimal points and commas are marked handled, so
+            ' Only 0–9 and Backspace pass; minus signs, decimal points and commas are marked handled, so
             ' negative or fractional values cannot be typed into these columns.
-            If e.KeyChar < "0"c Or e.KeyChar > "9"c Then
+            If (e.KeyChar < "0"c Or e.KeyChar > "9"c) AndAlso e.KeyChar <> ControlChars.Back Then
                 e.Handled = True
             End If
         Catch ex As Exception
