@@ -262,7 +262,11 @@ Partial Public Class C0260Form
             }
 
             Dim data As New DataTable
-            data.Rows.Add(items.ToArray)
+            data.Columns.Add("code_key")
+            data.Columns.Add("name1")
+            For Each listItem In items
+                data.Rows.Add(CStr(listItem.Value), listItem.Text)
+            Next
             For i = 0 To 9
                 Dim combo As New DataGridViewComboBoxCell()
                 combo.DataSource = data
