@@ -60,8 +60,10 @@ Namespace Forms
                     ' PadLeft, or the totals would be read from a different work's entry.
                     rekey = CommonDocumentPrint.ChangeStrings(i + 1, 2)
 
-                    Dim syubetsu As Boolean
-                    syubetsu = CheckSyubetsuCode(CStr(data.Rows(0)("kouji_name")))
+                    Dim syubetsu As Boolean = True
+                    If data IsNot Nothing AndAlso data.Rows.Count > 0 Then
+                        syubetsu = CheckSyubetsuCode(CStr(data.Rows(0)("kouji_name")))
+                    End If
 
                     ' A work that fails the type check is skipped entirely. It adds nothing to the
                     ' totals and does not move _workAreaCnt.
@@ -382,7 +384,7 @@ Namespace Forms
                     Exit Sub
                 End If
 
-                If Not Me.KoukuDataGridViewEx.Rows(4).Cells(CInt("01")).Equals(String.Empty) Then
+                If Not Convert.ToString(Me.KoukuDataGridViewEx.Rows(4).Cells(CInt("01")).Value).Equals(String.Empty) Then
                     '工事種別コードチェック
                     Dim kbnflag As Boolean = CheckSyubetsuCode("")
                     If kbnflag = False Then
