@@ -164,10 +164,14 @@ Partial Public Class C0270Form
                             ' next level-2 row at Nbr 10 sums the level-3 rows with Nbr 4 to 9.
                             DottedRange = "KousyuNbr = " & (plusKousyuNbr + 1).ToString() & " and " & nbr.ToString() & " < Nbr and Nbr < " & iItemDetailCnt.ToString()
 
-                            ' When FirstOrChange is 1, only the second amount column is
-                            ' recomputed. Otherwise both are.
+                            ' Both amount columns are recomputed, whatever the value of
+                            ' FirstOrChange.
                             Select Case CDbl(_workExpensesBasic.FirstOrChange)
                                 Case 1
+                                    sumkingaku = data.Compute("Sum(SumKingaku1)", DottedRange)
+                                    data.Rows(iLoop)("Kingaku1") = sumkingaku
+                                    data.Rows(iLoop)("SumKingaku1") = sumkingaku
+
                                     sumcode = data.Compute("Sum(SumKingaku2)", DottedRange)
                                     data.Rows(iLoop)("Kingaku2") = sumcode
                                     data.Rows(iLoop)("SumKingaku2") = sumcode
