@@ -49,7 +49,7 @@ Namespace Forms
                     End If
                     If flgGenbaKanri = False Then
                         Dim row As DataRow = data.NewRow
-                        row = dtwRow
+                        row.ItemArray = dtwRow.ItemArray
                         uchiwakeCnt += 1
 
                         ' Copied rows move one KousyuNbr down and, up to indent 5, two levels
@@ -63,7 +63,7 @@ Namespace Forms
                             row.Item("Indent") = Int(dtwRow.Item("Indent").ToString()) + 2
 
                         End If
-                        data.ImportRow(row)
+                        data.Rows.Add(row)
                     End If
 
                 Next
@@ -593,14 +593,10 @@ Namespace Forms
                 uchiwake.Kingaku2 = keihi4 + Hosyohi4
                 SetUchiwakeDetailData(uchiwake, data)
 
-                ' The line appears when any of keys 1 to 6 in column 24 is non-zero, but it prints
-                ' keys 7 and 8, so it can show 0 amounts.
-                If _workExpensesCommon1("1", 24) <> 0 OrElse
-                   _workExpensesCommon1("2", 24) <> 0 OrElse
-                   _workExpensesCommon1("3", 24) <> 0 OrElse
-                   _workExpensesCommon1("4", 24) <> 0 OrElse
-                   _workExpensesCommon1("5", 24) <> 0 OrElse
-                   _workExpensesCommon1("6", 24) <> 0 Then
+                ' The line appears when key 7 or 8 in column 24 is non-zero, and it prints
+                ' keys 7 and 8.
+                If _workExpensesCommon1("7", 24) <> 0 OrElse
+                   _workExpensesCommon1("8", 24) <> 0 Then
                     uchiwakeCnt += 1
                     uchiwake.Indent = 2   ' １１
                     uchiwake.Nbr = uchiwakeCnt
