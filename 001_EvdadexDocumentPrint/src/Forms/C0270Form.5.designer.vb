@@ -547,7 +547,7 @@ Partial Class C0270Form
         'NewOtherShikyuHinHiOtherTextBoxEx
         '
         Me.NewOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.NewOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
+        Me.NewOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiLabelEx"
         Me.NewOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.DefaultValue
         Me.NewOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.NewOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
