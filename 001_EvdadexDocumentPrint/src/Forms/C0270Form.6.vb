@@ -55,9 +55,7 @@ Namespace Forms
                         rtnVal = commonTemporaryConstructionCosts(Himoku, "00")
                     End If
                     If keihiKbn = "65000101" OrElse keihiKbn = "70000101" Then
-                        rtnVal = commonTemporaryConstructionCosts(Himoku, "00") - (commonTemporaryConstructionCosts(Himoku, "10") + commonTemporaryConstructionCosts(Himoku, "11"))
-                    Else
-                        rtnVal = commonTemporaryConstructionCosts(Himoku, "00")
+                        rtnVal = rtnVal - (commonTemporaryConstructionCosts(Himoku, "10") + commonTemporaryConstructionCosts(Himoku, "11"))
                     End If
                 Else
                     '① 現場事務所等（費目コード:20-24、26-28、30、40-74）
@@ -69,9 +67,7 @@ Namespace Forms
                     If keihiKbn = "65110101" OrElse keihiKbn = "70110101" Then
                         ' Example: "00" 1000, "09" 100, "10" 50 and "11" 20 give 1000 - (100 + 50
                         ' + 20) = 830.
-                        rtnVal = commonTemporaryConstructionCosts(Himoku, "00") - (commonTemporaryConstructionCosts(Himoku, "09") + commonTemporaryConstructionCosts(Himoku, "10") + commonTemporaryConstructionCosts(Himoku, "11"))
-                    Else
-                        rtnVal = commonTemporaryConstructionCosts(Himoku, "00")
+                        rtnVal = rtnVal - (commonTemporaryConstructionCosts(Himoku, "09") + commonTemporaryConstructionCosts(Himoku, "10") + commonTemporaryConstructionCosts(Himoku, "11"))
                     End If
                 End If
             Catch ex As Exception
