@@ -151,8 +151,8 @@ Partial Public Class C0270Form
                     calcTanka.Add("")
                     calcTanka.Add("")
                 Else
-                    calcTanka.Add((tanka * CDec(_rakusatuRate).ToString()))
-                    calcTanka.Add((tanka2 * CDec(_rakusatuRate).ToString()))
+                    calcTanka.Add((tanka * CDec(_rakusatuRate)).ToString())
+                    calcTanka.Add((tanka2 * CDec(_rakusatuRate)).ToString())
                     '単価
                     If CDec(calcTanka(0)) >= 1000 Then
                         calcTanka(0) = CDec(Int(CDec(calcTanka(0)))).ToString()
