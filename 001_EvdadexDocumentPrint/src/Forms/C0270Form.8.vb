@@ -71,11 +71,11 @@ Partial Public Class C0270Form
                             If unitPriceType <> UserCommonCodeDataTypes.Shikangata_Baai AndAlso unitPriceType <> UserCommonCodeDataTypes.Shikangata_Baai_Shikigatabetu Then
                                 combinationText = Parse.ToString(uchiwakeDetailRow("taiwa_kumiawase"), False).Trim()
                                 filter = String.Format("{0} = '{1}' And {2} = '{3}'", "common_code", detailCommonCode, "taiwa_kumiawase", combinationText)
-                                breakdownTitleRow = breakdownTitleData.Select(filter)
-                                If Not IsNull(breakdownTitleRow) AndAlso breakdownTitleRow.Count > 0 Then
+                                Dim nestedTitleRow As DataRow() = breakdownTitleData.Select(filter)
+                                If Not IsNull(nestedTitleRow) AndAlso nestedTitleRow.Count > 0 Then
                                     ' Rounding code 3 makes the amount a share of the row's stored
                                     ' amount instead of unit price times quantity.
-                                    If breakdownTitleRow(0)("marume_code").ToString = "3" Then
+                                    If nestedTitleRow(0)("marume_code").ToString = "3" Then
                                         rounding = True
                                     End If
                                 End If
