@@ -45,6 +45,7 @@ Partial Public Class C0290Form
             ' cleared.
             If KojiInfo.C0250TransData.Equals(String.Empty) Then Exit Sub
             kojiNumberList = KojiInfo.C0250TransData.Split(","c)
+            Dim koukuNo As Integer = 0
             '各工区の基本情報を取得
             For index As Integer = 0 To kojiNumberList.Length - 1
 
@@ -55,12 +56,13 @@ Partial Public Class C0290Form
                 Dim data As DataTable = GetConstractionData()
 
                 '選択した工事情報取得
-                If CheckSyubetsuCode(CStr(data.Rows(0)("kouji_name"))) Then
+                If data Is Nothing OrElse data.Rows.Count = 0 OrElse CheckSyubetsuCode(CStr(data.Rows(0)("kouji_name"))) Then
                     If Not (data Is Nothing) AndAlso data.Rows.Count > 0 Then
+                        koukuNo += 1
 
                         '最初の工事の発注機関を総括の発注機関にセットする。
                         '表示データを作成する。
-                        If index = 0 Then
+                        If koukuNo = 1 Then
 
                             _initData.OrderOrgan = data.Rows(0)("hatyu").ToString
                             ' A failed check on the first section leaves the loop before any
@@ -71,33 +73,35 @@ Partial Public Class C0290Form
                             DisplayData(KojiPanel1, data) '表示項目設定
                             DisplayData(KojiPanel2, data) '表示項目設定
                             DisplayData(DayOffPanel, data) '表示項目設定
-                            ' The label keeps the full comma-separated list. SetReportPath splits
-                            ' it again, and SetDisplayHeaderToWork writes it back as the summary's
-                            ' construction number.
-                            KojiNbrLabelEx2.Text = KojiInfo.C0250TransData.ToString
+                            ' The label keeps the comma-separated list of the accepted sections,
+                            ' one a slot. SetReportPath splits it again, and SetDisplayHeaderToWork
+                            ' writes it back as the summary's construction number.
+                            KojiNbrLabelEx2.Text = kojiNumberList(index)
                             Call SettingKoukuDataGridViewExToSetComboboxList()
+                        Else
+                            KojiNbrLabelEx2.Text &= "," & kojiNumberList(index)
                         End If
 
 
                         '基本情報を作業用ワークテーブルに保存する
-                        Call SetConstructionBaseInformation(index + 1, data)
+                        Call SetConstructionBaseInformation(koukuNo, data)
 
                         '1工区目の基本情報を総括用ワークテーブルにコピーする
-                        If index = 0 Then
+                        If koukuNo = 1 Then
                             ' The summary slot KOKU_00 starts as a deep copy of section 1. Later
                             ' header edits written to the summary then leave the section 1 entry
                             ' unchanged.
                             _workExpensesBasic(KOKU_00) = _workExpensesBasic(KOKU_01).DeepCopy
                         End If
-                        Call CalcTotalCostPerItemForDispInit(data, index + 1)
-                        Call DispKoukuTab(index + 1)
+                        Call CalcTotalCostPerItemForDispInit(data, koukuNo)
+                        Call DispKoukuTab(koukuNo)
                     Else
                         MsgBox("工事データがありません。", MsgBoxStyle.Exclamation)
                     End If
 
-                    ' Set only for rows that pass CheckSyubetsuCode, so it ends up as the index of
-                    ' the last accepted section, not of the last selected one.
-                    _workAreaCnt = index
+                    ' Set from the count of filled slots, so it ends up as the zero-based slot of
+                    ' the last accepted section, not the index of the last selected one.
+                    _workAreaCnt = koukuNo - 1
                 End If
             Next
             ' Turns the last zero-based index into a count: with three sections the last index is
@@ -371,7 +375,7 @@ Partial Public Class C0290Form
 
             If InputPrintInformation() Then Exit Sub
 
-            If KoukuDataGridViewEx.Rows(4).Cells(CInt(KOKU_01)).Equals(String.Empty) Then Exit Sub
+            If Convert.ToString(KoukuDataGridViewEx.Rows(4).Cells(CInt(KOKU_01)).Value) = String.Empty Then Exit Sub
 
             If Not CheckSyubetsuCode("") Then Exit Sub
             'ワークテーブルのヘッダー部に表示部を書き戻す
@@ -568,9 +572,7 @@ Partial Public Class C0290Form
             ' rethrown, and the fields set before this point stay changed.
             _workExpensesBasic(KOKU_00).NumberOfChange = CInt(KaisuTextBoxEx.Text)
             ' 端数処理
-            If PriceRoundUpCheckBoxEx1.Checked Then
-                _workExpensesBasic(KOKU_00).PriceRoundUp = True
-            End If
+            _workExpensesBasic(KOKU_00).PriceRoundUp = PriceRoundUpCheckBoxEx1.Checked
             ' 保証
             _workExpensesBasic(KOKU_00).Hosyo = HosyoComboBoxEx.SelectedValue
             ' 工事区分
