@@ -906,8 +906,9 @@ Namespace Forms
                     dicKouji1(i) = dicJyun1(i) + dicGenka1(i).Costs
                     dicKouji3(i) = dicJyun3(i) + dicGenka3(i).Costs
 
-                    ' Only the T2 set is summed into "00" here.
+                    ' The T2 and T1 sets are summed into "00" here.
                     dicKouji2("00") += dicKouji2(i)
+                    dicKouji1("00") += dicKouji1(i)
                     Console.WriteLine("工事原価 " & dicKouji2(i) & " = " & dicJyun2(i) & " + " & dicGenka2(i).Costs)
                 Next
                 If reportCnt = 1 Then
@@ -1152,7 +1153,6 @@ Namespace Forms
                             returnData.Kingaku05 = _dispExpensesCommonT2("10", "14")
 
                         End If
-                        SetStandardValueDetailData(returnData, retDatatable, 5)
 
                     Else
                         ' This branch prints the total in column 00 on both pages, with "0" for
