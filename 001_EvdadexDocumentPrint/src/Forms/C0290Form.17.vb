@@ -115,7 +115,7 @@ Namespace Forms
                 Dim _himokuList As New DocumentPrintDefinition.Himoku
                 Dim himoku As String = String.Empty
                 Dim sumKingaku As String = String.Empty
-                If (koujiKbn = koujiKbn.First) Then
+                If (koujiKbn = CStr(1)) Then
                     sumKingaku = "SumKingaku1"
                 Else
                     sumKingaku = "SumKingaku2"
@@ -256,8 +256,8 @@ Namespace Forms
                             meisai = CommonDocumentPrint.SaveSekoUchiwakeDEdit(rowM)
                             ' A detail code starting with "T" is a nested breakdown, so its
                             ' per-unit costs come from a recursive call rather than from its own
-                            ' quantity and unit price. An empty code makes Substring throw.
-                            If meisai.MeisaiCommonCode.ToString.Substring(0, 1) = "T" Then
+                            ' quantity and unit price. An empty code counts as a plain row.
+                            If meisai.MeisaiCommonCode.ToString.StartsWith("T", StringComparison.Ordinal) Then
                                 ' entH is changed in place and never restored. Later rows and the
                                 ' caller see the nested CommonCode and HiyoShubetsu 2. entH.Suryo
                                 ' is not touched, so the final division still uses the original
@@ -280,9 +280,9 @@ Namespace Forms
                                         expensesCostsI.KeihiKbn = rowM("keihi_kbn").ToString()
                                         ' The recursion writes per-unit costs for every himoku and
                                         ' cost key into directcost and returns the "11" entry.
-                                        ' directcost is shared by every nested row in this loop.
-                                        ' If a nested breakdown has no detail rows, it keeps the
-                                        ' values left by the previous nested row.
+                                        ' directcost is cleared before each nested row, so a
+                                        ' nested breakdown with no detail rows adds nothing.
+                                        directcost = CommonDocumentPrint.MakeKasetsuExpensesSaveTable()
                                         expensesCostsI.Tanka1 = CulcKasetsuStackingCosts(ent1, directcost, himokuNbr, dop)
                                         expensesCostsI.Volume1 = rowM("suryo").ToString()
                                         expensesCostsI.Tani = rowM("tani_name").ToString()
