@@ -77,7 +77,7 @@ Partial Public Class C0290Form
 
             'T2一括計上の算出
             Call ReplaceToWork(0, _directConstructionCostsT2, _commonTemporaryConstructionT2, _workAllChokuT2, _dispExpensesDirectT2, _dispExpensesCommonT2)
-            entTotalConT2.TargetAmountForMoney = CommonDocumentPrint.CulcCommonTempExDisposal(totalCode, _directConstructionCostsT2, _commonTemporaryConstructionT2)
+            entTotalConT2.TargetAmountForMoney = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun, _directConstructionCostsT2, _commonTemporaryConstructionT2)
 
             tokenteT2.OrderOrgan = _initData.OrderOrgan
             tokenteT2.WorkKubun = _initData.WorkKubun
@@ -150,6 +150,7 @@ Partial Public Class C0290Form
 
             tokenteS1G4.TargetAmountForMoney = CommonDocumentPrint.CalcImageUpCostsTargetAmount(tokenteS1G4, _directConstructionCostsS1, _commonTemporaryConstructionS1)
             tokenteS1G4.TargetAmountForRate = tokenteS1G4.TargetAmountForMoney
+            _workExpensesBasic(totalCode).FirstOrChange = 1
             CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(totalCode), tokenteS1G4, "4", tokenteS1G4.TargetAmountForRate, 0)
 
 
