@@ -86,14 +86,14 @@ Partial Public Class C0290Form
 
         Try
             ' Expense codes above 08 are not billable. Example: 1234567 is shown as "( 1,234,567
-            ' )". CInt throws on an empty or non-numeric amount.
+            ' )". CInt throws on a non-numeric amount; an empty amount counts as 0.
             If CInt(CommonDocumentPrint.JudgeExpensesCode(ent.KeihiKbn)) > CInt("08") Then
-                editRow("Kingaku1") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0"))
+                editRow("Kingaku1") = String.Format("( {0} )", CInt(If(ent.Kingaku1 = "", "0", ent.Kingaku1)).ToString("#,##0"))
                 If ent.KousyuNbr = 9 And FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                     'Fクラス(変更)で工種番号9の方は次回単価金額を表示しない
                     editRow("Kingaku2") = ""
                 End If
-                editRow("Kingaku2") = String.Format("( {0} )", CInt(ent.Kingaku2).ToString("#,##0"))
+                editRow("Kingaku2") = String.Format("( {0} )", CInt(If(ent.Kingaku2 = "", "0", ent.Kingaku2)).ToString("#,##0"))
             End If
         Catch ex As Exception
             Logger.WriteError(ex)
@@ -169,9 +169,9 @@ Partial Public Class C0290Form
             Dim earlier As Integer = 0 '一つ前に処理を行った工種番号
             Dim currentKousyuNbr As Integer = 0
             Dim commandResult As Object = Nothing
-            Dim totalKingaku1 As Integer = 0
+            Dim totalKingaku1 As Decimal = 0
             Dim commandResult2 As Object = Nothing
-            Dim totalKingaku2 As Integer = 0
+            Dim totalKingaku2 As Decimal = 0
             ' Rows are walked from last to first so that deeper rows are totalled before the
             ' parent row above them reads them; earlier holds the level of the row just below the
             ' current one.
@@ -194,17 +194,16 @@ Partial Public Class C0290Form
                                 Exit Select
                             End If
 
-                            ' Totals are Integer, so a sum past Integer.MaxValue raises
-                            ' OverflowException, and Int drops any fraction.
-                            totalKingaku1 = Int(data.Rows(i)("SumKingaku1").ToString)
-                            totalKingaku2 = Int(data.Rows(i)("SumKingaku2").ToString)
+                            ' Totals are Decimal, so large sums and fractions are kept.
+                            totalKingaku1 = CDec(data.Rows(i)("SumKingaku1").ToString)
+                            totalKingaku2 = CDec(data.Rows(i)("SumKingaku2").ToString)
 
                         Else
                             If data.Rows(i)("KeihiKbn").ToString > "07" Then
                                 Exit Select
                             End If
-                            totalKingaku1 += Int(data.Rows(i)("SumKingaku1").ToString)
-                            totalKingaku2 += Int(data.Rows(i)("SumKingaku2").ToString)
+                            totalKingaku1 += CDec(data.Rows(i)("SumKingaku1").ToString)
+                            totalKingaku2 += CDec(data.Rows(i)("SumKingaku2").ToString)
 
                         End If
 
@@ -232,10 +231,10 @@ Partial Public Class C0290Form
                             If rowFind.Count > 0 Then
                                 max = rowFind(0)("Nbr").ToString
                             Else
-                                ' With no later row of the same level, the upper bound is the row
-                                ' count, so the range reaches the end only while Nbr does not
+                                ' With no later row of the same level, the upper bound is one past
+                                ' the row count, so the range reaches the end only while Nbr does not
                                 ' exceed the row count.
-                                max = data.Rows.Count
+                                max = data.Rows.Count + 1
                             End If
 
                             ' + binds tighter than &, so this is the next level number, not text.
@@ -468,7 +467,7 @@ Partial Public Class C0290Form
 
             '単価作成日　01 三価マイナス１ヶ月
             If ((_workExpensesBasic("00").TanTekYmd.ToString) IsNot Nothing _
-            Or (_workExpensesBasic("00").TanTekYmd.ToString) IsNot String.Empty) Then
+            AndAlso (_workExpensesBasic("00").TanTekYmd.ToString) <> String.Empty) Then
                 '和暦に変換
                 tankayDate = CommonDocumentPrint.ChangeWareki(CStr(CDate(_workExpensesBasic("00").TanTekYmd.ToString)))
             End If
