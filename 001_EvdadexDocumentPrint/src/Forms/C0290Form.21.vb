@@ -181,12 +181,13 @@ Partial Public Class C0290Form
                 Dim detailRowFilter As DataRow() = breakdownDetailData.Select(uchiwakeId)
                 Dim listValueSekoutanka As New List(Of String)
                 Dim titleSuryo As Double = Parse.ToDouble(rows(0).Item("suryo"))
+                Dim titleTaniName As String = rows(0).Item("tani_name").ToString
 
                 If Not IsNull(detailRowFilter) AndAlso detailRowFilter.Count > 0 Then
                     For Each row In detailRowFilter
                         Dim commonCodeDetail As String = Parse.ToString(row.Item("meisai_common_code")).Trim
                         Dim hiritu As Double = 0
-                        If rows(0).Item("tani_name").ToString = "C1" Then
+                        If titleTaniName = "C1" Then
                             hiritu = Parse.ToDouble(row("suryo")) / 100 / CType(titleSuryo, Double)
                         Else
                             hiritu = Parse.ToDouble(row("suryo")) / CType(titleSuryo, Double)
