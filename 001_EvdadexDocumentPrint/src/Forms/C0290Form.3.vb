@@ -102,8 +102,8 @@ Partial Public Class C0290Form
                         Dim total As List(Of Double)
                         Dim syubetsu_nbr As String = Parse.ToString(row("syubetsu_nbr"), False).Trim
 
-                        ' Indexes 0 and 1 hold suryo1 and suryo2 as read. Only these two items are
-                        ' passed at the end of this row.
+                        ' Indexes 0 and 1 hold suryo1 and suryo2 as read. Indexes 2 and 3, added
+                        ' below, are the items passed at the end of this row.
                         total = New List(Of Double)
                         total.Add(Parse.ToDouble(row("suryo1"), False))
                         total.Add(Parse.ToDouble(row("suryo2"), False))
@@ -211,7 +211,7 @@ Partial Public Class C0290Form
                                 If row("shinki_kosyu_flg").ToString() = "*" Then
                                     shinki_kosyu = True
                                 End If
-                                AdditionSekoUchiawakeDataCommon(shinki_kosyu, kousyu1, syubetsu_nbr, Parse.ToString(row("taiwa_kumiawase"), False).Trim, total.Item(0), total.Item(1), titleTable, detailsTable)
+                                AdditionSekoUchiawakeDataCommon(shinki_kosyu, kousyu1, syubetsu_nbr, Parse.ToString(row("taiwa_kumiawase"), False).Trim, total.Item(2), total.Item(3), titleTable, detailsTable)
                             End If
                         End If
                     End If
