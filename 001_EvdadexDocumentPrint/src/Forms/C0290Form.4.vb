@@ -55,6 +55,7 @@ Partial Public Class C0290Form
             Select Case commonType
                 Case "M"
                     tanka = TC(CDec(detailRow("tanka")) * keijyo, 1)
+                    tanka2 = TC(CDec(detailRow("tanka2")) * keijyo, 1)
                     '単価
                     result.Add(TC(tanka * CDec(rakusatuRitsu), 1))             ' 単価
                     '単価２
@@ -326,7 +327,7 @@ Partial Public Class C0290Form
             ' Uses the caller's open operator rather than opening a new one.
             dt = dop.GetkjSekoUchiwakeDEditData(SekoUchiwakeD)
             'データを取得
-            If dt IsNot Nothing Or dt.Rows.Count > 0 Then
+            If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                 For Each dr As DataRow In dt.Rows
                     '査定の共通部分を設定する
                     Dim commonType As String = GetMasterTypeOfCommonCode(CStr(dr("meisai_common_code")), True)
