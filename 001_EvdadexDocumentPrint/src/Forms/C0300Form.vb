@@ -420,7 +420,7 @@ Partial Public Class C0300Form
             CommonDocumentPrint.UchiwakeCProgressBar = UchiwakeCProgressBarEx
         End With
 
-        With Me.UchiwakeDProgressBarEx
+        With Me.MitsumoriProgressBarEx
             .ForeColor = System.Drawing.Color.AliceBlue
             .Style = ProgressBarStyle.Continuous
             .Minimum = 0
