@@ -289,9 +289,8 @@ Partial Public Class PrintConstructionEstimate
                 '事業損失防止施設負担金明細出力
                 curReturn = workKeihi("E", "20")
 
-                ' The row prints only when workKeihi E/20 is non-zero, but the amount shown comes
-                ' from workKeihiDirect E/00. That amount is converted to Integer, and VB rounds .5
-                ' to the even integer.
+                ' The row prints only when workKeihi E/20 is non-zero, and the amount shown is
+                ' that same E/20 value.
                 If curReturn <> 0 Then
 
                     '<見積書　工種項目>
@@ -301,7 +300,7 @@ Partial Public Class PrintConstructionEstimate
                     entMeisai.Himoku3 = ""
                     entMeisai.Volume = CStr(1.0)
                     entMeisai.Tani = "式"
-                    entMeisai.Kingaku = CType(workKeihiDirect("E", "00"), Integer).ToString
+                    entMeisai.Kingaku = curReturn.ToString
                     entMeisai.Tekiyo = "共通仮設費積上分内訳書"
 
                     '見積書内訳出力
