@@ -62,10 +62,10 @@ Namespace Utility
 
                     If dataOrderGivenFlg = False Then
                         Dim newRow As DataRow = data.NewRow
-                        ' After this assignment newRow refers to the KK_DETAILS row itself, so the
-                        ' Nbr, KousyuNbr and Indent values set below are written into reportData
-                        ' as well, and ImportRow then copies that row into data.
-                        newRow = row
+                        ' newRow takes a copy of the KK_DETAILS row's values, so the Nbr,
+                        ' KousyuNbr and Indent values set below change only data and leave
+                        ' reportData as it is.
+                        newRow.ItemArray = row.ItemArray
                         startCell += 1
                         newRow("Nbr") = startCell
                         ' Copied rows are shifted one KousyuNbr down, below the summary rows that
@@ -77,7 +77,7 @@ Namespace Utility
                             newRow("Indent") = Int(row("Indent").ToString) + 2
                         Else
                         End If
-                        data.ImportRow(newRow)
+                        data.Rows.Add(newRow)
                     Else
                     End If
                 Next
