@@ -155,10 +155,10 @@ Namespace Utility
                         Dim kingaku1 As Decimal = 0
 
                         ' suryo is the sum of the rounded amounts at the chosen level, and the
-                        ' pass repeats while that sum is not positive. A zero sum lowers kousyu_su
-                        ' until it reaches 0 (ChangeTableOfCommon = 1) or 1, and then the loop
-                        ' ends.
-                        While suryo <= 0
+                        ' pass repeats while that sum is zero. A zero sum lowers kousyu_su and
+                        ' selects that level's rows until it reaches 0 (ChangeTableOfCommon = 1)
+                        ' or 1, and then the loop ends.
+                        While suryo = 0
 
                             For Each wkRow As DataRow In dRows
                                 ' Amounts already a multiple of 1000 keep their value. Decimal Mod
@@ -209,6 +209,8 @@ Namespace Utility
                                 End If
 
                                 kousyu_su = (kousyu_su - 1)
+                                kousyu_level = kousyu_su
+                                dRows = reportData.Tables(DetailsTable).Select("KousyuNbr=" & kousyu_su)
                             End If
 
                         End While
