@@ -398,7 +398,7 @@ Namespace Utility
                     ' Rows with a code above 08 show their amounts in parentheses with thousands
                     ' separators, e.g. 12345 becomes "( 12,345 )". The Sum columns keep the plain
                     ' number.
-                    editRow("Kingaku1") = String.Format("( {0} )", CType(ent.Kingaku1, Integer).ToString("#,##0"))
+                    editRow("Kingaku1") = String.Format("( {0} )", CType(If(ent.Kingaku1 = "", "0", ent.Kingaku1), Integer).ToString("#,##0"))
                     If _baseParameter.FirstOrChange = 2 Then
                         If ent.KousyuNbr = 9 And _baseParameter.FirstOrChange = 2 Then
                             editRow("Kingaku2") = ""
@@ -508,7 +508,7 @@ Namespace Utility
                             ' A fresh expense sum starts whenever the row below is not a KousyuNbr
                             ' 6 row, so each run of 6 rows gets its own total. The bottom row
                             ' always starts one because befoKousyu begins at 0.
-                            If befoKousyu < 6 Then
+                            If befoKousyu <> 6 Then
                                 ' This is a string comparison. Codes above "08" are the ones
                                 ' EditSikyuHinKingaku shows in parentheses, and they add nothing
                                 ' to the run total.
