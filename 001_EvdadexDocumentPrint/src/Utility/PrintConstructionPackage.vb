@@ -177,17 +177,21 @@ Public Class PrintConstructionPackage
     Private Sub SelectPrintData()
         Try
             Dim dtLong As DataTable = GetBreakDownHeaderData()
-            ' The header table is added only when rows were found, but MakeConstFooterData and
-            ' MakeReportDataFooterLeft below read row 0 of dtLong without this check, so they need
-            ' at least one header row.
+            ' The header and footer tables are added only when rows were found, since
+            ' MakeConstHeadData, MakeConstFooterData and MakeReportDataFooterLeft read row 0 of
+            ' dtLong.
             If dtLong IsNot Nothing AndAlso dtLong.Rows.Count > 0 Then
                 reportData.Tables.Add(MakeConstHeadData(dtLong))
             End If
             Dim dt As DataTable = GetBreakDownDetailData()
             reportData.Tables.Add(MakeConstDetailData(dt))
-            reportData.Tables.Add(MakeConstFooterData(dtLong))
+            If dtLong IsNot Nothing AndAlso dtLong.Rows.Count > 0 Then
+                reportData.Tables.Add(MakeConstFooterData(dtLong))
+            End If
             reportData.Tables.Add(MakeReportDataHeader())
-            reportData.Tables.Add(MakeReportDataFooterLeft(dtLong))
+            If dtLong IsNot Nothing AndAlso dtLong.Rows.Count > 0 Then
+                reportData.Tables.Add(MakeReportDataFooterLeft(dtLong))
+            End If
         Catch ex As Exception
             Throw ex
         End Try
