@@ -178,7 +178,7 @@ Namespace Utility
                         Dim ST_Array As String() = New String() {String.Empty, String.Empty, String.Empty}
                         Dim index As Integer = 0 '配列添字
                         For i As Integer = 0 To arr.Length - 1
-                            If System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(ST_Array(index)) + System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(arr(i)) > 140 Then
+                            If System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(ST_Array(index)) + System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(arr(i) & ";") > 140 Then
                                 index += 1
                                 ' Segments that do not fit after the third line are dropped.
                                 If index > 2 Then
@@ -419,7 +419,7 @@ Namespace Utility
                 End If
 
                 '同じ行がすでにあるか、調べる.
-                If sekoNoList.Contains(Trim(ent.Biko)) = True Then
+                If ("," & sekoNoList & ",").Contains("," & Trim(ent.Biko) & ",") = True Then
                     Exit Sub
                 End If
 
