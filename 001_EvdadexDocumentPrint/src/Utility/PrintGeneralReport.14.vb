@@ -121,7 +121,7 @@ Namespace Utility
                 Dim txtKakakuYmd As String = String.Empty
                 Dim txtHiritu As String = String.Empty
 
-                If entHeader.TanTekYmd.ToString IsNot Nothing Or entHeader.TanTekYmd.ToString IsNot String.Empty Then
+                If Not String.IsNullOrEmpty(entHeader.TanTekYmd.ToString) Then
                     ' CDate throws when the value is not a valid date, and the exception is logged
                     ' and rethrown.
                     txtTanYmd = CommonDocumentPrint.ChangeWareki(CDate(entHeader.TanTekYmd.ToString()))
@@ -130,7 +130,7 @@ Namespace Utility
                 ' The price publication date and the rate are filled only for report categories 1
                 ' and 3. Other categories leave them as empty strings.
                 If _entHeader.ReportCategory = 1 OrElse _entHeader.ReportCategory = 3 Then
-                    If entHeader.PricePublications.ToString IsNot Nothing Or entHeader.PricePublications.ToString IsNot String.Empty Then
+                    If Not String.IsNullOrEmpty(entHeader.PricePublications.ToString) Then
                         ' Keeps only the first eight characters of the era string from
                         ' ChangeWareki. A result shorter than eight characters makes Substring
                         ' throw, and the error is logged and rethrown.
