@@ -95,9 +95,9 @@ Namespace Utility
 
                 '見積書（一律表示）共通仮設費
                 Dim commonTempExpense As Decimal
-                ' For example, D11 = 1,000,000 and F/11 = 50,000 give 1,050,000. The trailing + 0
+                ' For example, F/11 = 50,000 gives 50,000. The trailing + 0
                 ' terms add nothing.
-                commonTempExpense = directConstructionCosts("D11") + commonTemporaryConstruction("F", "11") + 0 + 0 ' 工事価格用 #8531
+                commonTempExpense = commonTemporaryConstruction("F", "11") + 0 + 0 ' 工事価格用 #8531
                 If commonTempExpense > 0 Then
                     entDetail.Indent = 0
                     entDetail.Himoku1 = "共通仮設費"
@@ -232,16 +232,16 @@ Namespace Utility
                 entDetail.Himoku3 = ""
                 entDetail.Volume = 1
                 entDetail.Tani = "式"
-                ' This sums net cost, bond cost and kai. The same sum is repeated for tax and the
+                ' This sums net cost, overhead, bond cost and kai. The same sum is repeated for tax and the
                 ' total, and all three must stay in step.
-                entDetail.Kingaku = totalJunKojiHi + 0 + HosyoHikako + kai
+                entDetail.Kingaku = totalJunKojiHi + Yoso + HosyoHikako + kai
                 ' Format gives thousands separators, so 1234567 becomes "1,234,567".
                 entDetail.Tekiyo = "調整前 " & Format(kai, "#,##0")
                 SetMitumoriDetailData(entDetail, data)
 
                 ' ShohiZei must parse as a decimal after Trim. For example, 1,000,000 × 10 / 100 =
                 ' 100,000 before TC.
-                Dim shohizeiWork As Decimal = OriginalFunctions.TC(((totalJunKojiHi + 0 + HosyoHikako + kai) * CDec(Trim(entHeader.ShohiZei.ToString()))) / 100, 1)
+                Dim shohizeiWork As Decimal = OriginalFunctions.TC(((totalJunKojiHi + Yoso + HosyoHikako + kai) * CDec(Trim(entHeader.ShohiZei.ToString()))) / 100, 1)
 
                 entDetail.Indent = 0
                 entDetail.Himoku1 = "消費税"
@@ -253,7 +253,7 @@ Namespace Utility
                 entDetail.Tekiyo = ""
                 SetMitumoriDetailData(entDetail, data)
 
-                Dim totalAmountForMoney As Decimal = totalJunKojiHi + 0 + HosyoHikako + kai + shohizeiWork
+                Dim totalAmountForMoney As Decimal = totalJunKojiHi + Yoso + HosyoHikako + kai + shohizeiWork
 
                 entDetail.Indent = 0
                 entDetail.Himoku1 = "請負工事費"
