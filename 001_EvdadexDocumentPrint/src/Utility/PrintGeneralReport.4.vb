@@ -157,7 +157,7 @@ Namespace Utility
                 Dim keiyakuhosyoHimoku1 As Decimal = 0
                 Dim keiyakuhosyoHimoku2 As Decimal = 0
                 Dim Keiyakuhosyo1 As Decimal = CommonDocumentPrint.GetHosyohi(entHeader, taisyogaku1, keiyakuhosyoHimoku1, keiyakuHM, "local")
-                Dim Keiyakuhosyo2 As Decimal = CommonDocumentPrint.GetHosyohi(entHeader, taisyogaku1, keiyakuhosyoHimoku2, keiyakuHM, "local")
+                Dim Keiyakuhosyo2 As Decimal = CommonDocumentPrint.GetHosyohi(entHeader, CommonDocumentPrint.Genbakanritaisyogaku(_entHeader.WorkKubun, disposalCosts2.TargetAmountForMoney, junkouzi2, _directConstructionCosts2, _commonTemporaryConstruction2, Nothing), keiyakuhosyoHimoku2, keiyakuHM, "local")
 
                 Dim syokeihi1 As Decimal = 0
                 Dim syohikei2 As Decimal = 0
@@ -252,10 +252,10 @@ Namespace Utility
                 entDetail.Volume1 = CStr(1)
                 entDetail.Tani = "式"
                 entDetail.Tanka1 = ""
-                entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", junkouzi1 + 0 + Keiyakuhosyo1 + _commonTemporaryConstruction2("8", "00"))
+                entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", junkouzi1 + 0 + Keiyakuhosyo1 + _commonTemporaryConstruction1("8", "00"))
                 entDetail.Volume2 = ""
                 entDetail.Tanka2 = ""
-                entDetail.Kingaku2 = SetChangeItem(CommonDocumentPrint.USNG(12, 0, 15, ",", junkouzi2 + 0 + Keiyakuhosyo2))
+                entDetail.Kingaku2 = SetChangeItem(CommonDocumentPrint.USNG(12, 0, 15, ",", junkouzi2 + 0 + Keiyakuhosyo2 + _commonTemporaryConstruction2("8", "00")))
                 entDetail.KeihiKbn = ""
                 entDetail.Tekiyo1 = ""
                 entDetail.Tekiyo2 = ""
