@@ -566,6 +566,7 @@ Namespace Utility
                 Else
                     '2015/10/14
                     '修正を実施ここは最後の正しい計算式
+                    SumConstructionCostsPrice1 = SumConstructionCostsG1 + iKojiHosy + iHosyoDai + _commonTemporaryConstruction1("8", "00")
                     SumConstructionCostsPrice2 = SumConstructionCostsG2 + iKojiHosy2 + iHosyoDai2 + _commonTemporaryConstruction2("8", "00")
                 End If
 
