@@ -245,10 +245,12 @@ Partial Public Class PrintGeneralReport
                 End If
 
                 If _entHeader.HasuAdjustment Then
+                    Dim currentChangeTable = _initData.ChangeTableOfCommon
                     _initData.ChangeTableOfCommon = 1
                     RecalculationUchiwakeDetailData()
                     _initData.ChangeTableOfCommon = 2
                     RecalculationUchiwakeDetailData()
+                    _initData.ChangeTableOfCommon = currentChangeTable
                 End If
 
                 ' The total row, direct expense rows and common temporary rows are added with
