@@ -106,6 +106,9 @@ Namespace Utility
           koum = kihonNbr
         End If
         condtion = reportData.Tables(s).Select("KousyuNbr=" & koum)
+        If condtion.Count > 0 Then
+          kihonNbr = koum
+        End If
 
         ' Steps the level down until rows are found. At level 1 it warns and stops, and condtion
         ' may still be empty, so later code must not assume rows.
@@ -114,7 +117,7 @@ Namespace Utility
             Exit While
           Else
             kihonNbr -= 1
-            If kihonNbr = 1 Then
+            If kihonNbr <= 1 Then
               MsgBox("工種位置を確認してください。", MsgBoxStyle.Exclamation, "工種位置チェック")
               Exit While
             End If
@@ -139,7 +142,7 @@ Namespace Utility
           Dim sourceRow As DataRow
           Dim rc4Row As DataRow
 
-          While rKingaku <= 0
+          While rKingaku = 0
             condiRows = condtion
             For Each sourceRow In condiRows
 
@@ -175,6 +178,8 @@ Namespace Utility
                 Exit While
               Else
                 kihonNbr -= 1
+                koum = kihonNbr
+                condtion = reportData.Tables(s).Select("KousyuNbr=" & kihonNbr)
               End If
 
             End If
@@ -271,14 +276,14 @@ Namespace Utility
               Else
                 meisyoSumKingaku = -2
               End If
-              _directConstructionCosts1(kv) = OriginalFunctions.TC(_directConstructionCosts1(kv), meisyoSumKingaku)
-              _directConstructionCosts2(kv) = OriginalFunctions.TC(_directConstructionCosts2(kv), meisyoSumKingaku)
+              _directConstructionCosts1("D" & kv.Key) = OriginalFunctions.TC(_directConstructionCosts1("D" & kv.Key), meisyoSumKingaku)
+              _directConstructionCosts2("D" & kv.Key) = OriginalFunctions.TC(_directConstructionCosts2("D" & kv.Key), meisyoSumKingaku)
             Next
 
           Else
             For Each kv In _calckeihiList.CalcKeihi
-              _directConstructionCosts1(kv.Key) = OriginalFunctions.RO(_directConstructionCosts1(kv.Key), RoundParam.Param_2)
-              _directConstructionCosts2(kv.Key) = OriginalFunctions.RO(_directConstructionCosts2(kv.Key), RoundParam.Param_2)
+              _directConstructionCosts1("D" & kv.Key) = OriginalFunctions.RO(_directConstructionCosts1("D" & kv.Key), RoundParam.Param_2)
+              _directConstructionCosts2("D" & kv.Key) = OriginalFunctions.RO(_directConstructionCosts2("D" & kv.Key), RoundParam.Param_2)
             Next
           End If
 
