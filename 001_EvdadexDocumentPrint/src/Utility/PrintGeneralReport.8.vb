@@ -450,13 +450,13 @@ Partial Public Class PrintGeneralReport
                 '3．設計計算書の内訳明細金額(黄色)を比率金額に置き換える。
                 '4．仮設工事の各々の金額を比率金額に置き換える。(黄色に該当するものは、置き換えていますよ)
                 '5．共通仮設費の金額他を比率金額に置き換える。
-                editRow("Kingaku1") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0"))
+                editRow("Kingaku1") = String.Format("( {0} )", CInt(If(ent.Kingaku1 = "", "0", ent.Kingaku1)).ToString("#,##0"))
                 If _entHeader.FirstOrChange = 2 Then
                     '名称科目用
                     If ent.KousyuNbr = 9 And _entHeader.FirstOrChange = 2 Then
                         editRow("Kingaku2") = ""
                     End If
-                    editRow("Kingaku2") = String.Format("( {0} )", CInt(ent.Kingaku2).ToString("#,##0"))
+                    editRow("Kingaku2") = String.Format("( {0} )", CInt(If(ent.Kingaku2 = "", "0", ent.Kingaku2)).ToString("#,##0"))
                 End If
             End If
         Catch ex As Exception
@@ -523,9 +523,9 @@ Partial Public Class PrintGeneralReport
             Dim nextNbrNo As Integer = data.Rows.Count
             Dim PastKousyuNbr As Integer = 0    '一つ前の工種番号
             Dim KousyuNo As Integer = 0         '対象の工種番号
-            Dim Culc1 As Integer = 0            '第一回目の計算値
+            Dim Culc1 As Decimal = 0            '第一回目の計算値
             Dim GokeiKingaku1 As Object = Nothing '紐づく計の値
-            Dim GokeiKingaku2 As Integer = 0 '紐づく計の値
+            Dim GokeiKingaku2 As Decimal = 0 '紐づく計の値
             Dim Tmp As Object = Nothing         '一時的な（ソートエラー）
             Dim ChkData As String = String.Empty
             ' Rows are walked from last to first, so PastKousyuNbr is the KousyuNbr of the row
@@ -555,11 +555,10 @@ Partial Public Class PrintGeneralReport
                                 Culc1 = 0
                                 GokeiKingaku2 = 0
                             Else
-                                ' Int drops the fraction downward before CInt, so 1234.9 adds
-                                ' 1234. A value beyond the Integer range throws OverflowException,
-                                ' which is logged and rethrown.
-                                Culc1 = CInt(Int(data.Rows(index)("SumKingaku1").ToString))
-                                GokeiKingaku2 = CInt(Int(data.Rows(index)("SumKingaku2").ToString))
+                                ' Int drops the fraction downward before CDec, so 1234.9 adds
+                                ' 1234.
+                                Culc1 = CDec(Int(data.Rows(index)("SumKingaku1").ToString))
+                                GokeiKingaku2 = CDec(Int(data.Rows(index)("SumKingaku2").ToString))
                             End If
                         Else
                             '2Stepから差分計算
@@ -567,8 +566,8 @@ Partial Public Class PrintGeneralReport
                             If ChkData > "08" Then
                                 Exit Select
                             Else
-                                Culc1 += CInt(Int(data.Rows(index)("SumKingaku1").ToString))
-                                GokeiKingaku2 += CInt(Int(data.Rows(index)("SumKingaku2").ToString))
+                                Culc1 += CDec(Int(data.Rows(index)("SumKingaku1").ToString))
+                                GokeiKingaku2 += CDec(Int(data.Rows(index)("SumKingaku2").ToString))
                             End If
                         End If
 
@@ -595,10 +594,9 @@ Partial Public Class PrintGeneralReport
                             If drWorks.Count > 0 Then
                                 nextNbrNo = CInt(drWorks(0)("Nbr").ToString)
                             Else
-                                ' Without a later row of the same KousyuNbr, the upper bound
-                                ' becomes the row count, so only Nbr values below that count are
-                                ' summed.
-                                nextNbrNo = data.Rows.Count
+                                ' Without a later row of the same KousyuNbr, the range has no
+                                ' upper bound.
+                                nextNbrNo = Integer.MaxValue
                             End If
                             Dim limit As String = "KousyuNbr = " & KousyuNo + 1 & " and " & nbrNo & " < Nbr and Nbr < " & nextNbrNo
                             Tmp = data.Compute("Sum(SumKingaku1)", limit)
@@ -611,6 +609,9 @@ Partial Public Class PrintGeneralReport
                             data.Rows(index)("SumKingaku1") = Tmp
                             If _entHeader.FirstOrChange = 2 Then
                                 GokeiKingaku1 = data.Compute("Sum(SumKingaku2)", limit)
+                                If CommonFunctions.IsNull(GokeiKingaku1) Then
+                                    GokeiKingaku1 = 0
+                                End If
                                 data.Rows(index)("Kingaku2") = GokeiKingaku1
                                 data.Rows(index)("SumKingaku2") = GokeiKingaku1
                             End If
