@@ -96,14 +96,16 @@ Namespace Utility
                 Case Else : progressbar = Nothing
             End Select
 
-            progressbar.Value = 0
-            progressbar.Maximum = detailDataTable.Rows.Count
+            If progressbar IsNot Nothing Then
+                progressbar.Value = 0
+                progressbar.Maximum = detailDataTable.Rows.Count
+            End If
             ' The D bar's maximum is set to the row count whichever bar was chosen above.
             CommonDocumentPrint.TankahyoDProgressBar.Maximum = detailDataTable.Rows.Count
             For Each sekouchiwakeEditRow In detailDataTable.Rows      ''使う数量のデータ分ループ
                 ' The bar advances once per detail row before any filtering, so it reaches Maximum
                 ' even when rows produce no report.
-                CommonDocumentPrint.UpdateProgressbarValue(progressbar, 1)
+                If progressbar IsNot Nothing Then CommonDocumentPrint.UpdateProgressbarValue(progressbar, 1)
 
                 '工種番号
                 If sekouchiwakeEditRow("kousyu_nbr").ToString() = HeadKojiDataKbn.Syokei Then
@@ -256,7 +258,7 @@ Namespace Utility
                                     Throw ex
                                 End Try
                             End Using
-                            If Not (retTable IsNot Nothing Or retTable.Rows.Count > 0) Then
+                            If retTable Is Nothing OrElse retTable.Rows.Count = 0 Then
                                 Continue For
                             End If
                         End If
@@ -269,7 +271,7 @@ Namespace Utility
                         '内訳データが存在する場合
                         If (CommonFunctions.IsNull(unitPriceRows) = False) AndAlso (unitPriceRows.Count >> 0 <> 0) Then
                             '内訳の内訳番号が設定されていない場合番号を設定する。
-                            If unitPriceRows(0)("uchiwake_nbr") Is String.Empty Then
+                            If Parse.ToString(unitPriceRows(0)("uchiwake_nbr"), False).Trim() = "" Then
                                 ' Nothing here resets _sekoCnt, so numbering continues across
                                 ' every sheet numbered on this instance.
                                 _sekoCnt += 1
@@ -373,7 +375,8 @@ Namespace Utility
 
             Next
         Catch ex As Exception
-
+            Logger.WriteError(ex)
+            Throw ex
         End Try
 
     End Sub
