@@ -108,7 +108,7 @@ Namespace Utility
                 Dim dtHeadData = GetBreakDownHeaderData()
                 ' Without a header row, _commonCode is never set. MakeConstFooterData and
                 ' MakeReportDataFooterLeft read Rows(0) of this same table without a check, so
-                ' they need it to have a row.
+                ' they are only called when it has a row.
                 If dtHeadData IsNot Nothing AndAlso dtHeadData.Rows.Count > 0 Then
                     '内訳ヘッダー部分データ
                     reportData.Tables.Add(MakeConstHeadData(dtHeadData))
@@ -119,12 +119,16 @@ Namespace Utility
                 '内訳データ
                 reportData.Tables.Add(MakeConstDetailData(dtDetailData))
                 '内訳データ
-                reportData.Tables.Add(MakeConstFooterData(dtHeadData))
+                If dtHeadData IsNot Nothing AndAlso dtHeadData.Rows.Count > 0 Then
+                    reportData.Tables.Add(MakeConstFooterData(dtHeadData))
+                End If
 
                 ' ヘッダー部分データ
                 reportData.Tables.Add(MakeReportDataHeader())
                 'フッター部分データ
-                reportData.Tables.Add(MakeReportDataFooterLeft(dtHeadData))
+                If dtHeadData IsNot Nothing AndAlso dtHeadData.Rows.Count > 0 Then
+                    reportData.Tables.Add(MakeReportDataFooterLeft(dtHeadData))
+                End If
 
             Catch ex As Exception
                 Throw ex
