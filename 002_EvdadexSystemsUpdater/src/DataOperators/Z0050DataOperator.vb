@@ -2410,7 +2410,7 @@ Public Class Z0050DataOperator
                 ' For an unlisted type, such as Guid or a byte array, this breaks into an attached
                 ' debugger, and the result stays VarChar.
                 Case Else
-                    Diagnostics.Debugger.Break()
+                    If Diagnostics.Debugger.IsAttached Then Diagnostics.Debugger.Break()
             End Select
 
         Catch ex As Exception
