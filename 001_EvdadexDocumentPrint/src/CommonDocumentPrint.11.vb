@@ -280,9 +280,9 @@ Partial Public Class CommonDocumentPrint
 
 
             ' A code whose first character is "6" is tested here by its first character, unlike
-            ' the exact-match Case "6" above. "70000101" is counted in column 09 as well as in
-            ' column 08.
-            If keihiKbn.Substring(0, 1) = "6" OrElse keihiKbn = "70000101" Then
+            ' the exact-match Case "6" above, which has already added "6" itself. "70000101" is
+            ' counted in column 09 as well as in column 08.
+            If (keihiKbn.Substring(0, 1) = "6" AndAlso keihiKbn <> "6") OrElse keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(workArea, himoku, "09") = commonTemporaryConstructionCosts(workArea, himoku, "09") + kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "09") = commonTemporaryConstructionCosts(workArea, "F", "09") + kingaku
                 purFlg = True
