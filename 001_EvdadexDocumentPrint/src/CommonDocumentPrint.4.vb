@@ -433,6 +433,7 @@ Partial Public Class CommonDocumentPrint
                             entCDetail.KeihiKbn = dr("keihi_kbn").ToString()       '経費区分
                             ' The nested call fills stackExpensesCosts2, a separate table, so
                             ' the nested unit prices do not mix with this level's totals.
+                            stackExpensesCosts2 = MakeExpensesSaveTable()
                             entCDetail.Tanka1 = CalcStackingCosts(enth2, stackExpensesCosts2, dop)
                             entCDetail.Volume1 = dr("suryo").ToString()
                             entCDetail.Tani = dr("tani_name").ToString()
@@ -548,6 +549,7 @@ Partial Public Class CommonDocumentPrint
                             ' The nested breakdown's unit prices go into cCostsTanka. Each one
                             ' is then multiplied by this row's quantity and added for every
                             ' item and category.
+                            cCostsTanka = MakeKasetsuExpensesSaveTable()
                             entCDetail.Tanka1 = CalcKasetsuStackingCosts(enth2, cCostsTanka, himokuNbr, dop)
                             entCDetail.Volume1 = dr("suryo").ToString()
                             entCDetail.Tani = dr("tani_name").ToString()
