@@ -257,6 +257,7 @@ Partial Public Class CommonDocumentPrint
 
                             Dim _conDetailEnt As New ConstructionDetailEntity
                             _conDetailEnt.KeihiKbn = dr.Item("keihi_kbn").ToString
+                            tmpStackExpensesCosts = MakeReportKasetsuExpensesSaveTable()
                             _conDetailEnt.Tanka1 = CalcReportKasetsuStackingCosts(_entIndH, tmpStackExpensesCosts, himokuNbr, dop)
                             _conDetailEnt.Volume1 = dr.Item("suryo").ToString
                             _conDetailEnt.Tani = dr.Item("tani_name").ToString
