@@ -157,7 +157,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -380,7 +380,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -504,7 +504,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -629,7 +629,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -728,7 +728,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -821,7 +821,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -929,7 +929,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1039,7 +1039,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1132,7 +1132,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1239,7 +1239,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1346,7 +1346,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1453,7 +1453,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1565,7 +1565,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1690,7 +1690,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1816,7 +1816,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -1927,7 +1927,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -2041,7 +2041,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -2352,7 +2352,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -2592,7 +2592,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -2711,7 +2711,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -3087,7 +3087,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
@@ -3203,7 +3203,7 @@ Namespace DataOperators
             Dim count As Integer = 0
 
             Try
-                If data IsNot Nothing Then
+                If data Is Nothing Then
                     data = New DataTable()
                 ElseIf Me.DataTableClear Then
                     data.Clear()
