@@ -520,7 +520,7 @@ Namespace Forms
                                 '一般管理費等　一式調整 = 工事原価に対する割合 × 一般管理費　（小数点以下第一位四捨五入　単位：円）
                                 '工事価格 = 工事原価　＋　一般管理費等（一式）
 
-                                CommonDocumentPrint.IPankanrihikeisan(_Header, _KojiGenka(2), _Ipan_Ritubun(2), _Keiyaku_Ritubun(2), _Ipan_Cyosei(2), _KojiKakaku(2), 0, _Expense(9).Standard)
+                                CommonDocumentPrint.IPankanrihikeisan(_Header, _KojiGenka(2), _Ipan_Ritubun(2), _Keiyaku_Ritubun(2), _Ipan_Cyosei(2), _KojiKakaku(2), 0, _Expense(9).TotalExpense)
 
                                 ' The fine phase stops only when the snapped midpoint repeats and
                                 ' the price equals YoteiMax. Otherwise the upper bound is lowered
