@@ -176,6 +176,25 @@ Public Class C0080C0280Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A 予定価格 that is no number: 標準値印刷 and 調査基準価格 each say so and write nothing, and the
+    ''' screen stays open for the entry to be corrected.
+    ''' </summary>
+    <Fact>
+    Public Sub C0080PrintWithANonNumericPlannedPriceSaysSoAndWritesNothing()
+        Dim messages = WithScreens(
+            Sub()
+                Dim screen = OpenC0080()
+                screen.YoteiKakakuTextBoxEx.Text = "abc"
+                screen.HyojyunButton.PerformClick()
+                screen.TyousaButton.PerformClick()
+                Assert.True(screen.Visible)
+            End Sub)
+
+        Assert.Equal({": 予定価格は数値で入力して下さい", ": 予定価格は数値で入力して下さい"}, messages)
+        Assert.False(Directory.Exists(OutputDirectory))
+    End Sub
+
 #End Region
 
 #Region "C0080 規則"
@@ -213,6 +232,41 @@ Public Class C0080C0280Tests
 
         Assert.Empty(messages)
         Assert.Equal({2499000D, 2500000D, 2500000D, 2501000D}, prices)
+    End Sub
+
+    ''' <summary>
+    ''' With a 一括計上価格 (200,000) the narrowing of the lowest and of the highest direct cost prices
+    ''' each cost with the lump sum as the first search does: both found costs give the planned price,
+    ''' and one yen less than the lowest or more than the highest gives another.
+    ''' </summary>
+    <Fact>
+    Public Sub TheLowestAndHighestDirectCostCountTheLumpSumAsTheFirstSearchDoes()
+        Execute("local", "Update kj_kouji_h_edit Set hatyu = '11'")
+        AddDetailLine("kj_uchiwake_k_edit", 6, 1, "一括計上価格", "10000000", 200000)
+        Dim prices As New List(Of Decimal)
+        Dim messages = WithScreens(
+            Sub()
+                Dim screen = OpenC0080()
+                screen.YoteiKakakuTextBoxEx.Text = "2700000"
+                screen.HyojyunButton.PerformClick()
+                Dim min, max As Decimal
+                Using book = OpenReport("工事見積書")
+                    min = Column(book.Worksheet("工事見積書"), 16, "F")("直接工事費")
+                    max = Column(book.Worksheet("工事見積書"), 16, "H")("直接工事費")
+                End Using
+
+                screen.YoteiKakakuTextBoxEx.Text = ""
+                For Each direct In {min - 1, min, max, max + 1}
+                    screen.ZentaiTyokuTextBoxEx.Text = direct.ToString()
+                    screen.HyojyunButton.PerformClick()
+                    Using book = OpenReport("工事見積書")
+                        prices.Add(EstimateAmounts(book)("工事価格"))
+                    End Using
+                Next
+            End Sub)
+
+        Assert.Empty(messages)
+        Assert.Equal({2699000D, 2700000D, 2700000D, 2701000D}, prices)
     End Sub
 
     ''' <summary>
