@@ -332,7 +332,7 @@ Namespace Forms
                     End Select
 
                     Dim strMeisaiCommonCode As String = CStr(row("meisai_common_code"))
-                    If strMeisaiCommonCode.Equals(String.Empty) = False AndAlso
+                    If strMeisaiCommonCode.Trim().Equals(String.Empty) = False AndAlso
                        MatchingValues(strMeisaiCommonCode.Trim().Substring(0, 1), {"U", "T"}) Then
                         '内訳書作成入る
 
