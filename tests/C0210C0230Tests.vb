@@ -163,6 +163,15 @@ Public Class C0210C0230Tests
         Assert.Equal(3100000L, CLng(Query("local", "Select Chokkohi From pr_kouji_h").Rows(0)(0)))
     End Sub
 
+    ''' <summary>A 現場管理費 line (keihi_kbn 42...) under 共通仮設費's 運搬費 shows in 共通仮設費積上分's 現場管理費対象外 on opening.</summary>
+    <Fact>
+    Public Sub OpeningShowsTheSiteManagementLineOfTheOtherCommonCosts()
+        Execute("local", "Insert Into kj_uchiwake_k_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
+            ('C001', '1', '01', 'K001', 4, 6, '', '交通誘導', '', 1, 1, 'SHIKI', '式', 1, 1, '42000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 30000, 0, 30000, '0', '')")
+
+        WithScreens(Sub() Assert.Equal("30,000", OpenC0210().OtherGenGaiTextBoxEx.Text))
+    End Sub
+
     ''' <summary>工種の端数調整 reloads the construction: the lines come back as stored, edits dropped.</summary>
     <Fact>
     Public Sub FractionAdjustmentReloadsTheStoredLines()
@@ -358,6 +367,20 @@ Public Class C0210C0230Tests
             Assert.Equal({"直接工事費:1000000:970000", "共通仮設費等:1100000:990000", "純工事費:2100000:1960000", "現場管理費:420000:378000",
                           "工事原価:2520000:2338000", "一般管理費等:120000:81600", "工事価格:2640000:2419600", "調査基準価格:3000000:2419600"},
                          Enumerable.Range(19, 8).Select(Function(r) sheet.Cell(r, 1).GetString() & sheet.Cell(r, 2).GetString().Replace("75 %　～　92 %", "") & ":" & sheet.Cell(r, 5).GetString() & ":" & sheet.Cell(r, 7).GetString()).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>A second 運搬費 line of 共通仮設費 (100,000) adds its own amount to 共通仮設費等, not the 運搬費 total again.</summary>
+    <Fact>
+    Public Sub C0230PrintAddsEachCommonCostLineOnce()
+        Execute("local", "Insert Into kj_uchiwake_k_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
+            ('C001', '1', '01', 'K001', 4, 1, '', '運搬費', '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 100000, 0, 100000, '0', '')")
+
+        WithScreens(Sub() PrintC0230("3000000"))
+
+        Using book = OpenReport("工事見積書（調査基準価格）")
+            Dim row = book.Worksheet("工事見積書").Row(20)
+            Assert.Equal("共通仮設費等:1200000", row.Cell(1).GetString() & row.Cell(2).GetString() & ":" & row.Cell(5).GetString())
         End Using
     End Sub
 
