@@ -111,7 +111,7 @@ Partial Public Class C0240Form
                                 _reportCommonTemporaryConstruction1.Item(zeikomi, "00") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
 
                                 ''施工費
-                                _reportCommonTemporaryConstruction1.Item("E", "20") += _reportCommonTemporaryConstruction1.Item(zeikomi, "00")
+                                _reportCommonTemporaryConstruction1.Item("E", "20") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
 
                                 ' The changed totals are built only when the change estimate is
                                 ' chosen. Otherwise _reportCommonTemporaryConstruction2 is left as
@@ -121,7 +121,7 @@ Partial Public Class C0240Form
                                     '計算値
                                     _reportCommonTemporaryConstruction2.Item(zeikomi, "00") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                                     ''施工費
-                                    _reportCommonTemporaryConstruction2.Item("E", "20") += _reportCommonTemporaryConstruction2.Item(zeikomi, "00")
+                                    _reportCommonTemporaryConstruction2.Item("E", "20") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                                 End If
 
                             ElseIf zeikomi = "8" Then '８：業務委託料
@@ -149,14 +149,14 @@ Partial Public Class C0240Form
                                 ''補償費（前・現）
                                 '20年度切り替え時にF：補償費に加算
                                 _reportCommonTemporaryConstruction1.Item("F", Maebarai) += _
-                                    _reportCommonTemporaryConstruction1.Item(zeikomi, "00")
+                                    OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
 
                                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then '2014/09/04 追加
                                     ''計算値
                                     '変更 
                                     _reportCommonTemporaryConstruction2.Item(zeikomi, "00") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                                     ''補償費（前・現）　２０年度切替時にF：補償費に加算
-                                    _reportCommonTemporaryConstruction2.Item("F", Maebarai) += _reportCommonTemporaryConstruction2.Item(zeikomi, "00")
+                                    _reportCommonTemporaryConstruction2.Item("F", Maebarai) += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                                 End If
                             End If
                         End If
@@ -255,14 +255,14 @@ Partial Public Class C0240Form
                             _reportCommonTemporaryConstruction1.Item(zeikomi, "00") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
 
                             ''施工費
-                            _reportCommonTemporaryConstruction1.Item("E", "20") += _reportCommonTemporaryConstruction1.Item(zeikomi, "00")
+                            _reportCommonTemporaryConstruction1.Item("E", "20") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
 
                             If FirstOrChangeComboBoxEx.SelectedValue =
                                DocumentPrintDefinition.KoujiKbn.change Then '2014/09/04 追加
                                 '計算値
                                 _reportCommonTemporaryConstruction2.Item(zeikomi, "00") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                                 ''施工費
-                                _reportCommonTemporaryConstruction2.Item("E", "20") += _reportCommonTemporaryConstruction2.Item(zeikomi, "00")
+                                _reportCommonTemporaryConstruction2.Item("E", "20") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                             End If
 
                         ElseIf zeikomi = "8" Then '8:業務委託料 '2020年度以降、8:業務委託料を施工費まとめ集計に合算
