@@ -90,6 +90,41 @@ Public Class C0240C0260Tests
         Assert.Empty(messages)
     End Sub
 
+    ''' <summary>A second 運搬費 heading in K002 (200,000) adds its own amount once, not the heading's running total.</summary>
+    <Fact>
+    Public Sub C0240SecondRowOfAHeadingAddsOnlyItsOwnAmount()
+        Execute("local", "Insert Into kj_uchiwake_k_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
+            ('1', '1', '01', 'K002', 4, 1, '', '運搬費', '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 200000, 0, 200000, '0', '')")
+        Dim messages = Run(Sub()
+                               Dim screen = CType(Open("C0240"), C0240Form)
+                               Answer("K001", "K002")
+                               screen.KojiSelectButton.PerformClick()
+                               Assert.Equal({1000000D, 700000D, 0D}, Column(screen.KoukuDataGridViewEx, 19))
+                               Assert.Equal("1,700,000", screen.OtherSummaryTextBoxEx.Text)
+                           End Sub)
+        Assert.Empty(messages)
+    End Sub
+
+    ''' <summary>工事選択 with K001 picked for both areas: the error box, answered with OK, keeps K001 in area 1 only.</summary>
+    <Fact>
+    Public Sub C0240SelectionKeepsAConstructionOutOfASecondArea()
+        Dim answered As Form = Nothing
+        Dim messages = WithScreens(Sub()
+                                       Dim screen = CType(Open("C0240"), C0240Form)
+                                       Answer("K001", "K001")
+                                       screen.KojiSelectButton.PerformClick()
+                                       Assert.Equal({"K001", "1,000,000"}, {screen.KojiNbrLabelEx2.Text, screen.ChokuKouHiTextBoxEx.Text})
+                                   End Sub, Function(box)
+                                                If TypeOf box IsNot C0250Form Then Return False
+                                                If box IsNot answered Then
+                                                    answered = box
+                                                    box.BeginInvoke(New Action(Sub() AnswerC0250(CType(box, C0250Form))))
+                                                End If
+                                                Return True
+                                            End Function, pressOk:=True)
+        Assert.Equal({"エラー: 附帯工事が本工事と同じ番号です。"}, messages)
+    End Sub
+
     <Fact>
     Public Sub C0240EditsRecalculateAndSwitchAsTheControlsSay()
         Dim messages = Run(Sub()
