@@ -125,13 +125,13 @@ Namespace Forms
                                 If KeishuCode = "6" Then
 
                                     _reportCommonTemporaryConstruction1(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
-                                    _reportCommonTemporaryConstruction1("E", "20") += _reportCommonTemporaryConstruction1(KeishuCode, "00")
+                                    _reportCommonTemporaryConstruction1("E", "20") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
 
                                     ' The second set of totals is touched only for a changed
                                     ' contract, reading kingaku2 instead of kingaku.
                                     If FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                                         _reportCommonTemporaryConstruction2(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
-                                        _reportCommonTemporaryConstruction2("E", "20") += _reportCommonTemporaryConstruction2(KeishuCode, "00")
+                                        _reportCommonTemporaryConstruction2("E", "20") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
                                     End If
 
                                 ElseIf KeishuCode = "8" Then
@@ -149,11 +149,11 @@ Namespace Forms
 
                                 Else
                                     _reportCommonTemporaryConstruction1(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
-                                    _reportCommonTemporaryConstruction1("F", Maebarai) += _reportCommonTemporaryConstruction1(KeishuCode, "00")
+                                    _reportCommonTemporaryConstruction1("F", Maebarai) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
 
                                     If FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                                         _reportCommonTemporaryConstruction2(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
-                                        _reportCommonTemporaryConstruction2("F", Maebarai) += _reportCommonTemporaryConstruction2(KeishuCode, "00")
+                                        _reportCommonTemporaryConstruction2("F", Maebarai) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
                                     End If
 
                                 End If
@@ -215,11 +215,11 @@ Namespace Forms
                             If KeishuCode = "6" Then
 
                                 _reportCommonTemporaryConstruction1(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
-                                _reportCommonTemporaryConstruction1("E", "20") += _reportCommonTemporaryConstruction1(KeishuCode, "00")
+                                _reportCommonTemporaryConstruction1("E", "20") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
 
                                 If FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                                     _reportCommonTemporaryConstruction2(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
-                                    _reportCommonTemporaryConstruction2("E", "20") += _reportCommonTemporaryConstruction2(KeishuCode, "00")
+                                    _reportCommonTemporaryConstruction2("E", "20") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
                                 End If
 
                             ElseIf KeishuCode = "8" Then
