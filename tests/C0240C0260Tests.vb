@@ -293,6 +293,23 @@ Public Class C0240C0260Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A second 運搬費 heading of 100,000 in K002's 共通仮設費 積上げ adds its own amount once: area 2's
+    ''' 共通仮設費 is 600,000 積上げ + 160,000 率分, the merged column 1,120,000 + 760,000.
+    ''' </summary>
+    <Theory>
+    <InlineData("C0260", "点在積算書(1工区～5工区)")>
+    Public Sub TwoHeadingsOfOneKindAddEachOnce(form As String, report As String)
+        Execute("local", "Insert Into kj_uchiwake_k_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
+            ('1', '1', '01', 'K002', 4, 1, '', '運搬費', '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 100000, 0, 100000, '0', '')")
+        Dim messages = Run(Sub() Print(form, "StandardPrintButton"))
+
+        Assert.Empty(messages)
+        Using book = OpenReport(report)
+            Assert.Equal({1880000D, 760000D}, Amounts(book.Worksheets.First(), "共通仮設費", "D", "H"))
+        End Using
+    End Sub
+
     ''' <summary>The first 標準値印刷 after K002's 全体直工費 is made 2,500,000 in the grid prints it.</summary>
     <Theory>
     <InlineData("C0240", "合併工事積算書(1工区～5工区)")>
