@@ -423,7 +423,7 @@ Partial Public Class C0270Form
         'HenNewOtherShikyuHinHiOtherTextBoxEx
         '
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.HenNewOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
+        Me.HenNewOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiLabelEx"
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.HenNewOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
@@ -693,7 +693,7 @@ Partial Public Class C0270Form
         'HenFirstOtherShikyuHinHiOtherTextBoxEx
         '
         Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
+        Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiLabelEx"
         Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
         Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.HenFirstOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
