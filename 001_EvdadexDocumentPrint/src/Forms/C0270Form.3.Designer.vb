@@ -275,7 +275,7 @@ Partial Public Class C0270Form
         'HenSekOtherShikyuHinHiOtherTextBoxEx
         '
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.HenSekOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
+        Me.HenSekOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiLabelEx"
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.OnDispose
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.HenSekOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
