@@ -130,7 +130,7 @@ Partial Class C0270Form
         'FirstOtherShikyuHinHiOtherTextBoxEx
         '
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.FirstOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
+        Me.FirstOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiLabelEx"
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.FirstOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
@@ -400,7 +400,7 @@ Partial Class C0270Form
         'SekOtherShikyuHinHiOtherTextBoxEx
         '
         Me.SekOtherShikyuHinHiOtherTextBoxEx.BackColor = System.Drawing.SystemColors.Window
-        Me.SekOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiOtherLabelEx"
+        Me.SekOtherShikyuHinHiOtherTextBoxEx.CallNameLinkingLabel = "OtherShikyuHinHiLabelEx"
         Me.SekOtherShikyuHinHiOtherTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.All
         Me.SekOtherShikyuHinHiOtherTextBoxEx.DefaultValue = "0"
         Me.SekOtherShikyuHinHiOtherTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
