@@ -79,9 +79,10 @@ Partial Public Class C0270Form
                 Case "M"
                     '項目数量 ×　単価
                     tanka = TC(CDec(detailRow("tanka")) * keijyoritsu2)
+                    tanka2 = TC(CDec(detailRow("tanka2")) * keijyoritsu2)
 
-                    ' In the M branch only the first price is multiplied by the booking rate. Both
-                    ' prices then get the bid ratio from the argument.
+                    ' In the M branch both prices are multiplied by the booking rate, then get the
+                    ' bid ratio from the argument.
                     total.Add(TC(tanka * CDec(rakusatuRitsu)))
                     total.Add(TC(tanka2 * CDec(rakusatuRitsu)))
 
@@ -377,7 +378,7 @@ Partial Public Class C0270Form
             ' Every detail row is classified by its own meisai_common_code. Rows of type T, N, S
             ' or U are expanded through their own breakdown, and all other rows add their kingaku
             ' under their keihi_kbn.
-            If (Not sekoUchiwake2 Is Nothing) Or (sekoUchiwake2.Rows.Count > 0) Then
+            If (Not sekoUchiwake2 Is Nothing) AndAlso (sekoUchiwake2.Rows.Count > 0) Then
                 For Each SekoUchiwakeRow As DataRow In sekoUchiwake2.Rows
                     'マスタ区分を取得
                     Dim masterType = GetMasterTypeOfCommonCode(SekoUchiwakeRow.Item("meisai_common_code"), True)
