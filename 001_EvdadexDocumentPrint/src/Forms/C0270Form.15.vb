@@ -90,8 +90,8 @@ Partial Public Class C0270Form
             '直接工事費の集計を行う
             Dim iItemDetailCnt As Integer = data.Rows.Count
 
-            Dim sukin1 As Integer = 0
-            Dim sukin2 As Integer = 0
+            Dim sukin1 As Long = 0
+            Dim sukin2 As Long = 0
             ' Walk from the last row to the first so that child rows (higher Nbr) are totalled
             ' before the parent above them reads their SumKingaku values. This relies on data
             ' being in ascending Nbr order.
@@ -124,8 +124,8 @@ Partial Public Class C0270Form
                             Else
                                 ' Int drops the fraction, so a SumKingaku of 1234.6 counts as
                                 ' 1234.
-                                sukin1 = CType(Int(data.Rows(iLoop)("SumKingaku1").ToString), Integer)
-                                sukin2 = CType(Int(data.Rows(iLoop)("SumKingaku2").ToString), Integer)
+                                sukin1 = CType(Int(data.Rows(iLoop)("SumKingaku1").ToString), Long)
+                                sukin2 = CType(Int(data.Rows(iLoop)("SumKingaku2").ToString), Long)
                             End If
                         Else
                             If strExpressions > "07" Then
@@ -141,10 +141,10 @@ Partial Public Class C0270Form
                         ' A parent row directly above a block of detail rows takes the totals
                         ' collected from that block.
                         If syubtsuNbr = 6 Then
-                            data.Rows(iLoop)("Kingaku1") = CType(sukin1, Integer)
-                            data.Rows(iLoop)("SumKingaku1") = CType(sukin1, Integer)
-                            data.Rows(iLoop)("Kingaku2") = CType(sukin2, Integer)
-                            data.Rows(iLoop)("SumKingaku2") = CType(sukin2, Integer)
+                            data.Rows(iLoop)("Kingaku1") = sukin1
+                            data.Rows(iLoop)("SumKingaku1") = sukin1
+                            data.Rows(iLoop)("Kingaku2") = sukin2
+                            data.Rows(iLoop)("SumKingaku2") = sukin2
                         Else
                             Dim frows As DataRow()
                             ' Find the next row at the same level. Its Nbr is the upper bound of
@@ -153,9 +153,9 @@ Partial Public Class C0270Form
                             If frows.Count > 0 Then
                                 iItemDetailCnt = frows(0)("Nbr").ToString
                             Else
-                                ' When no later row shares this level, the row count is used as
-                                ' the upper bound.
-                                iItemDetailCnt = data.Rows.Count
+                                ' When no later row shares this level, one past the row count is
+                                ' used as the upper bound.
+                                iItemDetailCnt = data.Rows.Count + 1
                             End If
 
                             Dim DottedRange As String = ""
