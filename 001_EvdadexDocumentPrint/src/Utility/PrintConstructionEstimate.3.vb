@@ -68,8 +68,7 @@ Partial Public Class PrintConstructionEstimate : Implements IDisposable
 
             SetMitumoriDetailData(entMi, data)
 
-            ' This must follow the direct works row, because the work tables it fills are read
-            ' later for the project-loss heading (E/00). The amount passed is the printed one,
+            ' This must follow the direct works row. The amount passed is the printed one,
             ' parsed back from Kingaku.
             ReplaceToWork(ChangedHimokutable, ChangedHimokutableKoumoku, CDec(entMi.Kingaku), ChangedWorkHimokutable, ChangedWorkHimokutableKoumoku)
 
@@ -196,11 +195,9 @@ Partial Public Class PrintConstructionEstimate : Implements IDisposable
                 entMi.Himoku3 = ""
                 entMi.Volume = "1"
                 entMi.Tani = "式"
-                ' The row is shown when E/20 is nonzero, but the amount printed is E/00 from the
-                ' work table. Convert.ToInt32 rounds to the nearest integer with ties to even (2.5
-                ' → 2). Above Int32.MaxValue it throws OverflowException, which is not a
-                ' DbException and leaves the method unlogged.
-                entMi.Kingaku = Convert.ToInt32(ChangedWorkHimokutableKoumoku("E", "00")).ToString()
+                ' The row is shown when E/20 is nonzero, and the amount printed is that same E/20
+                ' value.
+                entMi.Kingaku = KeihiAmount.ToString()
                 entMi.Tekiyo = "共通仮設費積上分内訳書"
 
                 SetMitumoriDetailData(entMi, data)
