@@ -403,7 +403,7 @@ Namespace Utility
 
             ' Each sheet is written once even when several parents reach it. MakeConstHeadData
             ' appends each written uchiwake_nbr to this comma-joined list.
-            If sekoNoList.Contains(Trim(sekouchiwakeEditRows(0)("uchiwake_nbr"))) Then
+            If ("," & sekoNoList & ",").Contains("," & Trim(sekouchiwakeEditRows(0)("uchiwake_nbr")) & ",") Then
                 Return
             End If
 
