@@ -536,12 +536,11 @@ Namespace Utility
                         Dim suportStr() As String = {String.Empty, String.Empty, String.Empty}
                         Dim iRow As Integer = 0
                         For i As Integer = 0 To aryStr.Length - 1
-                            ' Rows are packed greedily by Shift_JIS byte count, and a row's
-                            ' existing text already includes the ";" added after each earlier
-                            ' piece. Example: pieces of 60, 50 and 40 bytes put 61 + 51 = 112
-                            ' bytes in row 0, then 112 + 40 = 152 > 140 moves the third piece to
-                            ' row 1.
-                            size = Encoding.GetEncoding("Shift_JIS").GetByteCount(suportStr(iRow)) + Encoding.GetEncoding("Shift_JIS").GetByteCount(aryStr(i))
+                            ' Rows are packed greedily by Shift_JIS byte count, each piece counted
+                            ' with the ";" added after it. Example: pieces of 60, 50 and 40 bytes
+                            ' put 61 + 51 = 112 bytes in row 0, then 112 + 41 = 153 > 140 moves the
+                            ' third piece to row 1.
+                            size = Encoding.GetEncoding("Shift_JIS").GetByteCount(suportStr(iRow)) + Encoding.GetEncoding("Shift_JIS").GetByteCount(aryStr(i) & ";")
                             ' A piece that does not fit moves to the next row even when the
                             ' current row is empty. So a first piece over 140 bytes lands in row 1
                             ' and leaves row 0 blank, and no single piece is ever split.
