@@ -562,10 +562,9 @@ Public Class PrintConstructionPackage
                     For ix As Integer = 0 To workArr.Length - 1
                         ' Pieces are packed greedily into at most three lines by Shift_JIS byte
                         ' count, where full-width characters count 2 bytes and ASCII 1. A line
-                        ' holding 170 bytes cannot take a 12-byte piece (182 > 180), so that piece
-                        ' starts the next line. The ";" appended with the newest piece is not
-                        ' counted, so a line can reach 181 bytes.
-                        If (System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(joken(idx)) + System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(workArr(ix))) > 180 Then
+                        ' holding 170 bytes cannot take a 10-byte piece and its ";" (181 > 180), so
+                        ' that piece starts the next line.
+                        If (System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(joken(idx)) + System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(workArr(ix) & ";")) > 180 Then
                             idx += 1
                             If idx > 2 Then Exit For
                         End If
