@@ -58,8 +58,10 @@ Namespace Utility
 
                 ' The unit price is the detail amount spread over the title row's quantity, and
                 ' the printed amount is that price times the quantity passed in. For example,
-                ' kingaku 50000 over suryo 20 gives 2500, and quantity 3 gives 7500.
-                Dim tanka As Double = Parse.ToDouble(detailRow("kingaku"), False) / Parse.ToDouble(titleRow("suryo"), False)
+                ' kingaku 50000 over suryo 20 gives 2500, and quantity 3 gives 7500. A title quantity
+                ' of 0 gives a unit price of zero.
+                Dim titleSuryo As Double = Parse.ToDouble(titleRow("suryo"), False)
+                Dim tanka As Double = If(titleSuryo = 0, 0, Parse.ToDouble(detailRow("kingaku"), False) / titleSuryo)
                 ' Only the column set selected by FirstOrChange is written. Any value other than 1
                 ' goes to set 2, and the other set is left untouched.
                 If _baseParameter.FirstOrChange = 1 Then
