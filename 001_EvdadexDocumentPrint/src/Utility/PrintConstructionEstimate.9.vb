@@ -503,6 +503,10 @@ Namespace Utility
 
                             If String.IsNullOrEmpty(shinbankou) = True Then
                                 Console.WriteLine("経費区分変換エラー :" + data.Rows(i)("KeihiKbn").ToString())
+                                If befoKousyu <> 6 Then
+                                    keihiNbr = 0
+                                    shinNbr2 = 0
+                                End If
                                 Exit Select
                             End If
                             ' A fresh expense sum starts whenever the row below is not a KousyuNbr
