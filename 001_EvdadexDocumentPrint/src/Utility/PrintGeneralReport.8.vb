@@ -539,6 +539,10 @@ Partial Public Class PrintGeneralReport
                         ChkData = CommonDocumentPrint.JudgeExpensesCode(data.Rows(index)("KeihiKbn").ToString)
                         If String.IsNullOrEmpty(ChkData) Then
                             Console.WriteLine("経費区分変換エラー :" & data.Rows(index)("KeihiKbn").ToString)
+                            If PastKousyuNbr < 6 Then
+                                Culc1 = 0
+                                GokeiKingaku2 = 0
+                            End If
                             Exit Select
                         End If
 
