@@ -660,9 +660,7 @@ Namespace Forms
                 _workExpensesBasic("00").TeichoHeight = TeichoHeightTextBoxEx.Text
 
                 'Canbus指定の表示をセット
-                If PriceRoundUpCheckBoxEx1.Checked Then
-                    _workExpensesBasic("00").PriceRoundUp = True
-                End If
+                _workExpensesBasic("00").PriceRoundUp = PriceRoundUpCheckBoxEx1.Checked
                 _workExpensesBasic("00").Hosyo = HosyoComboBoxEx.SelectedValue
 
                 _workExpensesBasic("00").WorkKubun = _initData.WorkKubun
