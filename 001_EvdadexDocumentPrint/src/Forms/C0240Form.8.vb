@@ -524,11 +524,10 @@ Partial Public Class C0240Form
 
     Private Sub DataGridViewTextBox_KeyPress(sender As Object, e As KeyPressEventArgs)
         Try
-            ' Only '0' to '9' get through, so minus signs and decimal points cannot be typed.
-            ' Backspace is below '0' and is cancelled too. The Delete key raises no KeyPress and
-            ' still works.
-            If e.KeyChar < "0"c Or _
-    e.KeyChar > "9"c Then
+            ' Only '0' to '9' and Backspace get through, so minus signs and decimal points cannot
+            ' be typed.
+            If (e.KeyChar < "0"c Or _
+    e.KeyChar > "9"c) AndAlso e.KeyChar <> ControlChars.Back Then
                 'KeyPressイベントをキャンセルする
                 e.Handled = True
             End If
