@@ -113,7 +113,7 @@ Namespace Forms
                         Dim db = CommonDocumentPrint.SaveSekoUchiwakeDEdit(checkRow)
                         ' A code starting with "T" points to a nested breakdown. Any other row is
                         ' priced directly as quantity times unit price.
-                        If db.MeisaiCommonCode.ToString.Substring(0, 1) = "T" Then
+                        If db.MeisaiCommonCode.ToString.StartsWith("T", StringComparison.Ordinal) Then
 
                             'データの取得
                             entH.WorkKbn = _initData.WorkKubun
