@@ -116,9 +116,14 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
                     Case 6
                         KeihiKbn = CommonDocumentPrint.JudgeExpensesCode(data.Rows(i)("KeihiKbn").ToString)
                         If String.IsNullOrEmpty(KeihiKbn) Then
-                            ' An expense code that cannot be converted is only written to the
-                            ' console. The sums stay unchanged, but KousyuNbrEnd still becomes 6.
+                            ' An expense code that cannot be converted is written to the console
+                            ' and adds nothing; at the start of a run the sums restart at zero.
+                            ' KousyuNbrEnd still becomes 6.
                             Console.WriteLine("経費区分変換エラー :" & data.Rows(i)("KeihiKbn").ToString)
+                            If KousyuNbrEnd < 6 Then
+                                sumSumKingaku1 = 0
+                                sumSumKingaku2 = 0
+                            End If
                         Else
                             '前回が６以外なら
                             If KousyuNbrEnd < 6 Then
