@@ -105,8 +105,12 @@ Partial Public Class C0270Form
                         strExpressions = CommonDocumentPrint.JudgeExpensesCode(data.Rows(iLoop)("KeihiKbn").ToString)
                         If String.IsNullOrEmpty(strExpressions) Then
                             Console.WriteLine("経費区分変換エラー :" & data.Rows(iLoop)("KeihiKbn").ToString)
-                            ' The row is skipped, but syubtsuNbr is still set to 6 below, so the
-                            ' next detail row keeps adding to the current totals.
+                            ' The row adds nothing; at the start of a block it restarts both
+                            ' totals at 0. syubtsuNbr is still set to 6 below.
+                            If syubtsuNbr < 6 Then
+                                sukin1 = 0
+                                sukin2 = 0
+                            End If
                             Exit Select
                         End If
 
