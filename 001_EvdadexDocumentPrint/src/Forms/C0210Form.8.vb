@@ -203,11 +203,14 @@ Partial Public Class C0210Form
                 Select Case TmpKousyuNum
                     Case 6
                         ExpensesTanka = CommonDocumentPrint.JudgeExpensesCode(data.Rows(index).Item("KeihiKbn").ToString)
-                        ' An unknown KeihiKbn is only written to the console and leaves the
-                        ' running total as it was.
+                        ' An unknown KeihiKbn is written to the console and adds nothing; at the
+                        ' start of a block the running total restarts at zero.
                         If String.IsNullOrEmpty(ExpensesTanka) = True Then
                             '見つからない場合nothingかstring.emptyになる
                             System.Console.WriteLine("経費区分変換エラー :" & data.Rows(index).Item("KeihiKbn").ToString())
+                            If kousyucode < 6 Then
+                                ousya = 0
+                            End If
                         Else
                             ' The first KousyuNbr 6 row met below a non-6 row starts a new running
                             ' total; an ExpensesTanka of "07" or above starts it at zero.
