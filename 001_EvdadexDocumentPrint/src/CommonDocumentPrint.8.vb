@@ -419,7 +419,7 @@ Partial Public Class CommonDocumentPrint
                 '大見出し内訳数量取得
                 Dim breakdownTitleQuantity As Double = Parse.ToDouble(tmpDrBT(0)("suryo"))
                 '' 該当データが存在する場合
-                If Not IsNull(tmpDrBD) AndAlso tmpDrBD.Count > 0 Then
+                If Not IsNull(tmpDrBD) AndAlso tmpDrBD.Count > 0 AndAlso breakdownTitleQuantity <> 0 Then
                     '' 内訳明細データによるループ
                     For n As Integer = 0 To tmpDrBD.Length - 1
 
@@ -435,8 +435,7 @@ Partial Public Class CommonDocumentPrint
 
                         ' tani is this line's quantity per one unit of the title. A detail suryo
                         ' of 250 over a title suryo of 5 gives 50, and with unit C1 it is also
-                        ' divided by 100, giving 0.5. A title suryo of zero makes tani infinite or
-                        ' NaN, and the conversion to Decimal below then throws OverflowException.
+                        ' divided by 100, giving 0.5. A title suryo of zero adds nothing.
                         If tmpDrBD(n)("tani_name").ToString() = "C1" Then
                             '単位名称取得:C1=参考数量とする
                             tani = Parse.ToDouble(tmpDrBD(n)("suryo")) / 100 / breakdownTitleQuantity
