@@ -402,9 +402,8 @@ Partial Public Class CommonDocumentPrint
 
                     entD = SaveSekoUchiwakeDEdit(dr)
 
-                    ' Substring(0, 1) requires a non-empty detail common code; an empty code
-                    ' throws.
-                    If entD.MeisaiCommonCode.ToString().Substring(0, 1) = "T" Then
+                    ' An empty detail common code counts as a plain row.
+                    If entD.MeisaiCommonCode.ToString().StartsWith("T", StringComparison.Ordinal) Then
 
                         ' entH is overwritten here with the nested breakdown's keys so that
                         ' the sub-header query can find it. Suryo is not touched, so the final
@@ -524,7 +523,7 @@ Partial Public Class CommonDocumentPrint
 
                     entD = SaveSekoUchiwakeDEdit(dr)
 
-                    If entD.MeisaiCommonCode.ToString().Substring(0, 1) = "T" Then
+                    If entD.MeisaiCommonCode.ToString().StartsWith("T", StringComparison.Ordinal) Then
 
                         entH.WorkKbn = entD.WorkKbn                            '作業区分
                         entH.TypeNbr = entD.TypeNbr                               '種別番号
