@@ -121,7 +121,7 @@ Partial Public Class CommonDocumentPrint
                     entD = SaveSekoUchiwakeDEdit(dr)
 
                     'Tならば、費用内訳から取得し再計算
-                    If entD.MeisaiCommonCode.ToString.Substring(0, 1) = "T" Then
+                    If entD.MeisaiCommonCode.ToString.StartsWith("T", StringComparison.Ordinal) Then
 
                         '費用内訳
                         entH.WorkKbn = entD.WorkKbn
@@ -237,7 +237,7 @@ Partial Public Class CommonDocumentPrint
                     entD = SaveSekoUchiwakeDEdit(dr)
 
                     'Tならば、費用内訳から取得し再計算
-                    If entD.MeisaiCommonCode.ToString.Substring(0, 1) = "T" Then
+                    If entD.MeisaiCommonCode.ToString.StartsWith("T", StringComparison.Ordinal) Then
 
                         '費用内訳
                         entH.WorkKbn = entD.WorkKbn
