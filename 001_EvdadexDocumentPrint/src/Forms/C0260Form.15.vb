@@ -127,7 +127,7 @@ Partial Public Class C0260Form
             Dim lc_strHimokuNo1 As String = String.Empty
             Dim lc_SekoNo As String = String.Empty
             Dim keisenKasetuRow As DataRow
-            If koujiKbn = koujiKbn.First Then
+            If koujiKbn = CStr(1) Then
                 lc_SekoNo = "SumKingaku1"
             Else
                 lc_SekoNo = "SumKingaku2"
