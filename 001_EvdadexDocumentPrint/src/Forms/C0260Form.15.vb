@@ -270,7 +270,7 @@ Partial Public Class C0260Form
                     ' A detail whose common code starts with "T" points to another temporary-works
                     ' breakdown and is costed through that breakdown. Any other detail is a leaf
                     ' priced as quantity times unit price.
-                    If subSekoUchiwakeDEdit.MeisaiCommonCode.ToString.Substring(0, 1) = "T" Then 't列共通コードがTで始まる工事内訳詳細を呼びもど
+                    If subSekoUchiwakeDEdit.MeisaiCommonCode.ToString.StartsWith("T", StringComparison.Ordinal) Then 't列共通コードがTで始まる工事内訳詳細を呼びもど
 
                         entH.WorkKbn = _initData.WorkKubun      '処理区分
                         entH.TypeNbr = _initData.TypeNbr        '種別No
@@ -292,6 +292,7 @@ Partial Public Class C0260Form
                             Dim entExp As New ConstructionDetailEntity
 
                             entExp.KeihiKbn = sekoUchiwakeDEditRow("keihi_kbn").ToString
+                            culcStackExpensesCosts = CommonDocumentPrint.MakeKasetsuExpensesSaveTable()
                             entExp.Tanka1 = CulcKasetsuStackingCosts(subSekoUchiwakeEdit, culcStackExpensesCosts, himokuNbr, dop)
                             entExp.Volume1 = sekoUchiwakeDEditRow("suryo").ToString
                             entExp.Tani = sekoUchiwakeDEditRow("tani_name").ToString
