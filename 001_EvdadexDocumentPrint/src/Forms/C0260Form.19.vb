@@ -480,16 +480,22 @@ Namespace Forms
                                 If _initData.FirstOrChange = 1 Then
                                     '２次内訳の場合
                                     ret2 = data.Compute("Sum(SumKingaku2)", strWhere)
-                                    data.Rows(recordNbr)("Kingaku2") = ret2
-                                    data.Rows(recordNbr)("SumKingaku2") = ret2
+                                    If Not IsDBNull(ret2) Then
+                                        data.Rows(recordNbr)("Kingaku2") = ret2
+                                        data.Rows(recordNbr)("SumKingaku2") = ret2
+                                    End If
                                 Else
                                     '１次内訳の場合
                                     ret = data.Compute("Sum(SumKingaku1)", strWhere)
-                                    data.Rows(recordNbr)("Kingaku1") = ret
-                                    data.Rows(recordNbr)("SumKingaku1") = ret
+                                    If Not IsDBNull(ret) Then
+                                        data.Rows(recordNbr)("Kingaku1") = ret
+                                        data.Rows(recordNbr)("SumKingaku1") = ret
+                                    End If
                                     ret2 = data.Compute("Sum(SumKingaku2)", strWhere)
-                                    data.Rows(recordNbr)("Kingaku2") = ret2
-                                    data.Rows(recordNbr)("SumKingaku2") = ret2
+                                    If Not IsDBNull(ret2) Then
+                                        data.Rows(recordNbr)("Kingaku2") = ret2
+                                        data.Rows(recordNbr)("SumKingaku2") = ret2
+                                    End If
                                 End If
                             End If
                     End Select
