@@ -472,7 +472,7 @@ Namespace Forms
                                 If detailRows.Count > 0 Then
                                     maxNbr = detailRows(0)("Nbr").ToString()    '検索対象の行の１つ下
                                 Else
-                                    maxNbr = data.Rows.Count    '検索対象の行の１つ下
+                                    maxNbr = data.Rows.Count + 1    '検索対象の行の１つ下
                                 End If
                                 Dim strWhere As String
                                 strWhere = "KousyuNbr = " & CStr(WorkKousyuNbr + 1) & " and " & CStr(targetNbr) & " < Nbr and Nbr < " & CStr(maxNbr)
