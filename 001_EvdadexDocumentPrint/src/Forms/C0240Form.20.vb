@@ -529,33 +529,39 @@ Namespace Forms
                                 If search.Count > 0 Then
                                     middleNbr = CInt(search(0)("Nbr").ToString)
                                 Else
-                                    ' With no later sibling, the upper bound becomes the row
-                                    ' count.
-                                    middleNbr = data.Rows.Count
+                                    ' With no later sibling, the upper bound becomes one past
+                                    ' the row count.
+                                    middleNbr = data.Rows.Count + 1
                                 End If
                                 Dim filter As String = "KousyuNbr = " & (frontKousyuNbr + 1) & " and " &
                                                        minNbr & " < Nbr and Nbr < " & middleNbr
 
 
-                                ' Compute returns DBNull when no row matches the filter, and that
-                                ' value is stored as it is.
+                                ' Compute returns DBNull when no row matches the filter, and the
+                                ' row then keeps its own amounts.
                                 If (_initData.FirstOrChange = 1) Then
                                     '設計
                                     '単価2
                                     obj = data.Compute("Sum(SumKingaku2)", filter)
-                                    data.Rows(i)("Kingaku2") = obj
-                                    data.Rows(i)("SumKingaku2") = obj
+                                    If Not IsDBNull(obj) Then
+                                        data.Rows(i)("Kingaku2") = obj
+                                        data.Rows(i)("SumKingaku2") = obj
+                                    End If
                                 Else
                                     '契約明細
                                     '金額1
                                     meisai = data.Compute("Sum(SumKingaku1)", filter)
-                                    data.Rows(i)("Kingaku1") = meisai
-                                    data.Rows(i)("SumKingaku1") = meisai
+                                    If Not IsDBNull(meisai) Then
+                                        data.Rows(i)("Kingaku1") = meisai
+                                        data.Rows(i)("SumKingaku1") = meisai
+                                    End If
 
                                     '金額2
                                     obj = data.Compute("Sum(SumKingaku2)", filter)
-                                    data.Rows(i)("Kingaku2") = obj
-                                    data.Rows(i)("SumKingaku2") = obj
+                                    If Not IsDBNull(obj) Then
+                                        data.Rows(i)("Kingaku2") = obj
+                                        data.Rows(i)("SumKingaku2") = obj
+                                    End If
                                 End If
 
                             End If
