@@ -169,18 +169,22 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
                                 nbrEnd1 = r1(0)("Nbr").ToString
                             Else
                                 ' With no later row of the same kousyu, the range is bounded by
-                                ' Rows.Count.
-                                nbrEnd1 = data.Rows.Count
+                                ' one past Rows.Count.
+                                nbrEnd1 = data.Rows.Count + 1
                             End If
                             Dim sc2 As String = "KousyuNbr = " & KousyuNbr + 1 & " and " & nbr1 & " < Nbr and Nbr < " & nbrEnd1
-                            ' Compute returns DBNull when no row matches, and that DBNull is then
-                            ' written into both columns.
+                            ' Compute returns DBNull when no row matches, and the row then
+                            ' keeps its own amounts.
                             sumKingaku1 = data.Compute("Sum(SumKingaku1)", sc2)
-                            data.Rows(i)("Kingaku1") = sumKingaku1
-                            data.Rows(i)("SumKingaku1") = sumKingaku1
+                            If Not IsDBNull(sumKingaku1) Then
+                                data.Rows(i)("Kingaku1") = sumKingaku1
+                                data.Rows(i)("SumKingaku1") = sumKingaku1
+                            End If
                             sumKingaku2 = data.Compute("Sum(SumKingaku2)", sc2)
-                            data.Rows(i)("Kingaku2") = sumKingaku2
-                            data.Rows(i)("SumKingaku2") = sumKingaku2
+                            If Not IsDBNull(sumKingaku2) Then
+                                data.Rows(i)("Kingaku2") = sumKingaku2
+                                data.Rows(i)("SumKingaku2") = sumKingaku2
+                            End If
                         End If
                 End Select
                 KousyuNbrEnd = KousyuNbr
