@@ -551,25 +551,28 @@ Namespace Utility
                                 If rowSelect.Count > 0 Then
                                     kabu = CType(rowSelect(0)("Nbr").ToString(), Integer)
                                 Else
-                                    ' With no later sibling the bound is the row count, so
-                                    ' children are summed only up to Nbr values below
-                                    ' data.Rows.Count.
-                                    kabu = data.Rows.Count
+                                    ' With no later sibling the bound is one past the row
+                                    ' count, so children are summed up to the last row.
+                                    kabu = data.Rows.Count + 1
                                 End If
                                 ' Children are rows one level deeper lying between the two
                                 ' siblings. For example, a KousyuNbr 2 row with Nbr 10 whose next
                                 ' KousyuNbr 2 sibling has Nbr 15 sums the KousyuNbr 3 rows with
                                 ' Nbr 11 to 14.
                                 Dim fomula As String = "KousyuNbr = " & (kousyu + 1) & " and " & before & " < Nbr and Nbr < " & kabu
-                                ' Compute returns DBNull when no row matches, and that value is
-                                ' written into both amount columns.
+                                ' Compute returns DBNull when no row matches, and the row then
+                                ' keeps its own amounts.
                                 sumKingaku1 = data.Compute("Sum(SumKingaku1)", fomula)
-                                data.Rows(i)("Kingaku1") = sumKingaku1
-                                data.Rows(i)("SumKingaku1") = sumKingaku1
+                                If Not IsDBNull(sumKingaku1) Then
+                                    data.Rows(i)("Kingaku1") = sumKingaku1
+                                    data.Rows(i)("SumKingaku1") = sumKingaku1
+                                End If
                                 If _baseParameter.FirstOrChange = 2 Then
                                     sumKingaku2 = data.Compute("Sum(SumKingaku2)", fomula)
-                                    data.Rows(i)("Kingaku2") = sumKingaku2
-                                    data.Rows(i)("SumKingaku2") = sumKingaku2
+                                    If Not IsDBNull(sumKingaku2) Then
+                                        data.Rows(i)("Kingaku2") = sumKingaku2
+                                        data.Rows(i)("SumKingaku2") = sumKingaku2
+                                    End If
                                 End If
                             End If
                     End Select
