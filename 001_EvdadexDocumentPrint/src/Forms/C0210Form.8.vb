@@ -250,13 +250,13 @@ Partial Public Class C0210Form
                             If rcrows.Count > 0 Then
                                 Middle = CInt(rcrows(0).Item("Nbr").ToString)
                             Else
-                                Middle = data.Rows.Count
+                                Middle = data.Rows.Count + 1
                             End If
                             ' Sums the SumKingaku of the next level's rows between this row and
                             ' the next row of the same KousyuNbr. With rows of this level at Nbr 3
-                            ' and 8, the row at 3 sums the level + 1 rows at Nbr 4 to 7. The row
-                            ' count is the upper bound when no later row of the same KousyuNbr
-                            ' exists.
+                            ' and 8, the row at 3 sums the level + 1 rows at Nbr 4 to 7. One past
+                            ' the row count is the upper bound when no later row of the same
+                            ' KousyuNbr exists.
                             Dim filter As String = "KousyuNbr = " & TmpKousyuNum + 1 & " and " & Min & " < Nbr and " & "Nbr < " & Middle
                             ' DataTable.Compute returns DBNull when no row matches, and the row
                             ' then keeps its own amounts.
