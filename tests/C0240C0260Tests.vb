@@ -90,6 +90,41 @@ Public Class C0240C0260Tests
         Assert.Empty(messages)
     End Sub
 
+    ''' <summary>A second 運搬費 heading in K002 (200,000) adds its own amount once, not the heading's running total.</summary>
+    <Fact>
+    Public Sub C0240SecondRowOfAHeadingAddsOnlyItsOwnAmount()
+        Execute("local", "Insert Into kj_uchiwake_k_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
+            ('1', '1', '01', 'K002', 4, 1, '', '運搬費', '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 200000, 0, 200000, '0', '')")
+        Dim messages = Run(Sub()
+                               Dim screen = CType(Open("C0240"), C0240Form)
+                               Answer("K001", "K002")
+                               screen.KojiSelectButton.PerformClick()
+                               Assert.Equal({1000000D, 700000D, 0D}, Column(screen.KoukuDataGridViewEx, 19))
+                               Assert.Equal("1,700,000", screen.OtherSummaryTextBoxEx.Text)
+                           End Sub)
+        Assert.Empty(messages)
+    End Sub
+
+    ''' <summary>工事選択 with K001 picked for both areas: the error box, answered with OK, keeps K001 in area 1 only.</summary>
+    <Fact>
+    Public Sub C0240SelectionKeepsAConstructionOutOfASecondArea()
+        Dim answered As Form = Nothing
+        Dim messages = WithScreens(Sub()
+                                       Dim screen = CType(Open("C0240"), C0240Form)
+                                       Answer("K001", "K001")
+                                       screen.KojiSelectButton.PerformClick()
+                                       Assert.Equal({"K001", "1,000,000"}, {screen.KojiNbrLabelEx2.Text, screen.ChokuKouHiTextBoxEx.Text})
+                                   End Sub, Function(box)
+                                                If TypeOf box IsNot C0250Form Then Return False
+                                                If box IsNot answered Then
+                                                    answered = box
+                                                    box.BeginInvoke(New Action(Sub() AnswerC0250(CType(box, C0250Form))))
+                                                End If
+                                                Return True
+                                            End Function, pressOk:=True)
+        Assert.Equal({"エラー: 附帯工事が本工事と同じ番号です。"}, messages)
+    End Sub
+
     <Fact>
     Public Sub C0240EditsRecalculateAndSwitchAsTheControlsSay()
         Dim messages = Run(Sub()
@@ -258,6 +293,23 @@ Public Class C0240C0260Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A second 運搬費 heading of 100,000 in K002's 共通仮設費 積上げ adds its own amount once: area 2's
+    ''' 共通仮設費 is 600,000 積上げ + 160,000 率分, the merged column 1,120,000 + 760,000.
+    ''' </summary>
+    <Theory>
+    <InlineData("C0260", "点在積算書(1工区～5工区)")>
+    Public Sub TwoHeadingsOfOneKindAddEachOnce(form As String, report As String)
+        Execute("local", "Insert Into kj_uchiwake_k_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
+            ('1', '1', '01', 'K002', 4, 1, '', '運搬費', '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 100000, 0, 100000, '0', '')")
+        Dim messages = Run(Sub() Print(form, "StandardPrintButton"))
+
+        Assert.Empty(messages)
+        Using book = OpenReport(report)
+            Assert.Equal({1880000D, 760000D}, Amounts(book.Worksheets.First(), "共通仮設費", "D", "H"))
+        End Using
+    End Sub
+
     ''' <summary>The first 標準値印刷 after K002's 全体直工費 is made 2,500,000 in the grid prints it.</summary>
     <Theory>
     <InlineData("C0240", "合併工事積算書(1工区～5工区)")>
@@ -335,6 +387,50 @@ Public Class C0240C0260Tests
                 Dim area = Amounts(sheet, item, "D", "F", "H")
                 Assert.Equal(area(0), area(1) + area(2))
             Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 内訳書印刷（国） of C0260 with 単価比率 0.5 and a 工種 heading in K002 with no line below it
+    ''' (区画線, 300,000, the last row): it keeps its own amount, and 直接工事費 above it is 舗装
+    ''' (400 m2 * 2,500) plus it.
+    ''' </summary>
+    <Fact>
+    Public Sub C0260RatioBreakdownKeepsAHeadingWithNoLinesBelowIt()
+        Execute("local", "Insert Into kj_uchiwake_d_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
+            ('1', '1', '01', 'K002', 4, 2, '', '区画線', '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 300000, 0, 300000, '0', '')")
+        Dim messages = Run(Sub()
+                               Dim screen = Open("C0260")
+                               Answer("K001", "K002")
+                               Find(Of Button)(screen, "KojiSelectButton").PerformClick()
+                               Find(Of TextBox)(screen, "TankaRateTextBoxEx").Text = "0.5"
+                               Find(Of Button)(screen, "UchiwakeCButton").PerformClick()
+                           End Sub)
+
+        Assert.Empty(messages)
+        Using book = OpenReport("点在積算書（国）_2工区")
+            Dim written As String() = Lines(book.Worksheets.First(), "J")
+            Assert.Equal({"直接工事費=1300000", "舗装=1000000", "表層工=1000000", "区画線=300000"}, written.Take(4))
+        End Using
+    End Sub
+
+    ''' <summary>The same 区画線 heading in C0240's 内訳書印刷（国） with 単価比率 0.5.</summary>
+    <Fact>
+    Public Sub C0240RatioBreakdownKeepsAHeadingWithNoLinesBelowIt()
+        Execute("local", "Insert Into kj_uchiwake_d_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
+            ('1', '1', '01', 'K002', 4, 2, '', '区画線', '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 300000, 0, 300000, '0', '')")
+        Dim messages = Run(Sub()
+                               Dim screen = Open("C0240")
+                               Answer("K001", "K002")
+                               Find(Of Button)(screen, "KojiSelectButton").PerformClick()
+                               Find(Of TextBox)(screen, "TankaRateTextBoxEx").Text = "0.5"
+                               Find(Of Button)(screen, "UchiwakeCButton").PerformClick()
+                           End Sub)
+
+        Assert.Empty(messages)
+        Using book = OpenReport("合併工事内訳書（国）_2工区")
+            Dim written As String() = Lines(book.Worksheets.First(), "J")
+            Assert.Equal({"直接工事費=1300000", "舗装=1000000", "表層工=1000000", "区画線=300000"}, written.Take(4))
         End Using
     End Sub
 

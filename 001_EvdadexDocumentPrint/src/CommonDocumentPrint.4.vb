@@ -402,9 +402,8 @@ Partial Public Class CommonDocumentPrint
 
                     entD = SaveSekoUchiwakeDEdit(dr)
 
-                    ' Substring(0, 1) requires a non-empty detail common code; an empty code
-                    ' throws.
-                    If entD.MeisaiCommonCode.ToString().Substring(0, 1) = "T" Then
+                    ' An empty detail common code counts as a plain row.
+                    If entD.MeisaiCommonCode.ToString().StartsWith("T", StringComparison.Ordinal) Then
 
                         ' entH is overwritten here with the nested breakdown's keys so that
                         ' the sub-header query can find it. Suryo is not touched, so the final
@@ -433,11 +432,12 @@ Partial Public Class CommonDocumentPrint
                             entCDetail.KeihiKbn = dr("keihi_kbn").ToString()       '経費区分
                             ' The nested call fills stackExpensesCosts2, a separate table, so
                             ' the nested unit prices do not mix with this level's totals.
+                            stackExpensesCosts2 = MakeExpensesSaveTable()
                             entCDetail.Tanka1 = CalcStackingCosts(enth2, stackExpensesCosts2, dop)
                             entCDetail.Volume1 = dr("suryo").ToString()
                             entCDetail.Tani = dr("tani_name").ToString()
 
-                            ret = TrancateNumber(entD.Suryo, entD.Tanka)
+                            ret = TrancateNumber(entD.Suryo, entCDetail.Tanka1)
 
                             'add start 2020.08.04 車両操作正対応
                             '費用区分ごとに加算する
@@ -523,7 +523,7 @@ Partial Public Class CommonDocumentPrint
 
                     entD = SaveSekoUchiwakeDEdit(dr)
 
-                    If entD.MeisaiCommonCode.ToString().Substring(0, 1) = "T" Then
+                    If entD.MeisaiCommonCode.ToString().StartsWith("T", StringComparison.Ordinal) Then
 
                         entH.WorkKbn = entD.WorkKbn                            '作業区分
                         entH.TypeNbr = entD.TypeNbr                               '種別番号
@@ -548,6 +548,7 @@ Partial Public Class CommonDocumentPrint
                             ' The nested breakdown's unit prices go into cCostsTanka. Each one
                             ' is then multiplied by this row's quantity and added for every
                             ' item and category.
+                            cCostsTanka = MakeKasetsuExpensesSaveTable()
                             entCDetail.Tanka1 = CalcKasetsuStackingCosts(enth2, cCostsTanka, himokuNbr, dop)
                             entCDetail.Volume1 = dr("suryo").ToString()
                             entCDetail.Tani = dr("tani_name").ToString()

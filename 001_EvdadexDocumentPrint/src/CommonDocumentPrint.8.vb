@@ -175,7 +175,8 @@ Partial Public Class CommonDocumentPrint
             If keihiKbn.Substring(0, 1) = "2" And keihiKbn.Substring(2, 6) = "000000" Then
 
                 '直接工事費計“D2”
-                directConstructionCosts.Item(workArea, "D2") = kingaku
+                kingakuCalc = directConstructionCosts.Item(workArea, "D2")
+                directConstructionCosts.Item(workArea, "D2") = kingakuCalc + kingaku
 
                 flg = True
             End If
@@ -214,7 +215,8 @@ Partial Public Class CommonDocumentPrint
             If keihiKbn.Substring(5, 1) = "1" Then
 
                 '直接工事費計“D6”
-                directConstructionCosts.Item(workArea, "D6") = kingaku
+                kingakuCalc = directConstructionCosts.Item(workArea, "D6")
+                directConstructionCosts.Item(workArea, "D6") = kingakuCalc + kingaku
 
                 flg = True
             End If
@@ -223,7 +225,8 @@ Partial Public Class CommonDocumentPrint
             If keihiKbn.Substring(6, 1) = "1" Then
 
                 '直接工事費計“D7”
-                directConstructionCosts.Item(workArea, "D7") = kingaku
+                kingakuCalc = directConstructionCosts.Item(workArea, "D7")
+                directConstructionCosts.Item(workArea, "D7") = kingakuCalc + kingaku
 
                 flg = True
             End If
@@ -232,7 +235,8 @@ Partial Public Class CommonDocumentPrint
             If keihiKbn.Substring(7, 1) = "1" Then
 
                 '直接工事費計“D8”
-                directConstructionCosts.Item(workArea, "D8") = kingaku
+                kingakuCalc = directConstructionCosts.Item(workArea, "D8")
+                directConstructionCosts.Item(workArea, "D8") = kingakuCalc + kingaku
 
                 flg = True
             End If
@@ -415,7 +419,7 @@ Partial Public Class CommonDocumentPrint
                 '大見出し内訳数量取得
                 Dim breakdownTitleQuantity As Double = Parse.ToDouble(tmpDrBT(0)("suryo"))
                 '' 該当データが存在する場合
-                If Not IsNull(tmpDrBD) AndAlso tmpDrBD.Count > 0 Then
+                If Not IsNull(tmpDrBD) AndAlso tmpDrBD.Count > 0 AndAlso breakdownTitleQuantity <> 0 Then
                     '' 内訳明細データによるループ
                     For n As Integer = 0 To tmpDrBD.Length - 1
 
@@ -431,8 +435,7 @@ Partial Public Class CommonDocumentPrint
 
                         ' tani is this line's quantity per one unit of the title. A detail suryo
                         ' of 250 over a title suryo of 5 gives 50, and with unit C1 it is also
-                        ' divided by 100, giving 0.5. A title suryo of zero makes tani infinite or
-                        ' NaN, and the conversion to Decimal below then throws OverflowException.
+                        ' divided by 100, giving 0.5. A title suryo of zero adds nothing.
                         If tmpDrBD(n)("tani_name").ToString() = "C1" Then
                             '単位名称取得:C1=参考数量とする
                             tani = Parse.ToDouble(tmpDrBD(n)("suryo")) / 100 / breakdownTitleQuantity

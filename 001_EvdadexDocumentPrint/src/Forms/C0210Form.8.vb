@@ -203,11 +203,14 @@ Partial Public Class C0210Form
                 Select Case TmpKousyuNum
                     Case 6
                         ExpensesTanka = CommonDocumentPrint.JudgeExpensesCode(data.Rows(index).Item("KeihiKbn").ToString)
-                        ' An unknown KeihiKbn is only written to the console and leaves the
-                        ' running total as it was.
+                        ' An unknown KeihiKbn is written to the console and adds nothing; at the
+                        ' start of a block the running total restarts at zero.
                         If String.IsNullOrEmpty(ExpensesTanka) = True Then
                             '見つからない場合nothingかstring.emptyになる
                             System.Console.WriteLine("経費区分変換エラー :" & data.Rows(index).Item("KeihiKbn").ToString())
+                            If kousyucode < 6 Then
+                                ousya = 0
+                            End If
                         Else
                             ' The first KousyuNbr 6 row met below a non-6 row starts a new running
                             ' total; an ExpensesTanka of "07" or above starts it at zero.
@@ -247,18 +250,21 @@ Partial Public Class C0210Form
                             If rcrows.Count > 0 Then
                                 Middle = CInt(rcrows(0).Item("Nbr").ToString)
                             Else
-                                Middle = data.Rows.Count
+                                Middle = data.Rows.Count + 1
                             End If
                             ' Sums the SumKingaku of the next level's rows between this row and
                             ' the next row of the same KousyuNbr. With rows of this level at Nbr 3
-                            ' and 8, the row at 3 sums the level + 1 rows at Nbr 4 to 7. The row
-                            ' count is the upper bound when no later row of the same KousyuNbr
-                            ' exists.
+                            ' and 8, the row at 3 sums the level + 1 rows at Nbr 4 to 7. One past
+                            ' the row count is the upper bound when no later row of the same
+                            ' KousyuNbr exists.
                             Dim filter As String = "KousyuNbr = " & TmpKousyuNum + 1 & " and " & Min & " < Nbr and " & "Nbr < " & Middle
-                            ' DataTable.Compute returns DBNull when no row matches, and that value
-                            ' is then written to Kingaku.
+                            ' DataTable.Compute returns DBNull when no row matches, and the row
+                            ' then keeps its own amounts.
                             SumKingaku = data.Compute("Sum(SumKingaku)", filter)
-                            data.Rows(index).Item("Kingaku") = SumKingaku
+                            If Not IsDBNull(SumKingaku) Then
+                                data.Rows(index).Item("Kingaku") = SumKingaku
+                                data.Rows(index).Item("SumKingaku") = SumKingaku
+                            End If
 
                         End If
                         Exit Select

@@ -90,8 +90,8 @@ Partial Public Class C0270Form
             '直接工事費の集計を行う
             Dim iItemDetailCnt As Integer = data.Rows.Count
 
-            Dim sukin1 As Integer = 0
-            Dim sukin2 As Integer = 0
+            Dim sukin1 As Long = 0
+            Dim sukin2 As Long = 0
             ' Walk from the last row to the first so that child rows (higher Nbr) are totalled
             ' before the parent above them reads their SumKingaku values. This relies on data
             ' being in ascending Nbr order.
@@ -105,8 +105,12 @@ Partial Public Class C0270Form
                         strExpressions = CommonDocumentPrint.JudgeExpensesCode(data.Rows(iLoop)("KeihiKbn").ToString)
                         If String.IsNullOrEmpty(strExpressions) Then
                             Console.WriteLine("経費区分変換エラー :" & data.Rows(iLoop)("KeihiKbn").ToString)
-                            ' The row is skipped, but syubtsuNbr is still set to 6 below, so the
-                            ' next detail row keeps adding to the current totals.
+                            ' The row adds nothing; at the start of a block it restarts both
+                            ' totals at 0. syubtsuNbr is still set to 6 below.
+                            If syubtsuNbr < 6 Then
+                                sukin1 = 0
+                                sukin2 = 0
+                            End If
                             Exit Select
                         End If
 
@@ -124,8 +128,8 @@ Partial Public Class C0270Form
                             Else
                                 ' Int drops the fraction, so a SumKingaku of 1234.6 counts as
                                 ' 1234.
-                                sukin1 = CType(Int(data.Rows(iLoop)("SumKingaku1").ToString), Integer)
-                                sukin2 = CType(Int(data.Rows(iLoop)("SumKingaku2").ToString), Integer)
+                                sukin1 = CType(Int(data.Rows(iLoop)("SumKingaku1").ToString), Long)
+                                sukin2 = CType(Int(data.Rows(iLoop)("SumKingaku2").ToString), Long)
                             End If
                         Else
                             If strExpressions > "07" Then
@@ -141,10 +145,10 @@ Partial Public Class C0270Form
                         ' A parent row directly above a block of detail rows takes the totals
                         ' collected from that block.
                         If syubtsuNbr = 6 Then
-                            data.Rows(iLoop)("Kingaku1") = CType(sukin1, Integer)
-                            data.Rows(iLoop)("SumKingaku1") = CType(sukin1, Integer)
-                            data.Rows(iLoop)("Kingaku2") = CType(sukin2, Integer)
-                            data.Rows(iLoop)("SumKingaku2") = CType(sukin2, Integer)
+                            data.Rows(iLoop)("Kingaku1") = sukin1
+                            data.Rows(iLoop)("SumKingaku1") = sukin1
+                            data.Rows(iLoop)("Kingaku2") = sukin2
+                            data.Rows(iLoop)("SumKingaku2") = sukin2
                         Else
                             Dim frows As DataRow()
                             ' Find the next row at the same level. Its Nbr is the upper bound of
@@ -153,9 +157,9 @@ Partial Public Class C0270Form
                             If frows.Count > 0 Then
                                 iItemDetailCnt = frows(0)("Nbr").ToString
                             Else
-                                ' When no later row shares this level, the row count is used as
-                                ' the upper bound.
-                                iItemDetailCnt = data.Rows.Count
+                                ' When no later row shares this level, one past the row count is
+                                ' used as the upper bound.
+                                iItemDetailCnt = data.Rows.Count + 1
                             End If
 
                             Dim DottedRange As String = ""
@@ -164,10 +168,14 @@ Partial Public Class C0270Form
                             ' next level-2 row at Nbr 10 sums the level-3 rows with Nbr 4 to 9.
                             DottedRange = "KousyuNbr = " & (plusKousyuNbr + 1).ToString() & " and " & nbr.ToString() & " < Nbr and Nbr < " & iItemDetailCnt.ToString()
 
-                            ' When FirstOrChange is 1, only the second amount column is
-                            ' recomputed. Otherwise both are.
+                            ' Both amount columns are recomputed, whatever the value of
+                            ' FirstOrChange.
                             Select Case CDbl(_workExpensesBasic.FirstOrChange)
                                 Case 1
+                                    sumkingaku = data.Compute("Sum(SumKingaku1)", DottedRange)
+                                    data.Rows(iLoop)("Kingaku1") = sumkingaku
+                                    data.Rows(iLoop)("SumKingaku1") = sumkingaku
+
                                     sumcode = data.Compute("Sum(SumKingaku2)", DottedRange)
                                     data.Rows(iLoop)("Kingaku2") = sumcode
                                     data.Rows(iLoop)("SumKingaku2") = sumcode

@@ -116,9 +116,14 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
                     Case 6
                         KeihiKbn = CommonDocumentPrint.JudgeExpensesCode(data.Rows(i)("KeihiKbn").ToString)
                         If String.IsNullOrEmpty(KeihiKbn) Then
-                            ' An expense code that cannot be converted is only written to the
-                            ' console. The sums stay unchanged, but KousyuNbrEnd still becomes 6.
+                            ' An expense code that cannot be converted is written to the console
+                            ' and adds nothing; at the start of a run the sums restart at zero.
+                            ' KousyuNbrEnd still becomes 6.
                             Console.WriteLine("経費区分変換エラー :" & data.Rows(i)("KeihiKbn").ToString)
+                            If KousyuNbrEnd < 6 Then
+                                sumSumKingaku1 = 0
+                                sumSumKingaku2 = 0
+                            End If
                         Else
                             '前回が６以外なら
                             If KousyuNbrEnd < 6 Then
@@ -164,18 +169,22 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
                                 nbrEnd1 = r1(0)("Nbr").ToString
                             Else
                                 ' With no later row of the same kousyu, the range is bounded by
-                                ' Rows.Count.
-                                nbrEnd1 = data.Rows.Count
+                                ' one past Rows.Count.
+                                nbrEnd1 = data.Rows.Count + 1
                             End If
                             Dim sc2 As String = "KousyuNbr = " & KousyuNbr + 1 & " and " & nbr1 & " < Nbr and Nbr < " & nbrEnd1
-                            ' Compute returns DBNull when no row matches, and that DBNull is then
-                            ' written into both columns.
+                            ' Compute returns DBNull when no row matches, and the row then
+                            ' keeps its own amounts.
                             sumKingaku1 = data.Compute("Sum(SumKingaku1)", sc2)
-                            data.Rows(i)("Kingaku1") = sumKingaku1
-                            data.Rows(i)("SumKingaku1") = sumKingaku1
+                            If Not IsDBNull(sumKingaku1) Then
+                                data.Rows(i)("Kingaku1") = sumKingaku1
+                                data.Rows(i)("SumKingaku1") = sumKingaku1
+                            End If
                             sumKingaku2 = data.Compute("Sum(SumKingaku2)", sc2)
-                            data.Rows(i)("Kingaku2") = sumKingaku2
-                            data.Rows(i)("SumKingaku2") = sumKingaku2
+                            If Not IsDBNull(sumKingaku2) Then
+                                data.Rows(i)("Kingaku2") = sumKingaku2
+                                data.Rows(i)("SumKingaku2") = sumKingaku2
+                            End If
                         End If
                 End Select
                 KousyuNbrEnd = KousyuNbr

@@ -398,7 +398,7 @@ Namespace Utility
                     ' Rows with a code above 08 show their amounts in parentheses with thousands
                     ' separators, e.g. 12345 becomes "( 12,345 )". The Sum columns keep the plain
                     ' number.
-                    editRow("Kingaku1") = String.Format("( {0} )", CType(ent.Kingaku1, Integer).ToString("#,##0"))
+                    editRow("Kingaku1") = String.Format("( {0} )", CType(If(ent.Kingaku1 = "", "0", ent.Kingaku1), Integer).ToString("#,##0"))
                     If _baseParameter.FirstOrChange = 2 Then
                         If ent.KousyuNbr = 9 And _baseParameter.FirstOrChange = 2 Then
                             editRow("Kingaku2") = ""
@@ -503,12 +503,16 @@ Namespace Utility
 
                             If String.IsNullOrEmpty(shinbankou) = True Then
                                 Console.WriteLine("経費区分変換エラー :" + data.Rows(i)("KeihiKbn").ToString())
+                                If befoKousyu <> 6 Then
+                                    keihiNbr = 0
+                                    shinNbr2 = 0
+                                End If
                                 Exit Select
                             End If
                             ' A fresh expense sum starts whenever the row below is not a KousyuNbr
                             ' 6 row, so each run of 6 rows gets its own total. The bottom row
                             ' always starts one because befoKousyu begins at 0.
-                            If befoKousyu < 6 Then
+                            If befoKousyu <> 6 Then
                                 ' This is a string comparison. Codes above "08" are the ones
                                 ' EditSikyuHinKingaku shows in parentheses, and they add nothing
                                 ' to the run total.
@@ -547,25 +551,28 @@ Namespace Utility
                                 If rowSelect.Count > 0 Then
                                     kabu = CType(rowSelect(0)("Nbr").ToString(), Integer)
                                 Else
-                                    ' With no later sibling the bound is the row count, so
-                                    ' children are summed only up to Nbr values below
-                                    ' data.Rows.Count.
-                                    kabu = data.Rows.Count
+                                    ' With no later sibling the bound is one past the row
+                                    ' count, so children are summed up to the last row.
+                                    kabu = data.Rows.Count + 1
                                 End If
                                 ' Children are rows one level deeper lying between the two
                                 ' siblings. For example, a KousyuNbr 2 row with Nbr 10 whose next
                                 ' KousyuNbr 2 sibling has Nbr 15 sums the KousyuNbr 3 rows with
                                 ' Nbr 11 to 14.
                                 Dim fomula As String = "KousyuNbr = " & (kousyu + 1) & " and " & before & " < Nbr and Nbr < " & kabu
-                                ' Compute returns DBNull when no row matches, and that value is
-                                ' written into both amount columns.
+                                ' Compute returns DBNull when no row matches, and the row then
+                                ' keeps its own amounts.
                                 sumKingaku1 = data.Compute("Sum(SumKingaku1)", fomula)
-                                data.Rows(i)("Kingaku1") = sumKingaku1
-                                data.Rows(i)("SumKingaku1") = sumKingaku1
+                                If Not IsDBNull(sumKingaku1) Then
+                                    data.Rows(i)("Kingaku1") = sumKingaku1
+                                    data.Rows(i)("SumKingaku1") = sumKingaku1
+                                End If
                                 If _baseParameter.FirstOrChange = 2 Then
                                     sumKingaku2 = data.Compute("Sum(SumKingaku2)", fomula)
-                                    data.Rows(i)("Kingaku2") = sumKingaku2
-                                    data.Rows(i)("SumKingaku2") = sumKingaku2
+                                    If Not IsDBNull(sumKingaku2) Then
+                                        data.Rows(i)("Kingaku2") = sumKingaku2
+                                        data.Rows(i)("SumKingaku2") = sumKingaku2
+                                    End If
                                 End If
                             End If
                     End Select

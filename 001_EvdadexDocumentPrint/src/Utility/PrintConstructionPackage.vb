@@ -177,17 +177,21 @@ Public Class PrintConstructionPackage
     Private Sub SelectPrintData()
         Try
             Dim dtLong As DataTable = GetBreakDownHeaderData()
-            ' The header table is added only when rows were found, but MakeConstFooterData and
-            ' MakeReportDataFooterLeft below read row 0 of dtLong without this check, so they need
-            ' at least one header row.
+            ' The header and footer tables are added only when rows were found, since
+            ' MakeConstHeadData, MakeConstFooterData and MakeReportDataFooterLeft read row 0 of
+            ' dtLong.
             If dtLong IsNot Nothing AndAlso dtLong.Rows.Count > 0 Then
                 reportData.Tables.Add(MakeConstHeadData(dtLong))
             End If
             Dim dt As DataTable = GetBreakDownDetailData()
             reportData.Tables.Add(MakeConstDetailData(dt))
-            reportData.Tables.Add(MakeConstFooterData(dtLong))
+            If dtLong IsNot Nothing AndAlso dtLong.Rows.Count > 0 Then
+                reportData.Tables.Add(MakeConstFooterData(dtLong))
+            End If
             reportData.Tables.Add(MakeReportDataHeader())
-            reportData.Tables.Add(MakeReportDataFooterLeft(dtLong))
+            If dtLong IsNot Nothing AndAlso dtLong.Rows.Count > 0 Then
+                reportData.Tables.Add(MakeReportDataFooterLeft(dtLong))
+            End If
         Catch ex As Exception
             Throw ex
         End Try
@@ -558,10 +562,9 @@ Public Class PrintConstructionPackage
                     For ix As Integer = 0 To workArr.Length - 1
                         ' Pieces are packed greedily into at most three lines by Shift_JIS byte
                         ' count, where full-width characters count 2 bytes and ASCII 1. A line
-                        ' holding 170 bytes cannot take a 12-byte piece (182 > 180), so that piece
-                        ' starts the next line. The ";" appended with the newest piece is not
-                        ' counted, so a line can reach 181 bytes.
-                        If (System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(joken(idx)) + System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(workArr(ix))) > 180 Then
+                        ' holding 170 bytes cannot take a 10-byte piece and its ";" (181 > 180), so
+                        ' that piece starts the next line.
+                        If (System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(joken(idx)) + System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(workArr(ix) & ";")) > 180 Then
                             idx += 1
                             If idx > 2 Then Exit For
                         End If
