@@ -7,7 +7,7 @@ Imports Evdadex.Systems.Updater.Security
 Imports Tortalix.Standard.Utilities
 
 ''' <summary>
-''' Part 001 starts (issue 3): "EvdadexDocumentPrint.exe ACCOUNT WORK_KBN TYPE_NBR KOUJI_NBR NONE|c0080form YEAR"
+''' Part 001 starts: "EvdadexDocumentPrint.exe ACCOUNT WORK_KBN TYPE_NBR KOUJI_NBR NONE|c0080form YEAR"
 ''' signs in and opens its screen for the construction, and each choice of C0190's 実行 opens its form
 ''' with the construction's data. Every test starts from construction K001 (ReportTestData.MakeConstruction).
 ''' </summary>
@@ -82,7 +82,7 @@ Public Class StartTests
             End Sub)
 
         Assert.Empty(messages)
-        ' C0190 and most forms log a failure and go on without a word.
+        ' Most forms log a failure and go on without a word.
         Assert.DoesNotContain("[ERROR]", LogWritten())
     End Sub
 
