@@ -331,7 +331,7 @@ Partial Public Class CommonDocumentPrint
         Dim ret As Decimal = 0
         Try
             ' An ordering party not listed below returns 0 rather than the input volume.
-            If workKbn = CStr(4) Then
+            If workKbn = "4" Then
                 '機械の場合
                 ret = OriginalFunctions.RO(volume, 3)
 

@@ -185,7 +185,7 @@ Partial Public Class CommonDocumentPrint
          For Each dic As KeyValuePair(Of String, String) In entHiFlag.n
             ' Only Himoku keys numerically below 8 add their 00, 02, 03 and 05 columns. A
             ' non-numeric key throws here.
-            If Int(dic.Key) < CInt("8") Then
+            If Int(dic.Key) < 8 Then
                cntRelocationCost += _commonTemporaryConstruction(dic.Key, "00") + _commonTemporaryConstruction(dic.Key, "02") + _commonTemporaryConstruction(dic.Key, "03") + _commonTemporaryConstruction(dic.Key, "05")
             End If
          Next
@@ -506,8 +506,8 @@ Partial Public Class CommonDocumentPrint
          Dim applicationDate As String = Common.Utilities.GetApplyDate(entHeader.TanTekYmd, entHeader.ExpensesAppliedYears)
          ' Only divisions 1 and 2 default to 1 before master rows overwrite them. When rows
          ' repeat a division, the last row wins.
-         entHeader.KeihiRitsuIct(CInt("1")) = 1
-         entHeader.KeihiRitsuIct(CInt("2")) = 1
+         entHeader.KeihiRitsuIct(1) = 1
+         entHeader.KeihiRitsuIct(2) = 1
 
          '"確定区分"
          '"最後に変更された確定区分"
