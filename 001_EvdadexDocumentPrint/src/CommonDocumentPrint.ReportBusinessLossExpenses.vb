@@ -24,15 +24,15 @@ Partial Public Class CommonDocumentPrint
         Try
             ' Each of the eight characters is a separate position. Outside the "7" case only the
             ' first two are read.
-            Dim keihi As String = CommonFunctions.Substring(keihiKbn, 0, 1)
-            Dim hiyou As String = CommonFunctions.Substring(keihiKbn, 1, 1)
-            Dim hoka As String = CommonFunctions.Substring(keihiKbn, 2, 1)
-            Dim test As String = CommonFunctions.Substring(keihiKbn, 3, 1)
-            Dim hukuhi As String = CommonFunctions.Substring(keihiKbn, 4, 1)
-            Dim arari As String = CommonFunctions.Substring(keihiKbn, 5, 1)
-            Dim kyosei As String = CommonFunctions.Substring(keihiKbn, 6, 1)
-            Dim sonota As String = CommonFunctions.Substring(keihiKbn, 7, 1)
-            Select Case keihi
+            Dim kbn1 As String = CommonFunctions.Substring(keihiKbn, 0, 1)
+            Dim kbn2 As String = CommonFunctions.Substring(keihiKbn, 1, 1)
+            Dim kbn3 As String = CommonFunctions.Substring(keihiKbn, 2, 1)
+            Dim kbn4 As String = CommonFunctions.Substring(keihiKbn, 3, 1)
+            Dim kbn5 As String = CommonFunctions.Substring(keihiKbn, 4, 1)
+            Dim kbn6 As String = CommonFunctions.Substring(keihiKbn, 5, 1)
+            Dim kbn7 As String = CommonFunctions.Substring(keihiKbn, 6, 1)
+            Dim kbn8 As String = CommonFunctions.Substring(keihiKbn, 7, 1)
+            Select Case kbn1
                 Case "1"
                 Case "2"
                     commonTemporaryConstructionCosts(himoku, "02") += kingaku
@@ -43,16 +43,16 @@ Partial Public Class CommonDocumentPrint
                 Case "4"
                     ' The second character picks the column. A "4" or any other value posts
                     ' nothing.
-                    If hiyou = "1" Then
+                    If kbn2 = "1" Then
                         commonTemporaryConstructionCosts(himoku, "03") += kingaku
                         commonTemporaryConstructionCosts("E", "23") += kingaku
-                    ElseIf hiyou = "2" Then
+                    ElseIf kbn2 = "2" Then
                         commonTemporaryConstructionCosts(himoku, "04") += kingaku
                         commonTemporaryConstructionCosts("E", "24") += kingaku
-                    ElseIf hiyou = "3" Then
+                    ElseIf kbn2 = "3" Then
                         commonTemporaryConstructionCosts(himoku, "05") += kingaku
                         commonTemporaryConstructionCosts("E", "25") += kingaku
-                    ElseIf hiyou = "4" Then
+                    ElseIf kbn2 = "4" Then
                         '何もしない
                     Else
                         '何もしない
@@ -63,10 +63,10 @@ Partial Public Class CommonDocumentPrint
                 Case "6"
                     ' Only a second character of 5 or 6 posts. Any other value leaves the totals
                     ' unchanged.
-                    If hiyou = "5" Then
+                    If kbn2 = "5" Then
                         commonTemporaryConstructionCosts(himoku, "09") += kingaku
                         commonTemporaryConstructionCosts("E", "29") += kingaku
-                    ElseIf hiyou = "6" Then
+                    ElseIf kbn2 = "6" Then
                         commonTemporaryConstructionCosts(himoku, "11") += kingaku
                         commonTemporaryConstructionCosts("E", "31") += kingaku
                     End If
@@ -74,15 +74,15 @@ Partial Public Class CommonDocumentPrint
 
                     ' The three patterns below differ in at least one position, so at most one of
                     ' them posts for a given code.
-                    If hiyou = "0" AndAlso hoka = "1" AndAlso test = "1" AndAlso hukuhi = "0" AndAlso arari = "1" AndAlso kyosei = "0" AndAlso sonota = "1" Then
+                    If kbn2 = "0" AndAlso kbn3 = "1" AndAlso kbn4 = "1" AndAlso kbn5 = "0" AndAlso kbn6 = "1" AndAlso kbn7 = "0" AndAlso kbn8 = "1" Then
                         commonTemporaryConstructionCosts(himoku, "10") += kingaku
                         commonTemporaryConstructionCosts("E", "30") += kingaku
                     End If
-                    If hiyou = "0" AndAlso hoka = "0" AndAlso test = "0" AndAlso hukuhi = "1" AndAlso arari = "1" AndAlso kyosei = "0" AndAlso sonota = "0" Then
+                    If kbn2 = "0" AndAlso kbn3 = "0" AndAlso kbn4 = "0" AndAlso kbn5 = "1" AndAlso kbn6 = "1" AndAlso kbn7 = "0" AndAlso kbn8 = "0" Then
                         commonTemporaryConstructionCosts(himoku, "07") += kingaku
                         commonTemporaryConstructionCosts("E", "27") += kingaku
                     End If
-                    If hiyou = "0" AndAlso hoka = "1" AndAlso test = "1" AndAlso hukuhi = "1" AndAlso arari = "0" AndAlso kyosei = "0" AndAlso sonota = "1" Then
+                    If kbn2 = "0" AndAlso kbn3 = "1" AndAlso kbn4 = "1" AndAlso kbn5 = "1" AndAlso kbn6 = "0" AndAlso kbn7 = "0" AndAlso kbn8 = "1" Then
                         commonTemporaryConstructionCosts(himoku, "15") += kingaku
                         commonTemporaryConstructionCosts("E", "35") += kingaku
                     End If
