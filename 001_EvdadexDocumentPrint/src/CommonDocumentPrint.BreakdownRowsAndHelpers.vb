@@ -416,7 +416,7 @@ Partial Public Class CommonDocumentPrint
     ''''' <returns>decimal</returns>
     ''''' <remarks></remarks>
     Public Shared Function LandMarume(kbn As String, kingaku As Decimal) As Decimal
-        Dim wmarume_Kbn As Decimal
+        Dim marumeKingaku As Decimal
 
         Try
 
@@ -425,14 +425,14 @@ Partial Public Class CommonDocumentPrint
             ' RO(kingaku, -2); every other code returns 0, not the input amount. CDbl runs
             ' first, so a non-numeric kbn throws and the error is logged and rethrown.
             If CDbl(kbn) = 3 Or kbn = "13" Then
-                wmarume_Kbn = RO(kingaku, -2)
+                marumeKingaku = RO(kingaku, -2)
             End If
 
         Catch ex As Exception
             Logger.WriteError(ex)
             Throw ex
         End Try
-        Return wmarume_Kbn
+        Return marumeKingaku
 
     End Function
 #End Region

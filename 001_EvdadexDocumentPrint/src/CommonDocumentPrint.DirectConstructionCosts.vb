@@ -397,7 +397,7 @@ Partial Public Class CommonDocumentPrint
         Try
 
             '工事内訳書_経費コード
-            Dim enpituCostCode As String = String.Empty
+            Dim keihiKbn As String = String.Empty
 
             ' 内訳数量データの取得(見積書)
             Dim sFilter1 As String = String.Format("{0} = '{1}' And {2} = '{3}'",
@@ -445,12 +445,12 @@ Partial Public Class CommonDocumentPrint
 
                         End If
 
-                        enpituCostCode = tmpDrBD(n)("keihi_kbn").ToString()
+                        keihiKbn = tmpDrBD(n)("keihi_kbn").ToString()
 
                         ' Codes starting with "1" are not costed here. They only lead into a
                         ' nested breakdown when their detail code starts with "U" or "T". An empty
                         ' keihi_kbn or an empty detail code makes Substring throw.
-                        If enpituCostCode.Substring(0, 1) <> "1" Then
+                        If keihiKbn.Substring(0, 1) <> "1" Then
                             ' The product is Double and is narrowed to Decimal implicitly under
                             ' Option Strict Off. Both amounts are computed, but only the one
                             ' chosen by kbn is added.
@@ -458,9 +458,9 @@ Partial Public Class CommonDocumentPrint
                             Dim kingaku2 As Decimal = tani * quantity2 * price
                             '見積書、発注請書で使用するのか、その判別
                             If (kbn = 1) Then
-                                CalcReportDirectExpensesCosts(directConstructionCosts, enpituCostCode, kingaku1)
+                                CalcReportDirectExpensesCosts(directConstructionCosts, keihiKbn, kingaku1)
                             Else
-                                CalcReportDirectExpensesCosts(directConstructionCosts, enpituCostCode, kingaku2)
+                                CalcReportDirectExpensesCosts(directConstructionCosts, keihiKbn, kingaku2)
                             End If
                         ElseIf MatchingValues(combination_text.Substring(0, 1), "U", "T") Then
                             ' The recursion multiplies both quantities by tani, so a nested

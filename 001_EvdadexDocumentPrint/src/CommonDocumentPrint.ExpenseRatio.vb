@@ -422,12 +422,12 @@ Partial Public Class CommonDocumentPrint
             End If
 
 
-            Dim tempStr1 As String = ""
+            Dim hoseisyu As String = ""
 
-            GetKeihiRit(ent.CostRate, wHoseiName, tempStr1)
+            GetKeihiRit(ent.CostRate, wHoseiName, hoseisyu)
 
 
-            ' The branches below depend on tempStr1 being "+", "*" or empty after GetKeihiRit.
+            ' The branches below depend on hoseisyu being "+", "*" or empty after GetKeihiRit.
             If wHoseiName = "" Then '金額補正式がなしならば
                 ent.RateAssignment = ent.CostRate
                 Select Case identityIdCode
@@ -449,9 +449,9 @@ Partial Public Class CommonDocumentPrint
                 End Select
             Else
                 Dim wCostKeihi As Decimal
-                wCostKeihi = GetKeihiRit(ent.CostRate, wHoseiName, tempStr1)
+                wCostKeihi = GetKeihiRit(ent.CostRate, wHoseiName, hoseisyu)
 
-                If tempStr1.Equals("+") Then
+                If hoseisyu.Equals("+") Then
                     ' An override above 999 is taken as a money amount rather than a percentage.
                     If wCostKeihi > 999 Then
                         ent.RateAssignment = ent.CostRate
@@ -490,7 +490,7 @@ Partial Public Class CommonDocumentPrint
                         End Select
                         ent.CalcFomula2 = "(" & ent.CalcFomula2 & ")" & wHoseiName
                     End If
-                ElseIf tempStr1.Equals("*") Then
+                ElseIf hoseisyu.Equals("*") Then
                     If wCostKeihi > 999 Then
                         ' On this path the specified amount becomes Costs directly.
                         ent.RateAssignment = wCostKeihi
@@ -513,7 +513,7 @@ Partial Public Class CommonDocumentPrint
                         End Select
                         ent.CalcFomula2 = "(" & ent.CalcFomula2 & ")" & "指定% " & wHoseiName
                     End If
-                ElseIf tempStr1.Equals("") Then
+                ElseIf hoseisyu.Equals("") Then
                     ent.RateAssignment = wCostKeihi
                     ent.CalcValue2 = ent.RateAssignment
                     If wCostKeihi > 999 Then

@@ -31,7 +31,7 @@ Partial Public Class CommonDocumentPrint
     ''' <param name="hasuAdjustment">端数調整行の追加でないフラグ</param>
     Public Shared Sub CalcKasetsuExpensesCosts(ByRef commonTemporaryConstructionCosts As Dic4(Of String, String, String, Decimal), ByVal keihiKbn As String, ByVal kingaku As Decimal, ByVal himoku As String,
                                                 ByVal breakdownDetailDataFlag As Integer, ByVal hasuAdjustment As Boolean, ByVal workArea As String)
-        Dim hasProgress As Boolean = False
+        Dim sumFlag As Boolean = False
         ' Every call reads keihiKbn up to position 7, because the position-7 check below runs
         ' whatever the flags are. So keihiKbn must be at least 8 characters long; a shorter one
         ' throws ArgumentOutOfRangeException. Position 1 is never read.
@@ -63,7 +63,7 @@ Partial Public Class CommonDocumentPrint
                     If himoku <> "8" Then
                         commonTemporaryConstructionCosts(workArea, "F", "11") += kingaku
                     End If
-                    hasProgress = True
+                    sumFlag = True
                 End If
 
                 ' Bucket 1 does not depend on breakdownDetailDataFlag, unlike buckets 00 and 11
@@ -72,7 +72,7 @@ Partial Public Class CommonDocumentPrint
                    (keihiKbn.Substring(0, 1) = "7" And (keihiKbn.Substring(2, 1) = "1" Or keihiKbn.Substring(3, 1) = "1")) Then                        '業務委託本社負担
                     commonTemporaryConstructionCosts(workArea, himoku, "1") += kingaku                          '作業区分1
                     commonTemporaryConstructionCosts(workArea, "F", "1") += kingaku
-                    hasProgress = True
+                    sumFlag = True
                 End If
             End If
 
@@ -82,35 +82,35 @@ Partial Public Class CommonDocumentPrint
                 ' amount is counted in both buckets.
                 commonTemporaryConstructionCosts(workArea, himoku, "2") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "2") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
             ' Positions 2 to 5 are tested independently. A code with several of them set adds the
             ' amount to each matching bucket.
             If keihiKbn.Substring(2, 1) = "1" Then      '出張所（その他）
                 commonTemporaryConstructionCosts(workArea, himoku, "3") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "3") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
             If keihiKbn.Substring(3, 1) = "1" Then      '出張所（その他）
                 commonTemporaryConstructionCosts(workArea, himoku, "4") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "4") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
             If keihiKbn.Substring(4, 1) = "1" Then      '現場（その他）
                 commonTemporaryConstructionCosts(workArea, himoku, "5") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "5") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
             If keihiKbn.Substring(5, 1) = "1" Then      '現場（その他）
                 commonTemporaryConstructionCosts(workArea, himoku, "6") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "6") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(0, 1) = "3" Then      '慰安娯楽及び厚生福利
                 commonTemporaryConstructionCosts(workArea, himoku, "7") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "7") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             ' For a leading "4" or "7", bucket 11 needs position 7 to be "0", so such codes reach
@@ -119,7 +119,7 @@ Partial Public Class CommonDocumentPrint
             If keihiKbn.Substring(7, 1) = "1" Then      '福利施設
                 commonTemporaryConstructionCosts(workArea, himoku, "8") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "8") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
         Catch e As Exception
@@ -172,7 +172,7 @@ Partial Public Class CommonDocumentPrint
     ''' <param name="hasuAdjustment">端数調整行の追加でないフラグ</param>
     Public Shared Sub CalcKasetsuBussinessLossExpensesCosts(ByRef commonTemporaryConstructionCosts As Dic3(Of String, String, Decimal), ByVal keihiKbn As String, ByVal kingaku As Decimal, ByVal himoku As String,
                                                 ByVal breakdownDetailDataFlag As Integer, ByVal hasuAdjustment As Boolean)
-        Dim hasProgress As Boolean = False
+        Dim sumFlag As Boolean = False
         ' The same length rule applies here: keihiKbn needs at least 8 characters, because
         ' position 7 is read on every call.
         Try
@@ -200,7 +200,7 @@ Partial Public Class CommonDocumentPrint
                     ' goes to buckets 00 and 3 only.
                     commonTemporaryConstructionCosts(himoku, "11") += kingaku                         '作業区分11
                     commonTemporaryConstructionCosts("E", "11") += kingaku
-                    hasProgress = True
+                    sumFlag = True
                 End If
 
                 '18.給料分類
@@ -210,7 +210,7 @@ Partial Public Class CommonDocumentPrint
                     ' position skips bucket 1 and goes to buckets 3 to 6 instead.
                     commonTemporaryConstructionCosts(himoku, "1") += kingaku                         '作業区分1
                     commonTemporaryConstructionCosts("E", "1") += kingaku
-                    hasProgress = True
+                    sumFlag = True
                 End If
             End If
 
@@ -219,43 +219,43 @@ Partial Public Class CommonDocumentPrint
             If (keihiKbn.Substring(0, 1) = "2" And keihiKbn.Substring(2, 6) = "000000") Then                                                  '退職積立及び給付本社負担
                 commonTemporaryConstructionCosts(himoku, "2") += kingaku
                 commonTemporaryConstructionCosts("E", "2") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(2, 1) = "1" Then      '出張所事業主負担
                 commonTemporaryConstructionCosts(himoku, "3") += kingaku
                 commonTemporaryConstructionCosts("E", "3") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(3, 1) = "1" Then      '出張所（その他）
                 commonTemporaryConstructionCosts(himoku, "4") += kingaku
                 commonTemporaryConstructionCosts("E", "4") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(4, 1) = "1" Then      '現場事業主負担
                 commonTemporaryConstructionCosts(himoku, "5") += kingaku
                 commonTemporaryConstructionCosts("E", "5") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(5, 1) = "1" Then      '現場（その他）
                 commonTemporaryConstructionCosts(himoku, "6") += kingaku
                 commonTemporaryConstructionCosts("E", "6") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(0, 1) = "3" Then      '慰安娯楽及び厚生福利
                 commonTemporaryConstructionCosts(himoku, "7") += kingaku
                 commonTemporaryConstructionCosts("E", "7") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(7, 1) = "1" Then      '福利施設
                 commonTemporaryConstructionCosts(himoku, "8") += kingaku
                 commonTemporaryConstructionCosts("E", "8") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
         Catch e As Exception
@@ -276,7 +276,7 @@ Partial Public Class CommonDocumentPrint
     ''' <param name="hasuAdjustment">端数調整行の追加でないフラグ</param>
     Public Shared Sub CalcKasetsuBussinessLossExpensesCosts(ByRef commonTemporaryConstructionCosts As Dic4(Of String, String, String, Decimal), ByVal keihiKbn As String, ByVal kingaku As Decimal, ByVal himoku As String,
                                                 ByVal breakdownDetailDataFlag As Integer, ByVal hasuAdjustment As Boolean, ByVal workArea As String)
-        Dim hasProgress As Boolean = False
+        Dim sumFlag As Boolean = False
         ' keihiKbn must hold at least 8 characters, because position 7 is read on every call.
         Try
             If Not hasuAdjustment Then
@@ -299,7 +299,7 @@ Partial Public Class CommonDocumentPrint
                     ' This is the same rule as the variant without a work area.
                     commonTemporaryConstructionCosts(workArea, himoku, "11") += kingaku                         '作業区分11
                     commonTemporaryConstructionCosts(workArea, "E", "11") += kingaku
-                    hasProgress = True
+                    sumFlag = True
                 End If
 
                 '18.給料分類
@@ -307,7 +307,7 @@ Partial Public Class CommonDocumentPrint
                    (keihiKbn.Substring(0, 1) = "7" And keihiKbn.Substring(2, 6) = "000000") Then                                                                    '業務委託本社負担
                     commonTemporaryConstructionCosts(workArea, himoku, "1") += kingaku                         '作業区分1
                     commonTemporaryConstructionCosts(workArea, "E", "1") += kingaku
-                    hasProgress = True
+                    sumFlag = True
                 End If
             End If
 
@@ -316,43 +316,43 @@ Partial Public Class CommonDocumentPrint
             If (keihiKbn.Substring(0, 1) = "2" And keihiKbn.Substring(2, 6) = "000000") Then                                                  '退職積立及び給付本社負担
                 commonTemporaryConstructionCosts(workArea, himoku, "2") += kingaku
                 commonTemporaryConstructionCosts(workArea, "E", "2") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(2, 1) = "1" Then      '出張所事業主負担
                 commonTemporaryConstructionCosts(workArea, himoku, "3") += kingaku
                 commonTemporaryConstructionCosts(workArea, "E", "3") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(3, 1) = "1" Then      '出張所（その他）
                 commonTemporaryConstructionCosts(workArea, himoku, "4") += kingaku
                 commonTemporaryConstructionCosts(workArea, "E", "4") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(4, 1) = "1" Then      '現場事業主負担
                 commonTemporaryConstructionCosts(workArea, himoku, "5") += kingaku
                 commonTemporaryConstructionCosts(workArea, "E", "5") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(5, 1) = "1" Then      '現場（その他）
                 commonTemporaryConstructionCosts(workArea, himoku, "6") += kingaku
                 commonTemporaryConstructionCosts(workArea, "E", "6") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(0, 1) = "3" Then      '慰安娯楽及び厚生福利
                 commonTemporaryConstructionCosts(workArea, himoku, "7") += kingaku
                 commonTemporaryConstructionCosts(workArea, "E", "7") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
             If keihiKbn.Substring(7, 1) = "1" Then      '福利施設
                 commonTemporaryConstructionCosts(workArea, himoku, "8") += kingaku
                 commonTemporaryConstructionCosts(workArea, "E", "8") += kingaku
-                hasProgress = True
+                sumFlag = True
             End If
 
         Catch e As Exception

@@ -41,7 +41,7 @@ Partial Public Class CommonDocumentPrint
         ' Dic4 keys are (himoku, code, workArea). Example: keihiKbn "20000000", 1000, himoku
         ' "3", flag 0, area "A" adds 1000 to ("3","00","A"), ("E","00","A"), ("3","02","A")
         ' and ("E","02","A").
-        Dim flooringKeihi As Boolean = False
+        Dim sumFlag As Boolean = False
 
         ' Each matching block adds the same amount twice: once to the himoku row and once to
         ' the "E" row under the same code and work area. So "E" for a code is the sum over
@@ -75,14 +75,14 @@ Partial Public Class CommonDocumentPrint
                 ' "10110000" or "70110000" instead.
                 commonTemporaryConstructionCosts(himoku, "01", workArea) += kingaku
                 commonTemporaryConstructionCosts("E", "01", workArea) += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '常用従業員給料手当 ⇒ 経費区分が20000000 (常用従業員給料手当)の場合
             If keihiKbn = "20000000" Then
                 commonTemporaryConstructionCosts(himoku, "02", workArea) += kingaku
                 commonTemporaryConstructionCosts("E", "02", workArea) += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '法定福利費 ⇒ 経費区分が41110000 or 70110000 or 41010000 or 70010000の場合
@@ -91,21 +91,21 @@ Partial Public Class CommonDocumentPrint
 
                 commonTemporaryConstructionCosts(himoku, "03", workArea) += kingaku
                 commonTemporaryConstructionCosts("E", "03", workArea) += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '労災保険料 ⇒ 経費区分が42111000かつ科目が景気下請連刊会加入者の場合
             If keihiKbn = "42111000" OrElse keihiKbn = "70111000" Then '景気下請連刊会加入外は特別と違うことになる
                 commonTemporaryConstructionCosts(himoku, "04", workArea) += kingaku
                 commonTemporaryConstructionCosts("E", "04", workArea) += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '雇用保険料 ⇒ 経費区分が43111100の場合
             If keihiKbn = "43111100" OrElse keihiKbn = "70111100" Then '瑕疵は何にはいるねん？
                 commonTemporaryConstructionCosts(himoku, "05", workArea) += kingaku
                 commonTemporaryConstructionCosts("E", "05", workArea) += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '福利厚生費 ⇒ 経費区分が3から始まる場合
@@ -114,35 +114,35 @@ Partial Public Class CommonDocumentPrint
 
                 commonTemporaryConstructionCosts(himoku, "06", workArea) += kingaku
                 commonTemporaryConstructionCosts("E", "06", workArea) += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '事業税 ⇒ 経費区分が70001100の場合
             If keihiKbn = "70001100" Then
                 commonTemporaryConstructionCosts(himoku, "07", workArea) += kingaku
                 commonTemporaryConstructionCosts("E", "07", workArea) += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '設計費 ⇒ 経費区分が50000101の場合
             If keihiKbn = "50000101" OrElse keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(himoku, "08", workArea) += kingaku
                 commonTemporaryConstructionCosts("E", "08", workArea) += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '現場管理費 ⇒ 経費が6から始まる場合
             If keihiKbn.Substring(0, 1) = "6" OrElse keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(himoku, "09", workArea) += kingaku
                 commonTemporaryConstructionCosts("E", "09", workArea) += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '事業損失(単独で指定)  ⇒ 経費区分44000000 (事業損失)の場合
             If keihiKbn = "44000000" Then
                 ' In this overload a 44000000 amount only sets the flag. No category row
                 ' receives it, although its "00" row was already added above.
-                flooringKeihi = True
+                sumFlag = True
             End If
 
         Catch ex As Exception
@@ -261,7 +261,7 @@ Partial Public Class CommonDocumentPrint
         ' Dic3 keys are (himoku, code), and "F" is the total row fed alongside every himoku
         ' row. keihiKbn must be non-empty, because the Substring checks below need its first
         ' character.
-        Dim flooringKeihi As Boolean = False
+        Dim sumFlag As Boolean = False
 
         Try
 
@@ -302,20 +302,20 @@ Partial Public Class CommonDocumentPrint
                     ' code never enters "01".
                     commonTemporaryConstructionCosts(himoku, "01") += kingaku
                     commonTemporaryConstructionCosts("F", "01") += kingaku
-                    flooringKeihi = True
+                    sumFlag = True
                 End If
 
             Else
                 '端数調整ありの場合
                 'キャンセル
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '20100000 (内部仕上経費 事業損失を除く社員労務費)の場合(工事価額の集計)
             If keihiKbn = "20100000" Then
                 commonTemporaryConstructionCosts(himoku, "02") += kingaku
                 commonTemporaryConstructionCosts("F", "02") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '法定福利費 ⇒ 経費区分が41110000 or 70110000の場合
@@ -323,21 +323,21 @@ Partial Public Class CommonDocumentPrint
 
                 commonTemporaryConstructionCosts(himoku, "03") += kingaku
                 commonTemporaryConstructionCosts("F", "03") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '労災保険料 ⇒ 経費区分が42111000かつ科目が景気下請連刊会加入者の場合
             If keihiKbn = "42111000" Then '景気下請連刊会加入外は特別と違うことになる
                 commonTemporaryConstructionCosts(himoku, "04") += kingaku
                 commonTemporaryConstructionCosts("F", "04") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '雇用保険料 ⇒ 経費区分が43111100の場合
             If keihiKbn = "43111100" Then '瑕疵は何にはいるねん？
                 commonTemporaryConstructionCosts(himoku, "05") += kingaku
                 commonTemporaryConstructionCosts("F", "05") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '福利厚生費 ⇒ 経費区分が3から始まる場合
@@ -345,28 +345,28 @@ Partial Public Class CommonDocumentPrint
 
                 commonTemporaryConstructionCosts(himoku, "06") += kingaku
                 commonTemporaryConstructionCosts("F", "06") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '事業税 ⇒ 経費区分が70001100の場合
             If keihiKbn = "70001100" Then
                 commonTemporaryConstructionCosts(himoku, "07") += kingaku
                 commonTemporaryConstructionCosts("F", "07") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '設計費 ⇒ 経費区分が50110101の場合
             If keihiKbn = "50110101" OrElse keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(himoku, "08") += kingaku
                 commonTemporaryConstructionCosts("F", "08") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '現場管理費 ⇒ 経費が6から始まる場合
             If keihiKbn.Substring(0, 1) = "6" OrElse keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(himoku, "09") += kingaku
                 commonTemporaryConstructionCosts("F", "09") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '事業損失(単独で指定)  ⇒ 経費区分44000000 (事業損失)の場合
@@ -375,7 +375,7 @@ Partial Public Class CommonDocumentPrint
                 ' "12" here.
                 commonTemporaryConstructionCosts(himoku, "12") += kingaku
                 commonTemporaryConstructionCosts("F", "12") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
         Catch ex As Exception
@@ -400,7 +400,7 @@ Partial Public Class CommonDocumentPrint
         ' Keys here are ordered (workArea, himoku, code), while the business-loss overload
         ' orders its Dic4 as (himoku, code, workArea). Anyone reading either result must use
         ' the matching order.
-        Dim flooringKeihi As Boolean = False
+        Dim sumFlag As Boolean = False
 
         ' keihiKbn must have at least one character. An empty or Nothing value fails at the
         ' first Substring check, after rows earlier in this call have already been added.
@@ -439,20 +439,20 @@ Partial Public Class CommonDocumentPrint
                 If keihiKbn = "10110000" OrElse keihiKbn = "70110000" Then
                     commonTemporaryConstructionCosts(workArea, himoku, "01") += kingaku
                     commonTemporaryConstructionCosts(workArea, "F", "01") += kingaku
-                    flooringKeihi = True
+                    sumFlag = True
                 End If
 
             Else
                 '端数調整ありの場合
                 'キャンセル
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '20100000 (内部仕上経費 事業損失を除く社員労務費)の場合(工事価額の集計)
             If keihiKbn = "20100000" Then
                 commonTemporaryConstructionCosts(workArea, himoku, "02") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "02") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '法定福利費 ⇒ 経費区分が41110000 or 70110000の場合
@@ -460,21 +460,21 @@ Partial Public Class CommonDocumentPrint
 
                 commonTemporaryConstructionCosts(workArea, himoku, "03") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "03") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '労災保険料 ⇒ 経費区分が42111000かつ科目が景気下請連刊会加入者の場合
             If keihiKbn = "42111000" Then '景気下請連刊会加入外は特別と違うことになる
                 commonTemporaryConstructionCosts(workArea, himoku, "04") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "04") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '雇用保険料 ⇒ 経費区分が43111100の場合
             If keihiKbn = "43111100" Then '瑕疵は何にはいるねん？
                 commonTemporaryConstructionCosts(workArea, himoku, "05") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "05") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '福利厚生費 ⇒ 経費区分が3から始まる場合
@@ -482,35 +482,35 @@ Partial Public Class CommonDocumentPrint
 
                 commonTemporaryConstructionCosts(workArea, himoku, "06") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "06") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '事業税 ⇒ 経費区分が70001100の場合
             If keihiKbn = "70001100" Then
                 commonTemporaryConstructionCosts(workArea, himoku, "07") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "07") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '設計費 ⇒ 経費区分が50110101の場合
             If keihiKbn = "50110101" OrElse keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(workArea, himoku, "08") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "08") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '現場管理費 ⇒ 経費が6から始まる場合
             If keihiKbn.Substring(0, 1) = "6" OrElse keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(workArea, himoku, "09") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "09") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
             '事業損失(単独で指定)  ⇒ 経費区分44000000 (事業損失)の場合
             If keihiKbn = "44000000" Then
                 commonTemporaryConstructionCosts(workArea, himoku, "12") += kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "12") += kingaku
-                flooringKeihi = True
+                sumFlag = True
             End If
 
         Catch ex As Exception

@@ -557,30 +557,30 @@ Partial Public Class CommonDocumentPrint
    Public Shared Function TrancateNumber(ByVal num1 As String, ByVal num2 As String) As Integer
 
       TrancateNumber = 0
-      Dim Num1WithEdaban As Decimal
-      Dim Num2WithEda As Decimal
+      Dim Factor1 As Decimal
+      Dim Factor2 As Decimal
 
       '戻り値
       Dim RetVal As Integer
 
-      Num1WithEdaban = 0
-      Num2WithEda = 0
+      Factor1 = 0
+      Factor2 = 0
 
       '''' メイン処理
       Try
          ' An empty string counts as 0, while Nothing throws at Equals. Convert.ToDecimal
          ' parses with the current culture.
          If num1.Equals(String.Empty) = False Then
-            Num1WithEdaban = System.Convert.ToDecimal(num1)
+            Factor1 = System.Convert.ToDecimal(num1)
          End If
 
          If num2.Equals(String.Empty) = False Then
-            Num2WithEda = System.Convert.ToDecimal(num2)
+            Factor2 = System.Convert.ToDecimal(num2)
          End If
 
          ' Int floors, so "2.5" × "3" gives 7 and "-2.5" × "3" gives -8. A product outside the
          ' Int32 range throws OverflowException.
-         RetVal = System.Convert.ToInt32(Int(Num1WithEdaban * Num2WithEda))
+         RetVal = System.Convert.ToInt32(Int(Factor1 * Factor2))
       Catch ex As Exception
          'ログ出力
          Logger.WriteError(ex)
