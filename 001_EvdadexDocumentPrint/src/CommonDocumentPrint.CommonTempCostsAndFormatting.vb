@@ -84,9 +84,7 @@ Partial Public Class CommonDocumentPrint
 
         ' X of 0 gives negative infinity and negative X gives NaN. Exact powers of ten, such as
         ' 1000, give exact results.
-        Dim result As Double = Math.Log10(X)
-
-        Return result
+        Return Math.Log10(X)
 
     End Function
 
@@ -305,9 +303,7 @@ Partial Public Class CommonDocumentPrint
     ''' <returns>取得されたデータ</returns>
     Public Shared Function SetTableName(ByVal category As Integer, ByVal dataKbn As String) As String
 
-        Dim result As String = String.Empty
         Dim tableName As String = String.Empty
-        Dim errName As String = String.Empty
 
         ' A category outside 1 to 6 leaves tableName empty, so the result is an empty string. For
         ' example, category 2 with dataKbn "A" gives "A_DETAILS".
@@ -332,9 +328,7 @@ Partial Public Class CommonDocumentPrint
                 tableName = "{0}_DETAILS_BEFORE_ROUNDING"
         End Select
 
-        Dim tableNameStr As String = String.Format(tableName, dataKbn)
-
-        Return tableNameStr
+        Return String.Format(tableName, dataKbn)
 
     End Function
 
