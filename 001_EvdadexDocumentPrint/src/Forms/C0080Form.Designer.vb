@@ -241,7 +241,7 @@ Partial Class C0080Form
         Me.ImageUpLabelEx.Location = New System.Drawing.Point(12, 221)
         Me.ImageUpLabelEx.Name = "ImageUpLabelEx"
         Me.ImageUpLabelEx.Size = New System.Drawing.Size(134, 17)
-        Me.ImageUpLabelEx.TabIndex = FontSize
+        Me.ImageUpLabelEx.TabIndex = 10
         Me.ImageUpLabelEx.Text = "現場環境改善費"
         '
         'JikiHoseiLabelEx
@@ -434,7 +434,7 @@ Partial Class C0080Form
         Me.ImageUpComboBoxEx.Location = New System.Drawing.Point(118, 218)
         Me.ImageUpComboBoxEx.Name = "ImageUpComboBoxEx"
         Me.ImageUpComboBoxEx.Size = New System.Drawing.Size(227, 24)
-        Me.ImageUpComboBoxEx.TabIndex = FontSize
+        Me.ImageUpComboBoxEx.TabIndex = 10
         '
         'TikuHoseiComboBoxEx
         '

@@ -345,7 +345,7 @@ Namespace Forms
                             If CDbl(_initData.WorkKubun) = 3 Then
                                 Syouryou1 = 1000
                                 Syouryou2 = 9000
-                                Kaisuu = FontSize
+                                Kaisuu = 10
                             End If
 
                             ' The fine window runs from the bisection result up to Syouryou2 above
