@@ -29,10 +29,10 @@ Namespace Forms
       Private Sub SumConstructionBreakdown(ByVal KoshuNo As Integer, ByVal Constdata As DataTable, ByVal Suryo As Decimal, ByVal ConstView As DataTable)
          Try
             Dim WKoshuNo As Integer = KoshuNo '行（０スタート自動加算）
-            ' The slot written is KoshuNo plus FontSize (10). A first call with KoshuNo 0 writes
+            ' The slot written is KoshuNo plus CombinedSlot (10). A first call with KoshuNo 0 writes
             ' to _Expense(10), so _Expense must have room for that offset or an
             ' IndexOutOfRangeException is thrown.
-            KoshuNo = KoshuNo + FontSize
+            KoshuNo = KoshuNo + CombinedSlot
             For Each drConst As DataRow In ConstView.Rows
                Dim code As String = CType(drConst("keihi_kbn"), String)
                Dim tan_suryo As Decimal = CDec(drConst("tan_suryo"))
@@ -137,7 +137,7 @@ Namespace Forms
       ''' <remarks></remarks>
       Private Sub SumConstructionBreakdown2(ByVal KoshuNo As Integer, ByVal Constdata As DataTable, ByVal Suryo As Decimal, ByVal ConstView As DataTable)
          Try
-            ' Unlike the first pass, this pass does not add FontSize, so it writes straight to
+            ' Unlike the first pass, this pass does not add CombinedSlot, so it writes straight to
             ' _Expense(KoshuNo).
             Dim WKoshuNo As Integer = KoshuNo
             ' This code is passed to every Function_MuP call. It is "11" by default, "13" for the

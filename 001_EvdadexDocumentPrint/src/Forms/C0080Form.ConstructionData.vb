@@ -315,10 +315,10 @@ Namespace Forms
                 Row("FieldManagementEx") = _Expense(0).SiteManagementCostsEx.ToString("#,##0")
                 Row("GeneralManagementEx") = _Expense(0).EneralAdministrativeEx.ToString("#,##0")
                 Row("ExpensesEx") = _Expense(0).ExpensesEx.ToString("#,##0")
-                ' FontSize is 10, so this adds the pipe material of _Expense(10) to _Expense(0).
-                ' Changing FontSize changes which category is summed here and in
-                ' CommonTemporaryCosts, so _Expense must hold at least 11 entries.
-                Row("PipeMaterial") = (_Expense(0).PipeMaterialCost + _Expense(FontSize).PipeMaterialCost).ToString("#,##0")
+                ' CombinedSlot is 10, so this adds the pipe material of _Expense(10) to _Expense(0).
+                ' CommonTemporaryCosts reads the same slot, so _Expense must hold at least 11
+                ' entries.
+                Row("PipeMaterial") = (_Expense(0).PipeMaterialCost + _Expense(CombinedSlot).PipeMaterialCost).ToString("#,##0")
                 Row("FreeLoanMachineValuation") = _Expense(0).FreeLoanMachine.ToString("#,##0")
                 Row("Supply") = _Expense(0).SupplyCosts_General.ToString("#,##0")
                 Row("Supply2") = _Expense(0).SupplyCosts_Digits.ToString("#,##0")
@@ -365,13 +365,12 @@ Namespace Forms
                 ' one figure. Splitting it would need a separate column.
                 Row("Supplies") = (_Expense(1).SupplyCosts_General + _Expense(1).FreeLoanMachine).ToString("#,##0")
 
-                ' FontSize (10) is used as an index, so this row reads _Expense(10), not a font
-                ' setting.
-                Row("Other") = _Expense(FontSize).TotalExpense.ToString("#,##0")
-                Row("disposal") = _Expense(FontSize).DisposalCost.ToString("#,##0")
-                Row("SiteManagement") = _Expense(FontSize).SiteManagementCostsEx.ToString("#,##0")
-                Row("Expense2") = _Expense(FontSize).ExpensesEx.ToString("#,##0")
-                Row("Supplies2") = (_Expense(FontSize).SupplyCosts_General + _Expense(FontSize).FreeLoanMachine).ToString("#,##0")
+                ' These columns read the combined slot _Expense(10), which gathers slots 2 to 8.
+                Row("Other") = _Expense(CombinedSlot).TotalExpense.ToString("#,##0")
+                Row("disposal") = _Expense(CombinedSlot).DisposalCost.ToString("#,##0")
+                Row("SiteManagement") = _Expense(CombinedSlot).SiteManagementCostsEx.ToString("#,##0")
+                Row("Expense2") = _Expense(CombinedSlot).ExpensesEx.ToString("#,##0")
+                Row("Supplies2") = (_Expense(CombinedSlot).SupplyCosts_General + _Expense(CombinedSlot).FreeLoanMachine).ToString("#,##0")
                 ' This is the same _Expense(9) total that decides whether the lump-sum rate
                 ' defaults to 92.
                 Row("LumpSum") = _Expense(9).TotalExpense.ToString("#,##0")

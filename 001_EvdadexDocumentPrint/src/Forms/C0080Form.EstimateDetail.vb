@@ -283,64 +283,64 @@ Partial Public Class C0080Form
 
             ' This block is shown whenever TotalExpense is nonzero. That differs from the
             ' _Expense(1) block above, which needs a positive total.
-            If _Expense(FontSize).TotalExpense <> Nothing Then
+            If _Expense(CombinedSlot).TotalExpense <> Nothing Then
                 WentityDetail.Indent = 0
                 WentityDetail.Himoku1 = ""
                 WentityDetail.Himoku2 = "運搬費～営繕費"
                 WentityDetail.Himoku3 = "積上分"
                 WentityDetail.Volume = 1.0
                 WentityDetail.Tani = "式"
-                WentityDetail.Kingaku = _Expense(FontSize).TotalExpense.ToString("#,##0")
+                WentityDetail.Kingaku = _Expense(CombinedSlot).TotalExpense.ToString("#,##0")
                 WentityDetail.Tekiyo = ""
                 SetMitumoriDetailData(WentityDetail, prmDt)
 
-                If _Expense(FontSize).DisposalCost <> Nothing Then
+                If _Expense(CombinedSlot).DisposalCost <> Nothing Then
                     WentityDetail.Indent = 0
                     WentityDetail.Himoku1 = ""
                     WentityDetail.Himoku2 = Space(4) + "処分費"
                     WentityDetail.Himoku3 = ""
                     WentityDetail.Volume = 1.0
                     WentityDetail.Tani = "式"
-                    WentityDetail.Kingaku = _Expense(FontSize).DisposalCost.ToString("#,##0")
+                    WentityDetail.Kingaku = _Expense(CombinedSlot).DisposalCost.ToString("#,##0")
                     WentityDetail.Tekiyo = ""
                     SetMitumoriDetailData(WentityDetail, prmDt)
                 End If
 
                 '現場管理費等対象外
-                If _Expense(FontSize).SiteManagementCostsEx <> Nothing Then
+                If _Expense(CombinedSlot).SiteManagementCostsEx <> Nothing Then
                     WentityDetail.Indent = 0
                     WentityDetail.Himoku1 = ""
                     WentityDetail.Himoku2 = Space(4) + "現場管理費対象外"
                     WentityDetail.Himoku3 = ""
                     WentityDetail.Volume = 1.0
                     WentityDetail.Tani = "式"
-                    WentityDetail.Kingaku = _Expense(FontSize).SiteManagementCostsEx.ToString("#,##0")
+                    WentityDetail.Kingaku = _Expense(CombinedSlot).SiteManagementCostsEx.ToString("#,##0")
                     WentityDetail.Tekiyo = ""
                     SetMitumoriDetailData(WentityDetail, prmDt)
                 End If
 
                 '本体対象外'
-                If _Expense(FontSize).ExpensesEx <> Nothing Then
+                If _Expense(CombinedSlot).ExpensesEx <> Nothing Then
                     WentityDetail.Indent = 0
                     WentityDetail.Himoku1 = ""
                     WentityDetail.Himoku2 = Space(4) + "経費対象外"
                     WentityDetail.Himoku3 = ""
                     WentityDetail.Volume = 1.0
                     WentityDetail.Tani = "式"
-                    WentityDetail.Kingaku = _Expense(FontSize).ExpensesEx.ToString("#,##0")
+                    WentityDetail.Kingaku = _Expense(CombinedSlot).ExpensesEx.ToString("#,##0")
                     WentityDetail.Tekiyo = ""
                     SetMitumoriDetailData(WentityDetail, prmDt)
                 End If
 
                 ' Same combined row as for _Expense(1), but with an empty Tekiyo.
-                If (_Expense(FontSize).SupplyCosts_General + _Expense(FontSize).FreeLoanMachine) <> Nothing Then
+                If (_Expense(CombinedSlot).SupplyCosts_General + _Expense(CombinedSlot).FreeLoanMachine) <> Nothing Then
                     WentityDetail.Indent = 0
                     WentityDetail.Himoku1 = ""
                     WentityDetail.Himoku2 = Space(4) + "支給品費"
                     WentityDetail.Himoku3 = ""
                     WentityDetail.Volume = 1.0
                     WentityDetail.Tani = "式"
-                    WentityDetail.Kingaku = (_Expense(FontSize).SupplyCosts_General + _Expense(FontSize).FreeLoanMachine).ToString("#,##0")
+                    WentityDetail.Kingaku = (_Expense(CombinedSlot).SupplyCosts_General + _Expense(CombinedSlot).FreeLoanMachine).ToString("#,##0")
                     WentityDetail.Tekiyo = ""
                     SetMitumoriDetailData(WentityDetail, prmDt)
                 End If

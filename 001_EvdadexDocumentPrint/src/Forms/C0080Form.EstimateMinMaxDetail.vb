@@ -278,9 +278,8 @@ Partial Public Class C0080Form
 
             End If
 
-            ' FontSize (10) is used here as the expense index. Changing that constant changes
-            ' which category these rows read.
-            If _Expense(FontSize).TotalExpense <> 0 Then
+            ' These rows read the combined slot _Expense(10), which gathers slots 2 to 8.
+            If _Expense(CombinedSlot).TotalExpense <> 0 Then
 
                 ent.Indent = 0  'Indent
                 ent.Himoku1 = "" '品目１
@@ -288,56 +287,56 @@ Partial Public Class C0080Form
                 ent.Volume = 1 '数量
                 ent.Tani = "式"    '単位
                 ent.MinValue = ""
-                ent.MinKingaku = _MinExpense(FontSize).TotalExpense.ToString("#,##0")
+                ent.MinKingaku = _MinExpense(CombinedSlot).TotalExpense.ToString("#,##0")
                 ent.MaxValue = ""
-                ent.MaxKingaku = _MaxExpense(FontSize).TotalExpense.ToString("#,##0")
+                ent.MaxKingaku = _MaxExpense(CombinedSlot).TotalExpense.ToString("#,##0")
                 SetMitumoriDetailData1(ent, tMDetail)
 
-                If _Expense(FontSize).DisposalCost <> 0 Then '処分費3
+                If _Expense(CombinedSlot).DisposalCost <> 0 Then '処分費3
                     ent.Indent = 0  'Indent
                     ent.Himoku1 = "" '品目１
                     ent.Himoku2 = Space(4) & "処分費" '品目２
                     ent.Volume = 1 '数量
                     ent.Tani = "式"    '単位
                     ent.MinValue = ""
-                    ent.MinKingaku = _MinExpense(FontSize).DisposalCost.ToString("#,##0")
+                    ent.MinKingaku = _MinExpense(CombinedSlot).DisposalCost.ToString("#,##0")
                     ent.MaxValue = ""
-                    ent.MaxKingaku = _MaxExpense(FontSize).DisposalCost.ToString("#,##0")
+                    ent.MaxKingaku = _MaxExpense(CombinedSlot).DisposalCost.ToString("#,##0")
                     SetMitumoriDetailData1(ent, tMDetail)
                 End If
 
-                If _Expense(FontSize).SiteManagementCostsEx <> 0 Then '現場管理費対象外7
+                If _Expense(CombinedSlot).SiteManagementCostsEx <> 0 Then '現場管理費対象外7
                     ent.Indent = 0  'Indent
                     ent.Himoku1 = "" '品目１
                     ent.Himoku2 = Space(4) & "現場管理費対象外" '品目２
                     ent.Volume = 1 '数量
                     ent.Tani = "式"    '単位
                     ent.MinValue = ""
-                    ent.MinKingaku = _MinExpense(FontSize).SiteManagementCostsEx.ToString("#,##0")
+                    ent.MinKingaku = _MinExpense(CombinedSlot).SiteManagementCostsEx.ToString("#,##0")
                     ent.MaxValue = ""
-                    ent.MaxKingaku = _MaxExpense(FontSize).SiteManagementCostsEx.ToString("#,##0")
+                    ent.MaxKingaku = _MaxExpense(CombinedSlot).SiteManagementCostsEx.ToString("#,##0")
                     SetMitumoriDetailData1(ent, tMDetail)
                 End If
 
-                If _Expense(FontSize).ExpensesEx <> 0 Then '経費対象外9
+                If _Expense(CombinedSlot).ExpensesEx <> 0 Then '経費対象外9
                     ent.Indent = 0  'Indent
                     ent.Himoku1 = "" '品目１
                     ent.Himoku2 = Space(4) & "経費対象外" '品目２
                     ent.Volume = 1 '数量
                     ent.Tani = "式"    '単位
                     ent.MinValue = ""
-                    ent.MinKingaku = _MinExpense(FontSize).ExpensesEx.ToString("#,##0")
+                    ent.MinKingaku = _MinExpense(CombinedSlot).ExpensesEx.ToString("#,##0")
                     ent.MaxValue = ""
-                    ent.MaxKingaku = _MaxExpense(FontSize).ExpensesEx.ToString("#,##0")
+                    ent.MaxKingaku = _MaxExpense(CombinedSlot).ExpensesEx.ToString("#,##0")
                     SetMitumoriDetailData1(ent, tMDetail)
                 End If
 
                 ' As at the earlier sub-row, both columns show the same base-expense total:
                 ' SupplyCosts_General plus FreeLoanMachine.
                 Dim shikyuhinGeneral As Decimal =
-                    _Expense(FontSize).SupplyCosts_General + _Expense(FontSize).FreeLoanMachine
+                    _Expense(CombinedSlot).SupplyCosts_General + _Expense(CombinedSlot).FreeLoanMachine
 
-                If Not _Expense(FontSize).SupplyCosts_General = 0 Then  '一般②
+                If Not _Expense(CombinedSlot).SupplyCosts_General = 0 Then  '一般②
                     ent.Indent = 0  'Indent
                     ent.Himoku1 = "" '品目１
                     ent.Himoku2 = Space(4) & "支給品費" '品目２

@@ -58,9 +58,9 @@ Partial Public Class C0080Form
 
                 '諸物件費（賃貸器機）
                 Dim d_kasan(pNumber) As Decimal
-                ' FontSize is 10, so this reads pExpense(10). The expense array must hold indices
+                ' CombinedSlot is 10, so this reads pExpense(10). The expense array must hold indices
                 ' 0 through 10, because index 9 is also read in the work price step.
-                d_kasan(pNumber) = pExpense(FontSize).DisposalCost
+                d_kasan(pNumber) = pExpense(CombinedSlot).DisposalCost
 
                 '２１年度制度改正メモ：借上機械に伴う共通仮設費の積算
                 If _initData.WorkKubun = EstimateDivisions.Maintenance.ToString("D") Then
@@ -195,7 +195,7 @@ Partial Public Class C0080Form
                 Dim sum_expense_kasan As Decimal
                 sum_expense_kasan = 0
                 '   *諸物件費（賃貸機器）(11)　諸物件費（賃貸機器）(12)（和事務）
-                sum_expense_kasan = pExpense(1).TotalExpense + pExpense(FontSize).TotalExpense
+                sum_expense_kasan = pExpense(1).TotalExpense + pExpense(CombinedSlot).TotalExpense
 
                 ' *********************************
                 ' *  共通費（計）
@@ -238,7 +238,7 @@ Partial Public Class C0080Form
                 kojikakakusub = 0
 
                 ' Only categories 0 to 8 are summed. Index 9 is used only in the work price step,
-                ' and index 10 is reached through FontSize.
+                ' and index 10 is reached through CombinedSlot.
                 For k As Integer = 0 To 8
                     ' 現場管理費、一般管理費等
                     kasansum = kasansum + pExpense(k).SiteManagementCostsEx + pExpense(k).ExpensesEx + pExpense(k).EneralAdministrativeEx

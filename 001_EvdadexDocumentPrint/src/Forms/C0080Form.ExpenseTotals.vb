@@ -70,11 +70,11 @@ Namespace Forms
           _Expense(7).KoshuName = "営繕費"
           _Expense(8).KoshuName = "現場環境改善費"
           _Expense(9).KoshuName = "一括計上価格"
-          ' FontSize is 10, so this is the eleventh slot, which holds the roll-up of slots 2 to 8.
+          ' CombinedSlot is 10, so this is the eleventh slot, which holds the roll-up of slots 2 to 8.
           ' _Expense must cover indices 0 to 10.
-          _Expense(FontSize).KoshuName = "準備費～現場環境改善費"
+          _Expense(CombinedSlot).KoshuName = "準備費～現場環境改善費"
 
-          For Index As Integer = 1 To FontSize Step +1
+          For Index As Integer = 1 To CombinedSlot Step +1
 
             _Expense(Index).TotalExpense = 0
             _Expense(Index).Standard = 0
@@ -304,17 +304,17 @@ Namespace Forms
 
           '間接工事費準備費～現場環境改善費
           For Index As Integer = 2 To 8
-            _Expense(FontSize).TotalExpense += _Expense(Index).TotalExpense
-            _Expense(FontSize).DisposalCost += _Expense(Index).DisposalCost
-            _Expense(FontSize).PipeMaterialCost += _Expense(Index).PipeMaterialCost
-            _Expense(FontSize).CommonTemporaryEx += _Expense(Index).CommonTemporaryEx
-            _Expense(FontSize).SiteManagementCostsEx += _Expense(Index).SiteManagementCostsEx
-            _Expense(FontSize).ExpensesEx += _Expense(Index).ExpensesEx
-            _Expense(FontSize).EneralAdministrativeEx += _Expense(Index).EneralAdministrativeEx
-            _Expense(FontSize).FreeLoanMachine += _Expense(Index).FreeLoanMachine
-            _Expense(FontSize).SupplyCosts_General += _Expense(Index).SupplyCosts_General
-            _Expense(FontSize).SupplyCosts_PipeMateria += _Expense(Index).SupplyCosts_PipeMateria
-            _Expense(FontSize).SupplyCosts_Digits += _Expense(Index).SupplyCosts_Digits
+            _Expense(CombinedSlot).TotalExpense += _Expense(Index).TotalExpense
+            _Expense(CombinedSlot).DisposalCost += _Expense(Index).DisposalCost
+            _Expense(CombinedSlot).PipeMaterialCost += _Expense(Index).PipeMaterialCost
+            _Expense(CombinedSlot).CommonTemporaryEx += _Expense(Index).CommonTemporaryEx
+            _Expense(CombinedSlot).SiteManagementCostsEx += _Expense(Index).SiteManagementCostsEx
+            _Expense(CombinedSlot).ExpensesEx += _Expense(Index).ExpensesEx
+            _Expense(CombinedSlot).EneralAdministrativeEx += _Expense(Index).EneralAdministrativeEx
+            _Expense(CombinedSlot).FreeLoanMachine += _Expense(Index).FreeLoanMachine
+            _Expense(CombinedSlot).SupplyCosts_General += _Expense(Index).SupplyCosts_General
+            _Expense(CombinedSlot).SupplyCosts_PipeMateria += _Expense(Index).SupplyCosts_PipeMateria
+            _Expense(CombinedSlot).SupplyCosts_Digits += _Expense(Index).SupplyCosts_Digits
 
 
           Next
@@ -325,7 +325,7 @@ Namespace Forms
 
           ' Only this work kind rounds the totals and computes Standard. For other kinds, Standard
           ' stays at the 0 set during the reset.
-          For Index As Integer = 0 To FontSize Step +1
+          For Index As Integer = 0 To CombinedSlot Step +1
 
             ' Slots 2 to 8 are shown only through slot 10, so they stay unrounded and their
             ' Standard stays 0.

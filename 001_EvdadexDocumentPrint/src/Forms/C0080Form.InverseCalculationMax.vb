@@ -74,10 +74,10 @@ Namespace Forms
                     Dim Kiki_HiChokohiFree As Decimal = 0
 
                     ' These free parts (total less standard) are kept outside the rounding of the
-                    ' direct cost. Element 10 is read through FontSize.
+                    ' direct cost. Element 10 is read through CombinedSlot.
                     Kiki_HiChokohiFree = _Expense(0).TotalExpense - _Expense(0).Standard
                     Dim Kiki_JigyoFree As Decimal = _Expense(1).TotalExpense - _Expense(1).Standard
-                    Dim SozaiKiki_HiChokohiFree As Decimal = _Expense(FontSize).TotalExpense - _Expense(FontSize).Standard
+                    Dim SozaiKiki_HiChokohiFree As Decimal = _Expense(CombinedSlot).TotalExpense - _Expense(CombinedSlot).Standard
 
                     Dim Genba_KanriWaripikiGaku As Decimal = 0
                     Dim Genba_ExpenseKei_JigyoSon As Decimal = 0
@@ -130,7 +130,7 @@ Namespace Forms
                         '処分費は最小
                         _SumSyobunhi(2) = _MaxExpense(0).DisposalCost
 
-                        Dim SozaiKiki_HiTo As Decimal = _MaxExpense(FontSize).DisposalCost
+                        Dim SozaiKiki_HiTo As Decimal = _MaxExpense(CombinedSlot).DisposalCost
 
                         ' The base for the disposal limit is the direct cost without disposal,
                         ' plus business loss, plus lent machines and supplied materials, and less
@@ -223,7 +223,7 @@ Namespace Forms
 
                         ' Elements 1 and 10 are added as lump amounts, on top of the rate-based
                         ' common temporary cost.
-                        Genba_ExpenseKei = _MaxExpense(1).TotalExpense + _MaxExpense(FontSize).TotalExpense
+                        Genba_ExpenseKei = _MaxExpense(1).TotalExpense + _MaxExpense(CombinedSlot).TotalExpense
 
                         ' ''共通仮設費率+現場環境費(率伏）
                         If ImageUpComboBoxEx.SelectedValue = "0" Then
@@ -370,7 +370,7 @@ Namespace Forms
                                 '処分費は最小
                                 _SumSyobunhi(2) = _MaxExpense(0).DisposalCost
 
-                                Dim SozaiKiki_HiTo As Decimal = _MaxExpense(FontSize).DisposalCost
+                                Dim SozaiKiki_HiTo As Decimal = _MaxExpense(CombinedSlot).DisposalCost
 
                                 If _initData.WorkKubun = EstimateDivisions.DemolitionWork.ToString("D") Then
                                     _KyotuSyobun(2) = _SumChokohi(2) - _SumSyobunhi(2) + _SumJigyoSon(2) -
@@ -459,7 +459,7 @@ Namespace Forms
                                 Dim Genba_ExpenseKei2 As Decimal
                                 Genba_ExpenseKei2 = 0
 
-                                Genba_ExpenseKei2 = _MaxExpense(1).TotalExpense + _MaxExpense(FontSize).TotalExpense
+                                Genba_ExpenseKei2 = _MaxExpense(1).TotalExpense + _MaxExpense(CombinedSlot).TotalExpense
 
                                 ' ''共通仮設費率+現場環境費(率伏）
                                 If ImageUpComboBoxEx.SelectedValue = "0" Then

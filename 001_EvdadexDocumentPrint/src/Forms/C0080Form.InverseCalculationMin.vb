@@ -96,8 +96,8 @@ Namespace Forms
 
                     'Ⅰ.㉗
                     Dim MinGenbakankyou As Decimal = 0
-                    ' FontSize is 10, so this reads row 10 of the breakdown.
-                    MinGenbakankyou = _Expense(FontSize).TotalExpense - _Expense(FontSize).Standard
+                    ' CombinedSlot is 10, so this reads row 10 of the breakdown.
+                    MinGenbakankyou = _Expense(CombinedSlot).TotalExpense - _Expense(CombinedSlot).Standard
 
                     '現場管理費のうち率計上対象外(事副産物処理・リサイクル)
                     Dim keijyoGaikaiAll As Decimal = 0
@@ -170,7 +170,7 @@ Namespace Forms
                         _SumJigyoSon(1) = _MinExpense(1).TotalExpense
                         '一般残土処分費
                         _SumSyobunhi(1) = _MinExpense(0).DisposalCost
-                        Dim bbbHalf As Decimal = _MinExpense(FontSize).DisposalCost
+                        Dim bbbHalf As Decimal = _MinExpense(CombinedSlot).DisposalCost
 
                         If _initData.WorkKubun = EstimateDivisions.Shunoji.ToString("D") Then
                             _KyotuSyobun(1) = _SumChokohi(1) - _SumSyobunhi(1) + _SumJigyoSon(1) - TC(_MinExpense(0).PipeMaterialCost / 2, 1) + TC(_MinExpense(0).SupplyCosts_PipeMateria / 2, 1) + _MinExpense(0).FreeLoanMachine + _MinExpense(0).SupplyCosts_General + _MinExpense(1).FreeLoanMachine + _MinExpense(1).SupplyCosts_General - _MinExpense(0).CommonTemporaryEx - _MinExpense(0).SiteManagementCostsEx - _MinExpense(0).ExpensesEx - _MinExpense(1).CommonTemporaryEx - _MinExpense(1).SiteManagementCostsEx - _MinExpense(1).ExpensesEx
@@ -257,7 +257,7 @@ Namespace Forms
 
                         '共通仮設費(積上げ分)
                         Dim Minippan26 As Decimal = 0
-                        Minippan26 = _MinExpense(1).TotalExpense + _MinExpense(FontSize).TotalExpense
+                        Minippan26 = _MinExpense(1).TotalExpense + _MinExpense(CombinedSlot).TotalExpense
 
                         'Ⅰ.⑯
                         If Me.ImageUpComboBoxEx.SelectedValue = "0" Then
@@ -404,7 +404,7 @@ Namespace Forms
                             _SumJigyoSon(1) = _MinExpense(1).TotalExpense
                             '一般残土処分費
                             _SumSyobunhi(1) = _MinExpense(0).DisposalCost
-                            Dim bbbHalf As Decimal = _MinExpense(FontSize).DisposalCost
+                            Dim bbbHalf As Decimal = _MinExpense(CombinedSlot).DisposalCost
 
                             If _initData.WorkKubun = EstimateDivisions.Shunoji.ToString("D") Then
                                 _KyotuSyobun(1) = _SumChokohi(1) - _SumSyobunhi(1) + _SumJigyoSon(1) - TC(_MinExpense(0).PipeMaterialCost / 2, 1) + TC(_MinExpense(0).SupplyCosts_PipeMateria / 2, 1) + _MinExpense(0).FreeLoanMachine + _MinExpense(0).SupplyCosts_General + _MinExpense(1).FreeLoanMachine + _MinExpense(1).SupplyCosts_General - _MinExpense(0).CommonTemporaryEx - _MinExpense(0).SiteManagementCostsEx - _MinExpense(0).ExpensesEx - _MinExpense(1).CommonTemporaryEx - _MinExpense(1).SiteManagementCostsEx - _MinExpense(1).ExpensesEx
@@ -480,7 +480,7 @@ Namespace Forms
 
                             '共通仮設費(積上げ分)
                             Dim Minippan26 As Decimal = 0
-                            Minippan26 = _MinExpense(1).TotalExpense + _MinExpense(FontSize).TotalExpense
+                            Minippan26 = _MinExpense(1).TotalExpense + _MinExpense(CombinedSlot).TotalExpense
 
                             'Ⅰ.⑯
                             If Me.ImageUpComboBoxEx.SelectedValue = "0" Then

@@ -515,18 +515,18 @@ Partial Public Class C0080Form
                                          _Expense(1).EneralAdministrativeEx
 
             '処分費 算入
-            _Expense(FontSize).DisposalCost = SyobunTumiTextBoxEx.Text
+            _Expense(CombinedSlot).DisposalCost = SyobunTumiTextBoxEx.Text
             '現場管理費 等 算入
-            _Expense(FontSize).SiteManagementCostsEx = GenGaiTumiTextBoxEx.Text
+            _Expense(CombinedSlot).SiteManagementCostsEx = GenGaiTumiTextBoxEx.Text
             '経算入
-            _Expense(FontSize).ExpensesEx = KeihiGaiTumiTextBoxEx.Text
+            _Expense(CombinedSlot).ExpensesEx = KeihiGaiTumiTextBoxEx.Text
             '支給品等 算入
-            _Expense(FontSize).SupplyCosts_General = SikyuTaTumiTextBoxEx.Text
+            _Expense(CombinedSlot).SupplyCosts_General = SikyuTaTumiTextBoxEx.Text
             '算入 他工事
-            _Expense(FontSize).TotalExpense = SonotaTumiTextBoxEx.Text
+            _Expense(CombinedSlot).TotalExpense = SonotaTumiTextBoxEx.Text
             '標準 算入、他工事、一括計上
-            _Expense(FontSize).Standard = _Expense(FontSize).TotalExpense - _Expense(FontSize).DisposalCost - _
-                                             _Expense(FontSize).SiteManagementCostsEx - _Expense(FontSize).ExpensesEx
+            _Expense(CombinedSlot).Standard = _Expense(CombinedSlot).TotalExpense - _Expense(CombinedSlot).DisposalCost - _
+                                             _Expense(CombinedSlot).SiteManagementCostsEx - _Expense(CombinedSlot).ExpensesEx
             '一括計上額 一括計上
             _Expense(9).TotalExpense = IkkatuKeijoTumiTextBoxEx.Text
             '全体価格 常体

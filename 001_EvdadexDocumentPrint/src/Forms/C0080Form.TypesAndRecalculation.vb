@@ -114,7 +114,7 @@ Partial Public Class C0080Form
 
                 Dim Kasandaka2 = CDec(_Expense(1).TotalExpense - _Expense(1).Standard)
 
-                Dim Kasandaka3 = CDec(_Expense(FontSize).TotalExpense - _Expense(FontSize).Standard)
+                Dim Kasandaka3 = CDec(_Expense(CombinedSlot).TotalExpense - _Expense(CombinedSlot).Standard)
 
                 ' The surcharge (total minus standard) is read from row 0 of _Expense, not
                 ' _MaxExpense, so the high and low sides add the same amount. Example: 1,200,000 -
@@ -125,7 +125,7 @@ Partial Public Class C0080Form
 
                 ' Row 10 disposal is added wherever disposal is compared or taken back out, but it
                 ' is not part of _SumSyobunhi(2) itself.
-                Dim Max = (Me._MaxExpense(FontSize).DisposalCost)
+                Dim Max = (Me._MaxExpense(CombinedSlot).DisposalCost)
                 If _initData.WorkKubun = EstimateDivisions.WorkCategoryA.ToString("D") Then
                     ' The base is direct costs without disposal, plus the row 1 total and the
                     ' supplied and free-loan items of rows 0 and 1, minus their expense items. For
@@ -210,7 +210,7 @@ Partial Public Class C0080Form
                 '加算額の計算
                 Dim Kasanchokohi As Decimal = CDec(0)
                 ' Rows 1 and 10 are added as amounts on top of the rate-based figures.
-                Kasanchokohi = _MaxExpense(1).TotalExpense + _MaxExpense(FontSize).TotalExpense
+                Kasanchokohi = _MaxExpense(1).TotalExpense + _MaxExpense(CombinedSlot).TotalExpense
                 If ImageUpComboBoxEx.SelectedValue = "0" Then
                     _SumKyotuhi(2) = Kasanchokohi + _Kyotu_Ritubun(2)
                 Else
@@ -306,14 +306,14 @@ Partial Public Class C0080Form
 
                 Dim Kasandaka2 = CDec(_Expense(1).TotalExpense - _Expense(1).Standard)
 
-                Dim Kasandaka3 = CDec(_Expense(FontSize).TotalExpense - _Expense(FontSize).Standard)
+                Dim Kasandaka3 = CDec(_Expense(CombinedSlot).TotalExpense - _Expense(CombinedSlot).Standard)
 
                 ' The surcharge again comes from _Expense, the same amount added on the high side.
                 _SumChokohi(1) = CDec(pChokuMin + Kasandaka)
                 _SumJigyoSon(1) = CDec(Me._MinExpense(1).TotalExpense)
                 _SumSyobunhi(1) = CDec(Me._MinExpense(0).DisposalCost)
 
-                Dim Min = (Me._MinExpense(FontSize).DisposalCost)
+                Dim Min = (Me._MinExpense(CombinedSlot).DisposalCost)
                 If _initData.WorkKubun = EstimateDivisions.WorkCategoryA.ToString("D") Then
                     _KyotuSyobun(1) = CDec(_SumChokohi(1) - _SumSyobunhi(1) + _SumJigyoSon(1) -
                     TC(_MinExpense(0).PipeMaterialCost / 2I, 1) + TC(_MinExpense(0).SupplyCosts_PipeMateria / 2I, 1) + _MinExpense(0).FreeLoanMachine + _MinExpense(0).SupplyCosts_General + _MinExpense(1).FreeLoanMachine + _MinExpense(1).SupplyCosts_General -
@@ -384,7 +384,7 @@ Partial Public Class C0080Form
 
                 '加算額の計算
                 Dim Kasanchokohi As Decimal = CDec(0)
-                Kasanchokohi = _MinExpense(1).TotalExpense + _MinExpense(FontSize).TotalExpense
+                Kasanchokohi = _MinExpense(1).TotalExpense + _MinExpense(CombinedSlot).TotalExpense
                 If ImageUpComboBoxEx.SelectedValue = "0" Then
                     _SumKyotuhi(1) = Kasanchokohi + _Kyotu_Ritubun(1)
                 Else

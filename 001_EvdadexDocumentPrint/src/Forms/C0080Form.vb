@@ -48,8 +48,8 @@ Partial Public Class C0080Form
     ''' <summary>フォント名</summary>
     Private Const FontName As String = "ＭＳ 明朝"
 
-    ''' <summary>フォントサイズ</summary>
-    Private Const FontSize As Integer = 10
+    ''' <summary>Slot of _Expense that gathers slots 2 to 8 (準備費～現場環境改善費)</summary>
+    Private Const CombinedSlot As Integer = 10
 
     ''' <summary>調整用文字列</summary>
     ''' <remarks>出力位置微調整用</remarks>
