@@ -227,27 +227,27 @@ Partial Public Class C0080Form
             ' to each call rather than reopened per list.
             Using dop As New CodeDataMasterDataOperator("local")
 
-                ' These integers are ComboboxKinds values, and only these seven kinds are loaded.
+                ' Only these seven kinds are loaded.
                 ' A kind whose Case adds no target still queries the master but fills no control.
-                SetCodeMasterComboboxList(CType(0, DocumentPrintDefinition.ComboboxKinds),
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.Tousyo,
                                           dop, operatedDate)
 
-                SetCodeMasterComboboxList(CType(2, DocumentPrintDefinition.ComboboxKinds),
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.ImageUp,
                                           dop, operatedDate)
 
-                SetCodeMasterComboboxList(CType(3, DocumentPrintDefinition.ComboboxKinds),
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.AreaCorrect,
                                           dop, operatedDate)
 
-                SetCodeMasterComboboxList(CType(4, DocumentPrintDefinition.ComboboxKinds),
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.OrderOrgan,
                                           dop, operatedDate)
 
-                SetCodeMasterComboboxList(CType(5, DocumentPrintDefinition.ComboboxKinds),
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.RecoveryMethod,
                                           dop, operatedDate)
 
-                SetCodeMasterComboboxList(CType(10, DocumentPrintDefinition.ComboboxKinds),
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.DayOffTou,
                                           dop, operatedDate)
 
-                SetCodeMasterComboboxList(CType(11, DocumentPrintDefinition.ComboboxKinds),
+                SetCodeMasterComboboxList(DocumentPrintDefinition.ComboboxKinds.DayOffHen,
                                           dop, operatedDate)
 
             End Using
