@@ -474,7 +474,7 @@ Partial Public Class C0080Form
 
             ' The contract total is the construction price plus the tax value computed just above.
             ' It uses that tax value directly and does not read it back from the row.
-            Dim Kei As Decimal = CDec(_KojiKakaku(0)) + Zei
+            Dim Kei As Decimal = _KojiKakaku(0) + Zei
             WentityDetail.Indent = 0
             WentityDetail.Himoku1 = "請負工事費"
             WentityDetail.Himoku2 = ""

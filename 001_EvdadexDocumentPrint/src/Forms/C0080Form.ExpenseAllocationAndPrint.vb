@@ -128,7 +128,7 @@ Partial Public Class C0080Form
                 ' previous category cannot carry into this one.
                 datent = New DocumentPrintEntity
 
-                datent.FirstOrChange = CStr(1)
+                datent.FirstOrChange = "1"
                 datent.TargetAmountForMoney = _KyotuKasetu(pNumber)
                 ' The money target and the rate target are set to the same amount for every lookup
                 ' in this method.
@@ -181,7 +181,7 @@ Partial Public Class C0080Form
 
                     datent = New DocumentPrintEntity
 
-                    datent.FirstOrChange = CStr(1)
+                    datent.FirstOrChange = "1"
                     datent.TargetAmountForMoney = _GenbaKankyo(pNumber)
                     datent.TargetAmountForRate = datent.TargetAmountForMoney
                     CommonDocumentPrint.CalcExpenseRatio(_Header, datent, Cost4, datent.TargetAmountForRate, 0)
@@ -269,7 +269,7 @@ Partial Public Class C0080Form
 
                 datent = New DocumentPrintEntity
 
-                datent.FirstOrChange = CStr(1)
+                datent.FirstOrChange = "1"
                 ' The site management base is net construction cost, minus compensation and
                 ' pExpense(10) disposal cost, plus the capped compensation expense and the summed
                 ' EX amounts, minus machine costs and the maintenance reduction.
@@ -295,7 +295,7 @@ Partial Public Class C0080Form
                 Const Cost3 As String = "3"
                 datent = New DocumentPrintEntity
 
-                datent.FirstOrChange = CStr(1)
+                datent.FirstOrChange = "1"
                 ' The general administration base is construction cost, minus compensation and
                 ' pExpense(10) disposal cost, plus the capped compensation expense, minus the
                 ' ExpensesEx and EneralAdministrativeEx sums from categories 0–8.

@@ -121,7 +121,7 @@ Namespace Forms
           strKeihiKbn = CStr(DRow.Item("keihi_kbn"))
           Dim strKousyu As String = DRow.Item("kousyu_nbr").ToString
 
-          If (strKousyu = CStr(1)) Then
+          If (strKousyu = "1") Then
             '工事
             Dim strMeisyo As String = String.Empty
 
@@ -182,7 +182,7 @@ Namespace Forms
             End If
 
 
-          ElseIf strKousyu = CStr(2) OrElse strKousyu = CStr(3) Then
+          ElseIf strKousyu = "2" OrElse strKousyu = "3" Then
             '材料
 
             If (KyotuKbn = 0 AndAlso CInt(DRow.Item("kousyu_nbr")) = iStartKk) Then
@@ -200,7 +200,7 @@ Namespace Forms
                                               strTaiwa, CDec(DRow.Item("kingaku")))
             End If
 
-          ElseIf strKousyu = CStr(6) Then
+          ElseIf strKousyu = "6" Then
             '諸経費
 
             Dim bukken_nbr1 As String = Tortalix.Standard.CommonFunctions.Substring(strKeihiKbn, 0, 1) '施工条件用コード1

@@ -501,10 +501,10 @@ Partial Public Class C0080Form
             If Me.InitializeData Is Nothing Then Exit Sub
 
             '工事データを取得
-            If _initData.ConstructionNumber = CStr("") Then
+            If _initData.ConstructionNumber = "" Then
                 ' An empty construction number shows "999" and skips every lookup below, so
                 ' _Expense is not filled and the lump-sum notice is not evaluated.
-                KojiNbrTextBoxEx.Text = CStr("999")
+                KojiNbrTextBoxEx.Text = "999"
                 Exit Sub
             End If
 

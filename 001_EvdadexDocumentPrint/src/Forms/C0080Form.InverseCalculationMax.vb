@@ -61,7 +61,7 @@ Namespace Forms
                     ' The accepted price range runs from the planned price up to YoteiMax. For
                     ' example, 10,000,000 allows up to 10,000,999, or up to 10,009,000 for work
                     ' division 3.
-                    If _initData.WorkKubun = CStr(3) Then
+                    If _initData.WorkKubun = "3" Then
                         YoteiMax = Burden1 + 9000
                     Else
                         YoteiMax = Burden1 + 999
@@ -179,7 +179,7 @@ Namespace Forms
                         If SumKeiyaku2 <> _KyotuKasetu(2) Then
                             '共通仮設費率
                             middleData = New DocumentPrintEntity
-                            middleData.FirstOrChange = CStr(1)                             '初回変更区分
+                            middleData.FirstOrChange = "1"                                 '初回変更区分
                             middleData.TargetAmountForMoney = _KyotuKasetu(2)              '対象金額
                             middleData.TargetAmountForRate = middleData.TargetAmountForMoney  '対象金額（率分）
                             CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "1", middleData.TargetAmountForRate, 0) '率計算関数処理
@@ -208,7 +208,7 @@ Namespace Forms
                             If Genba_KankyoPre <> _GenbaKankyo(2) Then
                                 '現場管理費率料率
                                 middleData = New DocumentPrintEntity
-                                middleData.FirstOrChange = CStr(1)                             '初回変更区分
+                                middleData.FirstOrChange = "1"                                 '初回変更区分
                                 middleData.TargetAmountForMoney = _GenbaKankyo(2)              '対象金額
                                 middleData.TargetAmountForRate = middleData.TargetAmountForMoney  '対象金額（率分）
                                 CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "4", middleData.TargetAmountForRate, 0) '率計算関数処理
@@ -245,7 +245,7 @@ Namespace Forms
 
                             '現場管理費率料率
                             middleData = New DocumentPrintEntity
-                            middleData.FirstOrChange = CStr(1)                       '初回変更区分
+                            middleData.FirstOrChange = "1"                           '初回変更区分
                             middleData.TargetAmountForMoney = _GenbaKanri(2)         '対象金額
                             middleData.TargetAmountForRate = middleData.TargetAmountForMoney       '対象金額（率分）
                             CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "2", middleData.TargetAmountForRate, 0) '率計算関数処理
@@ -265,7 +265,7 @@ Namespace Forms
                         If SumIpanKanrihiPre <> _IpanKanrihi(2) Then
                             '一般管理費率
                             middleData = New DocumentPrintEntity
-                            middleData.FirstOrChange = CStr(1)                       '初回変更区分
+                            middleData.FirstOrChange = "1"                           '初回変更区分
                             middleData.TargetAmountForMoney = _IpanKanrihi(2)        '対象金額
                             middleData.TargetAmountForRate = middleData.TargetAmountForMoney        '対象金額（率分）
                             CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "3", middleData.TargetAmountForRate, 0) '率計算関数処理
@@ -416,7 +416,7 @@ Namespace Forms
                                 If SumKeiyaku2 <> _KyotuKasetu(2) Then
                                     '共通仮設費率
                                     middleData = New DocumentPrintEntity
-                                    middleData.FirstOrChange = CStr(1)                             '初回変更区分
+                                    middleData.FirstOrChange = "1"                                 '初回変更区分
                                     middleData.TargetAmountForMoney = _KyotuKasetu(2)              '対象金額
                                     middleData.TargetAmountForRate = middleData.TargetAmountForMoney  '対象金額（率分）
                                     CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "1", middleData.TargetAmountForRate, 0) '率計算関数処理
@@ -443,7 +443,7 @@ Namespace Forms
                                     If Genba_KankyoPre <> _GenbaKankyo(2) Then
                                         '現場管理費率料率
                                         middleData = New DocumentPrintEntity
-                                        middleData.FirstOrChange = CStr(1)                             '初回変更区分
+                                        middleData.FirstOrChange = "1"                                 '初回変更区分
                                         middleData.TargetAmountForMoney = _GenbaKankyo(2)              '対象金額
                                         middleData.TargetAmountForRate = middleData.TargetAmountForMoney  '対象金額（率分）
                                         CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "4", middleData.TargetAmountForRate, 0) '率計算関数処理
@@ -481,7 +481,7 @@ Namespace Forms
 
                                     '現場管理費率料率
                                     middleData = New DocumentPrintEntity
-                                    middleData.FirstOrChange = CStr(1)                       '初回変更区分
+                                    middleData.FirstOrChange = "1"                           '初回変更区分
                                     middleData.TargetAmountForMoney = _GenbaKanri(2)         '対象金額
                                     middleData.TargetAmountForRate = middleData.TargetAmountForMoney       '対象金額（率分）
                                     CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "2", middleData.TargetAmountForRate, 0) '率計算関数処理
@@ -501,7 +501,7 @@ Namespace Forms
                                 If SumIpanKanrihiPre <> _IpanKanrihi(2) Then
                                     '一般管理費率
                                     middleData = New DocumentPrintEntity
-                                    middleData.FirstOrChange = CStr(1)                       '初回変更区分
+                                    middleData.FirstOrChange = "1"                           '初回変更区分
                                     middleData.TargetAmountForMoney = _IpanKanrihi(2)        '対象金額
                                     middleData.TargetAmountForRate = middleData.TargetAmountForMoney        '対象金額（率分）
                                     CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "3", middleData.TargetAmountForRate, 0) '率計算関数処理

@@ -108,20 +108,20 @@ Partial Public Class C0080Form
                 dataOp.BeginTransaction()
 
                 '「直接工事費 計」の計算
-                Dim Kasandaka As Decimal = CDec(0)
+                Dim Kasandaka As Decimal = 0
 
-                Kasandaka = CDec(_Expense(0).TotalExpense - _Expense(0).Standard)
+                Kasandaka = _Expense(0).TotalExpense - _Expense(0).Standard
 
-                Dim Kasandaka2 = CDec(_Expense(1).TotalExpense - _Expense(1).Standard)
+                Dim Kasandaka2 = _Expense(1).TotalExpense - _Expense(1).Standard
 
-                Dim Kasandaka3 = CDec(_Expense(CombinedSlot).TotalExpense - _Expense(CombinedSlot).Standard)
+                Dim Kasandaka3 = _Expense(CombinedSlot).TotalExpense - _Expense(CombinedSlot).Standard
 
                 ' The surcharge (total minus standard) is read from row 0 of _Expense, not
                 ' _MaxExpense, so the high and low sides add the same amount. Example: 1,200,000 -
                 ' 1,000,000 adds 200,000 to pChokuMax.
-                _SumChokohi(2) = CDec(pChokuMax + Kasandaka)
-                _SumJigyoSon(2) = CDec(Me._MaxExpense(1).TotalExpense)
-                _SumSyobunhi(2) = CDec(Me._MaxExpense(0).DisposalCost)
+                _SumChokohi(2) = pChokuMax + Kasandaka
+                _SumJigyoSon(2) = Me._MaxExpense(1).TotalExpense
+                _SumSyobunhi(2) = Me._MaxExpense(0).DisposalCost
 
                 ' Row 10 disposal is added wherever disposal is compared or taken back out, but it
                 ' is not part of _SumSyobunhi(2) itself.
@@ -208,7 +208,7 @@ Partial Public Class C0080Form
                 End If
 
                 '加算額の計算
-                Dim Kasanchokohi As Decimal = CDec(0)
+                Dim Kasanchokohi As Decimal = 0
                 ' Rows 1 and 10 are added as amounts on top of the rate-based figures.
                 Kasanchokohi = _MaxExpense(1).TotalExpense + _MaxExpense(CombinedSlot).TotalExpense
                 If ImageUpComboBoxEx.SelectedValue = "0" Then
@@ -222,10 +222,10 @@ Partial Public Class C0080Form
                 _JunKojihi(2) = _SumChokohi(2) + _SumKyotuhi(2)
 
                 ' 諸経費更新
-                Dim sum_IppangaiJyutaku As Decimal = CDec(0)
-                Dim sum_genbakanri As Decimal = CDec(0)
-                Dim sum_kyotu_sizai As Decimal = CDec(0)
-                Dim sum_haiki As Decimal = CDec(0)
+                Dim sum_IppangaiJyutaku As Decimal = 0
+                Dim sum_genbakanri As Decimal = 0
+                Dim sum_kyotu_sizai As Decimal = 0
+                Dim sum_haiki As Decimal = 0
 
                 ' Only rows 0 to 8 feed these sums. Row 9 goes to IPankanrihikeisan and row 10 is
                 ' handled separately.
@@ -300,18 +300,18 @@ Partial Public Class C0080Form
                 dataOp.BeginTransaction()
 
                 '「直接工事費 計」の計算
-                Dim Kasandaka As Decimal = CDec(0)
+                Dim Kasandaka As Decimal = 0
 
-                Kasandaka = CDec(_Expense(0).TotalExpense - _Expense(0).Standard)
+                Kasandaka = _Expense(0).TotalExpense - _Expense(0).Standard
 
-                Dim Kasandaka2 = CDec(_Expense(1).TotalExpense - _Expense(1).Standard)
+                Dim Kasandaka2 = _Expense(1).TotalExpense - _Expense(1).Standard
 
-                Dim Kasandaka3 = CDec(_Expense(CombinedSlot).TotalExpense - _Expense(CombinedSlot).Standard)
+                Dim Kasandaka3 = _Expense(CombinedSlot).TotalExpense - _Expense(CombinedSlot).Standard
 
                 ' The surcharge again comes from _Expense, the same amount added on the high side.
-                _SumChokohi(1) = CDec(pChokuMin + Kasandaka)
-                _SumJigyoSon(1) = CDec(Me._MinExpense(1).TotalExpense)
-                _SumSyobunhi(1) = CDec(Me._MinExpense(0).DisposalCost)
+                _SumChokohi(1) = pChokuMin + Kasandaka
+                _SumJigyoSon(1) = Me._MinExpense(1).TotalExpense
+                _SumSyobunhi(1) = Me._MinExpense(0).DisposalCost
 
                 Dim Min = (Me._MinExpense(CombinedSlot).DisposalCost)
                 If _initData.WorkKubun = EstimateDivisions.WorkCategoryA.ToString("D") Then
@@ -383,7 +383,7 @@ Partial Public Class C0080Form
                 End If
 
                 '加算額の計算
-                Dim Kasanchokohi As Decimal = CDec(0)
+                Dim Kasanchokohi As Decimal = 0
                 Kasanchokohi = _MinExpense(1).TotalExpense + _MinExpense(CombinedSlot).TotalExpense
                 If ImageUpComboBoxEx.SelectedValue = "0" Then
                     _SumKyotuhi(1) = Kasanchokohi + _Kyotu_Ritubun(1)
@@ -394,10 +394,10 @@ Partial Public Class C0080Form
                 _JunKojihi(1) = _SumChokohi(1) + _SumKyotuhi(1)
 
                 ' 諸経費更新
-                Dim sum_IppangaiJyutaku As Decimal = CDec(0)
-                Dim sum_genbakanri As Decimal = CDec(0)
-                Dim sum_kyotu_sizai As Decimal = CDec(0)
-                Dim sum_haiki As Decimal = CDec(0)
+                Dim sum_IppangaiJyutaku As Decimal = 0
+                Dim sum_genbakanri As Decimal = 0
+                Dim sum_kyotu_sizai As Decimal = 0
+                Dim sum_haiki As Decimal = 0
 
                 For i As Integer = 0 To 8
                     sum_genbakanri += Me._MinExpense(i).SiteManagementCostsEx + Me._MinExpense(i).ExpensesEx + Me._MinExpense(i).EneralAdministrativeEx
