@@ -453,11 +453,11 @@ Partial Public Class C0080Form
         End Try
     End Sub
 
-    Private Sub IkkatuKeijoTextBoxEx_TextChanged(sender As Object, e As EventArgs) Handles CpcLumpSumTextBoxEx.TextChanged
+    Private Sub CpcLumpSumTextBoxEx_TextChanged(sender As Object, e As EventArgs) Handles CpcLumpSumTextBoxEx.TextChanged
 
     End Sub
 
-    Private Sub CpcGenbaLabelEx_TextChanged(sender As Object, e As EventArgs) Handles CpcGenbaTextBoxEx.TextChanged
+    Private Sub CpcGenbaTextBoxEx_TextChanged(sender As Object, e As EventArgs) Handles CpcGenbaTextBoxEx.TextChanged
 
     End Sub
 End Class
