@@ -105,7 +105,7 @@ Namespace Forms
 
         End Sub
 
-        Private Sub Form1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        Private Sub C0190Form_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
             '選択された処理によって分岐処理実行
             Select Case e.KeyCode
 
@@ -115,7 +115,7 @@ Namespace Forms
             End Select
         End Sub
 
-        Private Sub Button_Click(sender As Object, e As EventArgs) Handles CloseButton.Click
+        Private Sub CloseButton_Click(sender As Object, e As EventArgs) Handles CloseButton.Click
             '選択された処理によって分岐処理実行
             Call CloseForm()
         End Sub
