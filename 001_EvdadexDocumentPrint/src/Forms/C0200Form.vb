@@ -300,9 +300,9 @@ Public Class C0200Form
     '工種数コンボ
     Try
       Dim itemList As New List(Of ComboBoxEx.ComboListItem) From {
-                                New ComboBoxEx.ComboListItem(CStr(1), "１工種"),
-                                New ComboBoxEx.ComboListItem(CStr(2), "２工種"),
-                                New ComboBoxEx.ComboListItem(CStr(3), "３工種")
+                                New ComboBoxEx.ComboListItem("1", "１工種"),
+                                New ComboBoxEx.ComboListItem("2", "２工種"),
+                                New ComboBoxEx.ComboListItem("3", "３工種")
                    }
       KousyuSuComboBoxEx1.SetListItems(itemList.ToArray)
     Catch ex As Exception
@@ -530,9 +530,9 @@ Public Class C0200Form
       ' FirstOrChange is overwritten from the radio choice. It becomes the last constructor
       ' argument below, 1 for initial and 2 for changed.
       If TosyoRadioButtonEx.Checked Then
-        _initData.FirstOrChange = CStr(1)
+        _initData.FirstOrChange = "1"
       Else
-        _initData.FirstOrChange = CStr(2)
+        _initData.FirstOrChange = "2"
       End If
 
       If HalfRadioButtonEx.Checked Then
@@ -546,7 +546,7 @@ Public Class C0200Form
                                     _initData.TypeNbr,
                                     _initData.ConstructionNumber,
                                     _initData.DocumentId,
-                                    CInt("0"),
+                                    0,
                                     CInt(_initData.FirstOrChange))
 
         printConstructionEstimate.ReportPrint(entity)
