@@ -38,7 +38,7 @@ Namespace Forms
             Dim SumChokohiMin As Decimal = 0
             Dim SumChokohiPre As Decimal = 0
             Dim SumChokohiDigi As Decimal = 0    '戻り値
-            Dim SumKeiyaku2 As Decimal = 0
+            Dim Kyotu_KasetuPre As Decimal = 0
             Dim Genba_KankyoPre As Decimal = 0
             Dim Genba_KanriPre As Decimal = 0
             Dim SumIpanKanrihiPre As Decimal = 0
@@ -176,7 +176,7 @@ Namespace Forms
                         _KyotuKasetu(2) = _KyotuSyobun(2) + _SyobunKeihi(2)
 
                         '共通仮設費
-                        If SumKeiyaku2 <> _KyotuKasetu(2) Then
+                        If Kyotu_KasetuPre <> _KyotuKasetu(2) Then
                             '共通仮設費率
                             middleData = New DocumentPrintEntity
                             middleData.FirstOrChange = "1"                                 '初回変更区分
@@ -184,7 +184,7 @@ Namespace Forms
                             middleData.TargetAmountForRate = middleData.TargetAmountForMoney  '対象金額（率分）
                             CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "1", middleData.TargetAmountForRate, 0) '率計算関数処理
                             _Kyotu_Ritubun(2) = middleData.Costs
-                            SumKeiyaku2 = _KyotuKasetu(2)
+                            Kyotu_KasetuPre = _KyotuKasetu(2)
                         End If
 
                         ' A selected value of "0" leaves out the site-environment rate share
@@ -413,7 +413,7 @@ Namespace Forms
                                 _KyotuKasetu(2) = _KyotuSyobun(2) + _SyobunKeihi(2)
 
                                 '共通仮設費
-                                If SumKeiyaku2 <> _KyotuKasetu(2) Then
+                                If Kyotu_KasetuPre <> _KyotuKasetu(2) Then
                                     '共通仮設費率
                                     middleData = New DocumentPrintEntity
                                     middleData.FirstOrChange = "1"                                 '初回変更区分
@@ -421,7 +421,7 @@ Namespace Forms
                                     middleData.TargetAmountForRate = middleData.TargetAmountForMoney  '対象金額（率分）
                                     CommonDocumentPrint.CalcExpenseRatio(_Header, middleData, "1", middleData.TargetAmountForRate, 0) '率計算関数処理
                                     _Kyotu_Ritubun(2) = middleData.Costs
-                                    SumKeiyaku2 = _KyotuKasetu(2)
+                                    Kyotu_KasetuPre = _KyotuKasetu(2)
                                 End If
 
                                 If ImageUpComboBoxEx.SelectedValue = "0" Then

@@ -62,11 +62,11 @@ Namespace Forms
                     '共通仮設費(率分)の前回計算対象額
                     Dim Kyotuhiritubunsitagaku As Decimal = 0
                     '現場環境改善費(率分)の前回計算対象額
-                    Dim Genmurouhourikankyoritsu As Decimal = 0
+                    Dim Genba_KankyoPre As Decimal = 0
                     '現場管理費の前回計算対象額
-                    Dim Genmurouhourikanrihiritsu As Decimal = 0
+                    Dim Genba_KanriPre As Decimal = 0
                     '一般管理費の前回計算対象額
-                    Dim Ippankanrihiritsu As Decimal = 0
+                    Dim SumIpanKanrihiPre As Decimal = 0
 
                     If Me.YoteiKakakuTextBoxEx.Text.Equals(String.Empty) = True Then
                         Me._YoteiKingaku = 0
@@ -170,7 +170,7 @@ Namespace Forms
                         _SumJigyoSon(1) = _MinExpense(1).TotalExpense
                         '一般残土処分費
                         _SumSyobunhi(1) = _MinExpense(0).DisposalCost
-                        Dim bbbHalf As Decimal = _MinExpense(CombinedSlot).DisposalCost
+                        Dim CombinedDisposalCost As Decimal = _MinExpense(CombinedSlot).DisposalCost
 
                         If _initData.WorkKubun = EstimateDivisions.Shunoji.ToString("D") Then
                             _KyotuSyobun(1) = _SumChokohi(1) - _SumSyobunhi(1) + _SumJigyoSon(1) - TC(_MinExpense(0).PipeMaterialCost / 2, 1) + TC(_MinExpense(0).SupplyCosts_PipeMateria / 2, 1) + _MinExpense(0).FreeLoanMachine + _MinExpense(0).SupplyCosts_General + _MinExpense(1).FreeLoanMachine + _MinExpense(1).SupplyCosts_General - _MinExpense(0).CommonTemporaryEx - _MinExpense(0).SiteManagementCostsEx - _MinExpense(0).ExpensesEx - _MinExpense(1).CommonTemporaryEx - _MinExpense(1).SiteManagementCostsEx - _MinExpense(1).ExpensesEx
@@ -181,8 +181,8 @@ Namespace Forms
                         '処分費
                         If _Header.OrderOrgan = "11" Or _Header.OrderOrgan = "12" Then
                             '⑮÷0.97*0.03=⑮÷0.97*3/100<=一般処分費の場合、一般処分費そのまま
-                            If _SumSyobunhi(1) + bbbHalf <= 3 * _KyotuSyobun(1) / 97 Then
-                                _SyobunKeihi(1) = _SumSyobunhi(1) + bbbHalf
+                            If _SumSyobunhi(1) + CombinedDisposalCost <= 3 * _KyotuSyobun(1) / 97 Then
+                                _SyobunKeihi(1) = _SumSyobunhi(1) + CombinedDisposalCost
                             Else
                                 ' Example for organs 11 and 12: a base of 97,000,000 gives a limit
                                 ' of 3,000,000, which is 3% of the 100,000,000 total, so 2,500,000
@@ -191,14 +191,14 @@ Namespace Forms
                             End If
                         Else
                             '{(⑧+9)÷(②+9)}<=0.03の場合、一般処分費そのまま
-                            If (_SumSyobunhi(1) + bbbHalf) / (_KyotuSyobun(1) + _SumSyobunhi(1) + bbbHalf) <= 0.03 Then
-                                _SyobunKeihi(1) = _SumSyobunhi(1) + bbbHalf
+                            If (_SumSyobunhi(1) + CombinedDisposalCost) / (_KyotuSyobun(1) + _SumSyobunhi(1) + CombinedDisposalCost) <= 0.03 Then
+                                _SyobunKeihi(1) = _SumSyobunhi(1) + CombinedDisposalCost
                             Else
                                 ' Example: a base of 97,000,000 with 4,000,000 of disposal gives
                                 ' 4/101 ≈ 0.0396, over 0.03, so the amount becomes 0.03 ×
                                 ' 101,000,000 = 3,030,000 before TC. When the sum in the test
                                 ' above is zero, the Decimal division throws.
-                                _SyobunKeihi(1) = TC((_KyotuSyobun(1) + _SumSyobunhi(1) + bbbHalf) * 0.03, 1)
+                                _SyobunKeihi(1) = TC((_KyotuSyobun(1) + _SumSyobunhi(1) + CombinedDisposalCost) * 0.03, 1)
                             End If
                         End If
                         '3000万を上限とする
@@ -240,7 +240,7 @@ Namespace Forms
                                 _GenbaKankyo(1) = _SumChokohi(1) - _MinExpense(0).DisposalCost - _MinExpense(0).CommonTemporaryEx - _MinExpense(0).SiteManagementCostsEx - _MinExpense(0).ExpensesEx + _MinExpense(0).SupplyCosts_PipeMateria + _MinExpense(0).FreeLoanMachine + _MinExpense(0).SupplyCosts_General
                             End If
 
-                            If Genmurouhourikankyoritsu <> _GenbaKankyo(1) Then
+                            If Genba_KankyoPre <> _GenbaKankyo(1) Then
                                 'Ⅰ.㉑×率
                                 'Ⅰ.㉒
                                 entity = New DocumentPrintEntity
@@ -249,7 +249,7 @@ Namespace Forms
                                 entity.TargetAmountForRate = entity.TargetAmountForMoney
                                 CommonDocumentPrint.CalcExpenseRatio(_Header, entity, "4", entity.TargetAmountForRate, 0)
                                 _Genba_Ritubun(1) = entity.Costs
-                                Genmurouhourikankyoritsu = _GenbaKankyo(1)
+                                Genba_KankyoPre = _GenbaKankyo(1)
                             End If
 
                         End If
@@ -272,10 +272,10 @@ Namespace Forms
                         ' Site-management base: the actual disposal amounts are swapped for the
                         ' limited one, the row 0–8 exclusions are taken off, the fixed amounts added, and the
                         ' Shunoji pipe half is removed.
-                        _GenbaKanri(1) = _JunKojihi(1) - _SumSyobunhi(1) - bbbHalf + _SyobunKeihi(1) - keijyoGaikaiAll + teigakuKeihiAll - Minkyoutuhi3_
+                        _GenbaKanri(1) = _JunKojihi(1) - _SumSyobunhi(1) - CombinedDisposalCost + _SyobunKeihi(1) - keijyoGaikaiAll + teigakuKeihiAll - Minkyoutuhi3_
 
                         '現場管理費率
-                        If Genmurouhourikanrihiritsu <> _GenbaKanri(1) Then
+                        If Genba_KanriPre <> _GenbaKanri(1) Then
 
                             'Ⅰ.㉜×率
                             'Ⅰ.㉝
@@ -285,17 +285,17 @@ Namespace Forms
                             entity.TargetAmountForRate = entity.TargetAmountForMoney
                             CommonDocumentPrint.CalcExpenseRatio(_Header, entity, "2", entity.TargetAmountForRate, 0)
                             _GenKanri_Ritubun(1) = entity.Costs
-                            Genmurouhourikanrihiritsu = _GenbaKanri(1)
+                            Genba_KanriPre = _GenbaKanri(1)
                         End If
 
                         'Ⅰ.⑲
                         _KojiGenka(1) = _JunKojihi(1) + _GenKanri_Ritubun(1)
 
                         '一般管理費計算 開始
-                        _IpanKanrihi(1) = _KojiGenka(1) - _SumSyobunhi(1) - bbbHalf + _SyobunKeihi(1) - GenbakanrihiJunkojihiTeigaku
+                        _IpanKanrihi(1) = _KojiGenka(1) - _SumSyobunhi(1) - CombinedDisposalCost + _SyobunKeihi(1) - GenbakanrihiJunkojihiTeigaku
 
                         '一般管理費
-                        If Ippankanrihiritsu <> _IpanKanrihi(1) Then
+                        If SumIpanKanrihiPre <> _IpanKanrihi(1) Then
 
                             'Ⅰ.㉗×率
                             'Ⅰ.㉘
@@ -314,7 +314,7 @@ Namespace Forms
                             ' _IpanKanrihi(1).
                             _Keiyaku_Ritubun(1) = CommonDocumentPrint.GetHosyohi(_Header, _IpanKanrihi(1), Keiyaku_HiritsuTmp, Keiyaku_HiritsutsuulTmp, "local")
                             _Keiyaku_Hiritu(1) = Keiyaku_HiritsuTmp
-                            Ippankanrihiritsu = _IpanKanrihi(1)
+                            SumIpanKanrihiPre = _IpanKanrihi(1)
                         End If
 
                         'Ⅰ.㉙
@@ -404,7 +404,7 @@ Namespace Forms
                             _SumJigyoSon(1) = _MinExpense(1).TotalExpense
                             '一般残土処分費
                             _SumSyobunhi(1) = _MinExpense(0).DisposalCost
-                            Dim bbbHalf As Decimal = _MinExpense(CombinedSlot).DisposalCost
+                            Dim CombinedDisposalCost As Decimal = _MinExpense(CombinedSlot).DisposalCost
 
                             If _initData.WorkKubun = EstimateDivisions.Shunoji.ToString("D") Then
                                 _KyotuSyobun(1) = _SumChokohi(1) - _SumSyobunhi(1) + _SumJigyoSon(1) - TC(_MinExpense(0).PipeMaterialCost / 2, 1) + TC(_MinExpense(0).SupplyCosts_PipeMateria / 2, 1) + _MinExpense(0).FreeLoanMachine + _MinExpense(0).SupplyCosts_General + _MinExpense(1).FreeLoanMachine + _MinExpense(1).SupplyCosts_General - _MinExpense(0).CommonTemporaryEx - _MinExpense(0).SiteManagementCostsEx - _MinExpense(0).ExpensesEx - _MinExpense(1).CommonTemporaryEx - _MinExpense(1).SiteManagementCostsEx - _MinExpense(1).ExpensesEx
@@ -415,17 +415,17 @@ Namespace Forms
                             '処分費
                             If _Header.OrderOrgan = "11" Or _Header.OrderOrgan = "12" Then
                                 '⑮÷0.97*0.03=⑮÷0.97*3/100<=一般処分費の場合、一般処分費そのまま
-                                If _SumSyobunhi(1) + bbbHalf <= 3 * _KyotuSyobun(1) / 97 Then
-                                    _SyobunKeihi(1) = _SumSyobunhi(1) + bbbHalf
+                                If _SumSyobunhi(1) + CombinedDisposalCost <= 3 * _KyotuSyobun(1) / 97 Then
+                                    _SyobunKeihi(1) = _SumSyobunhi(1) + CombinedDisposalCost
                                 Else
                                     _SyobunKeihi(1) = Int(TC(3 * _KyotuSyobun(1) / 97, 1))
                                 End If
                             Else
                                 '{(⑧+9)÷(②+9)}<=0.03の場合、一般処分費そのまま
-                                If (_SumSyobunhi(1) + bbbHalf) / (_KyotuSyobun(1) + _SumSyobunhi(1) + bbbHalf) <= 0.03 Then
-                                    _SyobunKeihi(1) = _SumSyobunhi(1) + bbbHalf
+                                If (_SumSyobunhi(1) + CombinedDisposalCost) / (_KyotuSyobun(1) + _SumSyobunhi(1) + CombinedDisposalCost) <= 0.03 Then
+                                    _SyobunKeihi(1) = _SumSyobunhi(1) + CombinedDisposalCost
                                 Else
-                                    _SyobunKeihi(1) = Int(TC((_KyotuSyobun(1) + _SumSyobunhi(1) + bbbHalf) * 0.03, 1))
+                                    _SyobunKeihi(1) = Int(TC((_KyotuSyobun(1) + _SumSyobunhi(1) + CombinedDisposalCost) * 0.03, 1))
                                 End If
                             End If
                             '3000万を上限とする
@@ -463,7 +463,7 @@ Namespace Forms
                                     _GenbaKankyo(1) = _SumChokohi(1) - _MinExpense(0).DisposalCost - _MinExpense(0).CommonTemporaryEx - _MinExpense(0).SiteManagementCostsEx - _MinExpense(0).ExpensesEx + _MinExpense(0).SupplyCosts_PipeMateria + _MinExpense(0).FreeLoanMachine + _MinExpense(0).SupplyCosts_General
                                 End If
 
-                                If Genmurouhourikankyoritsu <> _GenbaKankyo(1) Then
+                                If Genba_KankyoPre <> _GenbaKankyo(1) Then
                                     'Ⅰ.㉑×率
                                     'Ⅰ.㉒
                                     entity = New DocumentPrintEntity
@@ -472,7 +472,7 @@ Namespace Forms
                                     entity.TargetAmountForRate = entity.TargetAmountForMoney
                                     CommonDocumentPrint.CalcExpenseRatio(_Header, entity, "4", entity.TargetAmountForRate, 0)
                                     _Genba_Ritubun(1) = entity.Costs
-                                    Genmurouhourikankyoritsu = _GenbaKankyo(1)
+                                    Genba_KankyoPre = _GenbaKankyo(1)
                                 End If
 
                             End If
@@ -492,10 +492,10 @@ Namespace Forms
                             'Ⅰ.⑱
                             _JunKojihi(1) = _SumChokohi(1) + _SumKyotuhi(1)
 
-                            _GenbaKanri(1) = _JunKojihi(1) - _SumSyobunhi(1) - bbbHalf + _SyobunKeihi(1) - keijyoGaikaiAll + teigakuKeihiAll - Minkyoutuhi3_
+                            _GenbaKanri(1) = _JunKojihi(1) - _SumSyobunhi(1) - CombinedDisposalCost + _SyobunKeihi(1) - keijyoGaikaiAll + teigakuKeihiAll - Minkyoutuhi3_
 
                             '現場管理費率
-                            If Genmurouhourikanrihiritsu <> _GenbaKanri(1) Then
+                            If Genba_KanriPre <> _GenbaKanri(1) Then
 
                                 'Ⅰ.㉜×率
                                 'Ⅰ.㉝
@@ -505,17 +505,17 @@ Namespace Forms
                                 entity.TargetAmountForRate = entity.TargetAmountForMoney
                                 CommonDocumentPrint.CalcExpenseRatio(_Header, entity, "2", entity.TargetAmountForRate, 0)
                                 _GenKanri_Ritubun(1) = entity.Costs
-                                Genmurouhourikanrihiritsu = _GenbaKanri(1)
+                                Genba_KanriPre = _GenbaKanri(1)
                             End If
 
                             'Ⅰ.⑲
                             _KojiGenka(1) = _JunKojihi(1) + _GenKanri_Ritubun(1)
 
                             '一般管理費計算 開始
-                            _IpanKanrihi(1) = _KojiGenka(1) - _SumSyobunhi(1) - bbbHalf + _SyobunKeihi(1) - GenbakanrihiJunkojihiTeigaku
+                            _IpanKanrihi(1) = _KojiGenka(1) - _SumSyobunhi(1) - CombinedDisposalCost + _SyobunKeihi(1) - GenbakanrihiJunkojihiTeigaku
 
                             '一般管理費
-                            If Ippankanrihiritsu <> _IpanKanrihi(1) Then
+                            If SumIpanKanrihiPre <> _IpanKanrihi(1) Then
 
                                 'Ⅰ.㉗×率
                                 'Ⅰ.㉘
@@ -531,7 +531,7 @@ Namespace Forms
                                 Dim Keiyaku_HiritsutsuulTmp As String = String.Empty
                                 _Keiyaku_Ritubun(1) = CommonDocumentPrint.GetHosyohi(_Header, _IpanKanrihi(1), Keiyaku_HiritsuTmp, Keiyaku_HiritsutsuulTmp, "local")
                                 _Keiyaku_Hiritu(1) = Keiyaku_HiritsuTmp
-                                Ippankanrihiritsu = _IpanKanrihi(1)
+                                SumIpanKanrihiPre = _IpanKanrihi(1)
                             End If
 
                             'Ⅰ.㉙
