@@ -86,7 +86,7 @@ Partial Public Class C0080Form
     ''' <summary>
     ''' Unlike the three-entry arrays, this is a single value.
     ''' </summary>
-    Dim _YoteiKakaku As Decimal = CType(0, Decimal)
+    Dim _YoteiKakaku As Decimal = 0
 
     Public Sub New()
         InitializeComponent()
