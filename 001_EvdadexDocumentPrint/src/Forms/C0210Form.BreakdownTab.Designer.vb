@@ -6,7 +6,7 @@ Partial Class C0210Form
     'Windows フォーム デザイナを使用して変更できます。  
     'コード エディタを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart3()
+    Private Sub InitializeBreakdownTabComponents()
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Me.UtiwakeTabPage.Controls.Add(Me.TyokuKojiGroupBox)
         Me.UtiwakeTabPage.Controls.Add(Me.KosyuDataGridViewEx)

@@ -825,9 +825,9 @@ Partial Class C0210Form
         Atena0LabelEx.ForeColor = SystemColors.ControlText
         Atena0LabelEx.Location = New Point(37, 53)
         Atena0LabelEx.Name = "Atena0LabelEx"
-        InitializeComponentPart2()
-        InitializeComponentPart3()
-        InitializeComponentPart4()
+        InitializeHeadingTabComponents()
+        InitializeBreakdownTabComponents()
+        InitializeDirectCostAndHeaderComponents()
     End Sub
 
 End Class

@@ -3,7 +3,7 @@ Partial Class C0210Form
     Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart4()
+    Private Sub InitializeDirectCostAndHeaderComponents()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(C0210Form))
         Me.TyokuKojiGroupBox.Controls.Add(Me.TyokuKeihiGaiTextBoxEx)
         Me.TyokuKojiGroupBox.Controls.Add(Me.TyokuKeihiGaiLabelEx)

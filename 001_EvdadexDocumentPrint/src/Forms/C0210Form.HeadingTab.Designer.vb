@@ -3,7 +3,7 @@ Partial Public Class C0210Form
     Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart2()
+    Private Sub InitializeHeadingTabComponents()
         '
         'Atena0LabelEx
         '
