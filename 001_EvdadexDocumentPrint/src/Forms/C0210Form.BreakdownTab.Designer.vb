@@ -234,7 +234,7 @@ Partial Class C0210Form
         Me.OtherGenKaizenTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherGenKaizenTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherGenKaizenTextBoxEx.Location = New System.Drawing.Point(674, 19)
-        Me.OtherGenKaizenTextBoxEx.MaxLength = FontSize
+        Me.OtherGenKaizenTextBoxEx.MaxLength = 10
         Me.OtherGenKaizenTextBoxEx.Name = "OtherGenKaizenTextBoxEx"
         Me.OtherGenKaizenTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherGenKaizenTextBoxEx.TabIndex = 24
@@ -273,7 +273,7 @@ Partial Class C0210Form
         Me.OtherEizenTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherEizenTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherEizenTextBoxEx.Location = New System.Drawing.Point(225, 149)
-        Me.OtherEizenTextBoxEx.MaxLength = FontSize
+        Me.OtherEizenTextBoxEx.MaxLength = 10
         Me.OtherEizenTextBoxEx.Name = "OtherEizenTextBoxEx"
         Me.OtherEizenTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherEizenTextBoxEx.TabIndex = 11
@@ -301,7 +301,7 @@ Partial Class C0210Form
         Me.OtherGijyutuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherGijyutuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherGijyutuTextBoxEx.Location = New System.Drawing.Point(226, 71)
-        Me.OtherGijyutuTextBoxEx.MaxLength = FontSize
+        Me.OtherGijyutuTextBoxEx.MaxLength = 10
         Me.OtherGijyutuTextBoxEx.Name = "OtherGijyutuTextBoxEx"
         Me.OtherGijyutuTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherGijyutuTextBoxEx.TabIndex = 8
@@ -329,7 +329,7 @@ Partial Class C0210Form
         Me.OtherEkimuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherEkimuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherEkimuTextBoxEx.Location = New System.Drawing.Point(226, 97)
-        Me.OtherEkimuTextBoxEx.MaxLength = FontSize
+        Me.OtherEkimuTextBoxEx.MaxLength = 10
         Me.OtherEkimuTextBoxEx.Name = "OtherEkimuTextBoxEx"
         Me.OtherEkimuTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherEkimuTextBoxEx.TabIndex = 9
@@ -357,10 +357,10 @@ Partial Class C0210Form
         Me.OtherAnzenTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherAnzenTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherAnzenTextBoxEx.Location = New System.Drawing.Point(225, 123)
-        Me.OtherAnzenTextBoxEx.MaxLength = FontSize
+        Me.OtherAnzenTextBoxEx.MaxLength = 10
         Me.OtherAnzenTextBoxEx.Name = "OtherAnzenTextBoxEx"
         Me.OtherAnzenTextBoxEx.Size = New System.Drawing.Size(158, 24)
-        Me.OtherAnzenTextBoxEx.TabIndex = FontSize
+        Me.OtherAnzenTextBoxEx.TabIndex = 10
         Me.OtherAnzenTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.OtherAnzenTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Zero
         '
@@ -385,7 +385,7 @@ Partial Class C0210Form
         Me.OtherJyunbiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherJyunbiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherJyunbiTextBoxEx.Location = New System.Drawing.Point(226, 45)
-        Me.OtherJyunbiTextBoxEx.MaxLength = FontSize
+        Me.OtherJyunbiTextBoxEx.MaxLength = 10
         Me.OtherJyunbiTextBoxEx.Name = "OtherJyunbiTextBoxEx"
         Me.OtherJyunbiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherJyunbiTextBoxEx.TabIndex = 7
@@ -413,7 +413,7 @@ Partial Class C0210Form
         Me.OtherUnpanTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherUnpanTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherUnpanTextBoxEx.Location = New System.Drawing.Point(226, 19)
-        Me.OtherUnpanTextBoxEx.MaxLength = FontSize
+        Me.OtherUnpanTextBoxEx.MaxLength = 10
         Me.OtherUnpanTextBoxEx.Name = "OtherUnpanTextBoxEx"
         Me.OtherUnpanTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherUnpanTextBoxEx.TabIndex = 6
@@ -425,7 +425,7 @@ Partial Class C0210Form
         Me.OtherEizenLabelEx.AutoSize = True
         Me.OtherEizenLabelEx.BackColor = System.Drawing.SystemColors.Control
         Me.OtherEizenLabelEx.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OtherEizenLabelEx.Location = New System.Drawing.Point(FontSize, 152)
+        Me.OtherEizenLabelEx.Location = New System.Drawing.Point(10, 152)
         Me.OtherEizenLabelEx.Name = "OtherEizenLabelEx"
         Me.OtherEizenLabelEx.Size = New System.Drawing.Size(62, 17)
         Me.OtherEizenLabelEx.TabIndex = 5
@@ -436,7 +436,7 @@ Partial Class C0210Form
         Me.OtherEkimuLabelEx.AutoSize = True
         Me.OtherEkimuLabelEx.BackColor = System.Drawing.SystemColors.Control
         Me.OtherEkimuLabelEx.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OtherEkimuLabelEx.Location = New System.Drawing.Point(FontSize, 100)
+        Me.OtherEkimuLabelEx.Location = New System.Drawing.Point(10, 100)
         Me.OtherEkimuLabelEx.Name = "OtherEkimuLabelEx"
         Me.OtherEkimuLabelEx.Size = New System.Drawing.Size(62, 17)
         Me.OtherEkimuLabelEx.TabIndex = 3
@@ -447,7 +447,7 @@ Partial Class C0210Form
         Me.OtherJyunbiLabelEx.AutoSize = True
         Me.OtherJyunbiLabelEx.BackColor = System.Drawing.SystemColors.Control
         Me.OtherJyunbiLabelEx.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OtherJyunbiLabelEx.Location = New System.Drawing.Point(FontSize, 48)
+        Me.OtherJyunbiLabelEx.Location = New System.Drawing.Point(10, 48)
         Me.OtherJyunbiLabelEx.Name = "OtherJyunbiLabelEx"
         Me.OtherJyunbiLabelEx.Size = New System.Drawing.Size(62, 17)
         Me.OtherJyunbiLabelEx.TabIndex = 1
@@ -458,7 +458,7 @@ Partial Class C0210Form
         Me.OtherGijyutuLabelEx.AutoSize = True
         Me.OtherGijyutuLabelEx.BackColor = System.Drawing.SystemColors.Control
         Me.OtherGijyutuLabelEx.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OtherGijyutuLabelEx.Location = New System.Drawing.Point(FontSize, 74)
+        Me.OtherGijyutuLabelEx.Location = New System.Drawing.Point(10, 74)
         Me.OtherGijyutuLabelEx.Name = "OtherGijyutuLabelEx"
         Me.OtherGijyutuLabelEx.Size = New System.Drawing.Size(98, 17)
         Me.OtherGijyutuLabelEx.TabIndex = 2
@@ -469,7 +469,7 @@ Partial Class C0210Form
         Me.OtherAnzenLabelEx.AutoSize = True
         Me.OtherAnzenLabelEx.BackColor = System.Drawing.SystemColors.Control
         Me.OtherAnzenLabelEx.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OtherAnzenLabelEx.Location = New System.Drawing.Point(FontSize, 126)
+        Me.OtherAnzenLabelEx.Location = New System.Drawing.Point(10, 126)
         Me.OtherAnzenLabelEx.Name = "OtherAnzenLabelEx"
         Me.OtherAnzenLabelEx.Size = New System.Drawing.Size(62, 17)
         Me.OtherAnzenLabelEx.TabIndex = 4
@@ -480,7 +480,7 @@ Partial Class C0210Form
         Me.OtherUnpanLabelEx.AutoSize = True
         Me.OtherUnpanLabelEx.BackColor = System.Drawing.SystemColors.Control
         Me.OtherUnpanLabelEx.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.OtherUnpanLabelEx.Location = New System.Drawing.Point(FontSize, 22)
+        Me.OtherUnpanLabelEx.Location = New System.Drawing.Point(10, 22)
         Me.OtherUnpanLabelEx.Name = "OtherUnpanLabelEx"
         Me.OtherUnpanLabelEx.Size = New System.Drawing.Size(62, 17)
         Me.OtherUnpanLabelEx.TabIndex = 0
@@ -507,7 +507,7 @@ Partial Class C0210Form
         Me.OtherKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherKeihiGaiTextBoxEx.Location = New System.Drawing.Point(674, 97)
-        Me.OtherKeihiGaiTextBoxEx.MaxLength = FontSize
+        Me.OtherKeihiGaiTextBoxEx.MaxLength = 10
         Me.OtherKeihiGaiTextBoxEx.Name = "OtherKeihiGaiTextBoxEx"
         Me.OtherKeihiGaiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherKeihiGaiTextBoxEx.TabIndex = 27
@@ -546,7 +546,7 @@ Partial Class C0210Form
         Me.OtherSyobunTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherSyobunTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherSyobunTextBoxEx.Location = New System.Drawing.Point(674, 45)
-        Me.OtherSyobunTextBoxEx.MaxLength = FontSize
+        Me.OtherSyobunTextBoxEx.MaxLength = 10
         Me.OtherSyobunTextBoxEx.Name = "OtherSyobunTextBoxEx"
         Me.OtherSyobunTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherSyobunTextBoxEx.TabIndex = 25
@@ -585,7 +585,7 @@ Partial Class C0210Form
         Me.OtherGenGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherGenGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherGenGaiTextBoxEx.Location = New System.Drawing.Point(674, 71)
-        Me.OtherGenGaiTextBoxEx.MaxLength = FontSize
+        Me.OtherGenGaiTextBoxEx.MaxLength = 10
         Me.OtherGenGaiTextBoxEx.Name = "OtherGenGaiTextBoxEx"
         Me.OtherGenGaiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherGenGaiTextBoxEx.TabIndex = 26
@@ -624,7 +624,7 @@ Partial Class C0210Form
         Me.OtherIkkatuKeijoTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherIkkatuKeijoTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherIkkatuKeijoTextBoxEx.Location = New System.Drawing.Point(674, 149)
-        Me.OtherIkkatuKeijoTextBoxEx.MaxLength = FontSize
+        Me.OtherIkkatuKeijoTextBoxEx.MaxLength = 10
         Me.OtherIkkatuKeijoTextBoxEx.Name = "OtherIkkatuKeijoTextBoxEx"
         Me.OtherIkkatuKeijoTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherIkkatuKeijoTextBoxEx.TabIndex = 29
@@ -663,7 +663,7 @@ Partial Class C0210Form
         Me.OtherSikyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherSikyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.OtherSikyuTextBoxEx.Location = New System.Drawing.Point(674, 123)
-        Me.OtherSikyuTextBoxEx.MaxLength = FontSize
+        Me.OtherSikyuTextBoxEx.MaxLength = 10
         Me.OtherSikyuTextBoxEx.Name = "OtherSikyuTextBoxEx"
         Me.OtherSikyuTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.OtherSikyuTextBoxEx.TabIndex = 28
@@ -723,7 +723,7 @@ Partial Class C0210Form
         Me.JigyoSikyuSonTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.JigyoSikyuSonTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.JigyoSikyuSonTextBoxEx.Location = New System.Drawing.Point(674, 45)
-        Me.JigyoSikyuSonTextBoxEx.MaxLength = FontSize
+        Me.JigyoSikyuSonTextBoxEx.MaxLength = 10
         Me.JigyoSikyuSonTextBoxEx.Name = "JigyoSikyuSonTextBoxEx"
         Me.JigyoSikyuSonTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.JigyoSikyuSonTextBoxEx.TabIndex = 9
@@ -749,7 +749,7 @@ Partial Class C0210Form
         Me.Yen23LabelEx.Location = New System.Drawing.Point(838, 22)
         Me.Yen23LabelEx.Name = "Yen23LabelEx"
         Me.Yen23LabelEx.Size = New System.Drawing.Size(26, 17)
-        Me.Yen23LabelEx.TabIndex = FontSize
+        Me.Yen23LabelEx.TabIndex = 10
         Me.Yen23LabelEx.Text = "円"
         '
         'JigyoKeihiGaiTextBoxEx
@@ -762,7 +762,7 @@ Partial Class C0210Form
         Me.JigyoKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.JigyoKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.JigyoKeihiGaiTextBoxEx.Location = New System.Drawing.Point(674, 19)
-        Me.JigyoKeihiGaiTextBoxEx.MaxLength = FontSize
+        Me.JigyoKeihiGaiTextBoxEx.MaxLength = 10
         Me.JigyoKeihiGaiTextBoxEx.Name = "JigyoKeihiGaiTextBoxEx"
         Me.JigyoKeihiGaiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.JigyoKeihiGaiTextBoxEx.TabIndex = 8
@@ -801,7 +801,7 @@ Partial Class C0210Form
         Me.JigyoGenGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.JigyoGenGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.JigyoGenGaiTextBoxEx.Location = New System.Drawing.Point(226, 45)
-        Me.JigyoGenGaiTextBoxEx.MaxLength = FontSize
+        Me.JigyoGenGaiTextBoxEx.MaxLength = 10
         Me.JigyoGenGaiTextBoxEx.Name = "JigyoGenGaiTextBoxEx"
         Me.JigyoGenGaiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.JigyoGenGaiTextBoxEx.TabIndex = 3
@@ -840,7 +840,7 @@ Partial Class C0210Form
         Me.JigyoSonBouTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.JigyoSonBouTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.JigyoSonBouTextBoxEx.Location = New System.Drawing.Point(226, 19)
-        Me.JigyoSonBouTextBoxEx.MaxLength = FontSize
+        Me.JigyoSonBouTextBoxEx.MaxLength = 10
         Me.JigyoSonBouTextBoxEx.Name = "JigyoSonBouTextBoxEx"
         Me.JigyoSonBouTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.JigyoSonBouTextBoxEx.TabIndex = 2

@@ -489,7 +489,7 @@ Partial Class C0210Form
         TikuLabelEx1.BackColor = SystemColors.Control
         TikuLabelEx1.FieldName = "tiku_name"
         TikuLabelEx1.ForeColor = SystemColors.ControlText
-        TikuLabelEx1.Location = New Point(90, FontSize)
+        TikuLabelEx1.Location = New Point(90, 10)
         TikuLabelEx1.Name = "TikuLabelEx1"
         TikuLabelEx1.Size = New Size(0, 17)
         TikuLabelEx1.TabIndex = 6
@@ -649,7 +649,7 @@ Partial Class C0210Form
         GyoAddressTextBoxEx.MaxLength = 128
         GyoAddressTextBoxEx.Name = "GyoAddressTextBoxEx"
         GyoAddressTextBoxEx.Size = New Size(305, 24)
-        GyoAddressTextBoxEx.TabIndex = FontSize
+        GyoAddressTextBoxEx.TabIndex = 10
         ' 
         ' RangaiCheckBoxEx
         ' 

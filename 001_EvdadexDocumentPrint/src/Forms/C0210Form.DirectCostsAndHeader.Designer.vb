@@ -56,7 +56,7 @@ Partial Class C0210Form
         Me.TyokuSikyuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuSikyuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuSikyuTextBoxEx.Location = New System.Drawing.Point(674, 71)
-        Me.TyokuSikyuTextBoxEx.MaxLength = FontSize
+        Me.TyokuSikyuTextBoxEx.MaxLength = 10
         Me.TyokuSikyuTextBoxEx.Name = "TyokuSikyuTextBoxEx"
         Me.TyokuSikyuTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokuSikyuTextBoxEx.TabIndex = 25
@@ -94,10 +94,10 @@ Partial Class C0210Form
         Me.TyokuGenIppanGaiLabelExTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuGenIppanGaiLabelExTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuGenIppanGaiLabelExTextBoxEx.Location = New System.Drawing.Point(231, 122)
-        Me.TyokuGenIppanGaiLabelExTextBoxEx.MaxLength = FontSize
+        Me.TyokuGenIppanGaiLabelExTextBoxEx.MaxLength = 10
         Me.TyokuGenIppanGaiLabelExTextBoxEx.Name = "TyokuGenIppanGaiLabelExTextBoxEx"
         Me.TyokuGenIppanGaiLabelExTextBoxEx.Size = New System.Drawing.Size(158, 24)
-        Me.TyokuGenIppanGaiLabelExTextBoxEx.TabIndex = FontSize
+        Me.TyokuGenIppanGaiLabelExTextBoxEx.TabIndex = 10
         Me.TyokuGenIppanGaiLabelExTextBoxEx.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.TyokuGenIppanGaiLabelExTextBoxEx.TextValueType = Tortalix.Standard.Controls.TextBoxEx.TextValueTypes.Numeric
         '
@@ -122,7 +122,7 @@ Partial Class C0210Form
         Me.TyokuMusyoTaiyoKikaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuMusyoTaiyoKikaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuMusyoTaiyoKikaiTextBoxEx.Location = New System.Drawing.Point(674, 45)
-        Me.TyokuMusyoTaiyoKikaiTextBoxEx.MaxLength = FontSize
+        Me.TyokuMusyoTaiyoKikaiTextBoxEx.MaxLength = 10
         Me.TyokuMusyoTaiyoKikaiTextBoxEx.Name = "TyokuMusyoTaiyoKikaiTextBoxEx"
         Me.TyokuMusyoTaiyoKikaiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokuMusyoTaiyoKikaiTextBoxEx.TabIndex = 24
@@ -150,7 +150,7 @@ Partial Class C0210Form
         Me.TyokuAllTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuAllTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuAllTextBoxEx.Location = New System.Drawing.Point(231, 18)
-        Me.TyokuAllTextBoxEx.MaxLength = FontSize
+        Me.TyokuAllTextBoxEx.MaxLength = 10
         Me.TyokuAllTextBoxEx.Name = "TyokuAllTextBoxEx"
         Me.TyokuAllTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokuAllTextBoxEx.TabIndex = 6
@@ -222,7 +222,7 @@ Partial Class C0210Form
         Me.TyokunSikyuHikariTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokunSikyuHikariTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokunSikyuHikariTextBoxEx.Location = New System.Drawing.Point(674, 123)
-        Me.TyokunSikyuHikariTextBoxEx.MaxLength = FontSize
+        Me.TyokunSikyuHikariTextBoxEx.MaxLength = 10
         Me.TyokunSikyuHikariTextBoxEx.Name = "TyokunSikyuHikariTextBoxEx"
         Me.TyokunSikyuHikariTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokunSikyuHikariTextBoxEx.TabIndex = 27
@@ -239,7 +239,7 @@ Partial Class C0210Form
         Me.TyokuSikyuKetaTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuSikyuKetaTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuSikyuKetaTextBoxEx.Location = New System.Drawing.Point(674, 97)
-        Me.TyokuSikyuKetaTextBoxEx.MaxLength = FontSize
+        Me.TyokuSikyuKetaTextBoxEx.MaxLength = 10
         Me.TyokuSikyuKetaTextBoxEx.Name = "TyokuSikyuKetaTextBoxEx"
         Me.TyokuSikyuKetaTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokuSikyuKetaTextBoxEx.TabIndex = 26
@@ -256,7 +256,7 @@ Partial Class C0210Form
         Me.TyokuKanzaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuKanzaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuKanzaiTextBoxEx.Location = New System.Drawing.Point(674, 19)
-        Me.TyokuKanzaiTextBoxEx.MaxLength = FontSize
+        Me.TyokuKanzaiTextBoxEx.MaxLength = 10
         Me.TyokuKanzaiTextBoxEx.Name = "TyokuKanzaiTextBoxEx"
         Me.TyokuKanzaiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokuKanzaiTextBoxEx.TabIndex = 23
@@ -306,7 +306,7 @@ Partial Class C0210Form
         Me.TyokuKeihiGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuKeihiGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuKeihiGaiTextBoxEx.Location = New System.Drawing.Point(231, 148)
-        Me.TyokuKeihiGaiTextBoxEx.MaxLength = FontSize
+        Me.TyokuKeihiGaiTextBoxEx.MaxLength = 10
         Me.TyokuKeihiGaiTextBoxEx.Name = "TyokuKeihiGaiTextBoxEx"
         Me.TyokuKeihiGaiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokuKeihiGaiTextBoxEx.TabIndex = 11
@@ -378,7 +378,7 @@ Partial Class C0210Form
         Me.TyokuKyotuGenGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuKyotuGenGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuKyotuGenGaiTextBoxEx.Location = New System.Drawing.Point(231, 96)
-        Me.TyokuKyotuGenGaiTextBoxEx.MaxLength = FontSize
+        Me.TyokuKyotuGenGaiTextBoxEx.MaxLength = 10
         Me.TyokuKyotuGenGaiTextBoxEx.Name = "TyokuKyotuGenGaiTextBoxEx"
         Me.TyokuKyotuGenGaiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokuKyotuGenGaiTextBoxEx.TabIndex = 9
@@ -395,7 +395,7 @@ Partial Class C0210Form
         Me.TyokuSyobunTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuSyobunTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuSyobunTextBoxEx.Location = New System.Drawing.Point(230, 44)
-        Me.TyokuSyobunTextBoxEx.MaxLength = FontSize
+        Me.TyokuSyobunTextBoxEx.MaxLength = 10
         Me.TyokuSyobunTextBoxEx.Name = "TyokuSyobunTextBoxEx"
         Me.TyokuSyobunTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokuSyobunTextBoxEx.TabIndex = 7
@@ -412,7 +412,7 @@ Partial Class C0210Form
         Me.TyokuKyotuKaGaiTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TyokuKyotuKaGaiTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericOnly
         Me.TyokuKyotuKaGaiTextBoxEx.Location = New System.Drawing.Point(231, 70)
-        Me.TyokuKyotuKaGaiTextBoxEx.MaxLength = FontSize
+        Me.TyokuKyotuKaGaiTextBoxEx.MaxLength = 10
         Me.TyokuKyotuKaGaiTextBoxEx.Name = "TyokuKyotuKaGaiTextBoxEx"
         Me.TyokuKyotuKaGaiTextBoxEx.Size = New System.Drawing.Size(158, 24)
         Me.TyokuKyotuKaGaiTextBoxEx.TabIndex = 8

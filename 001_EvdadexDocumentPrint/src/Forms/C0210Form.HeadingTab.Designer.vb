@@ -701,7 +701,7 @@ Partial Public Class C0210Form
         Me.EffectDateLabelEx.AutoSize = True
         Me.EffectDateLabelEx.BackColor = System.Drawing.SystemColors.Control
         Me.EffectDateLabelEx.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.EffectDateLabelEx.Location = New System.Drawing.Point(822, FontSize)
+        Me.EffectDateLabelEx.Location = New System.Drawing.Point(822, 10)
         Me.EffectDateLabelEx.Name = "EffectDateLabelEx"
         Me.EffectDateLabelEx.Size = New System.Drawing.Size(98, 17)
         Me.EffectDateLabelEx.TabIndex = 35
@@ -717,7 +717,7 @@ Partial Public Class C0210Form
         Me.TosyoHenkoComboBoxEx.Location = New System.Drawing.Point(699, 31)
         Me.TosyoHenkoComboBoxEx.Name = "TosyoHenkoComboBoxEx"
         Me.TosyoHenkoComboBoxEx.Size = New System.Drawing.Size(75, 24)
-        Me.TosyoHenkoComboBoxEx.TabIndex = FontSize
+        Me.TosyoHenkoComboBoxEx.TabIndex = 10
         Me.TosyoHenkoComboBoxEx.Text = "00:当初"
         '
         'KojiGenbaTextBoxEx
@@ -814,7 +814,7 @@ Partial Public Class C0210Form
         Me.KosyuLabelEx.AutoSize = True
         Me.KosyuLabelEx.BackColor = System.Drawing.SystemColors.Control
         Me.KosyuLabelEx.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.KosyuLabelEx.Location = New System.Drawing.Point(236, FontSize)
+        Me.KosyuLabelEx.Location = New System.Drawing.Point(236, 10)
         Me.KosyuLabelEx.Name = "KosyuLabelEx"
         Me.KosyuLabelEx.Size = New System.Drawing.Size(62, 17)
         Me.KosyuLabelEx.TabIndex = 7
@@ -825,7 +825,7 @@ Partial Public Class C0210Form
         Me.TikuLabelEx.AutoSize = True
         Me.TikuLabelEx.BackColor = System.Drawing.SystemColors.Control
         Me.TikuLabelEx.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.TikuLabelEx.Location = New System.Drawing.Point(6, FontSize)
+        Me.TikuLabelEx.Location = New System.Drawing.Point(6, 10)
         Me.TikuLabelEx.Name = "TikuLabelEx"
         Me.TikuLabelEx.Size = New System.Drawing.Size(44, 17)
         Me.TikuLabelEx.TabIndex = 0
