@@ -13,7 +13,7 @@ Namespace Forms
         Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
 #Region "クラス内定数定義"
-        Private Const FontSize As Integer = 10
+        Private Const CombinedSlot As Integer = 10
 #End Region
 
 #Region "クラス内共有変数定義"

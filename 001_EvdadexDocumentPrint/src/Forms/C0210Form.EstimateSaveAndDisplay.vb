@@ -334,7 +334,7 @@ Namespace Forms
 
                 Dim row As DataRow = Keihi.NewRow()
 
-                ' _Expense must hold entries 1 through 9 plus the entry at index FontSize. Index 3
+                ' _Expense must hold entries 1 through 9 plus the combined slot. Index 3
                 ' is read after indexes 4–8, but each value goes to its own column by name, so the
                 ' order does not matter.
                 row("BusinessLoss") = _Expense(1).TotalExpense.ToString("#,##0")
@@ -354,12 +354,12 @@ Namespace Forms
                 row("FieldEnvironment") = _Expense(8).TotalExpense.ToString("#,##0")
                 row("Preparation") = _Expense(3).TotalExpense.ToString("#,##0")
 
-                ' The disposal, site management, expense and supply columns all read the entry at
-                ' FontSize, not a fixed index.
-                row("disposal") = _Expense(FontSize).DisposalCost.ToString("#,##0")
-                row("SiteManagement") = _Expense(FontSize).SiteManagementCostsEx.ToString("#,##0")
-                row("Expense2") = _Expense(FontSize).ExpensesEx.ToString("#,##0")
-                row("Supplies2") = _Expense(FontSize).SupplyCosts_General.ToString("#,##0")
+                ' The disposal, site management, expense and supply columns all read the combined
+                ' slot.
+                row("disposal") = _Expense(CombinedSlot).DisposalCost.ToString("#,##0")
+                row("SiteManagement") = _Expense(CombinedSlot).SiteManagementCostsEx.ToString("#,##0")
+                row("Expense2") = _Expense(CombinedSlot).ExpensesEx.ToString("#,##0")
+                row("Supplies2") = _Expense(CombinedSlot).SupplyCosts_General.ToString("#,##0")
 
                 row("LumpSum") = _Expense(9).TotalExpense.ToString("#,##0")
 

@@ -14,8 +14,8 @@ Partial Public Class C0210Form
 
     ''' <summary>
     ''' Totals the detail rows into _Expense and _saveExpense. KyotuKbn 0 fills the direct works
-    ''' slot 0; any other value clears slots 1 to FontSize, but amounts are added only for 0 and 1.
-    ''' For direct works it also sets KosyuSuComboBoxEx from the work numbers found.
+    ''' slot 0; any other value clears slots 1 to CombinedSlot, but amounts are added only for 0
+    ''' and 1. For direct works it also sets KosyuSuComboBoxEx from the work numbers found.
     ''' </summary>
     Private Sub SumDisposalCost(ByVal DetailData As DataTable, ByVal ConstData As DataTable, ByVal KyotuKbn As Integer)
         Dim rowDetailData As DataRow = Nothing
@@ -31,7 +31,8 @@ Partial Public Class C0210Form
             If KyotuKbn = 0 Then
                 _Expense(0).KoshuName = "直接工事費"
                 _saveExpense(0).KoshuName = "直接工事費"
-                ' Direct works use slot 0 only; this call leaves slots 1 to FontSize as they are.
+                ' Direct works use slot 0 only; this call leaves slots 1 to CombinedSlot as they
+                ' are.
                 For i As Integer = 0 To 0
                     _Expense(i).TotalExpense = 0
                     _Expense(i).Standard = 0
@@ -71,8 +72,8 @@ Partial Public Class C0210Form
                 _Expense(7).KoshuName = "営繕費"
                 _Expense(8).KoshuName = "現場環境改善費"
                 _Expense(9).KoshuName = "一括計上価格"
-                ' FontSize is used as the index of the combined slot that gathers slots 2 to 8.
-                _Expense(FontSize).KoshuName = "準備費～現場環境改善費"
+                ' CombinedSlot is the index of the slot that gathers slots 2 to 8.
+                _Expense(CombinedSlot).KoshuName = "準備費～現場環境改善費"
 
                 _saveExpense(1).KoshuName = "事業損失防止施設費"
                 _saveExpense(2).KoshuName = "運搬費"
@@ -83,11 +84,11 @@ Partial Public Class C0210Form
                 _saveExpense(7).KoshuName = "営繕費"
                 _saveExpense(8).KoshuName = "現場環境改善費"
                 _saveExpense(9).KoshuName = "一括計上価格"
-                _saveExpense(FontSize).KoshuName = "準備費～現場環境改善費"
+                _saveExpense(CombinedSlot).KoshuName = "準備費～現場環境改善費"
 
-                ' The combined slot at FontSize is cleared here too, before the totals below add
+                ' The combined slot is cleared here too, before the totals below add
                 ' into it.
-                For i As Integer = 1 To FontSize
+                For i As Integer = 1 To CombinedSlot
                     _Expense(i).TotalExpense = 0
                     _Expense(i).Standard = 0
                     _Expense(i).DisposalCost = 0
@@ -290,40 +291,40 @@ Partial Public Class C0210Form
                 End If
             Next
 
-            ' Slots 2 to 8 are added into the combined slot at FontSize; slots 1 and 9 stay
+            ' Slots 2 to 8 are added into the combined slot; slots 1 and 9 stay
             ' separate.
             If KyotuKbn = 1 Then
                 For i = 2 To 8
-                    _Expense(FontSize).TotalExpense += _Expense(i).TotalExpense
-                    _Expense(FontSize).DisposalCost += _Expense(i).DisposalCost
-                    _Expense(FontSize).PipeMaterialCost += _Expense(i).PipeMaterialCost
-                    _Expense(FontSize).CommonTemporaryEx += _Expense(i).CommonTemporaryEx
-                    _Expense(FontSize).SiteManagementCostsEx += _Expense(i).SiteManagementCostsEx
-                    _Expense(FontSize).ExpensesEx += _Expense(i).ExpensesEx
-                    _Expense(FontSize).EneralAdministrativeEx += _Expense(i).EneralAdministrativeEx
-                    _Expense(FontSize).FreeLoanMachine += _Expense(i).FreeLoanMachine
-                    _Expense(FontSize).SupplyCosts_General += _Expense(i).SupplyCosts_General
-                    _Expense(FontSize).SupplyCosts_PipeMateria += _Expense(i).SupplyCosts_PipeMateria
-                    _Expense(FontSize).SupplyCosts_Digits += _Expense(i).SupplyCosts_Digits
+                    _Expense(CombinedSlot).TotalExpense += _Expense(i).TotalExpense
+                    _Expense(CombinedSlot).DisposalCost += _Expense(i).DisposalCost
+                    _Expense(CombinedSlot).PipeMaterialCost += _Expense(i).PipeMaterialCost
+                    _Expense(CombinedSlot).CommonTemporaryEx += _Expense(i).CommonTemporaryEx
+                    _Expense(CombinedSlot).SiteManagementCostsEx += _Expense(i).SiteManagementCostsEx
+                    _Expense(CombinedSlot).ExpensesEx += _Expense(i).ExpensesEx
+                    _Expense(CombinedSlot).EneralAdministrativeEx += _Expense(i).EneralAdministrativeEx
+                    _Expense(CombinedSlot).FreeLoanMachine += _Expense(i).FreeLoanMachine
+                    _Expense(CombinedSlot).SupplyCosts_General += _Expense(i).SupplyCosts_General
+                    _Expense(CombinedSlot).SupplyCosts_PipeMateria += _Expense(i).SupplyCosts_PipeMateria
+                    _Expense(CombinedSlot).SupplyCosts_Digits += _Expense(i).SupplyCosts_Digits
 
-                    _saveExpense(FontSize).TotalExpense += _saveExpense(i).TotalExpense
-                    _saveExpense(FontSize).DisposalCost += _Expense(i).DisposalCost
-                    _saveExpense(FontSize).PipeMaterialCost += _Expense(i).PipeMaterialCost
-                    _saveExpense(FontSize).CommonTemporaryEx += _Expense(i).CommonTemporaryEx
-                    _saveExpense(FontSize).SiteManagementCostsEx += _Expense(i).SiteManagementCostsEx
-                    _saveExpense(FontSize).ExpensesEx += _Expense(i).ExpensesEx
-                    _saveExpense(FontSize).EneralAdministrativeEx += _Expense(i).EneralAdministrativeEx
-                    _saveExpense(FontSize).FreeLoanMachine += _Expense(i).FreeLoanMachine
-                    _saveExpense(FontSize).SupplyCosts_General += _Expense(i).SupplyCosts_General
-                    _saveExpense(FontSize).SupplyCosts_PipeMateria += _Expense(i).SupplyCosts_PipeMateria
-                    _saveExpense(FontSize).SupplyCosts_Digits += _Expense(i).SupplyCosts_Digits
+                    _saveExpense(CombinedSlot).TotalExpense += _saveExpense(i).TotalExpense
+                    _saveExpense(CombinedSlot).DisposalCost += _Expense(i).DisposalCost
+                    _saveExpense(CombinedSlot).PipeMaterialCost += _Expense(i).PipeMaterialCost
+                    _saveExpense(CombinedSlot).CommonTemporaryEx += _Expense(i).CommonTemporaryEx
+                    _saveExpense(CombinedSlot).SiteManagementCostsEx += _Expense(i).SiteManagementCostsEx
+                    _saveExpense(CombinedSlot).ExpensesEx += _Expense(i).ExpensesEx
+                    _saveExpense(CombinedSlot).EneralAdministrativeEx += _Expense(i).EneralAdministrativeEx
+                    _saveExpense(CombinedSlot).FreeLoanMachine += _Expense(i).FreeLoanMachine
+                    _saveExpense(CombinedSlot).SupplyCosts_General += _Expense(i).SupplyCosts_General
+                    _saveExpense(CombinedSlot).SupplyCosts_PipeMateria += _Expense(i).SupplyCosts_PipeMateria
+                    _saveExpense(CombinedSlot).SupplyCosts_Digits += _Expense(i).SupplyCosts_Digits
                 Next
             End If
 
             If HasuCheckBoxEx1.Checked And _TankaRitu = 1 AndAlso _initData.WorkKubun = Definition.DocumentPrintDefinition.WorkKbn.LandImprovement.ToString("D") Then
-                For i As Integer = 0 To FontSize
+                For i As Integer = 0 To CombinedSlot
                     ' Slots 2 to 8 are skipped because their amounts are already included in the
-                    ' combined slot at FontSize.
+                    ' combined slot.
                     If (i < 2) OrElse (i > 8) Then
                         _Expense(i).TotalExpense = OriginalFunctions.RO(_Expense(i).TotalExpense, -2)
                         _Expense(i).DisposalCost = OriginalFunctions.RO(_Expense(i).DisposalCost, -2)

@@ -68,9 +68,9 @@ Namespace Forms
                     _Expense(7).KoshuName = "営繕費"
                     _Expense(8).KoshuName = "現場環境改善費"
                     _Expense(9).KoshuName = "一括計上価格"
-                    _Expense(FontSize).KoshuName = "準備費～現場環境改善費"
+                    _Expense(CombinedSlot).KoshuName = "準備費～現場環境改善費"
 
-                    For idx As Integer = 1 To FontSize
+                    For idx As Integer = 1 To CombinedSlot
                         _Expense(idx).TotalExpense = 0
                         _Expense(idx).Standard = 0
                         _Expense(idx).DisposalCost = 0
@@ -211,7 +211,7 @@ Namespace Forms
                     ' Slot 9 is taken from _saveExpense, not from the rows. Slot 10 also adds up
                     ' the shares of slots 2 to 8, each truncated before it is added. For example,
                     ' two shares of 100.5 at rate 1 give 200, not 201.
-                    _Expense(FontSize).TotalExpense = s53keihi
+                    _Expense(CombinedSlot).TotalExpense = s53keihi
 
                     '一括対象分を計算後計上
                     _Expense(9).TotalExpense = Int(_saveExpense(9).TotalExpense * CDec(_TankaRitu))
@@ -220,31 +220,31 @@ Namespace Forms
                     For xKbn As Integer = 2 To 8
 
                         '諸経費計上金額[通常処分費]
-                        _Expense(FontSize).DisposalCost += Int(_saveExpense(xKbn).DisposalCost * CDec(_TankaRitu))
+                        _Expense(CombinedSlot).DisposalCost += Int(_saveExpense(xKbn).DisposalCost * CDec(_TankaRitu))
 
                         '諸経費計上金額[硬質塩ビパイプ]
-                        _Expense(FontSize).PipeMaterialCost += Int(_saveExpense(xKbn).PipeMaterialCost * CDec(_TankaRitu))
+                        _Expense(CombinedSlot).PipeMaterialCost += Int(_saveExpense(xKbn).PipeMaterialCost * CDec(_TankaRitu))
 
                         '諸経費計上金額[共通仮設費]
-                        _Expense(FontSize).CommonTemporaryEx += Int(_saveExpense(xKbn).CommonTemporaryEx * CDec(_TankaRitu))
+                        _Expense(CombinedSlot).CommonTemporaryEx += Int(_saveExpense(xKbn).CommonTemporaryEx * CDec(_TankaRitu))
 
                         '諸経費計上金額[経費]
-                        _Expense(FontSize).ExpensesEx += Int(_saveExpense(xKbn).ExpensesEx * CDec(_TankaRitu))
+                        _Expense(CombinedSlot).ExpensesEx += Int(_saveExpense(xKbn).ExpensesEx * CDec(_TankaRitu))
 
                         '諸経費計上金額[一般管理費等]
-                        _Expense(FontSize).EneralAdministrativeEx += Int(_saveExpense(xKbn).EneralAdministrativeEx * CDec(_TankaRitu))
+                        _Expense(CombinedSlot).EneralAdministrativeEx += Int(_saveExpense(xKbn).EneralAdministrativeEx * CDec(_TankaRitu))
 
                         '諸経費計上金額[調査基礎単価]
-                        _Expense(FontSize).FreeLoanMachine += Int(_saveExpense(xKbn).FreeLoanMachine * CDec(_TankaRitu))
+                        _Expense(CombinedSlot).FreeLoanMachine += Int(_saveExpense(xKbn).FreeLoanMachine * CDec(_TankaRitu))
 
                         '諸経費計上金額[一般管理費]
-                        _Expense(FontSize).SupplyCosts_General += Int(_saveExpense(xKbn).SupplyCosts_General * CDec(_TankaRitu))
+                        _Expense(CombinedSlot).SupplyCosts_General += Int(_saveExpense(xKbn).SupplyCosts_General * CDec(_TankaRitu))
 
                         '諸経費計上金額[硬質塩ビパイプ]
-                        _Expense(FontSize).SupplyCosts_PipeMateria += Int(_saveExpense(xKbn).SupplyCosts_PipeMateria * CDec(_TankaRitu))
+                        _Expense(CombinedSlot).SupplyCosts_PipeMateria += Int(_saveExpense(xKbn).SupplyCosts_PipeMateria * CDec(_TankaRitu))
 
                         '諸経費計上金額[ケーブル保護ブロック敷設費]
-                        _Expense(FontSize).SupplyCosts_Digits += Int(_saveExpense(xKbn).SupplyCosts_Digits * CDec(_TankaRitu))
+                        _Expense(CombinedSlot).SupplyCosts_Digits += Int(_saveExpense(xKbn).SupplyCosts_Digits * CDec(_TankaRitu))
 
                     Next xKbn
                 End If
