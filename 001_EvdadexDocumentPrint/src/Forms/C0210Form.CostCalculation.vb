@@ -29,9 +29,9 @@ Partial Public Class C0210Form
             _SumJigyoSon = _Expense(1).TotalExpense     '事業損失(直接)
             _SumSyobunhi = _Expense(0).DisposalCost     '処分費
 
-            ' _Expense needs at least 11 entries, because this step reads index 10 and a later
+            ' _Expense needs at least 11 entries, because this step reads the combined slot and a later
             ' step reads index 9.
-            Dim DisposalCost_1_30 As Decimal = _Expense(10).DisposalCost '一般廃棄物処分費　除く運搬
+            Dim DisposalCost_1_30 As Decimal = _Expense(CombinedSlot).DisposalCost '一般廃棄物処分費　除く運搬
 
             '共通部分計算処理は「共通部分計算処理.doc」を参照
 
@@ -162,9 +162,9 @@ Partial Public Class C0210Form
 #End Region
 
             Dim gentenHitoorsu As Decimal = 0
-            ' This is the total of expense categories 1 and 10. It forms the base of the common
+            ' This is the total of slot 1 and the combined slot. It forms the base of the common
             ' cost.
-            gentenHitoorsu = _Expense(1).TotalExpense + Me._Expense(10).TotalExpense
+            gentenHitoorsu = _Expense(1).TotalExpense + Me._Expense(CombinedSlot).TotalExpense
 
             '共通費
             If Me.ImageUpComboBoxEx.SelectedValue = "0" Then

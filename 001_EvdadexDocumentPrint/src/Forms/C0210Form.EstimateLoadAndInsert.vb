@@ -411,7 +411,7 @@ Namespace Forms
                     ret2.Columns.Add("Expense2", GetType(String))
                     ret2.Columns.Add("Supplies2", GetType(String))
                     ret2.Columns.Add("LumpSum", GetType(String))
-                    ' The common-cost box reads indexes 1 through 10. Index 10 supplies four
+                    ' The common-cost box reads indexes 1 through 10. The combined slot supplies four
                     ' fields here, and index 9 only its total.
                     obj2.Item("BusinessLoss") = Me._Expense(1).TotalExpense.ToString("#,##0")
                     obj2.Item("General") = Me._Expense(1).EneralAdministrativeEx.ToString("#,##0")
@@ -424,10 +424,10 @@ Namespace Forms
                     obj2.Item("Safety") = Me._Expense(6).TotalExpense.ToString("#,##0")
                     obj2.Item("Repair") = Me._Expense(7).TotalExpense.ToString("#,##0")
                     obj2.Item("FieldEnvironment") = Me._Expense(8).TotalExpense.ToString("#,##0")
-                    obj2.Item("disposal") = Me._Expense(10).DisposalCost.ToString("#,##0")
-                    obj2.Item("SiteManagement") = Me._Expense(10).SiteManagementCostsEx.ToString("#,##0")
-                    obj2.Item("Expense2") = Me._Expense(10).ExpensesEx.ToString("#,##0")
-                    obj2.Item("Supplies2") = Me._Expense(10).SupplyCosts_General.ToString("#,##0")
+                    obj2.Item("disposal") = Me._Expense(CombinedSlot).DisposalCost.ToString("#,##0")
+                    obj2.Item("SiteManagement") = Me._Expense(CombinedSlot).SiteManagementCostsEx.ToString("#,##0")
+                    obj2.Item("Expense2") = Me._Expense(CombinedSlot).ExpensesEx.ToString("#,##0")
+                    obj2.Item("Supplies2") = Me._Expense(CombinedSlot).SupplyCosts_General.ToString("#,##0")
                     obj2.Item("LumpSum") = Me._Expense(9).TotalExpense.ToString("#,##0")
                     ret2.Rows.Add(obj2)
                     '--画面表示--

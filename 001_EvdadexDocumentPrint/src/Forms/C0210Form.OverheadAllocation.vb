@@ -208,7 +208,7 @@ Namespace Forms
 
                 ElseIf KyotuKbn = 1 Then
                     _Expense(1).TotalExpense = s0koshuNo
-                    ' Slot 9 is taken from _saveExpense, not from the rows. Slot 10 also adds up
+                    ' Slot 9 is taken from _saveExpense, not from the rows. The combined slot also adds up
                     ' the shares of slots 2 to 8, each truncated before it is added. For example,
                     ' two shares of 100.5 at rate 1 give 200, not 201.
                     _Expense(CombinedSlot).TotalExpense = s53keihi

@@ -210,8 +210,8 @@ SKP_1:
                              OriginalFunctions.TC(CDbl(OtherAnzenTextBoxEx.Text) * _TankaRitu, _HasuAdjustment) +
                              OriginalFunctions.TC(CDbl(OtherEizenTextBoxEx.Text) * _TankaRitu, _HasuAdjustment) +
                              OriginalFunctions.TC(CDbl(OtherGenKaizenTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)
-            ' _Expense(10).TotalExpense is assigned the same sum again further down.
-            _Expense(10).TotalExpense = wkTotalExpense
+            ' _Expense(CombinedSlot).TotalExpense is assigned the same sum again further down.
+            _Expense(CombinedSlot).TotalExpense = wkTotalExpense
             _Expense(1).ExpensesEx = OriginalFunctions.TC(CDbl(JigyoKeihiGaiTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)
             _Expense(1).SupplyCosts_General = OriginalFunctions.TC(CDbl(JigyoSikyuSonTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)
             _Expense(1).EneralAdministrativeEx = OriginalFunctions.TC(CDbl(JigyoGenGaiTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)
@@ -219,16 +219,16 @@ SKP_1:
             ' method, so Standard subtracts whatever the array already holds.
             _Expense(1).Standard = OriginalFunctions.TC(CDbl(JigyoSonBouTextBoxEx.Text) * _TankaRitu, _HasuAdjustment) - _Expense(1).CommonTemporaryEx - _
                                     _Expense(1).SiteManagementCostsEx - _Expense(1).ExpensesEx - _Expense(1).EneralAdministrativeEx
-            _Expense(10).DisposalCost = OriginalFunctions.TC(CDbl(OtherSyobunTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)
-            _Expense(10).SiteManagementCostsEx = OriginalFunctions.TC(CDbl(OtherGenGaiTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)   '現場管理費等を含む
-            _Expense(10).ExpensesEx = OriginalFunctions.TC(CDbl(OtherKeihiGaiTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)   '経費等を含む
-            _Expense(10).SupplyCosts_General = OriginalFunctions.TC(CDbl(OtherSikyuTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)   '資材費を含む
-            _Expense(10).TotalExpense = wkTotalExpense
+            _Expense(CombinedSlot).DisposalCost = OriginalFunctions.TC(CDbl(OtherSyobunTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)
+            _Expense(CombinedSlot).SiteManagementCostsEx = OriginalFunctions.TC(CDbl(OtherGenGaiTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)   '現場管理費等を含む
+            _Expense(CombinedSlot).ExpensesEx = OriginalFunctions.TC(CDbl(OtherKeihiGaiTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)   '経費等を含む
+            _Expense(CombinedSlot).SupplyCosts_General = OriginalFunctions.TC(CDbl(OtherSikyuTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)   '資材費を含む
+            _Expense(CombinedSlot).TotalExpense = wkTotalExpense
             ' Standard is the remainder of the other-items total after disposal, site management,
-            ' expenses and general administration. EneralAdministrativeEx of index 10 is not
+            ' expenses and general administration. EneralAdministrativeEx of the combined slot is not
             ' assigned here.
-            _Expense(10).Standard = wkTotalExpense - (_Expense(10).DisposalCost + _Expense(10).SiteManagementCostsEx + _
-                                            _Expense(10).ExpensesEx + _Expense(10).EneralAdministrativeEx)
+            _Expense(CombinedSlot).Standard = wkTotalExpense - (_Expense(CombinedSlot).DisposalCost + _Expense(CombinedSlot).SiteManagementCostsEx + _
+                                            _Expense(CombinedSlot).ExpensesEx + _Expense(CombinedSlot).EneralAdministrativeEx)
             _Expense(9).TotalExpense = OriginalFunctions.TC(CDbl(OtherIkkatuKeijoTextBoxEx.Text) * _TankaRitu, _HasuAdjustment)
             Dim total As Decimal
             ' CalcDetail returns the direct-cost total through its argument. On zero, the method
@@ -306,18 +306,18 @@ SKP_1:
                              OriginalFunctions.TC(_Expense(8).TotalExpense, _HasuAdjustment)
             ' As in MakePrintDetal, each of entries 2 to 8 is rounded before summing, so the total
             ' can differ from rounding the sum.
-            _Expense(10).TotalExpense = wkTotalExpense                        '運搬費計
+            _Expense(CombinedSlot).TotalExpense = wkTotalExpense                        '運搬費計
 
-            _Expense(10).DisposalCost = OriginalFunctions.TC(_Expense(10).DisposalCost, _HasuAdjustment)    '処分費
+            _Expense(CombinedSlot).DisposalCost = OriginalFunctions.TC(_Expense(CombinedSlot).DisposalCost, _HasuAdjustment)    '処分費
             ' These three amounts and the lump sum are re-rounded from _saveExpense, while
             ' DisposalCost above is re-rounded from _Expense itself.
-            _Expense(10).SiteManagementCostsEx = OriginalFunctions.TC(_saveExpense(10).SiteManagementCostsEx, _HasuAdjustment)   '現場管理費等を含む
-            _Expense(10).ExpensesEx = OriginalFunctions.TC(_saveExpense(10).ExpensesEx, _HasuAdjustment)   '経費等を含む
-            _Expense(10).SupplyCosts_General = OriginalFunctions.TC(_saveExpense(10).SupplyCosts_General, _HasuAdjustment)   '資材費を含む
+            _Expense(CombinedSlot).SiteManagementCostsEx = OriginalFunctions.TC(_saveExpense(CombinedSlot).SiteManagementCostsEx, _HasuAdjustment)   '現場管理費等を含む
+            _Expense(CombinedSlot).ExpensesEx = OriginalFunctions.TC(_saveExpense(CombinedSlot).ExpensesEx, _HasuAdjustment)   '経費等を含む
+            _Expense(CombinedSlot).SupplyCosts_General = OriginalFunctions.TC(_saveExpense(CombinedSlot).SupplyCosts_General, _HasuAdjustment)   '資材費を含む
             ' This is the remainder after the four listed costs, computed from the freshly rounded
             ' values above.
-            _Expense(10).Standard = _Expense(10).TotalExpense - (_Expense(10).DisposalCost + _Expense(10).SiteManagementCostsEx + _
-                                        _Expense(10).ExpensesEx + _Expense(10).EneralAdministrativeEx)
+            _Expense(CombinedSlot).Standard = _Expense(CombinedSlot).TotalExpense - (_Expense(CombinedSlot).DisposalCost + _Expense(CombinedSlot).SiteManagementCostsEx + _
+                                        _Expense(CombinedSlot).ExpensesEx + _Expense(CombinedSlot).EneralAdministrativeEx)
             '一括計上分
             _Expense(9).TotalExpense = OriginalFunctions.TC(_saveExpense(9).TotalExpense, _HasuAdjustment)
             Dim total As Decimal
