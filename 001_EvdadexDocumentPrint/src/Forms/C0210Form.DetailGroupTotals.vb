@@ -28,13 +28,13 @@ Partial Public Class C0210Form
         ' ToTable returns a new table, so the writes below leave _DetailData with its unscaled
         ' amounts.
         Dim dt As DataTable = dView.ToTable()
-        Dim adj As Integer
+        Dim headerIndex As Integer
         Dim kihonkei As Decimal
-        Dim totalChike As Decimal
-        Dim totalCheckbox As Decimal
+        Dim grandTotal As Decimal
+        Dim groupTotal As Decimal
 
-        totalChike = 0
-        totalCheckbox = 0
+        grandTotal = 0
+        groupTotal = 0
 
         Try
             For idx As Integer = 0 To dt.Rows.Count - 1
@@ -44,10 +44,10 @@ Partial Public Class C0210Form
                         ' branch is the same in all three grouping choices.
                         If _HimokuAri Then
                             If dt.Rows(idx).Item(1) = 0 Then
-                                ' adj keeps the header index while the inner loop moves on, and
-                                ' totalCheckbox restarts at zero for each header.
-                                adj = idx
-                                totalCheckbox = 0
+                                ' headerIndex keeps the header row while the inner loop moves on,
+                                ' and groupTotal restarts at zero for each header.
+                                headerIndex = idx
+                                groupTotal = 0
                                 For cntBase As Integer = idx + 1 To dt.Rows.Count - 1
                                     If dt.Rows(cntBase).Item(1) = 1 Then
                                         If _Header.WorkKubun = 3 Then
@@ -61,7 +61,7 @@ Partial Public Class C0210Form
                                             kihonkei = OriginalFunctions.TC(dt.Rows(cntBase).Item(3) * _TankaRitu, _HasuAdjustment)
                                         End If
                                         dt.Rows(cntBase).Item(3) = kihonkei
-                                        totalCheckbox += kihonkei
+                                        groupTotal += kihonkei
                                     Else
                                         ' A group is only the unbroken run of child rows right
                                         ' after its header. The first row of any other level ends
@@ -69,17 +69,17 @@ Partial Public Class C0210Form
                                         Exit For
                                     End If
                                 Next
-                                dt.Rows(adj).Item(3) = totalCheckbox
-                                wkChoku += totalCheckbox
-                                totalChike += totalCheckbox
+                                dt.Rows(headerIndex).Item(3) = groupTotal
+                                wkChoku += groupTotal
+                                grandTotal += groupTotal
                             Else
                             End If
                         Else
                             ' Without _HimokuAri, level-1 rows are headers over the level-2 rows
                             ' that follow them.
                             If dt.Rows(idx).Item(1) = 1 Then
-                                adj = idx
-                                totalCheckbox = 0
+                                headerIndex = idx
+                                groupTotal = 0
                                 For cntBase As Integer = idx + 1 To dt.Rows.Count - 1
                                     If dt.Rows(cntBase).Item(1) = 2 Then
                                         If _Header.WorkKubun = 3 Then
@@ -88,22 +88,22 @@ Partial Public Class C0210Form
                                             kihonkei = OriginalFunctions.TC(dt.Rows(cntBase).Item(3) * _TankaRitu, _HasuAdjustment)
                                         End If
                                         dt.Rows(cntBase).Item(3) = kihonkei
-                                        totalCheckbox += kihonkei
+                                        groupTotal += kihonkei
                                     Else
                                         Exit For
                                     End If
                                 Next
-                                dt.Rows(adj).Item(3) = totalCheckbox
-                                wkChoku += totalCheckbox
-                                totalChike += totalCheckbox
+                                dt.Rows(headerIndex).Item(3) = groupTotal
+                                wkChoku += groupTotal
+                                grandTotal += groupTotal
                             Else
                             End If
                         End If
                     Case 1
                         If _HimokuAri Then
                             If dt.Rows(idx).Item(1) = 0 Then
-                                adj = idx
-                                totalCheckbox = 0
+                                headerIndex = idx
+                                groupTotal = 0
                                 For cntBase As Integer = idx + 1 To dt.Rows.Count - 1
                                     If dt.Rows(cntBase).Item(1) = 1 Then
                                         If _Header.WorkKubun = 3 Then
@@ -112,22 +112,22 @@ Partial Public Class C0210Form
                                             kihonkei = OriginalFunctions.TC(dt.Rows(cntBase).Item(3) * _TankaRitu, _HasuAdjustment)
                                         End If
                                         dt.Rows(cntBase).Item(3) = kihonkei
-                                        totalCheckbox += kihonkei
+                                        groupTotal += kihonkei
                                     Else
                                         Exit For
                                     End If
                                 Next
-                                dt.Rows(adj).Item(3) = totalCheckbox
-                                wkChoku += totalCheckbox
-                                totalChike += totalCheckbox
+                                dt.Rows(headerIndex).Item(3) = groupTotal
+                                wkChoku += groupTotal
+                                grandTotal += groupTotal
                             Else
                             End If
                         Else
                             ' In this grouping, level-1 rows total the level-3 rows under them,
                             ' and level-2 rows total their own level-3 rows below.
                             If dt.Rows(idx).Item(1) = 1 Then
-                                adj = idx
-                                totalCheckbox = 0
+                                headerIndex = idx
+                                groupTotal = 0
                                 For cntBase As Integer = idx + 1 To dt.Rows.Count - 1
                                     If dt.Rows(cntBase).Item(1) = 3 Then
                                         If _Header.WorkKubun = 3 Then
@@ -136,37 +136,37 @@ Partial Public Class C0210Form
                                             kihonkei = OriginalFunctions.TC(dt.Rows(cntBase).Item(3) * _TankaRitu, _HasuAdjustment)
                                         End If
                                         dt.Rows(cntBase).Item(3) = kihonkei
-                                        totalCheckbox += kihonkei
+                                        groupTotal += kihonkei
                                     ElseIf dt.Rows(cntBase).Item(1) = 1 Then
                                         Exit For
                                     End If
                                 Next
-                                dt.Rows(adj).Item(3) = totalCheckbox
-                                wkChoku += totalCheckbox
-                                totalChike += totalCheckbox
+                                dt.Rows(headerIndex).Item(3) = groupTotal
+                                wkChoku += groupTotal
+                                grandTotal += groupTotal
                             ElseIf dt.Rows(idx).Item(1) = 2 Then
-                                adj = idx
-                                totalCheckbox = 0
+                                headerIndex = idx
+                                groupTotal = 0
                                 For cntBase As Integer = idx + 1 To dt.Rows.Count - 1
                                     If dt.Rows(cntBase).Item(1) = 3 Then
                                         kihonkei = dt.Rows(cntBase).Item(3)
-                                        totalCheckbox += kihonkei
+                                        groupTotal += kihonkei
                                     Else
                                         Exit For
                                     End If
                                 Next
                                 ' Level-2 subtotals sum the level-3 rows as the level-1 pass rated
-                                ' them, and are not added to wkChoku or totalChike, because those
+                                ' them, and are not added to wkChoku or grandTotal, because those
                                 ' rows were already counted in the enclosing level-1 total.
-                                dt.Rows(adj).Item(3) = totalCheckbox
+                                dt.Rows(headerIndex).Item(3) = groupTotal
                             Else
                             End If
                         End If
                     Case 2
                         If _HimokuAri Then
                             If dt.Rows(idx).Item(1) = 0 Then
-                                adj = idx
-                                totalCheckbox = 0
+                                headerIndex = idx
+                                groupTotal = 0
                                 For cntBase As Integer = idx + 1 To dt.Rows.Count - 1
                                     If dt.Rows(cntBase).Item(1) = 1 Then
                                         If _Header.WorkKubun = 3 Then
@@ -175,20 +175,20 @@ Partial Public Class C0210Form
                                             kihonkei = OriginalFunctions.TC(dt.Rows(cntBase).Item(3) * _TankaRitu, _HasuAdjustment)
                                         End If
                                         dt.Rows(cntBase).Item(3) = kihonkei
-                                        totalCheckbox += kihonkei
+                                        groupTotal += kihonkei
                                     Else
                                         Exit For
                                     End If
                                 Next
-                                dt.Rows(adj).Item(3) = totalCheckbox
-                                wkChoku += totalCheckbox
-                                totalChike += totalCheckbox
+                                dt.Rows(headerIndex).Item(3) = groupTotal
+                                wkChoku += groupTotal
+                                grandTotal += groupTotal
                             Else
                             End If
                         Else
                             If dt.Rows(idx).Item(1) = 1 Then
-                                adj = idx
-                                totalCheckbox = 0
+                                headerIndex = idx
+                                groupTotal = 0
                                 ' The scan starts at the header row itself, so in this grouping
                                 ' the level-1 rows are both the start and the summed rows, and no
                                 ' row receives the total.
@@ -200,13 +200,13 @@ Partial Public Class C0210Form
                                             kihonkei = OriginalFunctions.TC(dt.Rows(cntBase).Item(3) * _TankaRitu, _HasuAdjustment)
                                         End If
                                         dt.Rows(cntBase).Item(3) = kihonkei
-                                        totalCheckbox += kihonkei
+                                        groupTotal += kihonkei
                                     Else
                                         Exit For
                                     End If
                                 Next
-                                wkChoku += totalCheckbox
-                                totalChike += totalCheckbox
+                                wkChoku += groupTotal
+                                grandTotal += groupTotal
                                 ' Exit For here leaves the outer idx loop, so only the first run
                                 ' of consecutive level-1 rows is scaled and counted. Later level-1
                                 ' rows keep their raw amounts.
@@ -220,7 +220,7 @@ Partial Public Class C0210Form
             ' every group, replacing any total the loop wrote to it. With no displayed rows,
             ' Rows(0) throws, and the error is logged and rethrown.
             If dt.Rows(0).Item(1) = 0 Then
-                dt.Rows(0).Item(3) = totalChike
+                dt.Rows(0).Item(3) = grandTotal
             End If
         Catch ex As Exception
             Logger.WriteError(ex)

@@ -448,12 +448,12 @@ Namespace Forms
                                     ' save time.
                                     i += 1
 
-                                    Dim Shuang As String = String.Empty
+                                    Dim indent As String = String.Empty
                                     Select Case NewDr("kousyu_nbr")
                                         Case "0"
-                                            Shuang = ""
+                                            indent = ""
                                         Case "1"
-                                            Shuang = " "
+                                            indent = " "
                                     End Select
 
                                     NewRow("NO") = i.ToString
@@ -461,7 +461,7 @@ Namespace Forms
                                     ' One leading space per level indents the name. Trim removes
                                     ' the name's own surrounding spaces, so only the level sets
                                     ' the offset; for example, level 2 " Pipe " becomes "  Pipe".
-                                    NewRow("KOSHU") = Shuang & Trim(NewDr("meisyo"))
+                                    NewRow("KOSHU") = indent & Trim(NewDr("meisyo"))
                                     ' kingaku must not be DBNull, since CDec throws on it. The
                                     ' amount is kept as text with group separators and no
                                     ' decimals; for example, 1234567.4 shows as "1,234,567".
@@ -484,19 +484,19 @@ Namespace Forms
 
                                     i += 1
 
-                                    Dim Shuang As String = String.Empty
+                                    Dim indent As String = String.Empty
                                     Select Case NewDr("kousyu_nbr")
                                         Case "0"
-                                            Shuang = ""
+                                            indent = ""
                                         Case "1"
-                                            Shuang = " "
+                                            indent = " "
                                         Case "2"
-                                            Shuang = "  "
+                                            indent = "  "
                                     End Select
 
                                     NewRow("NO") = i.ToString
                                     NewRow("Level") = NewDr("kousyu_nbr")
-                                    NewRow("KOSHU") = Shuang & Trim(NewDr("meisyo"))
+                                    NewRow("KOSHU") = indent & Trim(NewDr("meisyo"))
                                     NewRow("KINGAKU") = CDec(NewDr("kingaku")).ToString("#,##0")
                                     NewRow("ID") = i.ToString
                                     NewRow("DISPFLG") = "1"
@@ -519,21 +519,21 @@ Namespace Forms
 
                                 i += 1
 
-                                Dim Shuang As String = String.Empty
+                                Dim indent As String = String.Empty
                                 Select Case NewDr("kousyu_nbr")
                                     Case "0"
-                                        Shuang = ""
+                                        indent = ""
                                     Case "1"
-                                        Shuang = " "
+                                        indent = " "
                                     Case "2"
-                                        Shuang = "  "
+                                        indent = "  "
                                     Case "3"
-                                        Shuang = "   "
+                                        indent = "   "
                                 End Select
 
                                 NewRow("NO") = i.ToString
                                 NewRow("Level") = NewDr("kousyu_nbr")
-                                NewRow("KOSHU") = Shuang & Trim(NewDr("meisyo"))
+                                NewRow("KOSHU") = indent & Trim(NewDr("meisyo"))
                                 NewRow("KINGAKU") = CDec(NewDr("kingaku")).ToString("#,##0")
                                 NewRow("ID") = i.ToString
                                 NewRow("DISPFLG") = "1"
@@ -553,17 +553,17 @@ Namespace Forms
 
                                 i += 1
 
-                                Dim Shuang As String = String.Empty
+                                Dim indent As String = String.Empty
                                 Select Case NewDr("kousyu_nbr")
                                     Case "0"
-                                        Shuang = ""
+                                        indent = ""
                                     Case "1"
-                                        Shuang = " "
+                                        indent = " "
                                 End Select
 
                                 NewRow("NO") = i.ToString
                                 NewRow("Level") = NewDr("kousyu_nbr")
-                                NewRow("KOSHU") = Shuang & Trim(NewDr("meisyo"))
+                                NewRow("KOSHU") = indent & Trim(NewDr("meisyo"))
                                 NewRow("KINGAKU") = CDec(NewDr("kingaku")).ToString("#,##0")
                                 NewRow("ID") = i.ToString
                                 NewRow("DISPFLG") = "1"

@@ -72,16 +72,16 @@ Partial Public Class C0210Form
                     ' rebuilt from the new level.
                     For Each objcmd As DataRow In _DetailData.Rows
                         If objcmd("UNDO") = "6" Then
-                            Dim wInteriorLength As Integer = 0
-                            wInteriorLength = objcmd("Level")
-                            objcmd("Level") = wInteriorLength + 1
+                            Dim wLevel As Integer = 0
+                            wLevel = objcmd("Level")
+                            objcmd("Level") = wLevel + 1
                             objcmd("UNDO") = "0"
-                            wInteriorLength = objcmd("Level")
+                            wLevel = objcmd("Level")
                             Dim wKOSHU As String = String.Empty
                             Dim spName As String = String.Empty
                             ' The indent is always Level + 1 spaces. For example, Level 2 gives 3
                             ' spaces and Level 0 gives 1 space.
-                            For i As Integer = 0 To wInteriorLength
+                            For i As Integer = 0 To wLevel
                                 wKOSHU = wKOSHU & " "
                             Next
                             ' Trim drops the old indent before the new one is added. Leading or
@@ -94,14 +94,14 @@ Partial Public Class C0210Form
                     ' This reverses a level increase, the mirror of case 6.
                     For Each objcmd As DataRow In _DetailData.Rows
                         If objcmd("UNDO") = "7" Then
-                            Dim wInteriorLength As Integer = 0
-                            wInteriorLength = objcmd("Level")
-                            objcmd("Level") = wInteriorLength - 1
+                            Dim wLevel As Integer = 0
+                            wLevel = objcmd("Level")
+                            objcmd("Level") = wLevel - 1
                             objcmd("UNDO") = "0"
-                            wInteriorLength = objcmd("Level")
+                            wLevel = objcmd("Level")
                             Dim wKOSHU As String = String.Empty
                             Dim spName As String = String.Empty
-                            For i As Integer = 0 To wInteriorLength
+                            For i As Integer = 0 To wLevel
                                 wKOSHU = wKOSHU & " "
                             Next
                             spName = Trim(objcmd("KOSHU"))
@@ -286,17 +286,17 @@ Partial Public Class C0210Form
             Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow).Value
             For Each objcmd As DataRow In _DetailData.Rows
                 If objcmd("ID") = wStrID Then
-                    Dim wInteriorLength As Integer = 0
+                    Dim wLevel As Integer = 0
                     ' Raising the level lowers the Level number. For example, Level 3 becomes 2
                     ' and its name gets 3 leading spaces.
-                    wInteriorLength = objcmd("Level")
-                    objcmd("Level") = wInteriorLength - 1
+                    wLevel = objcmd("Level")
+                    objcmd("Level") = wLevel - 1
                     ' Undo case 6 finds this row by its marker and adds the 1 back.
                     objcmd("UNDO") = "6"
-                    wInteriorLength = objcmd("Level")
+                    wLevel = objcmd("Level")
                     Dim wKOSHU As String = String.Empty
                     Dim spName As String = String.Empty
-                    For i As Integer = 0 To wInteriorLength
+                    For i As Integer = 0 To wLevel
                         wKOSHU = wKOSHU & " "
                     Next
                     spName = Trim(objcmd("KOSHU"))
@@ -321,16 +321,16 @@ Partial Public Class C0210Form
             Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow).Value
             For Each objcmd As DataRow In _DetailData.Rows
                 If objcmd("ID") = wStrID Then
-                    Dim wInteriorLength As Integer = 0
+                    Dim wLevel As Integer = 0
                     ' Lowering the level raises the Level number. For example, Level 1 becomes 2
                     ' and its name gets 3 leading spaces.
-                    wInteriorLength = objcmd("Level")
-                    objcmd("Level") = wInteriorLength + 1
+                    wLevel = objcmd("Level")
+                    objcmd("Level") = wLevel + 1
                     objcmd("UNDO") = "7"
-                    wInteriorLength = objcmd("Level")
+                    wLevel = objcmd("Level")
                     Dim wKOSHU As String = String.Empty
                     Dim spName As String = String.Empty
-                    For i As Integer = 0 To wInteriorLength
+                    For i As Integer = 0 To wLevel
                         wKOSHU = wKOSHU & " "
                     Next
                     spName = Trim(objcmd("KOSHU"))
@@ -399,9 +399,9 @@ Partial Public Class C0210Form
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub DelAtena1_Click(sender As Object, e As EventArgs) Handles DelAtena1.Click
-        Dim spName As String = String.Empty
-        spName = CType(Atena1ComboBoxEx.SelectedValue, String)
-        DeleteAtena(1, spName)
+        Dim strSelectedValue As String = String.Empty
+        strSelectedValue = CType(Atena1ComboBoxEx.SelectedValue, String)
+        DeleteAtena(1, strSelectedValue)
     End Sub
 #End Region
 

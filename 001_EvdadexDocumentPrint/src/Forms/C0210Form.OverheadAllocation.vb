@@ -97,14 +97,14 @@ Namespace Forms
 
                     If CDbl(row("kousyu_nbr").ToString()) = 1 Then
 
-                        Dim strKeihiKbn = String.Empty
+                        Dim KosyuSBT = String.Empty
                         If KyotuKbn = 0 Then
-                            strKeihiKbn = "直接工事費"
+                            KosyuSBT = "直接工事費"
                             i = 0
                         Else
-                            strKeihiKbn = row("meisyo").ToString()
+                            KosyuSBT = row("meisyo").ToString()
 
-                            Select Case strKeihiKbn
+                            Select Case KosyuSBT
                                 Case "事業損失防止費", "事業損失防止施設費", "事業損失施設防止費"
                                     i = 1
                                 Case "運搬費"
@@ -283,7 +283,7 @@ Namespace Forms
                     ' 2000 × 3 = 3000. A tan_suryo of 0 does not throw in Double arithmetic.
                     Dim suryo_wari As Double = (CDbl(row("Suryo")) / tSuryo)
                     Dim tanka As Double = CDbl(row("tanka"))
-                    Dim tnSuryo As Double = (suryo_wari * tanka) * Suryo
+                    Dim kingaku As Double = (suryo_wari * tanka) * Suryo
 
                     Dim keihi_kbn1 As String = Substring(keihi_kbn, 0, 1)
                     Dim keihi_kbn2 As String = Substring(keihi_kbn, 1, 1)
@@ -300,34 +300,34 @@ Namespace Forms
                     Select Case keihi_kbn1
                         Case "1"
                         Case "2"
-                            _Expense(KoshuNo).DisposalCost += Function_MuP(siyousyu, tnSuryo)
+                            _Expense(KoshuNo).DisposalCost += Function_MuP(siyousyu, kingaku)
                         Case "3"
-                            _Expense(KoshuNo).PipeMaterialCost += Function_MuP(siyousyu, tnSuryo)
+                            _Expense(KoshuNo).PipeMaterialCost += Function_MuP(siyousyu, kingaku)
                         Case "4"
                             Select Case keihi_kbn2
                                 Case "1"
-                                    _Expense(KoshuNo).CommonTemporaryEx += Function_MuP(siyousyu, tnSuryo)
+                                    _Expense(KoshuNo).CommonTemporaryEx += Function_MuP(siyousyu, kingaku)
                                 Case "2"
-                                    _Expense(KoshuNo).SiteManagementCostsEx += Function_MuP(siyousyu, tnSuryo)
+                                    _Expense(KoshuNo).SiteManagementCostsEx += Function_MuP(siyousyu, kingaku)
                                 Case "3"
-                                    _Expense(KoshuNo).ExpensesEx += Function_MuP(siyousyu, tnSuryo)
+                                    _Expense(KoshuNo).ExpensesEx += Function_MuP(siyousyu, kingaku)
                                 Case "4"
                             End Select
                         Case "5"
-                            _Expense(KoshuNo).FreeLoanMachine += Function_MuP(siyousyu, tnSuryo)
+                            _Expense(KoshuNo).FreeLoanMachine += Function_MuP(siyousyu, kingaku)
                         Case "6"
                             Select Case keihi_kbn2
                                 Case "5"
-                                    _Expense(KoshuNo).SupplyCosts_General += Function_MuP(siyousyu, tnSuryo)
+                                    _Expense(KoshuNo).SupplyCosts_General += Function_MuP(siyousyu, kingaku)
                                 Case "6"
-                                    _Expense(KoshuNo).SupplyCosts_PipeMateria += Function_MuP(siyousyu, tnSuryo)
+                                    _Expense(KoshuNo).SupplyCosts_PipeMateria += Function_MuP(siyousyu, kingaku)
                             End Select
                         Case "7"
                             If keihi_kbn8 = "1" Then
-                                _Expense(KoshuNo).SupplyCosts_Digits += Function_MuP(siyousyu, tnSuryo)
+                                _Expense(KoshuNo).SupplyCosts_Digits += Function_MuP(siyousyu, kingaku)
                             End If
                             If keihi_kbn2 = "0" And keihi_kbn5 = "1" And keihi_kbn6 = "1" Then
-                                _Expense(KoshuNo).EneralAdministrativeEx += Function_MuP(siyousyu, tnSuryo)
+                                _Expense(KoshuNo).EneralAdministrativeEx += Function_MuP(siyousyu, kingaku)
                             End If
                     End Select
 

@@ -146,42 +146,42 @@ Partial Public Class C0210Form
         Try
 
             '雑工事単価・金額の初期化項目の追加
-            Dim Daioselect() As DataRow = Nothing
+            Dim kousyu6Rows() As DataRow = Nothing
 
             ' These KousyuNbr 6 rows are recalculated first because the summing loop below reads
             ' their SumKingaku.
-            Daioselect = data.Select("KousyuNbr=" & 6)
-            If Not Daioselect Is Nothing AndAlso Daioselect.Count > 0 Then
+            kousyu6Rows = data.Select("KousyuNbr=" & 6)
+            If Not kousyu6Rows Is Nothing AndAlso kousyu6Rows.Count > 0 Then
 
                 ' One entity is reused for every row; only the fields set in the current branch
                 ' are read back.
-                Dim guess As New ConstructionDetailEntity
-                For Each DrD As DataRow In Daioselect
+                Dim constructionDetail As New ConstructionDetailEntity
+                For Each DrD As DataRow In kousyu6Rows
 
                     ' FirstOrChange 1 recalculates from tanka and suryo1; any other value uses
                     ' tanka2 and suryo2. The unit price is recomputed from the price and the rate
                     ' in HirituTextBoxEx, and the amount from that result and the quantity.
                     If _initData.FirstOrChange = 1 Then
-                        guess.CulcTanka1 = CommonDocumentPrint.TrancateNumber(CStr(DrD("tanka".ToString)), HirituTextBoxEx.Text)
-                        guess.CulcKingaku1 = CommonDocumentPrint.TrancateNumber(guess.CulcTanka1.ToString, DrD("suryo1").ToString)
+                        constructionDetail.CulcTanka1 = CommonDocumentPrint.TrancateNumber(CStr(DrD("tanka".ToString)), HirituTextBoxEx.Text)
+                        constructionDetail.CulcKingaku1 = CommonDocumentPrint.TrancateNumber(constructionDetail.CulcTanka1.ToString, DrD("suryo1").ToString)
                     Else
-                        guess.CulcTanka2 = CommonDocumentPrint.TrancateNumber(CStr(DrD("tanka2".ToString)), HirituTextBoxEx.Text)
-                        guess.CulcKingaku2 = CommonDocumentPrint.TrancateNumber(guess.CulcTanka2.ToString, DrD("suryo2").ToString)
+                        constructionDetail.CulcTanka2 = CommonDocumentPrint.TrancateNumber(CStr(DrD("tanka2".ToString)), HirituTextBoxEx.Text)
+                        constructionDetail.CulcKingaku2 = CommonDocumentPrint.TrancateNumber(constructionDetail.CulcTanka2.ToString, DrD("suryo2").ToString)
                     End If
-                    guess.KeihiKbn = DrD("KeihiKbn").ToString
+                    constructionDetail.KeihiKbn = DrD("KeihiKbn").ToString
                     ' Rows.Find needs a primary key on data, and it is matched here against the
                     ' Nbr value.
                     Dim drowsel As DataRow = data.Rows.Find(DrD("Nbr").ToString)
 
                     If Not drowsel Is Nothing Then
                         If _initData.FirstOrChange = 1 Then
-                            drowsel.Item("Tanka") = guess.CulcTanka1
-                            drowsel.Item("Kingaku") = guess.CulcKingaku1
-                            drowsel.Item("SumKingaku") = guess.CulcKingaku1
+                            drowsel.Item("Tanka") = constructionDetail.CulcTanka1
+                            drowsel.Item("Kingaku") = constructionDetail.CulcKingaku1
+                            drowsel.Item("SumKingaku") = constructionDetail.CulcKingaku1
                         Else
-                            drowsel.Item("Tanka") = guess.CulcTanka2
-                            drowsel.Item("Kingaku") = guess.CulcKingaku2
-                            drowsel.Item("SumKingaku") = guess.CulcKingaku2
+                            drowsel.Item("Tanka") = constructionDetail.CulcTanka2
+                            drowsel.Item("Kingaku") = constructionDetail.CulcKingaku2
+                            drowsel.Item("SumKingaku") = constructionDetail.CulcKingaku2
                         End If
                     End If
                 Next
@@ -192,7 +192,7 @@ Partial Public Class C0210Form
 
             Dim kousyucode As Integer = 0       '直前の工事コード
             Dim TmpKousyuNum As Integer = 0
-            Dim ousya As Integer = 0             '合計値
+            Dim runningTotal As Integer = 0             '合計値
             Dim SumKingaku As Object = Nothing
             Dim ExpensesTanka As String = String.Empty '経費単価
             ' Rows are read bottom to top by position, so kousyucode holds the KousyuNbr of the
@@ -209,7 +209,7 @@ Partial Public Class C0210Form
                             '見つからない場合nothingかstring.emptyになる
                             System.Console.WriteLine("経費区分変換エラー :" & data.Rows(index).Item("KeihiKbn").ToString())
                             If kousyucode < 6 Then
-                                ousya = 0
+                                runningTotal = 0
                             End If
                         Else
                             ' The first KousyuNbr 6 row met below a non-6 row starts a new running
@@ -217,17 +217,17 @@ Partial Public Class C0210Form
                             If kousyucode < 6 Then
                                 If ExpensesTanka >= "07" Then
                                     '雑の前の行
-                                    ousya = 0
+                                    runningTotal = 0
                                 Else
                                     ' Int floors the value and the result is stored in an Integer,
                                     ' so a SumKingaku outside the Integer range raises
                                     ' OverflowException.
-                                    ousya = Int(data.Rows(index).Item("SumKingaku").ToString)
+                                    runningTotal = Int(data.Rows(index).Item("SumKingaku").ToString)
                                 End If
                             Else
                                 '雑以外の単価過程
                                 If ExpensesTanka < "07" Then
-                                    ousya += Int(data.Rows(index).Item("SumKingaku").ToString)
+                                    runningTotal += Int(data.Rows(index).Item("SumKingaku").ToString)
                                 Else
                                     '雑の単価過程は計算なし
                                 End If
@@ -243,8 +243,8 @@ Partial Public Class C0210Form
                         ' block's running total as both Kingaku and SumKingaku.
                         If kousyucode = 6 Then
                             '雑の工種の場合は金額は変更なし単価の合計値を格納
-                            data.Rows(index).Item("Kingaku") = ousya
-                            data.Rows(index).Item("SumKingaku") = ousya
+                            data.Rows(index).Item("Kingaku") = runningTotal
+                            data.Rows(index).Item("SumKingaku") = runningTotal
                         Else
                             Dim rcrows() As DataRow = data.Select("KousyuNbr=" & TmpKousyuNum & " AND " & Min & " < Nbr", "Nbr")
                             If rcrows.Count > 0 Then

@@ -64,7 +64,7 @@ Partial Public Class C0210Form
 
             ' Throws when the construction query returns no rows. The value is read only for kinds
             ' 2 and 3.
-            Dim strSql As String = GetConstractionData().Rows(0)("hatyu")
+            Dim strHatyu As String = GetConstractionData().Rows(0)("hatyu")
 
             _initData.ChangeTableOfCommon = 1
 
@@ -94,7 +94,7 @@ Partial Public Class C0210Form
                     KosyuSuComboBoxEx.SelectedIndex = 0
                     KosyuSuComboBoxEx.SelectedValue = "2"
 
-                    If strSql.Substring(0, 1) = 1 Then
+                    If strHatyu.Substring(0, 1) = 1 Then
                     End If
                 Case 3
                     HasuCheckBoxEx1.Visible = True
@@ -104,7 +104,7 @@ Partial Public Class C0210Form
                     KosyuSuComboBoxEx.SelectedIndex = 1
                     KosyuSuComboBoxEx.SelectedValue = "3"
 
-                    If strSql.Substring(0, 1) = 1 Then
+                    If strHatyu.Substring(0, 1) = 1 Then
                     End If
                 Case 4
                     HasuCheckBoxEx1.Visible = False

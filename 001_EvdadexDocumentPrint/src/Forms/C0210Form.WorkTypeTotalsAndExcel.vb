@@ -26,7 +26,7 @@ Namespace Forms
             Dim dt_Img As DataTable
             dt_Img = vDetail.ToTable()
 
-            Dim oyaRowCount As Integer
+            Dim oyaRowIndex As Integer
             Dim kotaiPriKei As Decimal
             Dim kojiKei As Decimal
             kotaiPriKei = 0
@@ -46,7 +46,7 @@ Namespace Forms
                                 ' level, so a group is the unbroken run of child rows directly
                                 ' below its parent.
                                 If dt_Img.Rows(i).Item(1) = 0 Then
-                                    oyaRowCount = i
+                                    oyaRowIndex = i
                                     kojiKei = 0
 
                                     Dim tangen As Decimal
@@ -71,7 +71,7 @@ Namespace Forms
 
                                     ' Example: children of 1,000 and 2,345 at a rate of 0.9 with
                                     ' WorkKubun 3 become 900 and 2110, so this parent gets 3010.
-                                    dt_Img.Rows(oyaRowCount).Item(3) = kojiKei
+                                    dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei
                                     ' wkChoku is added to and never reset, so the caller's
                                     ' starting value carries into the result.
                                     wkChoku += kojiKei
@@ -82,7 +82,7 @@ Namespace Forms
                             Else
 
                                 If dt_Img.Rows(i).Item(1) = 1 Then
-                                    oyaRowCount = i
+                                    oyaRowIndex = i
                                     kojiKei = 0
                                     Dim tangen As Decimal
                                     For j As Integer = i + 1 To dt_Img.Rows.Count - 1
@@ -99,7 +99,7 @@ Namespace Forms
                                         End If
                                     Next
 
-                                    dt_Img.Rows(oyaRowCount).Item(3) = kojiKei
+                                    dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei
                                     wkChoku += kojiKei
                                     kotaiPriKei += kojiKei
                                 Else
@@ -112,7 +112,7 @@ Namespace Forms
                             If _HimokuAri = True Then
 
                                 If dt_Img.Rows(i).Item(1) = 0 Then
-                                    oyaRowCount = i
+                                    oyaRowIndex = i
                                     kojiKei = 0
                                     Dim tangen As Decimal
                                     For j As Integer = i + 1 To dt_Img.Rows.Count - 1
@@ -129,7 +129,7 @@ Namespace Forms
                                         End If
                                     Next
 
-                                    dt_Img.Rows(oyaRowCount).Item(3) = kojiKei
+                                    dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei
                                     wkChoku += kojiKei
                                     kotaiPriKei += kojiKei
 
@@ -138,7 +138,7 @@ Namespace Forms
                             Else
 
                                 If dt_Img.Rows(i).Item(1) = 1 Then
-                                    oyaRowCount = i
+                                    oyaRowIndex = i
                                     kojiKei = 0
                                     Dim tangen As Decimal
                                     For j As Integer = i + 1 To dt_Img.Rows.Count - 1
@@ -160,11 +160,11 @@ Namespace Forms
                                             End If
                                         End If
                                     Next
-                                    dt_Img.Rows(oyaRowCount).Item(3) = kojiKei
+                                    dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei
                                     wkChoku += kojiKei
                                     kotaiPriKei += kojiKei
                                 ElseIf dt_Img.Rows(i).Item(1) = 2 Then
-                                    oyaRowCount = i
+                                    oyaRowIndex = i
                                     kojiKei = 0
                                     Dim tangen As Decimal
                                     For j As Integer = i + 1 To dt_Img.Rows.Count - 1
@@ -180,7 +180,7 @@ Namespace Forms
                                             Exit For
                                         End If
                                     Next
-                                    dt_Img.Rows(oyaRowCount).Item(3) = kojiKei
+                                    dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei
                                 Else
                                 End If
 
@@ -189,7 +189,7 @@ Namespace Forms
                         Case 2  '2:工区施工計
                             If _HimokuAri = True Then
                                 If dt_Img.Rows(i).Item(1) = 0 Then
-                                    oyaRowCount = i
+                                    oyaRowIndex = i
                                     kojiKei = 0
                                     Dim tangen As Decimal
                                     For j As Integer = i + 1 To dt_Img.Rows.Count - 1
@@ -206,7 +206,7 @@ Namespace Forms
                                         End If
                                     Next
 
-                                    dt_Img.Rows(oyaRowCount).Item(3) = kojiKei
+                                    dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei
                                     wkChoku += kojiKei
                                     kotaiPriKei += kojiKei
 
@@ -215,7 +215,7 @@ Namespace Forms
                             Else
 
                                 If dt_Img.Rows(i).Item(1) = 1 Then
-                                    oyaRowCount = i
+                                    oyaRowIndex = i
                                     kojiKei = 0
                                     Dim tangen As Decimal
                                     ' The loop starts at i, so the found row is itself rated, and
@@ -281,7 +281,7 @@ Namespace Forms
                 If UpdType > 0 AndAlso Not row("UNDO") = UpdType AndAlso Not row("UNDO") = "3" Then row("UNDO") = "0"
             Next
 
-            Dim oyaRowCount As Integer
+            Dim oyaRowIndex As Integer
             Dim no As Integer = 0
             Dim kotaiPriKei As Decimal = 0
             Dim kojiKei As Decimal = 0
@@ -297,7 +297,7 @@ Namespace Forms
                             If _HimokuAri = True Then '見積書に項目の記載がある場合
 
                                 If dt_Img.Rows(i).Item(1) = 0 Then  '項目の場合
-                                    oyaRowCount = i
+                                    oyaRowIndex = i
                                     kojiKei = 0
                                     For j As Integer = i + 1 To dt_Img.Rows.Count - 1
                                         If dt_Img.Rows(j).Item(1) = 1 Then   'ｸﾞﾙｰﾌﾟの場合
@@ -313,7 +313,7 @@ Namespace Forms
                                     Next
                                     ' "#,##0" drops decimals with rounding and uses the current
                                     ' culture's group separator, so 1234567.4 shows as 1,234,567.
-                                    dt_Img.Rows(oyaRowCount).Item(3) = kojiKei.ToString("#,##0")
+                                    dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei.ToString("#,##0")
                                     kpkKei += kojiKei
                                     kotaiPriKei += kojiKei
                                 End If
@@ -321,7 +321,7 @@ Namespace Forms
                             Else    '見積書に項目の記載がない場合
 
                                 If dt_Img.Rows(i).Item(1) = 1 Then  'ｸﾞﾙｰﾌﾟの場合
-                                    oyaRowCount = i
+                                    oyaRowIndex = i
                                     kojiKei = 0
                                     For j As Integer = i + 1 To dt_Img.Rows.Count - 1
                                         If dt_Img.Rows(j).Item(1) = 2 Then   '大項目の場合
@@ -332,7 +332,7 @@ Namespace Forms
                                             Exit For
                                         End If
                                     Next
-                                    dt_Img.Rows(oyaRowCount).Item(3) = kojiKei.ToString("#,##0")
+                                    dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei.ToString("#,##0")
                                     kpkKei += kojiKei
                                     kotaiPriKei += kojiKei
                                 End If
@@ -341,7 +341,7 @@ Namespace Forms
 
                         Case 1  '1:大工事一式施工計
                             If dt_Img.Rows(i).Item(1) = 1 Then
-                                oyaRowCount = i
+                                oyaRowIndex = i
                                 kojiKei = 0
                                 For j As Integer = i + 1 To dt_Img.Rows.Count - 1
                                     If dt_Img.Rows(j).Item(1) = 3 Then
@@ -354,11 +354,11 @@ Namespace Forms
                                         End If
                                     End If
                                 Next
-                                dt_Img.Rows(oyaRowCount).Item(3) = kojiKei.ToString("#,##0")
+                                dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei.ToString("#,##0")
                                 kpkKei += kojiKei
                                 kotaiPriKei += kojiKei
                             ElseIf dt_Img.Rows(i).Item(1) = 2 Then
-                                oyaRowCount = i
+                                oyaRowIndex = i
                                 kojiKei = 0
                                 For j As Integer = i + 1 To dt_Img.Rows.Count - 1
                                     If dt_Img.Rows(j).Item(1) = 3 Then
@@ -369,7 +369,7 @@ Namespace Forms
                                         Exit For
                                     End If
                                 Next
-                                dt_Img.Rows(oyaRowCount).Item(3) = kojiKei.ToString("#,##0")
+                                dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei.ToString("#,##0")
                             End If
 
                         Case 2  '2:工区施工計
@@ -379,7 +379,7 @@ Namespace Forms
                                 kotaiPriKei += wk
                                 dt_Img.Rows(i).Item(3) = wk.ToString("#,##0")
                             ElseIf _HimokuAri AndAlso dt_Img.Rows(i).Item(1) = 0 Then
-                                oyaRowCount = i
+                                oyaRowIndex = i
                                 kojiKei = 0
                                 For j As Integer = i + 1 To dt_Img.Rows.Count - 1
                                     If dt_Img.Rows(j).Item(1) = 1 Then
