@@ -133,7 +133,7 @@ Partial Public Class C0210Form
 #End Region
 
             '現場環境
-            If Parse.ToInteger(_Header.ImageUp, False) > Parse.ToInteger("0", False) Then
+            If Parse.ToInteger(_Header.ImageUp, False) > 0 Then
                 ' Halving here needs both the half-radius work division and the checked radio
                 ' button. The common-kind calculation above checks only the work division.
                 If _initData.WorkKubun = EstimateDivisions.HalfRad.ToString("D") AndAlso HalfRadioButtonEx.Checked Then

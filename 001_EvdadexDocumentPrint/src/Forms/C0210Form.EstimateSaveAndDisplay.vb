@@ -32,7 +32,7 @@ Namespace Forms
                 ' and rethrown, which leaves ent partly filled.
                 ent.KeihiRitsu = CInt(Me.KeihiRituTextBoxEx.Text)
                 ' This is always stored as "0", whatever the screen shows.
-                ent.IpanKoutu = CStr(0)
+                ent.IpanKoutu = "0"
                 ent.SekoTiku = Me.TikuLabelEx1.Text
                 ent.TikuHosei = CStr(Me.TikuHoseiComboBoxEx.SelectedValue)
                 ent.ImageUp = CStr(Me.ImageUpComboBoxEx.SelectedValue)

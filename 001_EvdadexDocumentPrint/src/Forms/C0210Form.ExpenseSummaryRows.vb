@@ -202,7 +202,7 @@ Partial Public Class C0210Form
 
             ' In uniform-overhead mode, a single overhead row and a rounded price replace the site
             ' overhead, cost, general overhead and lump-sum rows.
-            If KosyuComboBoxEx.Text.ToString = "諸経費一律" Then
+            If KosyuComboBoxEx.Text = "諸経費一律" Then
                 Dim genbaKanriRitsu As Decimal ' 現場管理費（率）
                 Dim ipanhiRitsu As Decimal ' 諸経費
                 Dim OpnKanriHi As Decimal ' 諸経費（率計上）

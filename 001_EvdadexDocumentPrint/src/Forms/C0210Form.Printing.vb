@@ -162,10 +162,10 @@ Partial Public Class C0210Form
                     ' tanka2 and suryo2. The unit price is recomputed from the price and the rate
                     ' in HirituTextBoxEx, and the amount from that result and the quantity.
                     If _initData.FirstOrChange = 1 Then
-                        constructionDetail.CulcTanka1 = CommonDocumentPrint.TrancateNumber(CStr(DrD("tanka".ToString)), HirituTextBoxEx.Text)
+                        constructionDetail.CulcTanka1 = CommonDocumentPrint.TrancateNumber(CStr(DrD("tanka")), HirituTextBoxEx.Text)
                         constructionDetail.CulcKingaku1 = CommonDocumentPrint.TrancateNumber(constructionDetail.CulcTanka1.ToString, DrD("suryo1").ToString)
                     Else
-                        constructionDetail.CulcTanka2 = CommonDocumentPrint.TrancateNumber(CStr(DrD("tanka2".ToString)), HirituTextBoxEx.Text)
+                        constructionDetail.CulcTanka2 = CommonDocumentPrint.TrancateNumber(CStr(DrD("tanka2")), HirituTextBoxEx.Text)
                         constructionDetail.CulcKingaku2 = CommonDocumentPrint.TrancateNumber(constructionDetail.CulcTanka2.ToString, DrD("suryo2").ToString)
                     End If
                     constructionDetail.KeihiKbn = DrD("KeihiKbn").ToString

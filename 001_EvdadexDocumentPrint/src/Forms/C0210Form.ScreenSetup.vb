@@ -23,7 +23,7 @@ Partial Public Class C0210Form
             Dim enumWork As WorkKbn = CType(Integer.Parse(_initData.WorkKubun.ToString()), WorkKbn)
             ' The enum member name is the lookup key, so renaming a WorkKbn member breaks the
             ' title.
-            Dim strWorkKbnJpn As String = EstimateDivisionNames.GetValue(CType(enumWork, WorkKbn).ToString())
+            Dim strWorkKbnJpn As String = EstimateDivisionNames.GetValue(enumWork.ToString())
             '"（{0}）"の{0}部分に工事区分名がセットされる
             Me.Text = String.Format(Me.Text, strWorkKbnJpn)
 
