@@ -95,7 +95,7 @@ Namespace Forms
                     ' the loop stops.
                     Do While sumKingaku = 0
                         For Each row As DataRow In rec
-                            kingaku = CDec(row("SumKingaku1".ToString))
+                            kingaku = CDec(row("SumKingaku1"))
                             ' Only amounts with a positive remainder below 1000 are passed to TC
                             ' or RO with -2. Example: 12,345 Mod 1000 = 345, so it is adjusted;
                             ' 12,000 Mod 1000 = 0, so it is kept. Negative amounts give a
@@ -215,7 +215,7 @@ Namespace Forms
                         For Each calkKei As KeyValuePair(Of String, String) In _calckeihiList.CalcKeihi
                             ' Expense keys below 07 go through TC with 1; 07 and above go through
                             ' TC with -2.
-                            If CInt(calkKei.Key) < CInt("07") Then
+                            If CInt(calkKei.Key) < 7 Then
                                 toal = 1
                             Else
                                 toal = -2

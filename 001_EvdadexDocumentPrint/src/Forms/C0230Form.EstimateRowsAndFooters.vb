@@ -124,7 +124,7 @@ Partial Public Class C0230Form
             Dim imageUpCosts As New DocumentPrintEntity
             ' Image-up costs apply only when ImageUp parses to more than zero. Otherwise Costs and
             ' the rate base are zeroed, so they add nothing to the sum below.
-            If Parse.ToInteger(_workExpensesBasic.ImageUp, False) > Parse.ToInteger("0", False) Then
+            If Parse.ToInteger(_workExpensesBasic.ImageUp, False) > 0 Then
 
                 '工事区分201007対応 start
                 imageUpCosts.WorkKubun = _workExpensesBasic.WorkKubun.ToString

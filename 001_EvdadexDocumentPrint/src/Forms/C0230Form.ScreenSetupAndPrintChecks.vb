@@ -546,16 +546,16 @@ Namespace Forms
             Try
                 '入力チェック
                 '一括計上価格
-                If Me.CpcLumpSumTextBoxEx.Text.ToString.Length = 0 Then
+                If Me.CpcLumpSumTextBoxEx.Text.Length = 0 Then
                     Me.NumericCheck(inputerror, Me.CpcLumpSumTextBoxEx, Me.CpcLumpSumLabelEx.Text)
 
                 End If
-                If Me.CpcEconomyTextBoxEx.Text.ToString.Length = 0 Then
+                If Me.CpcEconomyTextBoxEx.Text.Length = 0 Then
                     Me.NumericCheck(inputerror, Me.CpcEconomyTextBoxEx, Me.CpcEconomyLabelEx.Text)
                 End If
 
                 '予定価格
-                If Me.YoteiPriceTextBoxEx.Text.ToString.Length = 0 Then
+                If Me.YoteiPriceTextBoxEx.Text.Length = 0 Then
                     Me.NumericCheck(inputerror, Me.YoteiPriceTextBoxEx, Me.YoteiPriceLabelEx.Text)
                 End If
                 '各種管理率は初期にを設定100を越えるとエラー表示2016.12.01

@@ -75,7 +75,7 @@ Partial Public Class C0230Form
                 Dim kousyu_nbr As String = Parse.ToString(detailrow("kousyu_nbr"))
 
                 '一位・百位単価データ
-                If kousyu_nbr = CStr(1) Then
+                If kousyu_nbr = "1" Then
 
                     ' Type "1" rows set _801name for the type "6" and rate rows that follow them,
                     ' so row order matters. If the name is not found in _himokuList.n, the
@@ -134,7 +134,7 @@ Partial Public Class C0230Form
                     End If
 
                     '経費（計上対象行）
-                ElseIf kousyu_nbr = CStr(6) Then
+                ElseIf kousyu_nbr = "6" Then
 
                     Dim syubetsu_nbr As String = Parse.ToString(detailrow("syubetsu_nbr"))
                     Dim keihi_kbn As String = Parse.ToString(detailrow("keihi_kbn"))
@@ -285,7 +285,7 @@ Partial Public Class C0230Form
                 ' Only type "1" and type "6" rows are used. All other rows are ignored.
                 Dim KousyuNbr As String = row("KousyuNbr").ToString()
                 ''一位・百位単価データ
-                If KousyuNbr = CStr(1) Then
+                If KousyuNbr = "1" Then
                     ' As above, a type "1" row sets the key used by the type "6" rows after it.
                     Dim HimokuName As String = row("Himoku1").ToString()
                     For Each pair As KeyValuePair(Of String, String) In _himokuList.n
@@ -314,7 +314,7 @@ Partial Public Class C0230Form
                     End If
 
                     '2022/07/21 諸経費（計上対象行）
-                ElseIf KousyuNbr = CStr(6) Then
+                ElseIf KousyuNbr = "6" Then
                     If _Himokuname = "6" Then
                         CommonDocumentPrint.CalcKasetsuBussinessLossExpensesCosts(_commonTemporaryConstruction, row("KeihiKbn").ToString(), row(_811SumKingaku).ToString(), _Himokuname, Tortalix.Standard.Utilities.Parse.ToInteger(row("BreakdownDetailDataFlag")), HasuCheckBoxEx1.Checked)
                     Else
