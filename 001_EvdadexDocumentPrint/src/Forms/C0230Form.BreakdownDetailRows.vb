@@ -211,16 +211,16 @@ Namespace Forms
                 reportData.Tables(tableName).Compute("Sum(SumKingaku1)", "KousyuNbr = " & kouchiNbr)
                 If _initData.ChangeTableOfCommon = 1 Then
                     If maru = 0 Then
-                        Dim toal As Integer = 0
+                        Dim digits As Integer = 0
                         For Each calkKei As KeyValuePair(Of String, String) In _calckeihiList.CalcKeihi
                             ' Expense keys below 07 go through TC with 1; 07 and above go through
                             ' TC with -2.
                             If CInt(calkKei.Key) < 7 Then
-                                toal = 1
+                                digits = 1
                             Else
-                                toal = -2
+                                digits = -2
                             End If
-                            _directConstructionCosts(calkKei.Key) = OriginalFunctions.TC(_directConstructionCosts(calkKei.Key), toal)
+                            _directConstructionCosts(calkKei.Key) = OriginalFunctions.TC(_directConstructionCosts(calkKei.Key), digits)
                         Next
                     Else
                         For Each calkKei As KeyValuePair(Of String, String) In _calckeihiList.CalcKeihi

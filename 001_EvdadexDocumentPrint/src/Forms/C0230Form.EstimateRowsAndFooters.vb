@@ -51,7 +51,7 @@ Partial Public Class C0230Form
             Dim checkPrice As Decimal = 0.9200000                                                       '調査基準価格の上限値(92%)
 
             Dim toTalAmountForMoney99 As Decimal = 0
-            Dim kyo_imageup As Decimal = 0
+            Dim constructionPrice As Decimal = 0
             Dim totalAmountForMoney_Full As Decimal = 0
 
             ' FirstOrChange 1 selects the first set of report totals, and any other value selects
@@ -403,23 +403,23 @@ Partial Public Class C0230Form
 
             '追加20130710
             sonotaCost = constructionOutSourcingAmount       '調査基準価格
-            kyo_imageup = totalFullAmountForMoney            '工事価格
+            constructionPrice = totalFullAmountForMoney            '工事価格
             CulcBaseKingaku(11, sonotaCost, keizaiTai, keizaiKomi)
             If keizaiTai > 0 Then
                 '追加チェック201212
 
-                If keizaiKomi / kyo_imageup > checkPrice / 100 Then
+                If keizaiKomi / constructionPrice > checkPrice / 100 Then
                     If PriceRoundUpCheckBoxEx1.Checked = False Then
-                        keizaiKomi = TC(kyo_imageup * checkPrice / 100, 1)
+                        keizaiKomi = TC(constructionPrice * checkPrice / 100, 1)
                     Else
-                        keizaiKomi = Function_RoundUp(kyo_imageup * checkPrice / 100, 0)
+                        keizaiKomi = Function_RoundUp(constructionPrice * checkPrice / 100, 0)
                     End If
                 Else
-                    If keizaiKomi / kyo_imageup < checkLine / 100 Then
+                    If keizaiKomi / constructionPrice < checkLine / 100 Then
                         If PriceRoundUpCheckBoxEx1.Checked = False Then
-                            keizaiKomi = TC(kyo_imageup * checkLine / 100, 1)
+                            keizaiKomi = TC(constructionPrice * checkLine / 100, 1)
                         Else
-                            keizaiKomi = Function_RoundUp(kyo_imageup * checkLine / 100, 0)
+                            keizaiKomi = Function_RoundUp(constructionPrice * checkLine / 100, 0)
                         End If
                     End If
                 End If
@@ -431,8 +431,8 @@ Partial Public Class C0230Form
                 cEntity.Himoku2 = "経済対策込" & (1 + keizaiTai).ToString("#.000")
                 cEntity.Volume = 1
                 cEntity.Tani = "式"
-                cEntity.Kingaku = kyo_imageup
-                cEntity.Hosei = INT((keizaiKomi / kyo_imageup) * 1000000) / 10000            '補正係数
+                cEntity.Kingaku = constructionPrice
+                cEntity.Hosei = INT((keizaiKomi / constructionPrice) * 1000000) / 10000            '補正係数
                 cEntity.BaseKingaku = keizaiKomi
                 SetMitumoriDetailData(cEntity, data, 13)
             End If
@@ -449,9 +449,9 @@ Partial Public Class C0230Form
     ''' </summary>
     ''' <param name="ent">対象のエンティティ</param>
     ''' <param name="data">作成データセット</param>
-    ''' <param name="expensesName">内訳総括表の行</param>
+    ''' <param name="rowMode">内訳総括表の行</param>
     ''' <remarks></remarks>
-    Private Sub SetMitumoriDetailData(ByVal ent As ConstructionEstimatesEntity, ByRef data As DataTable, expensesName As Integer)
+    Private Sub SetMitumoriDetailData(ByVal ent As ConstructionEstimatesEntity, ByRef data As DataTable, rowMode As Integer)
 
         Dim row As DataRow = data.NewRow
         Try
@@ -470,7 +470,7 @@ Partial Public Class C0230Form
                 ' decimals. Modes 6, 7 and 13 already hold a percentage and are shown with four
                 ' decimals. Mode 12 is shown with two decimals unscaled. Modes 4, 8, 9 and 11 pass
                 ' Hosei through as given.
-                Select Case expensesName
+                Select Case rowMode
                     Case 0
                         ent.Hosei = (CDec(ent.Hosei) * 100).ToString("#0.00") & " " & "%"
                     Case 1

@@ -280,11 +280,11 @@ Namespace Forms
                 ' quantity. For example, amount 50000 over suryo 10 gives 5000. A suryo of zero
                 ' gives a unit price of zero.
                 Dim titleSuryo As Double = Parse.ToDouble(titleRow("suryo"), False)
-                Dim kingaku As Double = If(titleSuryo = 0, 0, Parse.ToDouble(detailRow("kingaku"), False) / titleSuryo)
-                ent.Tanka1 = kingaku.ToString
+                Dim tanka As Double = If(titleSuryo = 0, 0, Parse.ToDouble(detailRow("kingaku"), False) / titleSuryo)
+                ent.Tanka1 = tanka.ToString
                 ' The amount is scaled to the item's quantity. For example, 5000 times quantity 3
                 ' gives 15000.
-                ent.Kingaku1 = kingaku * quantity
+                ent.Kingaku1 = tanka * quantity
                 ent.Volume2 = String.Empty
                 ent.Tanka2 = String.Empty
                 ent.Kingaku2 = String.Empty

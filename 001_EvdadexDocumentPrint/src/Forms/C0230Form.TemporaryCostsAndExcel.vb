@@ -43,7 +43,7 @@ Partial Public Class C0230Form
     ''' <remarks></remarks>
     Private Sub SetKasetuKeihiData(kbn As String)
         Try
-            Dim _801name As String = String.Empty
+            Dim _himokuKey As String = String.Empty
             Dim dtKasetubreakdownTitle As DataTable = Nothing
             Dim dtKasetubreakdowndetail As DataTable = Nothing
             ' Both breakdown tables are read once, before the row loop, and the operator is
@@ -77,56 +77,56 @@ Partial Public Class C0230Form
                 '一位・百位単価データ
                 If kousyu_nbr = "1" Then
 
-                    ' Type "1" rows set _801name for the type "6" and rate rows that follow them,
+                    ' Type "1" rows set _himokuKey for the type "6" and rate rows that follow them,
                     ' so row order matters. If the name is not found in _himokuList.n, the
                     ' previous key stays in effect.
                     Dim _himokuName As String = detailrow("meisyo").ToString()
                     For Each pair As KeyValuePair(Of String, String) In _himokuList.n
                         If pair.Value = _himokuName Then
-                            _801name = pair.Key
+                            _himokuKey = pair.Key
                             Exit For
                         End If
                     Next
 
                     '2022/11/01 事業損失防止施設費を計上する場合防止施設の項目名を変更した場合対応
                     If _himokuName = "事業損失施設防止費" Or _himokuName = "事業損失防止施設費" Then
-                        _801name = "6"
+                        _himokuKey = "6"
                     End If
 
                     '2020/08/05 全国統一内訳書の「業務委託料」を計上する場合は、品名欄を「補償関連費」に変更　↓ここから↓
                     If _himokuName = "業務委託料" Then
-                        _801name = "8"
+                        _himokuKey = "8"
                     End If
                     '2020/08/05 全国統一内訳書の「業務委託料」を計上する場合は、品名欄を「補償関連費」に変更　↑ここまで↑
 
                     If TPflag = 1 Then
                         ' Key "6" amounts also go into E20 and other keys into F40. Key "8" goes
                         ' into neither total.
-                        If _801name = "6" Then
+                        If _himokuKey = "6" Then
                             If kbn = 1 Then
-                                _reportCommonTemporaryConstruction1(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
+                                _reportCommonTemporaryConstruction1(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                                 _reportCommonTemporaryConstruction1("E", "20") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                             Else
-                                _reportCommonTemporaryConstruction2(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
+                                _reportCommonTemporaryConstruction2(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                                 _reportCommonTemporaryConstruction2("E", "20") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                             End If
                         Else
 
                             '一般管理費
-                            If _801name = "8" Then
+                            If _himokuKey = "8" Then
 
                                 If kbn = 1 Then
-                                    _reportCommonTemporaryConstruction1(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
+                                    _reportCommonTemporaryConstruction1(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                                 Else
-                                    _reportCommonTemporaryConstruction2(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
+                                    _reportCommonTemporaryConstruction2(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                                 End If
                             Else
 
                                 If kbn = 1 Then
-                                    _reportCommonTemporaryConstruction1(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
+                                    _reportCommonTemporaryConstruction1(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                                     _reportCommonTemporaryConstruction1("F", "40") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                                 Else
-                                    _reportCommonTemporaryConstruction2(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
+                                    _reportCommonTemporaryConstruction2(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                                     _reportCommonTemporaryConstruction2("F", "40") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                                 End If
                             End If
@@ -144,17 +144,17 @@ Partial Public Class C0230Form
                     Dim kingaku2 As Double = Parse.ToDouble(detailrow("kingaku2"))
                     ''明細内訳コードで始まっている場合
                     If Substring(keihi_kbn, 0, 1) <> "1" Then
-                        If _801name = "6" Then
+                        If _himokuKey = "6" Then
                             If kbn = 1 Then
-                                CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihi_kbn, kingaku, _801name)
+                                CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihi_kbn, kingaku, _himokuKey)
                             Else
-                                CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihi_kbn, kingaku2, _801name)
+                                CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihi_kbn, kingaku2, _himokuKey)
                             End If
                         Else
                             If kbn = 1 Then
-                                CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihi_kbn, kingaku, _801name)
+                                CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihi_kbn, kingaku, _himokuKey)
                             Else
-                                CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihi_kbn, kingaku2, _801name)
+                                CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihi_kbn, kingaku2, _himokuKey)
                             End If
                         End If
                     Else
@@ -165,8 +165,7 @@ Partial Public Class C0230Form
                             _tankubun = GetUserUnitPriceType(Parse.ToString(_workExpensesBasic.WorkKubun), Parse.ToString(_workExpensesBasic.ConstructionNumber), syubetsu_nbr)
 
                             If syubetsu_nbr.Substring(0, 1) = "T" OrElse _tankubun = Evdadex.Common.UserCommonCodeDataTypes.UserCommonCodeI Then
-                                Dim value As String = syubetsu_nbr
-                                Dim value1 As String = Parse.ToString(detailrow("taiwa_kumiawase")).Trim()
+                                Dim taiwaKumiawase As String = Parse.ToString(detailrow("taiwa_kumiawase")).Trim()
 
                                 '単位コードでC1の場合、数量を100で割る
                                 If detailrow("tani_code").ToString() = "C1" Then
@@ -180,9 +179,9 @@ Partial Public Class C0230Form
                                 ' kbn 1 fills table 1 from kingaku. Any other value fills table 2
                                 ' from kingaku2.
                                 If (kbn = 1) Then
-                                    CommonDocumentPrint.SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction1, value, value1, suryo1, suryo2, dtKasetubreakdownTitle, dtKasetubreakdowndetail, _801name)
+                                    CommonDocumentPrint.SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction1, syubetsu_nbr, taiwaKumiawase, suryo1, suryo2, dtKasetubreakdownTitle, dtKasetubreakdowndetail, _himokuKey)
                                 Else
-                                    CommonDocumentPrint.SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction2, value, value1, suryo1, suryo2, dtKasetubreakdownTitle, dtKasetubreakdowndetail, _801name)
+                                    CommonDocumentPrint.SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction2, syubetsu_nbr, taiwaKumiawase, suryo1, suryo2, dtKasetubreakdownTitle, dtKasetubreakdowndetail, _himokuKey)
                                 End If
 
                             End If
@@ -192,35 +191,35 @@ Partial Public Class C0230Form
 
                     '率計上
                 ElseIf kousyu_nbr = TPflag.ToString() Then
-                    If _801name = "6" Then
+                    If _himokuKey = "6" Then
                         If kbn = 1 Then
-                            _reportCommonTemporaryConstruction1(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
+                            _reportCommonTemporaryConstruction1(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
 
                             '合計（金額）に足しこむ
                             _reportCommonTemporaryConstruction1("E", "20") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                         Else
-                            _reportCommonTemporaryConstruction2(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
+                            _reportCommonTemporaryConstruction2(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                             _reportCommonTemporaryConstruction2("E", "20") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                         End If
                     Else
-                        If _801name = "8" Then
+                        If _himokuKey = "8" Then
                             ''2020/08/05 全国統一内訳書の「業務委託料」を計上する場合は、品名欄を「補償関連費」に変更　↓ここから↓
                             If kbn = 1 Then
-                                _reportCommonTemporaryConstruction1(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
+                                _reportCommonTemporaryConstruction1(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                             Else
-                                _reportCommonTemporaryConstruction2(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
+                                _reportCommonTemporaryConstruction2(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                             End If
                             ''2020/08/05 全国統一内訳書の「業務委託料」を計上する場合は、品名欄を「補償関連費」に変更　↑ここまで↑
                         Else
 
                             '一般管理費
                             If kbn = 1 Then
-                                _reportCommonTemporaryConstruction1(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
+                                _reportCommonTemporaryConstruction1(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
 
                                 '合計（金額）に足しこむ
                                 _reportCommonTemporaryConstruction1("F", "40") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku")))
                             Else
-                                _reportCommonTemporaryConstruction2(_801name, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
+                                _reportCommonTemporaryConstruction2(_himokuKey, "00") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                                 _reportCommonTemporaryConstruction2("F", "40") += Function_TP(_tp, Parse.ToDouble(detailrow("kingaku2")))
                             End If
                         End If
@@ -270,14 +269,14 @@ Partial Public Class C0230Form
     Private Sub SetKasetuKeihiData1(data As System.Data.DataTable)
 
         Dim _Himokuname As String = String.Empty
-        Dim _811SumKingaku As String = String.Empty
+        Dim sumKingakuColumn As String = String.Empty
 
         Try
             '間接工事費率
             If _workExpensesBasic.FirstOrChange = 1 Then
-                _811SumKingaku = "SumKingaku1"
+                sumKingakuColumn = "SumKingaku1"
             Else
-                _811SumKingaku = "SumKingaku2"
+                sumKingakuColumn = "SumKingaku2"
             End If
 
             For Each row As DataRow In data.Rows
@@ -307,18 +306,18 @@ Partial Public Class C0230Form
                     ''改修　明細内訳がある場合の表示変更
                     If HasuCheckBoxEx1.Checked Then
                         If _Himokuname = "6" Then
-                            CommonDocumentPrint.CalcKasetsuBussinessLossExpensesCostsForWorkItemLevel(_commonTemporaryConstruction, row(_811SumKingaku).ToString(), _Himokuname, Tortalix.Standard.Utilities.Parse.ToInteger(row("BreakdownDetailDataFlag")))
+                            CommonDocumentPrint.CalcKasetsuBussinessLossExpensesCostsForWorkItemLevel(_commonTemporaryConstruction, row(sumKingakuColumn).ToString(), _Himokuname, Tortalix.Standard.Utilities.Parse.ToInteger(row("BreakdownDetailDataFlag")))
                         Else
-                            CommonDocumentPrint.CalcKasetsuExpensesCostsForWorkItemLevel(_commonTemporaryConstruction, row(_811SumKingaku).ToString(), _Himokuname, Tortalix.Standard.Utilities.Parse.ToInteger(row("BreakdownDetailDataFlag")))
+                            CommonDocumentPrint.CalcKasetsuExpensesCostsForWorkItemLevel(_commonTemporaryConstruction, row(sumKingakuColumn).ToString(), _Himokuname, Tortalix.Standard.Utilities.Parse.ToInteger(row("BreakdownDetailDataFlag")))
                         End If
                     End If
 
                     '2022/07/21 諸経費（計上対象行）
                 ElseIf KousyuNbr = "6" Then
                     If _Himokuname = "6" Then
-                        CommonDocumentPrint.CalcKasetsuBussinessLossExpensesCosts(_commonTemporaryConstruction, row("KeihiKbn").ToString(), row(_811SumKingaku).ToString(), _Himokuname, Tortalix.Standard.Utilities.Parse.ToInteger(row("BreakdownDetailDataFlag")), HasuCheckBoxEx1.Checked)
+                        CommonDocumentPrint.CalcKasetsuBussinessLossExpensesCosts(_commonTemporaryConstruction, row("KeihiKbn").ToString(), row(sumKingakuColumn).ToString(), _Himokuname, Tortalix.Standard.Utilities.Parse.ToInteger(row("BreakdownDetailDataFlag")), HasuCheckBoxEx1.Checked)
                     Else
-                        CommonDocumentPrint.CalcKasetsuExpensesCosts(_commonTemporaryConstruction, row("KeihiKbn").ToString(), row(_811SumKingaku).ToString(), _Himokuname, Tortalix.Standard.Utilities.Parse.ToInteger(row("BreakdownDetailDataFlag")), HasuCheckBoxEx1.Checked)
+                        CommonDocumentPrint.CalcKasetsuExpensesCosts(_commonTemporaryConstruction, row("KeihiKbn").ToString(), row(sumKingakuColumn).ToString(), _Himokuname, Tortalix.Standard.Utilities.Parse.ToInteger(row("BreakdownDetailDataFlag")), HasuCheckBoxEx1.Checked)
                     End If
 
                 End If
