@@ -561,7 +561,7 @@ Namespace Forms
 
                 row.Item("font") = FontName
                 ' The column is typed String, so 10 is stored as "10".
-                row.Item("fontSize") = 10
+                row.Item("fontSize") = FontSize
                 row.Item("page") = False
                 row.Item("Tekiyo") = ""
 

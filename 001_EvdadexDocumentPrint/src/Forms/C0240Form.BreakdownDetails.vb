@@ -614,7 +614,7 @@ Namespace Forms
                 Dim row As DataRow = data.NewRow
                 row.Item("font") = FontName
                 ' Stored as "10" because the column is a string.
-                row.Item("fontSize") = 10
+                row.Item("fontSize") = FontSize
                 row.Item("page") = True
                 data.Rows.Add(row)
             Catch dbex As System.Data.Common.DbException

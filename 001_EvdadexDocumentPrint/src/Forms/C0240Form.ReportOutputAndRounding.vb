@@ -164,7 +164,7 @@ Namespace Forms
 
                 drow.Item("font") = FontName
                 ' The column is typed String, so 10 is stored as "10".
-                drow.Item("fontSize") = 10
+                drow.Item("fontSize") = FontSize
                 drow.Item("tankaYmd") = tankaYmd                '単価表作成年月日
                 ' kakakuYmd is never filled in this method, and hiRitu is always blank, so both
                 ' cells are written empty.
@@ -202,7 +202,7 @@ Namespace Forms
 
                 Dim drow As DataRow = tblf.NewRow
                 drow.Item("font") = FontName
-                drow.Item("fontSize") = 10
+                drow.Item("fontSize") = FontSize
                 drow.Item("page") = True
                 tblf.Rows.Add(drow)
             Catch ex As Exception
