@@ -156,7 +156,7 @@ Partial Public Class C0240Form
             KojiNbrLabelEx2.Text = NewKojiNbr
             ' Default rate from the Maebarai constant, "40".
             BeforPayRateTextBoxEx.Text = Maebarai
-            ConsumptionTaxTextBoxEx.Text = "8"
+            ConsumptionTaxTextBoxEx.Text = Shohizei
             CpcChokuTextBoxEx.Text = CStr(97)
             CpcKasetuTextBoxEx.Text = CStr(90)
             CpcGenbaTextBoxEx.Text = CStr(90)

@@ -76,7 +76,7 @@ Partial Public Class C0240Form
                 '前払率10%
                 Me.BeforPayRateTextBoxEx.Text = Maebarai
                 '消費税は8%(新消費税対応において3(初期値))
-                Me.ConsumptionTaxTextBoxEx.Text = "8"
+                Me.ConsumptionTaxTextBoxEx.Text = Shohizei
                 '工種テーブル（コンボセット）
                 SettingKoukuDataGridViewExToSetComboboxList()
 
