@@ -342,10 +342,10 @@ Namespace Forms
 
                 ' Bracketed expense codes are 08 to 11, 28 to 31, 48 to 51, and 15, 35 and 55. The
                 ' converted code must be numeric, or CInt throws.
-                If (((CInt(KeihiKbn) > CInt("07")) AndAlso (CInt(KeihiKbn) < CInt("12"))) OrElse _
-                   ((CInt(KeihiKbn) > CInt("27")) AndAlso (CInt(KeihiKbn) < CInt("32"))) OrElse _
-                   ((CInt(KeihiKbn) > CInt("47")) AndAlso (CInt(KeihiKbn) < CInt("52"))) OrElse _
-                   (CInt(KeihiKbn) = CInt("15")) OrElse (CInt(KeihiKbn) = CInt("35")) OrElse (CInt(KeihiKbn) = CInt("55"))) Then
+                If (((CInt(KeihiKbn) > 7) AndAlso (CInt(KeihiKbn) < 12)) OrElse _
+                   ((CInt(KeihiKbn) > 27) AndAlso (CInt(KeihiKbn) < 32)) OrElse _
+                   ((CInt(KeihiKbn) > 47) AndAlso (CInt(KeihiKbn) < 52)) OrElse _
+                   (CInt(KeihiKbn) = 15) OrElse (CInt(KeihiKbn) = 35) OrElse (CInt(KeihiKbn) = 55)) Then
                     ' The mode here comes from _initData, not from the combo box. In mode 1 the
                     ' Kingaku1 value is shown in the second column, so 1234567 becomes "(
                     ' 1,234,567 )".

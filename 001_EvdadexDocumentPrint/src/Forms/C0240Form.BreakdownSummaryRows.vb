@@ -170,7 +170,7 @@ Partial Public Class C0240Form
                 Dim wArea As String = CommonDocumentPrint.ChangeStrings(i, 2)
                 ' The change entity is marked 2 for every area, whether or not the change kind is
                 ' selected.
-                kikaikeihi2(wArea).FirstOrChange = CInt(2)
+                kikaikeihi2(wArea).FirstOrChange = 2
                 '工事費代価がある場合
                 If Me._workAllChoku1(wArea) <> 0 Then
                     ' The rate target is common temporary excluding disposal plus disposal cost,
@@ -196,7 +196,7 @@ Partial Public Class C0240Form
                 '工事費代価がある場合
                 Dim wArea As String = CommonDocumentPrint.ChangeStrings(i, 2)
                 If Me._workAllChoku1(wArea) <> 0 Then
-                    _workExpensesBasic(wArea).FirstOrChange = CInt(1)
+                    _workExpensesBasic(wArea).FirstOrChange = 1
                     ' CalcExpenseRatio receives the "00" total as well as the area's own entity.
                     ' That total is complete only after the previous loop has added up every
                     ' area's target amount, so the two loops cannot be merged into one. The same
@@ -209,7 +209,7 @@ Partial Public Class C0240Form
                 If Me.FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
                     '工事費代価がある場合
                     If Me._workAllChoku2(wArea) <> 0 Then
-                        _workExpensesBasic(wArea).FirstOrChange = CInt(2)
+                        _workExpensesBasic(wArea).FirstOrChange = 2
                         CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(wArea), kikaikeihi2(wArea), "1",
                                                             wKikaikeihiCost2("00"), 0)
                         kikaikeihiCosts2(wArea) = kikaikeihi2(wArea).Costs
@@ -295,7 +295,7 @@ Partial Public Class C0240Form
             For i As Integer = 1 To Me._workAreaCnt
                 Dim wArea As String = CommonDocumentPrint.ChangeStrings(i, 2)
                 If Me._workAllChoku1(wArea) <> 0 And _workExpensesBasic(wArea).ImageUp > "0" Then
-                    _workExpensesBasic(wArea).FirstOrChange = CInt(1)
+                    _workExpensesBasic(wArea).FirstOrChange = 1
                     CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(wArea), kikaikeihi_Syobunhi1(wArea),
                                                         "4", wSyobunhiAmount1("00"), 0)
                     unchinCosts1(wArea) = kikaikeihi_Syobunhi1(wArea).Costs
@@ -306,7 +306,7 @@ Partial Public Class C0240Form
                 If Me.FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
                     If Me._workAllChoku2(wArea) <> 0 Then
                         If _workExpensesBasic(wArea).ImageUp > "0" Then
-                            _workExpensesBasic(wArea).FirstOrChange = CInt(2)
+                            _workExpensesBasic(wArea).FirstOrChange = 2
                             CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(wArea), kikaikeihi_Syobunhi2(wArea),
                                                                 "4", wSyobunhiAmount2("00"), 0)
                             unchinCosts2(wArea) = kikaikeihi_Syobunhi2(wArea).Costs
@@ -432,7 +432,7 @@ Partial Public Class C0240Form
                     If Me._workAllChoku2(wArea) <> 0 Then
                         ReplaceToWork(i, _directConstructionCosts2, _commonTemporaryConstruction2,
                                   Me._workAllChoku2, Me._dispExpensesDirect2, Me._dispExpensesCommon2)
-                        fieldOverheadExpenses2(wArea).FirstOrChange = CInt(2)
+                        fieldOverheadExpenses2(wArea).FirstOrChange = 2
                         fieldOverheadTargetAmount2(wArea) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun,
                                                                 wKikaikeihiAmount2(wArea), constructionCosts2(wArea),
                                                                 _directConstructionCosts2, _commonTemporaryConstruction2, Nothing)
@@ -447,7 +447,7 @@ Partial Public Class C0240Form
             For i As Integer = 1 To Me._workAreaCnt
                 Dim wArea As String = CommonDocumentPrint.ChangeStrings(i, 2)
                 If _workAllChoku1(wArea) <> 0 Then
-                    _workExpensesBasic(wArea).FirstOrChange = CInt(1)
+                    _workExpensesBasic(wArea).FirstOrChange = 1
                     CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(wArea), fieldOverheadExpenses1(wArea), "2",
                                                         fieldOverheadTargetAmount1("00"), 0)
                     '項目の補正金額
@@ -459,7 +459,7 @@ Partial Public Class C0240Form
                 If Me.FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
                     '工事費代価がある場合
                     If Me._workAllChoku2(wArea) <> 0 Then
-                        _workExpensesBasic(wArea).FirstOrChange = CInt(2)
+                        _workExpensesBasic(wArea).FirstOrChange = 2
                         CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(wArea), fieldOverheadExpenses2(wArea), "2",
                                                             fieldOverheadTargetAmount2("00"), 0)
                         '項目の補正金額
@@ -582,7 +582,7 @@ Partial Public Class C0240Form
                     Dim wArea As String = CommonDocumentPrint.ChangeStrings(i, 2)
                     '工事費代価がある場合
                     If Me._workAllChoku1(wArea) <> 0 Then
-                        Me._workExpensesBasic(wArea).FirstOrChange = CInt(1)
+                        Me._workExpensesBasic(wArea).FirstOrChange = 1
                         CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(wArea), KoujiKakaku1(wArea), "3",
                                                             KoujiKakakuCostsAmount1("00"), 0)
                         ' Name and rate are cleared before GetHosyohi so that values from an
@@ -610,7 +610,7 @@ Partial Public Class C0240Form
                     If Me.FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
                         '工事費代価がある場合
                         If Me._workAllChoku2(wArea) <> 0 Then
-                            _workExpensesBasic(wArea).FirstOrChange = CInt(2)
+                            _workExpensesBasic(wArea).FirstOrChange = 2
                             CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(wArea), KoujiKakaku2(wArea), "3",
                                                                 KoujiKakakuCostsAmount2("00"), 0)
                             contractIndemnifyName2(wArea) = ""
@@ -645,7 +645,7 @@ Partial Public Class C0240Form
                     ReplaceToWork(0, _directConstructionCosts, _commonTemporaryConstruction,
                           _workAllChoku1, _dispExpensesDirect1, _dispExpensesCommon1)
                     Me._workAllChoku = Me._workAllChoku1
-                    Me._workExpensesBasic("00").FirstOrChange = CInt(1)
+                    Me._workExpensesBasic("00").FirstOrChange = 1
                     GetTotalIpankanrihi(KoujiKakaku1("00"), contractIndemnifyCostTargetAmount1("00"), contractIndemnifyRate1("00"), contractIndemnifyName1("00"))
                     CommonDocumentPrint.IPankanrihikeisan(
                                                                 _workExpensesBasic("00"),
@@ -663,7 +663,7 @@ Partial Public Class C0240Form
                         ReplaceToWork(0, _directConstructionCosts, _commonTemporaryConstruction,
                              Me._workAllChoku2, Me._dispExpensesDirect2, Me._dispExpensesCommon2)
                         Me._workAllChoku = Me._workAllChoku2
-                        Me._workExpensesBasic("00").FirstOrChange = CInt(2)
+                        Me._workExpensesBasic("00").FirstOrChange = 2
 
                         GetTotalIpankanrihi(KoujiKakaku2("00"), contractIndemnifyCostTargetAmount2("00"), contractIndemnifyRate2("00"), contractIndemnifyName2("00"))
 
@@ -692,7 +692,7 @@ Partial Public Class C0240Form
             Next
 
             Me._workExpensesBasic("00").FirstOrChange = Me._workExpensesBasic("01").FirstOrChange
-            Me._workExpensesBasic("00").FirstOrChange = CInt(1)
+            Me._workExpensesBasic("00").FirstOrChange = 1
             '■経費詳細(現説あり)-----------------------------------------------------------------------------------------
             '内訳データに小計などを登録する
             '共通仮設費
@@ -1166,11 +1166,11 @@ Partial Public Class C0240Form
             ' = 100,000. The rate always comes from the printed area's record, even when the price
             ' is the "00" total. CDec throws if ShohiZei is blank.
             If CDbl(Me._workExpensesBasic("00").OrderOrgan.Substring(0, 1)) = 1 Then
-                wShohizeisouto1 = OriginalFunctions.TC((constructionPrice1(wAreaCnt) * CDec(Trim(_workExpensesBasic(wAreaCnt).ShohiZei).ToString)) / 100, 1)
-                wShohizeisouto2 = OriginalFunctions.TC((constructionPrice2(wAreaCnt) * CDec(Trim(_workExpensesBasic(wAreaCnt).ShohiZei).ToString)) / 100, 1)
+                wShohizeisouto1 = OriginalFunctions.TC((constructionPrice1(wAreaCnt) * CDec(Trim(_workExpensesBasic(wAreaCnt).ShohiZei))) / 100, 1)
+                wShohizeisouto2 = OriginalFunctions.TC((constructionPrice2(wAreaCnt) * CDec(Trim(_workExpensesBasic(wAreaCnt).ShohiZei))) / 100, 1)
             Else
-                wShohizeisouto1 = OriginalFunctions.TC((constructionPrice1("00") * CDec(Trim(_workExpensesBasic(wAreaCnt).ShohiZei).ToString)) / 100, 1)
-                wShohizeisouto2 = OriginalFunctions.TC((constructionPrice2("00") * CDec(Trim(_workExpensesBasic(wAreaCnt).ShohiZei).ToString)) / 100, 1)
+                wShohizeisouto1 = OriginalFunctions.TC((constructionPrice1("00") * CDec(Trim(_workExpensesBasic(wAreaCnt).ShohiZei))) / 100, 1)
+                wShohizeisouto2 = OriginalFunctions.TC((constructionPrice2("00") * CDec(Trim(_workExpensesBasic(wAreaCnt).ShohiZei))) / 100, 1)
             End If
 
             wNbr = wNbr + 1

@@ -429,7 +429,7 @@ Namespace Forms
                         ' E and F are skipped before this line because CInt would throw on a
                         ' non-numeric key. Any other non-numeric key still throws here. Keys
                         ' numbered 8 and above are never listed.
-                        If CInt(item.Key) >= CInt("8") Then
+                        If CInt(item.Key) >= 8 Then
                             Continue For
                         End If
                         ' Items with a zero amount produce no row.

@@ -62,12 +62,12 @@ Namespace Forms
                         ' Item 6 has its own calculation; every other item uses the general one.
                         If himokuNo = "6" Then
                             CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(reportCommonTemporaryConstruction,
-                                                                                            CStr(rowChildDetail("KeihiKbn").ToString),
+                                                                                            rowChildDetail("KeihiKbn").ToString,
                                                                                             CDec(rowChildDetail(valueSpace).ToString),
                                                                                             himokuNo)
                         Else
                             CommonDocumentPrint.CalcReportKasetsuExpensesCosts(reportCommonTemporaryConstruction,
-                                                                               CStr(rowChildDetail("KeihiKbn").ToString),
+                                                                               rowChildDetail("KeihiKbn").ToString,
                                                                                CDec(rowChildDetail(valueSpace).ToString),
                                                                                himokuNo)
                         End If

@@ -256,7 +256,7 @@ Namespace Forms
                     ' E and F are skipped before this line because Int cannot convert them. Any
                     ' other non-numeric key would throw here. Only keys whose numeric value is
                     ' below 8 add columns 00, 02, 03 and 05 to the sum.
-                    If Int(data.Key) < CInt("8") Then
+                    If Int(data.Key) < 8 Then
                         surfaceTreatmentConstructionCost += _commonTemporaryConstruction(data.Key, "00") +
                                             _commonTemporaryConstruction(data.Key, "02") +
                                             _commonTemporaryConstruction(data.Key, "03") +
