@@ -340,7 +340,7 @@ Public Class C0250Form
                     For Each Kouku As String In _selKoujiNbr.Keys
                         ' Area 1 is compared only with areas 2 to 10, so its own earlier value
                         ' does not count as a duplicate.
-                        If CInt(Kouku) > CInt("1") Then
+                        If CInt(Kouku) > 1 Then
                             'すでに同じ工区で同じ工事番号が選択されていればエラーメッセージを出す
                             If _selKoujiNbr(Kouku) = selektedNbr Then
 
@@ -380,7 +380,7 @@ Public Class C0250Form
 
                         ' kouku1Chk is always True, so only the right-hand condition decides. This
                         ' branch runs for key "1" and the ElseIf for every other key.
-                        If kouku1Chk = (CInt(Kouku) = CInt("1")) Then
+                        If kouku1Chk = (CInt(Kouku) = 1) Then
 
                             ' Area 1 is already chosen, so no message is shown for it.
                             If _selKoujiNbr("1").Equals(String.Empty) = False Then
@@ -395,7 +395,7 @@ Public Class C0250Form
                             Else
                                 Exit Sub
                             End If
-                        ElseIf kouku1Chk = (CInt(Kouku) <> CInt("1")) Then
+                        ElseIf kouku1Chk = (CInt(Kouku) <> 1) Then
 
                             ' Only areas numbered below the selected one are checked for being
                             ' empty. Picking area 4 with area 2 empty reports area 2, and areas
@@ -428,7 +428,7 @@ Public Class C0250Form
                     For Each Kouku As String In _selKoujiNbr.Keys
                         Dim kouku1Chk As Boolean = True
 
-                        If kouku1Chk = (CInt(Kouku) = CInt("1")) Then
+                        If kouku1Chk = (CInt(Kouku) = 1) Then
 
                             If _selKoujiNbr(Kouku) <> selektedNbr Then
                                 Continue For
