@@ -133,11 +133,10 @@ Namespace Forms
                             '初期表示用配列を設定する
                             CalcTotalCostPerItemForDispInit(dataTable, cntWork + 1)
                             '工区タブを表示する
-                            Dim reportCntXX As String = CommonDocumentPrint.ChangeStrings(cntWork + 1, 2)
                             ' Set 1 (new) is always shown. A record whose flag is 2 (change) also
                             ' gets its tab shown with set 2.
                             DispKoukuTab(cntWork + 1, _dispExpensesDirect1, _dispExpensesCommon1)
-                            If _workExpensesBasic(reportCntXX).FirstOrChange = 2 Then
+                            If _workExpensesBasic(reportCnt).FirstOrChange = 2 Then
                                 DispKoukuTab(cntWork + 1, _dispExpensesDirect2, _dispExpensesCommon2)
                             End If
                         Else

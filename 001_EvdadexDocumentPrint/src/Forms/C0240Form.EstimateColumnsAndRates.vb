@@ -117,8 +117,7 @@ Partial Public Class C0240Form
                     End If
                 Case 11
                     If Me.CpcEconomyTextBoxEx.Text.Length > 0 AndAlso IsNumeric(Me.CpcEconomyTextBoxEx.Text) Then
-                        Dim CpcEconomyRate As Decimal = CDec(Me.CpcEconomyTextBoxEx.Text) / 100
-                        rate = CpcEconomyRate
+                        rate = CDec(Me.CpcEconomyTextBoxEx.Text) / 100
                     Else
                         rate = 0
                     End If
