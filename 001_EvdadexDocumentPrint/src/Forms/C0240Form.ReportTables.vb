@@ -368,32 +368,32 @@ Partial Public Class C0240Form
                 If dr.Item("KousyuNbr") <> DocumentPrintDefinition.KousyuLevelNumber.Level9 Or
                            (dr.Item("KousyuNbr") = DocumentPrintDefinition.KousyuLevelNumber.Level9 And dr.Item("Himoku1") = "直接工事費") Then
 
-                    Dim kingaku As String = String.Empty
-                    Dim rate As String = String.Empty
+                    Dim rateText As String = String.Empty
+                    Dim amountText As String = String.Empty
 
                     If _workExpensesBasic(iWorkKubun).FirstOrChange = 1 Then
                         ' On this path the amount text is not padded, so an empty amount is caught
                         ' by the check below. The padded texts on the other paths are trimmed there.
-                        rate = dr.Item("Kingaku2").ToString()
+                        amountText = dr.Item("Kingaku2").ToString()
                     Else
                         If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.first Then
-                            rate = New String(dr.Item("Kingaku1").ToString().PadLeft(12).ToCharArray())
+                            amountText = New String(dr.Item("Kingaku1").ToString().PadLeft(12).ToCharArray())
                         Else
-                            rate = New String(dr.Item("Kingaku2").ToString().PadLeft(12).ToCharArray())
+                            amountText = New String(dr.Item("Kingaku2").ToString().PadLeft(12).ToCharArray())
                         End If
                     End If
 
-                    Dim intImporteConcept As Decimal = 0.0
-                    If (Not rate.ToString.Trim().Equals(String.Empty)) Then intImporteConcept = rate
+                    Dim amount As Decimal = 0.0
+                    If (Not amountText.ToString.Trim().Equals(String.Empty)) Then amount = amountText
 
                     ' The rate is the row amount as a percentage of the category's direct total in
                     ' _workAllChoku, formatted with two decimals and converted to full-width
                     ' characters. For example, 250000 / 1000000 * 100 = 25 gives "25.00" in
                     ' full-width form. A zero or missing total makes the division throw, and the
                     ' exception is logged and rethrown.
-                    kingaku = StrConv(CDbl(OriginalFunctions.RO(((intImporteConcept / _workAllChoku(iWorkKubun)) * 100), 3)).ToString("##0.00"), VbStrConv.Wide, 0)
+                    rateText = StrConv(CDbl(OriginalFunctions.RO(((amount / _workAllChoku(iWorkKubun)) * 100), 3)).ToString("##0.00"), VbStrConv.Wide, 0)
 
-                    detailRow.Item("Rate") = "'" + kingaku.ToString()
+                    detailRow.Item("Rate") = "'" + rateText.ToString()
                 Else
                     detailRow.Item("Rate") = ""
                     adjustHasu = True
