@@ -22,7 +22,7 @@ Partial Public Class C0240Form
     ''' </summary>
     Private Sub SetWork1ToDisplay()
 
-        Dim iWorkKubun As String = String.Empty
+        Dim areaKey As String = String.Empty
 
         Try
 
@@ -30,60 +30,60 @@ Partial Public Class C0240Form
             ' because it holds the running total of all ten categories.
             For index = 1 To 10
                 'ループカウンタの文字列変換
-                iWorkKubun = CommonDocumentPrint.ChangeStrings(index, 2)
+                areaKey = CommonDocumentPrint.ChangeStrings(index, 2)
 
                 ' Column 4 comes from _workAllChoku1, not from _workExpensesDirect1. A missing key
                 ' gives Nothing, which CType turns into 0, so that category adds nothing to the
                 ' total.
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(4, 2)) = CType(_workAllChoku1(iWorkKubun), Decimal)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(4, 2)) = CType(_workAllChoku1(areaKey), Decimal)
                 ' Columns 5 to 14 go to the direct expense dictionary and columns 15 to 24 go to
                 ' the common expense dictionary. Keep the two ranges apart when adding a column.
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(5, 2)) = _workExpensesDirect1(iWorkKubun, 5)
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(6, 2)) = _workExpensesDirect1(iWorkKubun, 6)
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(7, 2)) = _workExpensesDirect1(iWorkKubun, 7)
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(8, 2)) = _workExpensesDirect1(iWorkKubun, 8)
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(9, 2)) = _workExpensesDirect1(iWorkKubun, 9)
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(10, 2)) = _workExpensesDirect1(iWorkKubun, 10)
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(11, 2)) = _workExpensesDirect1(iWorkKubun, 11)
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(12, 2)) = _workExpensesDirect1(iWorkKubun, 12)
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(13, 2)) = _workExpensesDirect1(iWorkKubun, 13)
-                _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(14, 2)) = _workExpensesDirect1(iWorkKubun, 14)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(15, 2)) = _workExpensesCommon1(iWorkKubun, 15)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(16, 2)) = _workExpensesCommon1(iWorkKubun, 16)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(17, 2)) = _workExpensesCommon1(iWorkKubun, 17)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(18, 2)) = _workExpensesCommon1(iWorkKubun, 18)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(19, 2)) = _workExpensesCommon1(iWorkKubun, 19)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(20, 2)) = _workExpensesCommon1(iWorkKubun, 20)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(21, 2)) = _workExpensesCommon1(iWorkKubun, 21)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(22, 2)) = _workExpensesCommon1(iWorkKubun, 22)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(23, 2)) = _workExpensesCommon1(iWorkKubun, 23)
-                _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(24, 2)) = _workExpensesCommon1(iWorkKubun, 24)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(5, 2)) = _workExpensesDirect1(areaKey, 5)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(6, 2)) = _workExpensesDirect1(areaKey, 6)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(7, 2)) = _workExpensesDirect1(areaKey, 7)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(8, 2)) = _workExpensesDirect1(areaKey, 8)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(9, 2)) = _workExpensesDirect1(areaKey, 9)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(10, 2)) = _workExpensesDirect1(areaKey, 10)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(11, 2)) = _workExpensesDirect1(areaKey, 11)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(12, 2)) = _workExpensesDirect1(areaKey, 12)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(13, 2)) = _workExpensesDirect1(areaKey, 13)
+                _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(14, 2)) = _workExpensesDirect1(areaKey, 14)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(15, 2)) = _workExpensesCommon1(areaKey, 15)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(16, 2)) = _workExpensesCommon1(areaKey, 16)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(17, 2)) = _workExpensesCommon1(areaKey, 17)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(18, 2)) = _workExpensesCommon1(areaKey, 18)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(19, 2)) = _workExpensesCommon1(areaKey, 19)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(20, 2)) = _workExpensesCommon1(areaKey, 20)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(21, 2)) = _workExpensesCommon1(areaKey, 21)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(22, 2)) = _workExpensesCommon1(areaKey, 22)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(23, 2)) = _workExpensesCommon1(areaKey, 23)
+                _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(24, 2)) = _workExpensesCommon1(areaKey, 24)
 
                 ' These lines add onto whatever row "00" already holds. Row "00" must be zero
                 ' before this method runs, or a second call doubles every total. The lines must
                 ' also stay after the assignments above, so each category's own value is in place
                 ' before it is added.
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(4, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(4, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(4, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(5, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(5, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(5, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(6, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(6, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(6, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(7, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(7, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(7, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(8, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(8, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(8, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(9, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(9, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(9, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(10, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(10, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(10, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(11, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(11, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(11, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(12, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(12, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(12, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(13, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(13, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(13, 2))
-                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(14, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(14, 2)) + _dispExpensesDirect.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(14, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(15, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(15, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(15, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(16, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(16, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(16, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(17, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(17, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(17, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(18, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(18, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(18, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(19, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(19, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(19, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(20, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(20, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(20, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(21, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(21, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(21, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(22, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(22, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(22, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(23, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(23, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(23, 2))
-                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(24, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(24, 2)) + _dispExpensesCommon.Item(iWorkKubun, CommonDocumentPrint.ChangeStrings(24, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(4, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(4, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(4, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(5, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(5, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(5, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(6, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(6, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(6, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(7, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(7, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(7, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(8, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(8, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(8, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(9, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(9, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(9, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(10, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(10, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(10, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(11, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(11, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(11, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(12, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(12, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(12, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(13, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(13, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(13, 2))
+                _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(14, 2)) = _dispExpensesDirect.Item("00", CommonDocumentPrint.ChangeStrings(14, 2)) + _dispExpensesDirect.Item(areaKey, CommonDocumentPrint.ChangeStrings(14, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(15, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(15, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(15, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(16, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(16, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(16, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(17, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(17, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(17, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(18, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(18, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(18, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(19, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(19, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(19, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(20, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(20, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(20, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(21, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(21, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(21, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(22, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(22, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(22, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(23, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(23, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(23, 2))
+                _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(24, 2)) = _dispExpensesCommon.Item("00", CommonDocumentPrint.ChangeStrings(24, 2)) + _dispExpensesCommon.Item(areaKey, CommonDocumentPrint.ChangeStrings(24, 2))
             Next
 
         Catch ex As Exception
@@ -129,7 +129,7 @@ Partial Public Class C0240Form
             Dim dtWork2 As DataTable = reportData.Tables.Item(SetTableName(2) & Temp & areaCnt)
 
             'ループカウンタの文字列変換
-            Dim iWorkKubun As String = CommonDocumentPrint.ChangeStrings(areaCnt, 2)
+            Dim areaKey As String = CommonDocumentPrint.ChangeStrings(areaCnt, 2)
 
             'データ取得
             If _reportKbn = DocumentPrintDefinition.ReportDiv.ALK Or _reportKbn = DocumentPrintDefinition.ReportDiv.AFK Then
@@ -202,16 +202,16 @@ Partial Public Class C0240Form
     ''' </summary>
     Private Sub SetReportTablePrefectures(ByVal inputTbl As DataTable, ByVal areaCnt As Integer, ByRef tbl As DataTable)
 
-        Dim iWorkKubun As String = CommonDocumentPrint.ChangeStrings(areaCnt, 2)
+        Dim areaKey As String = CommonDocumentPrint.ChangeStrings(areaCnt, 2)
         Dim adjustHasu As Boolean = False
 
         'インデント情報
-        Dim intGenkaKb As String = CommonDocumentPrint.ChangeStrings(_workExpensesBasic(iWorkKubun).WorkKubun, 2)
+        Dim intGenkaKb As String = CommonDocumentPrint.ChangeStrings(_workExpensesBasic(areaKey).WorkKubun, 2)
 
         '合計金額欄に歩切率を表示するか
-        If _workExpensesBasic(iWorkKubun).HasuAdjustment AndAlso TankaRateTextBoxEx.Text = 1 AndAlso
-           _workExpensesBasic(iWorkKubun).WorkKubun <> EstimateDivisions.Expense.ToString("D") Then
-            If _workExpensesBasic(iWorkKubun).WorkKubun <> EstimateDivisions.Challenge.ToString("D") Then
+        If _workExpensesBasic(areaKey).HasuAdjustment AndAlso TankaRateTextBoxEx.Text = 1 AndAlso
+           _workExpensesBasic(areaKey).WorkKubun <> EstimateDivisions.Expense.ToString("D") Then
+            If _workExpensesBasic(areaKey).WorkKubun <> EstimateDivisions.Challenge.ToString("D") Then
             End If
         End If
 
@@ -270,8 +270,8 @@ Partial Public Class C0240Form
                     If TankaRateTextBoxEx.Text = 1 Then
                         If dr.Item("KousyuNbr") <> DocumentPrintDefinition.KousyuLevelNumber.Level9 Then
                             'Level9未満の工種
-                            MarumeKingaku(inputTbl, Parse.ToInteger(dr.Item("KousyuNbr"), False), index, iWorkKubun, kingaku1, kingaku2, 0)
-                            If _workExpensesBasic(iWorkKubun).FirstOrChange = 1 Then
+                            MarumeKingaku(inputTbl, Parse.ToInteger(dr.Item("KousyuNbr"), False), index, areaKey, kingaku1, kingaku2, 0)
+                            If _workExpensesBasic(areaKey).FirstOrChange = 1 Then
                                 ' PadLeft right-aligns the amount in 12 characters. For example,
                                 ' 1234500 becomes five spaces followed by the digits, so Kingaku6
                                 ' to Kingaku12 hold "1234500". Strings longer than 12 characters
@@ -285,7 +285,7 @@ Partial Public Class C0240Form
                         Else
                             'Level9の場合
 
-                            If _workExpensesBasic(iWorkKubun).FirstOrChange = 1 Then
+                            If _workExpensesBasic(areaKey).FirstOrChange = 1 Then
                                 ' For Level9 rows, FirstOrChange 1 always uses the Kingaku2
                                 ' column, whatever the combo box shows.
                                 arraySpace = dr.Item("Kingaku2").ToString().PadLeft(12).ToCharArray()
@@ -312,7 +312,7 @@ Partial Public Class C0240Form
 
                         '金額欄（県単価使用の場合）
                     Else
-                        If _workExpensesBasic(iWorkKubun).FirstOrChange = 1 Then
+                        If _workExpensesBasic(areaKey).FirstOrChange = 1 Then
                             arraySpace = dr.Item("Kingaku2").ToString().PadLeft(12).ToCharArray()
                         Else
                             If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.first Then
@@ -338,7 +338,7 @@ Partial Public Class C0240Form
                     '県単価採用ではない場合
                 Else
                     '金額欄（県単価使用でない場合）
-                    If _workExpensesBasic(iWorkKubun).FirstOrChange = 1 Then
+                    If _workExpensesBasic(areaKey).FirstOrChange = 1 Then
                         arraySpace = dr.Item("Kingaku2").ToString().PadLeft(12).ToCharArray()
                     Else
                         If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.first Then
@@ -371,7 +371,7 @@ Partial Public Class C0240Form
                     Dim rateText As String = String.Empty
                     Dim amountText As String = String.Empty
 
-                    If _workExpensesBasic(iWorkKubun).FirstOrChange = 1 Then
+                    If _workExpensesBasic(areaKey).FirstOrChange = 1 Then
                         ' On this path the amount text is not padded, so an empty amount is caught
                         ' by the check below. The padded texts on the other paths are trimmed there.
                         amountText = dr.Item("Kingaku2").ToString()
@@ -391,7 +391,7 @@ Partial Public Class C0240Form
                     ' characters. For example, 250000 / 1000000 * 100 = 25 gives "25.00" in
                     ' full-width form. A zero or missing total makes the division throw, and the
                     ' exception is logged and rethrown.
-                    rateText = StrConv(CDbl(OriginalFunctions.RO(((amount / _workAllChoku(iWorkKubun)) * 100), 3)).ToString("##0.00"), VbStrConv.Wide, 0)
+                    rateText = StrConv(CDbl(OriginalFunctions.RO(((amount / _workAllChoku(areaKey)) * 100), 3)).ToString("##0.00"), VbStrConv.Wide, 0)
 
                     detailRow.Item("Rate") = "'" + rateText.ToString()
                 Else
