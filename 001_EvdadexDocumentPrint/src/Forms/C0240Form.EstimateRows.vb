@@ -741,29 +741,29 @@ Namespace Forms
                 ' Row 7 shows the clamped base and its percentage of the construction price.
                 SetMitumoriDetailData(ce, data, 7)
 
-                Dim DoubleStudyArea As Decimal = 0
-                Dim DoubleStudyRate As Decimal = 0
+                Dim economyRate As Decimal = 0
+                Dim economyBaseKingaku As Decimal = 0
                 'W-15
-                CulcBaseKingaku(11, tWAE7, DoubleStudyArea, DoubleStudyRate)
+                CulcBaseKingaku(11, tWAE7, economyRate, economyBaseKingaku)
 
                 'W-16
-                If DoubleStudyArea > 0 Then
+                If economyRate > 0 Then
                     'データセットに情報を設定する
 
-                    If (DoubleStudyRate / syouhizei) > (rk / 100) Then
+                    If (economyBaseKingaku / syouhizei) > (rk / 100) Then
                         ' Same 75 % to 92 % clamp and same rounding choice as the survey reference
                         ' price, applied to this row's amount.
                         If Me.PriceRoundUpCheckBoxEx1.Checked = False Then
-                            DoubleStudyRate = OriginalFunctions.TC(syouhizei * rk / 100, 1)
+                            economyBaseKingaku = OriginalFunctions.TC(syouhizei * rk / 100, 1)
                         Else
-                            DoubleStudyRate = OriginalFunctions.Function_RoundUp(syouhizei * rk / 100, 0)
+                            economyBaseKingaku = OriginalFunctions.Function_RoundUp(syouhizei * rk / 100, 0)
                         End If
                     Else
-                        If (DoubleStudyRate / syouhizei) < (ck / 100) Then
+                        If (economyBaseKingaku / syouhizei) < (ck / 100) Then
                             If Me.PriceRoundUpCheckBoxEx1.Checked = False Then
-                                DoubleStudyRate = OriginalFunctions.TC(syouhizei * ck / 100, 1)
+                                economyBaseKingaku = OriginalFunctions.TC(syouhizei * ck / 100, 1)
                             Else
-                                DoubleStudyRate = OriginalFunctions.Function_RoundUp(syouhizei * ck / 100, 0)
+                                economyBaseKingaku = OriginalFunctions.Function_RoundUp(syouhizei * ck / 100, 0)
                             End If
                         End If
                     End If
@@ -775,7 +775,7 @@ Namespace Forms
                     ce.Himoku1 = "調査基準価格(県のみ)"
 
                     '項目2
-                    ce.Himoku2 = "経済対策込" & (1 + DoubleStudyArea).ToString("#.000")
+                    ce.Himoku2 = "経済対策込" & (1 + economyRate).ToString("#.000")
                     '数量
                     ce.Volume = 1
 
@@ -785,9 +785,9 @@ Namespace Forms
                     '金額
                     ce.Kingaku = syouhizei
                     '補正
-                    ce.Hosei = Int(DoubleStudyRate / syouhizei * 1000000) / 10000
+                    ce.Hosei = Int(economyBaseKingaku / syouhizei * 1000000) / 10000
                     '基礎
-                    ce.BaseKingaku = DoubleStudyRate
+                    ce.BaseKingaku = economyBaseKingaku
                     SetMitumoriDetailData(ce, data, 13)
 
                 End If
