@@ -29,11 +29,11 @@ Namespace Forms
         Private Sub SetReportKasetuKeihiData(kbn As Integer, data As DataTable, ByRef reportCommonTemporaryConstruction As Dic3(Of String, String, Decimal), workArea As Integer)
             Try
                 Dim himokuNo As String = String.Empty
-                Dim valueSpace As String = String.Empty
+                Dim sumKingaku As String = String.Empty
                 If kbn = 1 Then
-                    valueSpace = "SumKingaku1"
+                    sumKingaku = "SumKingaku1"
                 Else
-                    valueSpace = "SumKingaku2"
+                    sumKingaku = "SumKingaku2"
                 End If
                 ' Row order matters: himokuNo is set by a KousyuNbr 1 row and kept for the
                 ' KousyuNbr 6 rows after it, until the next KousyuNbr 1 row. KousyuNbr 6 rows
@@ -63,12 +63,12 @@ Namespace Forms
                         If himokuNo = "6" Then
                             CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(reportCommonTemporaryConstruction,
                                                                                             rowChildDetail("KeihiKbn").ToString,
-                                                                                            CDec(rowChildDetail(valueSpace).ToString),
+                                                                                            CDec(rowChildDetail(sumKingaku).ToString),
                                                                                             himokuNo)
                         Else
                             CommonDocumentPrint.CalcReportKasetsuExpensesCosts(reportCommonTemporaryConstruction,
                                                                                rowChildDetail("KeihiKbn").ToString,
-                                                                               CDec(rowChildDetail(valueSpace).ToString),
+                                                                               CDec(rowChildDetail(sumKingaku).ToString),
                                                                                himokuNo)
                         End If
                     End If
