@@ -18,7 +18,7 @@ Partial Public Class C0240Form
     ''' <param name="edit">数字</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function S(workCnt As Integer, edit As Integer) As Boolean
+    Private Function HasAtLeastDigits(workCnt As Integer, edit As Integer) As Boolean
 
         Try
 
@@ -30,7 +30,7 @@ Partial Public Class C0240Form
             Logger.WriteError(ex)
             Throw ex
         End Try
-        ' Equal values count as within range, so S(3, 3) returns True.
+        ' Equal values count as within range, so HasAtLeastDigits(3, 3) returns True.
         Return True
     End Function
 
