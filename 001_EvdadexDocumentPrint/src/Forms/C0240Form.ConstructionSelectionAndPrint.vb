@@ -349,7 +349,7 @@ Namespace Forms
                 Dim reportName As String = String.Empty
                 ' Today's date as text with the slashes removed. It is placed between the
                 ' construction number and the report title in the output name.
-                Dim dateS As String = _initData.ConstructionNumber & "_" & Replace(Today, "/", "")
+                Dim outputName As String = _initData.ConstructionNumber & "_" & Replace(Today, "/", "")
                 Dim kojiNbr As String = String.Empty
                 Dim wkArr() As String = KojiNbrLabelEx2.Text.Split(",")
                 '内訳書画面タイプにより表題名の編集
@@ -357,10 +357,10 @@ Namespace Forms
                     Case 1, 2, 3, 4
                         ' Report kinds 1 to 4 are combined-job reports, so the file is named after
                         ' the first selected construction.
-                        dateS = wkArr(0) & "_" & Replace(Today, "/", "")
+                        outputName = wkArr(0) & "_" & Replace(Today, "/", "")
                         kojiNbr = wkArr(0)
                     Case Else
-                        dateS = _initData.ConstructionNumber & "_" & Replace(Today, "/", "")
+                        outputName = _initData.ConstructionNumber & "_" & Replace(Today, "/", "")
                         kojiNbr = _initData.ConstructionNumber
                 End Select
                 '帳票のファイル名を設定
@@ -381,23 +381,23 @@ Namespace Forms
                             Else
                                 reportLetter = "(6工区～10工区)"
                             End If
-                            dateS = dateS & "合併工事積算書" & reportLetter
+                            outputName = outputName & "合併工事積算書" & reportLetter
                             reportName = "E0003_ReportTemplate.xlsx"
                         Case 2
                             ' "合併工事積算書（調査基準価格）"
-                            dateS = dateS & "合併工事積算書（調査基準価格）"
+                            outputName = outputName & "合併工事積算書（調査基準価格）"
                             reportName = "E0004_ReportTemplate.xlsx"
                         Case 3
                             ' "合併工事内訳書（国）"
-                            dateS = dateS & "合併工事内訳書（国）_" & reportCnt & "工区"
+                            outputName = outputName & "合併工事内訳書（国）_" & reportCnt & "工区"
                             reportName = "D0002_ReportTemplate.xlsx"
                         Case 4
                             ' "合併工事内訳書（県）"
-                            dateS = dateS & "合併工事内訳書（県）_" & reportCnt & "工区"
+                            outputName = outputName & "合併工事内訳書（県）_" & reportCnt & "工区"
                             reportName = "D0001_ReportTemplate.xlsx"
                     End Select
                     inputfile = Common.Utilities.MakeReportTemplatePath(reportName)
-                    outputfile = Common.Utilities.MakeOutputReportDirectory(kojiNbr, dateS)
+                    outputfile = Common.Utilities.MakeOutputReportDirectory(kojiNbr, outputName)
 
                 End If
             Catch ex As Exception
