@@ -793,7 +793,7 @@ Partial Class C0290Form
         Me.OtherSummaryTextBoxEx.DefaultValue = "0"
         Me.OtherSummaryTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.OtherSummaryTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.Net
-        Me.OtherSummaryTextBoxEx.Location = New System.Drawing.Point(219, ListRowNumber)
+        Me.OtherSummaryTextBoxEx.Location = New System.Drawing.Point(219, 25)
         Me.OtherSummaryTextBoxEx.MaxLength = 12
         Me.OtherSummaryTextBoxEx.Name = "OtherSummaryTextBoxEx"
         Me.OtherSummaryTextBoxEx.Size = New System.Drawing.Size(145, 27)
@@ -1194,7 +1194,7 @@ Partial Class C0290Form
         Me.ChokuKyotuGenbaGaiLabelEx1.Location = New System.Drawing.Point(387, 100)
         Me.ChokuKyotuGenbaGaiLabelEx1.Name = "ChokuKyotuGenbaGaiLabelEx1"
         Me.ChokuKyotuGenbaGaiLabelEx1.Size = New System.Drawing.Size(29, 20)
-        Me.ChokuKyotuGenbaGaiLabelEx1.TabIndex = ListRowNumber
+        Me.ChokuKyotuGenbaGaiLabelEx1.TabIndex = 25
         Me.ChokuKyotuGenbaGaiLabelEx1.Text = "円"
         '
         'ChokuKyotuKasetuGaiLabelEx1
@@ -1599,7 +1599,7 @@ Partial Class C0290Form
         Me.NyusatuYMDDateTimePickerEx.Location = New System.Drawing.Point(141, 50)
         Me.NyusatuYMDDateTimePickerEx.Name = "NyusatuYMDDateTimePickerEx"
         Me.NyusatuYMDDateTimePickerEx.Size = New System.Drawing.Size(211, 27)
-        Me.NyusatuYMDDateTimePickerEx.TabIndex = ListRowNumber
+        Me.NyusatuYMDDateTimePickerEx.TabIndex = 25
         '
         'NyusatuYMDLabelEx
         '
