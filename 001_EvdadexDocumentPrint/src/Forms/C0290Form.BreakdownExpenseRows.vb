@@ -753,8 +753,8 @@ Namespace Forms
                     SetUchiwakeDetailData(uchiwakeEntity, data, "01")
 
                     ' マスタから消費税相当額を取得
-                    Dim work_syouhizei_tousen As Decimal = TC(work_koujikakaku_T1 * CDec(Trim(Trim(_workExpensesBasic("01").ShohiZei.ToString))) / 100, 1)
-                    Dim work_syouhizei_tounou As Decimal = TC(work_koujikakaku_T2 * CDec(Trim(Trim(_workExpensesBasic("01").ShohiZei.ToString))) / 100, 1)
+                    Dim work_syouhizei_tousen As Decimal = TC(work_koujikakaku_T1 * CDec(_workExpensesBasic("01").ShohiZei) / 100, 1)
+                    Dim work_syouhizei_tounou As Decimal = TC(work_koujikakaku_T2 * CDec(_workExpensesBasic("01").ShohiZei) / 100, 1)
 
                     cnt += 1
 

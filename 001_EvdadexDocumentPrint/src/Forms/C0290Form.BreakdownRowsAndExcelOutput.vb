@@ -87,7 +87,7 @@ Partial Public Class C0290Form
         Try
             ' Expense codes above 08 are not billable. Example: 1234567 is shown as "( 1,234,567
             ' )". CInt throws on a non-numeric amount; an empty amount counts as 0.
-            If CInt(CommonDocumentPrint.JudgeExpensesCode(ent.KeihiKbn)) > CInt("08") Then
+            If CInt(CommonDocumentPrint.JudgeExpensesCode(ent.KeihiKbn)) > 8 Then
                 editRow("Kingaku1") = String.Format("( {0} )", CInt(If(ent.Kingaku1 = "", "0", ent.Kingaku1)).ToString("#,##0"))
                 If ent.KousyuNbr = 9 And FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                     'Fクラス(変更)で工種番号9の方は次回単価金額を表示しない
@@ -327,7 +327,7 @@ Partial Public Class C0290Form
         Try
             '工事のみ帳票操作用表2の生成
             '帳票操作用テーブル
-            Dim suffix As String = SetTableName(7) & Temp & CStr(areaCnt)
+            Dim suffix As String = SetTableName(7) & Temp & areaCnt
             Call RemoveTable(suffix)
             Dim tblf As New DataTable(suffix)
 

@@ -75,7 +75,7 @@ Partial Public Class C0290Form
                     ' kousyu1 is kept across rows, so each kousyu 6 row is booked under the latest
                     ' kousyu 1 row before it. A kousyu 6 row with no kousyu 1 row before it leaves
                     ' kousyu1 empty, and CInt(kousyu1) below then throws.
-                    If kousyu_nbr = CStr(1) Then
+                    If kousyu_nbr = "1" Then
                         meisyo = row("meisyo").ToString
                         ' If meisyo matches no entry, kousyu1 keeps the value from the earlier
                         ' kousyu 1 row.
@@ -96,7 +96,7 @@ Partial Public Class C0290Form
                             kousyu1 = "8"
                         End If
 
-                    ElseIf kousyu_nbr = CStr(6) Then
+                    ElseIf kousyu_nbr = "6" Then
                         '工種6
                         '数量合計値を保存するためのリスト
                         Dim total As List(Of Double)

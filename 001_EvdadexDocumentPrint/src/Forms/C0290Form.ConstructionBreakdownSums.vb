@@ -47,9 +47,9 @@ Partial Public Class C0290Form
                             ' Share of one title unit taken by this detail row. Example: detail
                             ' suryo 50 on a title suryo of 2 gives 25, or 0.25 when tani_name is
                             ' "C1".
-                            hiritu = Parse.ToDouble(row("suryo")) / 100 / CType(titleSuryo, Double)
+                            hiritu = Parse.ToDouble(row("suryo")) / 100 / titleSuryo
                         Else
-                            hiritu = Parse.ToDouble(row("suryo")) / CType(titleSuryo, Double)
+                            hiritu = Parse.ToDouble(row("suryo")) / titleSuryo
                         End If
 
                         attributionTypeFromCommonCodeForDirectExpenses = row("keihi_kbn").ToString
@@ -95,8 +95,8 @@ Partial Public Class C0290Form
                                     ' Int floors rather than truncating toward zero, so a negative
                                     ' amount moves further from zero. Example: kingaku 1000, title
                                     ' suryo 3, quantity 2 gives 666.67, stored as 666.
-                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / CType(titleSuryo, Double) * CType(quantity1, Double)))
-                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / CType(titleSuryo, Double) * CType(quantity2, Double)))
+                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / titleSuryo * quantity1))
+                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / titleSuryo * quantity2))
                                     listValueSekoutanka.Add(String.Empty)
                                     listValueSekoutanka.Add(String.Empty)
                                 Else
@@ -116,13 +116,13 @@ Partial Public Class C0290Form
                                 ' index 1 to the second.
                                 CalcHoseiKingaku_Sekotanka(NewStructFlg, row, listValueKingakuHosei, listValueTanka, masterType, checkFlg)
                                 If checkFlg Then
-                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / CType(titleSuryo, Double) * CType(quantity1, Double)))
-                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / CType(titleSuryo, Double) * CType(quantity2, Double)))
+                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / titleSuryo * quantity1))
+                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / titleSuryo * quantity2))
 
                                     ' The corrected amounts are scaled the same way as the raw
                                     ' ones, so the S and T tables stay comparable.
-                                    listValueKingakuHosei(0) = Parse.ToDouble(Int(CType(listValueKingakuHosei(0), Double) / CType(titleSuryo, Double) * CType(quantity1, Double)))
-                                    listValueKingakuHosei(1) = Parse.ToDouble(Int(CType(listValueKingakuHosei(1), Double) / CType(titleSuryo, Double) * CType(quantity2, Double)))
+                                    listValueKingakuHosei(0) = Parse.ToDouble(Int(CType(listValueKingakuHosei(0), Double) / titleSuryo * quantity1))
+                                    listValueKingakuHosei(1) = Parse.ToDouble(Int(CType(listValueKingakuHosei(1), Double) / titleSuryo * quantity2))
                                     listValueSekoutanka.Add("0")
                                     listValueSekoutanka.Add("0")
                                 Else
@@ -138,11 +138,11 @@ Partial Public Class C0290Form
                                 End If
                                 ' A zero quantity or share adds nothing to either column-one
                                 ' table. S tables get the raw amount, T tables the corrected one.
-                                If quantity1 * CType(hiritu, Double) <> 0 Then
+                                If quantity1 * hiritu <> 0 Then
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS1, attributionTypeFromCommonCodeForDirectExpenses, kingaku1)
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT1, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(0))
                                 End If
-                                If quantity2 * CType(hiritu, Double) <> 0 Then
+                                If quantity2 * hiritu <> 0 Then
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS2, attributionTypeFromCommonCodeForDirectExpenses, kingaku2)
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT2, attributionTypeFromCommonCodeForDirectExpenses, listValueKingakuHosei(1))
                                 End If
@@ -154,8 +154,8 @@ Partial Public Class C0290Form
                                 ' The child's quantities are the parent's quantities times this
                                 ' row's share. Example: quantity1 2 with hiritu 0.5 sends 1 to the
                                 ' nested breakdown.
-                                Dim quantity1e As Double = quantity1 * CType(hiritu, Double)
-                                Dim quantity2e As Double = quantity2 * CType(hiritu, Double)
+                                Dim quantity1e As Double = quantity1 * hiritu
+                                Dim quantity2e As Double = quantity2 * hiritu
                                 AdditionSekoUchiawakeDataDirect(NewStructFlg, idue, combibe, quantity1e, quantity2e, breakdownTitleData, breakdownDetailData)
                             End If
                         End If
@@ -188,9 +188,9 @@ Partial Public Class C0290Form
                         Dim commonCodeDetail As String = Parse.ToString(row.Item("meisai_common_code")).Trim
                         Dim hiritu As Double = 0
                         If titleTaniName = "C1" Then
-                            hiritu = Parse.ToDouble(row("suryo")) / 100 / CType(titleSuryo, Double)
+                            hiritu = Parse.ToDouble(row("suryo")) / 100 / titleSuryo
                         Else
-                            hiritu = Parse.ToDouble(row("suryo")) / CType(titleSuryo, Double)
+                            hiritu = Parse.ToDouble(row("suryo")) / titleSuryo
                         End If
                         attributionTypeFromCommonCodeForDirectExpenses = row("keihi_kbn").ToString
                         Dim masterType As String = Utilities.GetMasterTypeOfCommonCode(row("meisai_common_code"), True)
@@ -222,13 +222,13 @@ Partial Public Class C0290Form
                             ' pass, a zero share or quantity is skipped.
                             If NewStructFlg Then
                                 If checkFlg Then
-                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / CType(titleSuryo, Double) * CType(quantity1, Double)))
-                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / CType(titleSuryo, Double) * CType(quantity2, Double)))
+                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / titleSuryo * quantity1))
+                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / titleSuryo * quantity2))
                                     listValueSekoutanka.Add("0")
                                     listValueSekoutanka.Add("0")
                                 Else
-                                    kingaku1 = Parse.ToDouble(Int(tanka1 * CType(hiritu, Double) * quantity1))
-                                    kingaku2 = Parse.ToDouble(Int(tanka2 * CType(hiritu, Double) * quantity2))
+                                    kingaku1 = Parse.ToDouble(Int(tanka1 * hiritu * quantity1))
+                                    kingaku2 = Parse.ToDouble(Int(tanka2 * hiritu * quantity2))
                                     listValueSekoutanka.Add(tanka1.ToString)
                                     listValueSekoutanka.Add(tanka2.ToString)
                                 End If
@@ -254,11 +254,11 @@ Partial Public Class C0290Form
                                 CalcHoseiKingaku_Sekotanka(NewStructFlg, row, listValueKingakuHosei, listValueTanka, masterType, checkFlg)
                                 If checkFlg Then
                                     ' Int floors, so a negative amount rounds further from zero.
-                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / CType(titleSuryo, Double) * CType(quantity1, Double)))
-                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / CType(titleSuryo, Double) * CType(quantity2, Double)))
+                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / titleSuryo * quantity1))
+                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / titleSuryo * quantity2))
 
-                                    listValueKingakuHosei(0) = Parse.ToDouble(Int(CType(listValueKingakuHosei(0), Double) / CType(titleSuryo, Double) * CType(quantity1, Double)))
-                                    listValueKingakuHosei(1) = Parse.ToDouble(Int(CType(listValueKingakuHosei(1), Double) / CType(titleSuryo, Double) * CType(quantity2, Double)))
+                                    listValueKingakuHosei(0) = Parse.ToDouble(Int(CType(listValueKingakuHosei(0), Double) / titleSuryo * quantity1))
+                                    listValueKingakuHosei(1) = Parse.ToDouble(Int(CType(listValueKingakuHosei(1), Double) / titleSuryo * quantity2))
                                     listValueSekoutanka.Add("0")
                                     listValueSekoutanka.Add("0")
                                 Else
@@ -300,8 +300,8 @@ Partial Public Class C0290Form
                             If MatchingValues(commonCodeDetail.Substring(0, 1), "U", "T") Then
                                 Dim idue As String = commonCodeDetail
                                 Dim combibe As String = Parse.ToString(row("taiwa_kumiawase")).Trim
-                                Dim quantity1e As Double = quantity1 * CType(hiritu, Double)
-                                Dim quantity2e As Double = quantity2 * CType(hiritu, Double)
+                                Dim quantity1e As Double = quantity1 * hiritu
+                                Dim quantity2e As Double = quantity2 * hiritu
                                 AdditionSekoUchiawakeDataCommon(NewStructFlg, himokuNbr, idue, combibe, quantity1e, quantity2e, breakdownTitleData, breakdownDetailData)
                             End If
                         End If

@@ -375,7 +375,7 @@ Partial Public Class C0290Form
 
             If InputPrintInformation() Then Exit Sub
 
-            If Convert.ToString(KoukuDataGridViewEx.Rows(4).Cells(CInt(KOKU_01)).Value) = String.Empty Then Exit Sub
+            If Convert.ToString(KoukuDataGridViewEx.Rows(4).Cells(1).Value) = String.Empty Then Exit Sub
 
             If Not CheckSyubetsuCode("") Then Exit Sub
             'ワークテーブルのヘッダー部に表示部を書き戻す

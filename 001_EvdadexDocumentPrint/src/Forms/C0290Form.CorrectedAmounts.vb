@@ -253,16 +253,16 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
                     If CType(calcTanka(0), Decimal) >= 1000 Then
                         calcTanka(0) = Int(CType(calcTanka(0), Decimal)).ToString
                     ElseIf CType(calcTanka(0), Decimal) >= 100 Then
-                        calcTanka(0) = Convert.ToDouble(Int(CType(calcTanka(0), Decimal) * 10)) / CDbl(10.ToString())
+                        calcTanka(0) = Convert.ToDouble(Int(CType(calcTanka(0), Decimal) * 10)) / 10
                     Else
-                        calcTanka(0) = Convert.ToDouble(Int(CType(calcTanka(0), Decimal) * 100)) / CDbl(100.ToString())
+                        calcTanka(0) = Convert.ToDouble(Int(CType(calcTanka(0), Decimal) * 100)) / 100
                     End If
                     If CType(calcTanka(1), Decimal) >= 1000 Then
                         calcTanka(1) = Int(CType(calcTanka(1), Decimal)).ToString
                     ElseIf CType(calcTanka(1), Decimal) >= 100 Then
-                        calcTanka(1) = Convert.ToDouble(Int(CType(calcTanka(1), Decimal) * 10)) / CDbl(10.ToString())
+                        calcTanka(1) = Convert.ToDouble(Int(CType(calcTanka(1), Decimal) * 10)) / 10
                     Else
-                        calcTanka(1) = Convert.ToDouble(Int(CType(calcTanka(1), Decimal) * 100)) / CDbl(100.ToString())
+                        calcTanka(1) = Convert.ToDouble(Int(CType(calcTanka(1), Decimal) * 100)) / 100
                     End If
 
                     If detailRow.Item("tani_name").ToString = "C1" Then
@@ -339,16 +339,16 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
                     If CType(calcTanka(0), Decimal) >= 1000 Then
                         calcTanka(0) = Int(CType(calcTanka(0), Decimal)).ToString
                     ElseIf CType(calcTanka(0), Decimal) >= 100 Then
-                        calcTanka(0) = Convert.ToDouble(Int(CType(calcTanka(0), Decimal) * 10)) / CDbl(10.ToString())
+                        calcTanka(0) = Convert.ToDouble(Int(CType(calcTanka(0), Decimal) * 10)) / 10
                     Else
-                        calcTanka(0) = Convert.ToDouble(Int(CType(calcTanka(0), Decimal) * 100)) / CDbl(100.ToString())
+                        calcTanka(0) = Convert.ToDouble(Int(CType(calcTanka(0), Decimal) * 100)) / 100
                     End If
                     If CType(calcTanka(1), Decimal) >= 1000 Then
                         calcTanka(1) = Int(CType(calcTanka(1), Decimal)).ToString
                     ElseIf CType(calcTanka(1), Decimal) >= 100 Then
-                        calcTanka(1) = Convert.ToDouble(Int(CType(calcTanka(1), Decimal) * 10)) / CDbl(10.ToString())
+                        calcTanka(1) = Convert.ToDouble(Int(CType(calcTanka(1), Decimal) * 10)) / 10
                     Else
-                        calcTanka(1) = Convert.ToDouble(Int(CType(calcTanka(1), Decimal) * 100)) / CDbl(100.ToString())
+                        calcTanka(1) = Convert.ToDouble(Int(CType(calcTanka(1), Decimal) * 100)) / 100
                     End If
 
                     If detailRow.Item("tani_name").ToString = "C1" Then
@@ -424,16 +424,16 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
                     If CType(CalcTanka(0), Decimal) >= 1000 Then
                         CalcTanka(0) = Int(CType(CalcTanka(0), Decimal)).ToString
                     ElseIf CType(CalcTanka(0), Decimal) >= 100 Then
-                        CalcTanka(0) = Convert.ToDouble(Int(CType(CalcTanka(0), Decimal) * 10)) / CDbl(10.ToString())
+                        CalcTanka(0) = Convert.ToDouble(Int(CType(CalcTanka(0), Decimal) * 10)) / 10
                     Else
-                        CalcTanka(0) = Convert.ToDouble(Int(CType(CalcTanka(0), Decimal) * 100)) / CDbl(100.ToString())
+                        CalcTanka(0) = Convert.ToDouble(Int(CType(CalcTanka(0), Decimal) * 100)) / 100
                     End If
                     If CType(CalcTanka(1), Decimal) >= 1000 Then
                         CalcTanka(1) = Int(CType(CalcTanka(1), Decimal)).ToString
                     ElseIf CType(CalcTanka(1), Decimal) >= 100 Then
-                        CalcTanka(1) = Convert.ToDouble(Int(CType(CalcTanka(1), Decimal) * 10)) / CDbl(10.ToString())
+                        CalcTanka(1) = Convert.ToDouble(Int(CType(CalcTanka(1), Decimal) * 10)) / 10
                     Else
-                        CalcTanka(1) = Convert.ToDouble(Int(CType(CalcTanka(1), Decimal) * 100)) / CDbl(100.ToString())
+                        CalcTanka(1) = Convert.ToDouble(Int(CType(CalcTanka(1), Decimal) * 100)) / 100
                     End If
 
                     If detailRow.Item("tani_name").ToString = "C1" Then

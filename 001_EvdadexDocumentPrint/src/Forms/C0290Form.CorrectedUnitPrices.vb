@@ -24,7 +24,7 @@ Partial Public Class C0290Form
         Try
             ' The posting rate goes through TC(..., 4) once here. Every case below multiplies by
             ' this value, not by keijyoRitsu.
-            Dim keijyo As Decimal = CDec(CDec(1) * CDec(keijyoRitsu))
+            Dim keijyo As Decimal = CDec(keijyoRitsu)
             keijyo = TC(CDbl(keijyo), 4)
 
             Dim suryo As New List(Of Double)                ' 数量１
@@ -83,7 +83,7 @@ Partial Public Class C0290Form
                         '単価
                         If dataTable IsNot Nothing AndAlso dataTable.Rows.Count > 0 AndAlso dataTable.Rows(0)("marume_code") = 3 Then
                             marumeFlg = True
-                            result.Add(TC(CDec(kingaku), 1))
+                            result.Add(TC(kingaku, 1))
                             result.Add(TC(kingaku2 * CDec(rakusatuRitsu), 1))             ' 単価２
                             Return result
                         End If
@@ -110,10 +110,10 @@ Partial Public Class C0290Form
                                 result.Add(TC(CDec(tanka2 * _rakusatuRate), 1))
                             Case "01"
                                 '単価
-                                tanka = Function_Ro(CDec(tanka * keijyo), 2, 4)
+                                tanka = Function_Ro(tanka * keijyo, 2, 4)
                                 result.Add(tanka)             ' 単価
                                 '単価２
-                                tanka2 = Function_Ro(CDec(tanka2 * keijyo), 2, 4)
+                                tanka2 = Function_Ro(tanka2 * keijyo, 2, 4)
                                 ' For organ "01", products above 1000 go through TC(..., 1); 1000
                                 ' or below go through Function_Ro(..., 2, 4).
                                 If (tanka2 * CDec(_rakusatuRate)) > 1000 Then
@@ -142,14 +142,14 @@ Partial Public Class C0290Form
                     If (tanka * CDec(rakusatuRitsu)) > 1000 Then
                         result.Add(TC(tanka * CDec(rakusatuRitsu), 1))
                     Else
-                        result.Add(Function_TankaRound(CDec(tanka * CDec(rakusatuRitsu)), 4, 0, decTotal, ""))
+                        result.Add(Function_TankaRound(tanka * CDec(rakusatuRitsu), 4, 0, decTotal, ""))
                     End If
 
                     '単価２
                     If (tanka2 * CDec(rakusatuRitsu)) > 1000 Then
                         result.Add(TC(tanka2 * CDec(rakusatuRitsu), 1))
                     Else
-                        result.Add(Function_TankaRound(CDec(tanka2 * CDec(rakusatuRitsu)), 4, 0, decTotal, ""))
+                        result.Add(Function_TankaRound(tanka2 * CDec(rakusatuRitsu), 4, 0, decTotal, ""))
                     End If
                 Case "Z"
                     tanka = tanka * keijyo
@@ -380,9 +380,9 @@ Partial Public Class C0290Form
                             ' Himoku 6 books through the business-loss variant; every other himoku
                             ' uses the temporary-works routine.
                             If himokuNbr = "6" Then
-                                CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(dic3, CStr(dr("keihi_kbn").ToString), CDec(dr("kingaku").ToString), himokuNbr)
+                                CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(dic3, dr("keihi_kbn").ToString, CDec(dr("kingaku").ToString), himokuNbr)
                             Else
-                                CommonDocumentPrint.CalcReportKasetsuExpensesCosts(dic3, CStr(dr("keihi_kbn").ToString), CDec(dr("kingaku").ToString), himokuNbr)
+                                CommonDocumentPrint.CalcReportKasetsuExpensesCosts(dic3, dr("keihi_kbn").ToString, CDec(dr("kingaku").ToString), himokuNbr)
                             End If
 
                     End Select

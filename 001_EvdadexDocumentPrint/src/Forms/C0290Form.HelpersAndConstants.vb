@@ -260,7 +260,7 @@ Partial Public Class C0290Form
             For Each temp As KeyValuePair(Of String, String) In hmk.n
                 If temp.Key = "E" Or temp.Key = "F" Then
                     '稲刈工事,階測工事先取り
-                ElseIf Int(temp.Key) < CInt("8") Then
+                ElseIf Int(temp.Key) < 8 Then
                     ' Only numeric keys below 8 reach here, and each adds its sub codes 00, 02, 03
                     ' and 05. Int on a non-numeric key other than E or F throws, and the Catch
                     ' logs and rethrows it.

@@ -98,52 +98,52 @@ Namespace Forms
                     NextKei1Price = "01"
                     Select Case i
                         Case 5
-                            Print_DataNo = CStr(5)
+                            Print_DataNo = "5"
                             Print_DataName = _keihiList.Keihi("02")
                             NextKei1Price = "02"
                             Print_DataKingaku = ""
                         Case 6
-                            Print_DataNo = CStr(6)
+                            Print_DataNo = "6"
                             Print_DataName = _keihiList.Keihi("03")
                             NextKei1Price = "03"
                             Print_DataKingaku = ""
                         Case 7
-                            Print_DataNo = CStr(7)
+                            Print_DataNo = "7"
                             Print_DataName = _keihiList.Keihi("04")
                             NextKei1Price = "04"
                             Print_DataKingaku = ""
                         Case 8
-                            Print_DataNo = CStr(8)
+                            Print_DataNo = "8"
                             Print_DataName = _keihiList.Keihi("07")
                             NextKei1Price = "07"
                             Print_DataKingaku = ""
                         Case 9
-                            Print_DataNo = CStr(9)
+                            Print_DataNo = "9"
                             Print_DataName = _keihiList.Keihi("05")
                             NextKei1Price = "05"
                             Print_DataKingaku = ""
                         Case 10
-                            Print_DataNo = CStr(10)
+                            Print_DataNo = "10"
                             Print_DataName = _keihiList.Keihi("06")
                             NextKei1Price = "06"
                             Print_DataKingaku = ""
                         Case 11
-                            Print_DataNo = CStr(11)
+                            Print_DataNo = "11"
                             Print_DataName = _keihiList.Keihi("08")
                             NextKei1Price = "08"
                             Print_DataKingaku = ""
                         Case 12
-                            Print_DataNo = CStr(12)
+                            Print_DataNo = "12"
                             Print_DataName = _keihiList.Keihi("09")
                             NextKei1Price = "09"
                             Print_DataKingaku = ""
                         Case 13
-                            Print_DataNo = CStr(13)
+                            Print_DataNo = "13"
                             Print_DataName = _keihiList.Keihi("10")
                             NextKei1Price = "10"
                             Print_DataKingaku = ""
                         Case 14
-                            Print_DataNo = CStr(14)
+                            Print_DataNo = "14"
                             Print_DataName = _keihiList.Keihi("11")
                             NextKei1Price = "11"
                             Print_DataKingaku = ""
@@ -245,7 +245,7 @@ Namespace Forms
                     If _dispExpensesDirectT2(i, "00") <> 0 Then
                         '間接工事費T2・T1
                         ' 施工エリアの仮設内訳を算出
-                        _workExpensesBasic(i).FirstOrChange = CStr(2)
+                        _workExpensesBasic(i).FirstOrChange = "2"
 
                         ' ReplaceToWork for area iii has to run before any calculation below that
                         ' reads the arrays passed to it. Reordering these steps mixes one area's
@@ -281,7 +281,7 @@ Namespace Forms
                     If _dispExpensesDirectT1(i, "00") <> 0 Then
                         'イメージアップ費対象金額（他）
                         '工事原価
-                        _workExpensesBasic(i).FirstOrChange = CStr(1)
+                        _workExpensesBasic(i).FirstOrChange = "1"
                         ' The S1 pass must come before the T1 pass in this block, because the T1
                         ' cost is derived from the S1 cost at the end of the block.
                         ReplaceToWork(iii, _directConstructionCostsS1, _commonTemporaryConstructionS1, _workAllChokuS1, _dispExpensesDirectS1, _dispExpensesCommonS1)
@@ -304,7 +304,7 @@ Namespace Forms
                         dicGenPanCost3(i).TargetAmountForRate = dicGenPanCost3(i).TargetAmountForMoney
                         CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(i), dicGenPanCost3(i), "1", dicGenPanCost3(i).TargetAmountForRate, 0)
 
-                        _workExpensesBasic(i).FirstOrChange = CStr(1)
+                        _workExpensesBasic(i).FirstOrChange = "1"
                         ReplaceToWork(iii, _directConstructionCostsT1, _commonTemporaryConstructionT1, _workAllChokuT1, _dispExpensesDirectT1, _dispExpensesCommonT1)
                         'イメージアップ費対象金額（Ｔ）                        
                         dicIPanCostTaisyougaku1(i).TargetAmountForMoney =
@@ -376,7 +376,7 @@ Namespace Forms
                         ''間接工事費T2・T1
                         '' 施工エリアの仮設内訳を算出
 
-                        _workExpensesBasic(i).FirstOrChange = CStr(2)
+                        _workExpensesBasic(i).FirstOrChange = "2"
                         ReplaceToWork(iii, _directConstructionCostsT2, _commonTemporaryConstructionT2, _workAllChokuT2, _dispExpensesDirectT2, _dispExpensesCommonT2)
 
                         ''工事原価
@@ -400,7 +400,7 @@ Namespace Forms
                         ''工事原価
                         ''間接工事費T2・T1
                         '' 施工エリアの仮設内訳を算出
-                        _workExpensesBasic(i).FirstOrChange = CStr(1)
+                        _workExpensesBasic(i).FirstOrChange = "1"
                         ReplaceToWork(iii, _directConstructionCostsS1, _commonTemporaryConstructionS1, _workAllChokuS1, _dispExpensesDirectS1, _dispExpensesCommonS1)
 
 
@@ -416,7 +416,7 @@ Namespace Forms
                         '標準入力(Common)_仮設の分類[Basic_TypeNo=5]
 
 
-                        _workExpensesBasic(i).FirstOrChange = CStr(1)
+                        _workExpensesBasic(i).FirstOrChange = "1"
                         ReplaceToWork(iii, _directConstructionCostsT1, _commonTemporaryConstructionT1, _workAllChokuT1, _dispExpensesDirectT1, _dispExpensesCommonT1)
 
 
@@ -525,54 +525,54 @@ Namespace Forms
                     NextKei1Price = "01"
                     Select Case i102
                         Case 15
-                            Print_DataNo = CStr(15)
+                            Print_DataNo = "15"
                             Print_DataName = _himokuList.n("6")
                             NextKei1Price = "20"
                             Print_DataKingaku = "積上分"
                         Case 16
-                            Print_DataNo = CStr(16)
+                            Print_DataNo = "16"
                             Print_DataName = _keihiList.Keihi("07")
                             NextKei1Price = "27"
                             Print_DataKingaku = "事業損失"
                         Case 17
-                            Print_DataNo = CStr(17)
+                            Print_DataNo = "17"
                             Print_DataName = _keihiList.Keihi("05")
                             NextKei1Price = "25"
                             Print_DataKingaku = "事業損失"
                         Case 18
-                            Print_DataNo = CStr(18)
+                            Print_DataNo = "18"
                             Print_DataName = _keihiList.Keihi("09")
                             NextKei1Price = "29"
                             Print_DataKingaku = "事業損失"
                         Case 19
-                            Print_DataNo = CStr(19)
+                            Print_DataNo = "19"
                             Print_DataName = _himokuList.n("F")
                             NextKei1Price = Maebarai
                             Print_DataKingaku = "積上分"
                         Case 20
-                            Print_DataNo = CStr(20)
+                            Print_DataNo = "20"
                             ' Substring(0, 3) throws ArgumentOutOfRangeException if this name is
                             ' shorter than three characters.
                             Print_DataName = _keihiList.Keihi("02").ToString().Substring(0, 3)
                             NextKei1Price = "42"
                             Print_DataKingaku = ""
                         Case 21
-                            Print_DataNo = CStr(21)
+                            Print_DataNo = "21"
                             Print_DataName = _keihiList.Keihi("13")
                             NextKei1Price = "53"
                             Print_DataKingaku = ""
                         Case 22
-                            Print_DataNo = CStr(22)
+                            Print_DataNo = "22"
                             Print_DataName = _keihiList.Keihi("05")
                             NextKei1Price = "45"
                             Print_DataKingaku = ""
                         Case 23
-                            Print_DataNo = CStr(23)
+                            Print_DataNo = "23"
                             Print_DataName = _keihiList.Keihi("09")
                             NextKei1Price = "49"
                             Print_DataKingaku = "その他"
                         Case 24
-                            Print_DataNo = CStr(24)
+                            Print_DataNo = "24"
                             Print_DataName = _keihiList.Keihi("14")
                             NextKei1Price = "49"
                             Print_DataKingaku = ""
@@ -791,7 +791,7 @@ Namespace Forms
                         ''工事原価
                         ' '間接工事費T2・T1
                         '' 施工エリアの仮設内訳を算出
-                        _workExpensesBasic(i).FirstOrChange = CStr(2)
+                        _workExpensesBasic(i).FirstOrChange = "2"
 
                         ReplaceToWork(iii, _directConstructionCostsT2, _commonTemporaryConstructionT2, _workAllChokuT2, _dispExpensesDirectT2, _dispExpensesCommonT2)
                         ''現場管理費対象金額（Ｔ）
@@ -816,9 +816,9 @@ Namespace Forms
                         dicGenka3(i).TargetAmountForRate = dicGenka3(i).TargetAmountForMoney
                         ' FirstOrChange is set to 1 only here for the S1 pass, so ReplaceToWork
                         ' and Genbakanritaisyogaku above run with the value left by the T2 pass.
-                        _workExpensesBasic(i).FirstOrChange = CStr(1)
+                        _workExpensesBasic(i).FirstOrChange = "1"
                         CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(i), dicGenka3(i), "2", dicGenka3(i).TargetAmountForRate, 0)
-                        _workExpensesBasic(i).FirstOrChange = CStr(1)
+                        _workExpensesBasic(i).FirstOrChange = "1"
                         ReplaceToWork(iii, _directConstructionCostsT1, _commonTemporaryConstructionT1, _workAllChokuT1, _dispExpensesDirectT1, _dispExpensesCommonT1)
 
                         ''現場管理費対象金額（Ｔ）
@@ -1023,13 +1023,13 @@ Namespace Forms
                 dicHosyohi("00") = HosyoTextT1 : dicKosu("00") = KosuRateT1
 
                 '一般管理費等計算
-                _workExpensesBasic("00").FirstOrChange = CStr(1)
+                _workExpensesBasic("00").FirstOrChange = "1"
                 ' The T1 calculation runs first with _rakusatuKingaku1, then the T2 one with 0.
                 ' Both work on the same _workExpensesBasic("00"), so the T2 call leaves the final
                 ' state on that entry.
                 CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), dicKouji1("00"), dicIppan1("00").Costs, dicIppanHihoken("00"), dicJigyouSonshitsu("00"), KoujiKakaku1, _rakusatuKingaku1, _dispExpensesCommonT1("00", "14"))
 
-                _workExpensesBasic("00").FirstOrChange = CStr(2)
+                _workExpensesBasic("00").FirstOrChange = "2"
                 ' KoujiKakaku2, filled by this call, is the 工事価格 row, the base for consumption tax
                 ' and part of 請負工事費.
                 CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), dicKouji2("00"), dicIppan2("00").Costs, dicKosuT1("00"), dicIppanKihonsekkei("00"), KoujiKakaku2, 0, _dispExpensesCommonT2("00", "14"))

@@ -115,7 +115,7 @@ Namespace Forms
                 Dim _himokuList As New DocumentPrintDefinition.Himoku
                 Dim himoku As String = String.Empty
                 Dim sumKingaku As String = String.Empty
-                If (koujiKbn = CStr(1)) Then
+                If (koujiKbn = "1") Then
                     sumKingaku = "SumKingaku1"
                 Else
                     sumKingaku = "SumKingaku2"
@@ -125,7 +125,7 @@ Namespace Forms
                 ' before any match it stays empty.
                 For Each row As DataRow In data.Rows
                     Dim kousyu As String = row("KousyuNbr").ToString()
-                    If kousyu = CStr(1) Then
+                    If kousyu = "1" Then
                         Dim gotoko As String = row("Himoku1").ToString
                         For Each himoku1 In _himokuList.n
                             ' Key "8" also matches any name containing 業務委託料, not only an exact
@@ -140,7 +140,7 @@ Namespace Forms
                         If gotoko = "事業損失施設防止費" Or gotoko = "事業損失防止施設費" Then
                             himoku = "6"
                         End If
-                    ElseIf kousyu = CStr(6) Then
+                    ElseIf kousyu = "6" Then
                         ' Himoku "6" goes to the business-loss calculation, and every other himoku
                         ' goes to the ordinary temporary-work calculation.
                         If himoku = "6" Then
@@ -184,7 +184,7 @@ Namespace Forms
                 Dim gotoko As String
                 For Each row As DataRow In data.Rows
                     Dim kousyu As String = row("KousyuNbr").ToString()
-                    If kousyu = CStr(1) Then
+                    If kousyu = "1" Then
                         gotoko = row("Himoku1").ToString
                         For Each himoku1 In _himokuList.n
                             If himoku1.Value = gotoko Or (himoku1.Key = "8" And gotoko.Contains("業務委託料")) Then   '2016/04/07
@@ -195,7 +195,7 @@ Namespace Forms
                         If gotoko = "事業損失施設防止費" Or gotoko = "事業損失防止施設費" Then
                             himoku = "6"
                         End If
-                    ElseIf kousyu = CStr(6) Then
+                    ElseIf kousyu = "6" Then
                         If himoku = "6" Then
                             CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(reportCommonTemporaryConstruction, _
                                                                              row("KeihiKbn").ToString(), _
