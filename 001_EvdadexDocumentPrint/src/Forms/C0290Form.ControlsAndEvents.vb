@@ -213,7 +213,7 @@ Partial Public Class C0290Form
             Me.BeforPayRateTextBoxEx.Text = Maebarai
             ' Numeric defaults assigned to Text below are converted to strings, e.g. 97 becomes
             ' "97".
-            Me.ConsumptionTaxTextBoxEx.Text = "8"
+            Me.ConsumptionTaxTextBoxEx.Text = Shohizei
 
             '工費算出基準
             '直接工事費初期値（単価）の設定

@@ -225,7 +225,7 @@ Partial Public Class C0290Form
             '施工・完工日指定部分
             Me.KojiNbrLabelEx2.Text = NewKojiNbr    '先頭にゼロ無
             Me.BeforPayRateTextBoxEx.Text = Maebarai
-            Me.ConsumptionTaxTextBoxEx.Text = "8"
+            Me.ConsumptionTaxTextBoxEx.Text = Shohizei
 
             'Cb_Kasen_UnitValueDataGridViewEx　Cb_Kasen_Kei_UnitValueDataGridViewEx　初期化
             Call SettingKoukuDataGridViewExToSetComboboxList()
