@@ -385,9 +385,9 @@ Namespace Forms
                 work_supplies1_sekisan3.Add(printIndent, 0)
 
                 ' 集計対象額
-                work_supplies1_sekisan1(printIndent) = _dispExpensesCommonT2(printIndent, "20") + _dispExpensesCommonT2(printIndent, Maebarai) + work_supplies2_cost1(printIndent) + work_supplies3_cost3(printIndent)
-                work_supplies1_sekisan2(printIndent) = _dispExpensesCommonT1(printIndent, "20") + _dispExpensesCommonT1(printIndent, Maebarai) + work_supplies2_cost2(printIndent) + work_supplies3_cost2(printIndent)
-                work_supplies1_sekisan3(printIndent) = _dispExpensesCommonS1(printIndent, "20") + _dispExpensesCommonS1(printIndent, Maebarai) + work_supplies2_cost3(printIndent) + work_supplies3_cost1(printIndent)
+                work_supplies1_sekisan1(printIndent) = _dispExpensesCommonT2(printIndent, "20") + _dispExpensesCommonT2(printIndent, AllFTotalCode) + work_supplies2_cost1(printIndent) + work_supplies3_cost3(printIndent)
+                work_supplies1_sekisan2(printIndent) = _dispExpensesCommonT1(printIndent, "20") + _dispExpensesCommonT1(printIndent, AllFTotalCode) + work_supplies2_cost2(printIndent) + work_supplies3_cost2(printIndent)
+                work_supplies1_sekisan3(printIndent) = _dispExpensesCommonS1(printIndent, "20") + _dispExpensesCommonS1(printIndent, AllFTotalCode) + work_supplies2_cost3(printIndent) + work_supplies3_cost1(printIndent)
 
                 cnt += 1
 
@@ -454,8 +454,8 @@ Namespace Forms
                 uchiwakeEntity.Volume1 = "1.000"
                 uchiwakeEntity.Tani = "式"
                 uchiwakeEntity.Tanka1 = ""
-                ' The total minus the rate-based part, which leaves item 20, Maebarai and the
-                ' environment cost: 630,000 − 300,000 = 330,000 with the figures above.
+                ' The total minus the rate-based part, which leaves item 20, the group F total
+                ' and the environment cost: 630,000 − 300,000 = 330,000 with the figures above.
                 uchiwakeEntity.Kingaku1 = work_supplies1_sekisan2(printIndent) - work_supplies2_cost2(printIndent)
                 uchiwakeEntity.Volume2 = "1.000"
                 uchiwakeEntity.Tanka2 = ""

@@ -260,7 +260,7 @@ Partial Public Class C0290Form
         Dim areaPadLeft = areaCnt.ToString().PadLeft(2, "0"c)
         ' Source keys are remapped to report keys. Under "E", "07", "05" and "09" become "27",
         ' "25" and "29". Under "F", "02", "13", "05" and "09" become "42", "53", "45" and "49".
-        ' Keys "20" and Maebarai keep the same value in both source and report.
+        ' Keys "20" and "40" keep the same value in both source and report.
         Try
 
             ' 事業間接 20
@@ -273,7 +273,7 @@ Partial Public Class C0290Form
             _dispExpensesCommonT1(areaPadLeft, "29") = ReportCommonTemporaryConstruction("E", "09")
 
             ' 営繕費 40
-            _dispExpensesCommonT1(areaPadLeft, Maebarai) = ReportCommonTemporaryConstruction("F", Maebarai)
+            _dispExpensesCommonT1(areaPadLeft, AllFTotalCode) = ReportCommonTemporaryConstruction("F", AllFTotalCode)
             ' 役務費 42
             _dispExpensesCommonT1(areaPadLeft, "42") = ReportCommonTemporaryConstruction("F", "02")
             ' その他 53
@@ -292,7 +292,7 @@ Partial Public Class C0290Form
             _dispExpensesCommonT1("00", "27") += _dispExpensesCommonT1(areaPadLeft, CommonDocumentPrint.ChangeStrings(16, 2))
             _dispExpensesCommonT1("00", "25") += _dispExpensesCommonT1(areaPadLeft, CommonDocumentPrint.ChangeStrings(17, 2))
             _dispExpensesCommonT1("00", "29") += _dispExpensesCommonT1(areaPadLeft, CommonDocumentPrint.ChangeStrings(18, 2))
-            _dispExpensesCommonT1("00", Maebarai) += _dispExpensesCommonT1(areaPadLeft, CommonDocumentPrint.ChangeStrings(19, 2))
+            _dispExpensesCommonT1("00", AllFTotalCode) += _dispExpensesCommonT1(areaPadLeft, CommonDocumentPrint.ChangeStrings(19, 2))
             _dispExpensesCommonT1("00", "42") += _dispExpensesCommonT1(areaPadLeft, CommonDocumentPrint.ChangeStrings(20, 2))
             _dispExpensesCommonT1("00", "53") += _dispExpensesCommonT1(areaPadLeft, CommonDocumentPrint.ChangeStrings(21, 2))
             _dispExpensesCommonT1("00", "45") += _dispExpensesCommonT1(areaPadLeft, CommonDocumentPrint.ChangeStrings(22, 2))

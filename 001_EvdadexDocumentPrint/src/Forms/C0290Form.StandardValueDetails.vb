@@ -470,11 +470,11 @@ Namespace Forms
                     ' Example: 300,000 + 50,000 + 111,111 + 80,000 = 541,111. The "00" entry then
                     ' collects the sum of all areas.
                     dicPreHighRates2(i) _
-                        = _dispExpensesCommonT2(i, "20") + _dispExpensesCommonT2(i, Maebarai) + dicGenPanCost1(i).Costs + dicImageUpCosts2(i).Costs
+                        = _dispExpensesCommonT2(i, "20") + _dispExpensesCommonT2(i, AllFTotalCode) + dicGenPanCost1(i).Costs + dicImageUpCosts2(i).Costs
                     dicPreHighRates1(i) _
-                       = _dispExpensesCommonT1(i, "20") + _dispExpensesCommonT1(i, Maebarai) + dicGenPanCost2(i).Costs + dicImageUpCosts1(i).Costs
+                       = _dispExpensesCommonT1(i, "20") + _dispExpensesCommonT1(i, AllFTotalCode) + dicGenPanCost2(i).Costs + dicImageUpCosts1(i).Costs
                     dicPreHighRates3(i) _
-                      = _dispExpensesCommonS1(i, "20") + _dispExpensesCommonS1(i, Maebarai) + dicGenPanCost3(i).Costs + dicImageUpCosts3(i).Costs
+                      = _dispExpensesCommonS1(i, "20") + _dispExpensesCommonS1(i, AllFTotalCode) + dicGenPanCost3(i).Costs + dicImageUpCosts3(i).Costs
                     dicPreHighRates2("00") += dicPreHighRates2(i)
                     dicPreHighRates1("00") += dicPreHighRates1(i)
                     dicPreHighRates3("00") += dicPreHighRates3(i)
@@ -547,7 +547,7 @@ Namespace Forms
                         Case 19
                             Print_DataNo = "19"
                             Print_DataName = _himokuList.n("F")
-                            NextKei1Price = Maebarai
+                            NextKei1Price = AllFTotalCode
                             Print_DataKingaku = "積上分"
                         Case 20
                             Print_DataNo = "20"

@@ -336,7 +336,7 @@ Partial Public Class C0290Form
 
             ' The F lines take the common cost codes 40 to 49 in the same pattern as the E lines
             ' take 20 to 29: E5 is 24 + 27 + 25 and F5 is 44 + 45 + 47.
-            commonTemporaryConstruction("F", "11") = workExpensesCommon(areaKey, Maebarai)
+            commonTemporaryConstruction("F", "11") = workExpensesCommon(areaKey, AllFTotalCode)
             commonTemporaryConstruction("F", "2") = workExpensesCommon(areaKey, "42")
             commonTemporaryConstruction("F", "5") = workExpensesCommon(areaKey, "45") + workExpensesCommon(areaKey, "44") + workExpensesCommon(areaKey, "47")
             commonTemporaryConstruction("F", "6") = workExpensesCommon(areaKey, "47") + workExpensesCommon(areaKey, "45") + workExpensesCommon(areaKey, "48") + workExpensesCommon(areaKey, "49")

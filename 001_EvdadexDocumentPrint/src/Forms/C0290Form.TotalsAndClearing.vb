@@ -260,7 +260,7 @@ Namespace Forms
                 _reportCommonTemporaryConstructionS1.Item("E", "25") = 0
                 _reportCommonTemporaryConstructionS1.Item("E", "22") = 0
                 _reportCommonTemporaryConstructionS1.Item("E", "29") = 0
-                _reportCommonTemporaryConstructionS1.Item("F", Maebarai) = 0
+                _reportCommonTemporaryConstructionS1.Item("F", AllFTotalCode) = 0
                 _reportCommonTemporaryConstructionS1.Item("F", "42") = 0
                 _reportCommonTemporaryConstructionS1.Item("F", "47") = 0
                 _reportCommonTemporaryConstructionS1.Item("F", "45") = 0
@@ -271,7 +271,7 @@ Namespace Forms
                 _reportCommonTemporaryConstructionT1.Item("E", "27") = 0
                 _reportCommonTemporaryConstructionT1.Item("E", "25") = 0
                 _reportCommonTemporaryConstructionT1.Item("E", "29") = 0
-                _reportCommonTemporaryConstructionT1.Item("F", Maebarai) = 0
+                _reportCommonTemporaryConstructionT1.Item("F", AllFTotalCode) = 0
                 _reportCommonTemporaryConstructionT1.Item("F", "42") = 0
                 _reportCommonTemporaryConstructionT1.Item("F", "47") = 0
                 _reportCommonTemporaryConstructionT1.Item("F", "45") = 0
@@ -282,7 +282,7 @@ Namespace Forms
                 _reportCommonTemporaryConstructionT2.Item("E", "27") = 0
                 _reportCommonTemporaryConstructionT2.Item("E", "25") = 0
                 _reportCommonTemporaryConstructionT2.Item("E", "29") = 0
-                _reportCommonTemporaryConstructionT2.Item("F", Maebarai) = 0
+                _reportCommonTemporaryConstructionT2.Item("F", AllFTotalCode) = 0
                 _reportCommonTemporaryConstructionT2.Item("F", "42") = 0
                 _reportCommonTemporaryConstructionT2.Item("F", "47") = 0
                 _reportCommonTemporaryConstructionT2.Item("F", "45") = 0
@@ -336,7 +336,7 @@ Namespace Forms
                     _dispExpensesCommonT1(areaId, "07") = 0
                     _dispExpensesCommonT1(areaId, "25") = 0
                     _dispExpensesCommonT1(areaId, "29") = 0
-                    _dispExpensesCommonT1(areaId, Maebarai) = 0
+                    _dispExpensesCommonT1(areaId, AllFTotalCode) = 0
                     _dispExpensesCommonT1(areaId, "42") = 0
                     _dispExpensesCommonT1(areaId, "13") = 0
                     _dispExpensesCommonT1(areaId, "45") = 0
@@ -400,7 +400,7 @@ Namespace Forms
                     _dispExpensesCommonT2(areaId, "27") = 0
                     _dispExpensesCommonT2(areaId, "25") = 0
                     _dispExpensesCommonT2(areaId, "29") = 0
-                    _dispExpensesCommonT2(areaId, Maebarai) = 0
+                    _dispExpensesCommonT2(areaId, AllFTotalCode) = 0
                     _dispExpensesCommonT2(areaId, "42") = 0
                     _dispExpensesCommonT2(areaId, "53") = 0
                     _dispExpensesCommonT2(areaId, "45") = 0
@@ -486,7 +486,7 @@ Namespace Forms
                     _dispExpensesCommonS1(areaId, "27") = 0
                     _dispExpensesCommonS1(areaId, "25") = 0
                     _dispExpensesCommonS1(areaId, "29") = 0
-                    _dispExpensesCommonS1(areaId, Maebarai) = 0
+                    _dispExpensesCommonS1(areaId, AllFTotalCode) = 0
                     _dispExpensesCommonS1(areaId, "42") = 0
                     _dispExpensesCommonS1(areaId, "47") = 0
                     _dispExpensesCommonS1(areaId, "45") = 0

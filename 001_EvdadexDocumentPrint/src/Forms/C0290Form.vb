@@ -62,6 +62,11 @@ Partial Public Class C0290Form
     Private Const Maebarai As String = "40"
     Private Const Shohizei As String = "8"
     ''' <summary>
+    ''' Code "40" of group "F" (運搬費～現場環境改善費): the key of that group's total among the
+    ''' common-cost items, shown on grid row 19.
+    ''' </summary>
+    Private Const AllFTotalCode As String = "40"
+    ''' <summary>
     ''' This suffix is appended as plain text, for example "ABC" becomes "ABC_WK". The name without
     ''' the suffix is recovered by removing its 3 characters from the end.
     ''' </summary>
