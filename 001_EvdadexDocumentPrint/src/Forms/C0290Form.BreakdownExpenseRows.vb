@@ -95,7 +95,7 @@ Namespace Forms
                 Next
 
                 ' 印刷する階層＞２番目に大台がある行の階層
-                Dim printIndent = CommonDocumentPrint.ChangeStrings(areaCnt, 2)
+                Dim areaKey = CommonDocumentPrint.ChangeStrings(areaCnt, 2)
 
                 Dim supplies1 As New Hashtable
                 Dim supplies2 As New Hashtable
@@ -111,29 +111,29 @@ Namespace Forms
                 Dim DocumentPrint2 As New DocumentPrintEntity
                 Dim DocumentPrint3 As New DocumentPrintEntity
 
-                supplies1.Add(printIndent, 0)
-                supplies2.Add(printIndent, 0)
-                supplies3.Add(printIndent, 0)
+                supplies1.Add(areaKey, 0)
+                supplies2.Add(areaKey, 0)
+                supplies3.Add(areaKey, 0)
 
                 Dim work_supplies1_1 As New Dictionary(Of String, DocumentPrintEntity)
                 Dim work_supplies1_2 As New Dictionary(Of String, DocumentPrintEntity)
                 Dim work_supplies1_3 As New Dictionary(Of String, DocumentPrintEntity)
 
-                work_supplies1_2.Add(printIndent, DocumentPrint1)
-                work_supplies1_1.Add(printIndent, DocumentPrint2)
-                work_supplies1_3.Add(printIndent, DocumentPrint3)
+                work_supplies1_2.Add(areaKey, DocumentPrint1)
+                work_supplies1_1.Add(areaKey, DocumentPrint2)
+                work_supplies1_3.Add(areaKey, DocumentPrint3)
 
                 Dim work_supplies1_dis As New Dictionary(Of String, Decimal)
                 Dim work_supplies1_rat As New Dictionary(Of String, Decimal)
                 Dim work_supplies1_ave As New Dictionary(Of String, Decimal)
 
                 ' 前録用（処分費算出用のため）
-                work_supplies1_dis.Add(printIndent, 0)
+                work_supplies1_dis.Add(areaKey, 0)
                 ' These zero defaults are also passed to Genbakanritaisyogaku further down. When a
                 ' basis skips the common temporary block, its disposal figure counts as zero
                 ' there.
-                work_supplies1_rat.Add(printIndent, 0)
-                work_supplies1_ave.Add(printIndent, 0)
+                work_supplies1_rat.Add(areaKey, 0)
+                work_supplies1_ave.Add(areaKey, 0)
 
                 Dim supplies2_1 As New Dictionary(Of String, DocumentPrintEntity)
                 Dim supplies2_2 As New Dictionary(Of String, DocumentPrintEntity)
@@ -154,125 +154,125 @@ Namespace Forms
                 Dim work_supplies2_rate2 As New Dictionary(Of String, Decimal)
                 Dim work_supplies2_rate3 As New Dictionary(Of String, Decimal)
 
-                supplies2_2.Add(printIndent, DocumentPrint2)
-                supplies2_1.Add(printIndent, DocumentPrint1)
-                supplies2_3.Add(printIndent, DocumentPrint3)
+                supplies2_2.Add(areaKey, DocumentPrint2)
+                supplies2_1.Add(areaKey, DocumentPrint1)
+                supplies2_3.Add(areaKey, DocumentPrint3)
 
-                work_supplies2_target2.Add(printIndent, 0)
-                work_supplies2_target1.Add(printIndent, 0)
-                work_supplies2_target3.Add(printIndent, 0)
+                work_supplies2_target2.Add(areaKey, 0)
+                work_supplies2_target1.Add(areaKey, 0)
+                work_supplies2_target3.Add(areaKey, 0)
 
-                work_supplies2_cost2.Add(printIndent, 0)
-                work_supplies2_cost1.Add(printIndent, 0)
-                work_supplies2_cost3.Add(printIndent, 0)
+                work_supplies2_cost2.Add(areaKey, 0)
+                work_supplies2_cost1.Add(areaKey, 0)
+                work_supplies2_cost3.Add(areaKey, 0)
 
                 ' 対象額計算処理
-                If _dispExpensesDirectT1(printIndent, "00") <> 0 Then
+                If _dispExpensesDirectT1(areaKey, "00") <> 0 Then
                     ' FirstOrChange is set on the shared basic entity before each basis, 1 for S1
                     ' and T1 and 2 for T2. It keeps whatever the last pass set, so every block
                     ' sets it again before its calls.
-                    _workExpensesBasic(printIndent).FirstOrChange = 1
+                    _workExpensesBasic(areaKey).FirstOrChange = 1
                     ReplaceToWork(areaCnt, _directConstructionCostsS1, _commonTemporaryConstructionS1, _workAllChokuS1, _dispExpensesDirectS1, _dispExpensesCommonS1)
                     ' 前録対象額取得
-                    supplies3(printIndent) = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun,
+                    supplies3(areaKey) = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun,
                                                                                           _directConstructionCostsS1,
                                                                                           _commonTemporaryConstructionS1)
                     ' OrderOrgan and WorkKubun set here stay on DocumentPrint3, which supplies2_3,
                     ' supplies3_1 and work_genkanri1_1 also use.
-                    work_supplies1_3(printIndent).OrderOrgan = _initData.OrderOrgan
-                    work_supplies1_3(printIndent).WorkKubun = _initData.WorkKubun
+                    work_supplies1_3(areaKey).OrderOrgan = _initData.OrderOrgan
+                    work_supplies1_3(areaKey).WorkKubun = _initData.WorkKubun
 
                     ' 前録処分費算出
-                    work_supplies1_ave(printIndent) = CommonDocumentPrint.CalcDisposalCosts(work_supplies1_3(printIndent),
+                    work_supplies1_ave(areaKey) = CommonDocumentPrint.CalcDisposalCosts(work_supplies1_3(areaKey),
                                                                                             _directConstructionCostsS1,
                                                                                             _commonTemporaryConstructionS1,
-                                                                                            supplies3(printIndent))
+                                                                                            supplies3(areaKey))
 
                     ' 計上額を対象額とする
-                    work_supplies2_target3(printIndent) = supplies3(printIndent) + work_supplies1_ave(printIndent)
-                    supplies2_3(printIndent).TargetAmountForMoney = work_supplies2_target3(printIndent)
-                    supplies2_3(printIndent).TargetAmountForRate = work_supplies2_target3(printIndent)
+                    work_supplies2_target3(areaKey) = supplies3(areaKey) + work_supplies1_ave(areaKey)
+                    supplies2_3(areaKey).TargetAmountForMoney = work_supplies2_target3(areaKey)
+                    supplies2_3(areaKey).TargetAmountForRate = work_supplies2_target3(areaKey)
 
                     ' 率計上分算出
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(printIndent), supplies2_3(printIndent), "1", work_supplies2_target3(printIndent), 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(areaKey), supplies2_3(areaKey), "1", work_supplies2_target3(areaKey), 0)
                     ' Copy Costs now, because this entity is shared and later passes write onto
                     ' it.
-                    work_supplies2_cost3(printIndent) = supplies2_3(printIndent).Costs
+                    work_supplies2_cost3(areaKey) = supplies2_3(areaKey).Costs
 
                     '掛け率（乗率）を設定
-                    work_supplies2_rate3(printIndent) = supplies2_3(printIndent).RateAssignment
+                    work_supplies2_rate3(areaKey) = supplies2_3(areaKey).RateAssignment
                     ' The T1 pass runs after S1 under the same guard. Its target and rate come
                     ' from the T1 collections, but its cost is derived from S1 below.
                     ReplaceToWork(areaCnt, _directConstructionCostsT1, _commonTemporaryConstructionT1, _workAllChokuT1, _dispExpensesDirectT1, _dispExpensesCommonT1)
                     ' 対象額取得
-                    supplies1(printIndent) = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun,
+                    supplies1(areaKey) = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun,
                                                                                           _directConstructionCostsT1,
                                                                                           _commonTemporaryConstructionT1)
-                    work_supplies1_1(printIndent).OrderOrgan = _initData.OrderOrgan
-                    work_supplies1_1(printIndent).WorkKubun = _initData.WorkKubun
+                    work_supplies1_1(areaKey).OrderOrgan = _initData.OrderOrgan
+                    work_supplies1_1(areaKey).WorkKubun = _initData.WorkKubun
 
                     ' 処分費算出
-                    work_supplies1_dis(printIndent) = CommonDocumentPrint.CalcDisposalCosts(work_supplies1_1(printIndent),
+                    work_supplies1_dis(areaKey) = CommonDocumentPrint.CalcDisposalCosts(work_supplies1_1(areaKey),
                                                                                             _directConstructionCostsT1,
                                                                                             _commonTemporaryConstructionT1,
-                                                                                            supplies1(printIndent))
+                                                                                            supplies1(areaKey))
 
                     ' 計上額を対象額とする
-                    work_supplies2_target2(printIndent) = supplies1(printIndent) + work_supplies1_dis(printIndent)
-                    supplies2_2(printIndent).TargetAmountForMoney = work_supplies2_target2(printIndent)
-                    supplies2_2(printIndent).TargetAmountForRate = work_supplies2_target2(printIndent)
+                    work_supplies2_target2(areaKey) = supplies1(areaKey) + work_supplies1_dis(areaKey)
+                    supplies2_2(areaKey).TargetAmountForMoney = work_supplies2_target2(areaKey)
+                    supplies2_2(areaKey).TargetAmountForRate = work_supplies2_target2(areaKey)
 
                     ' 率計上分算出
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(printIndent), supplies2_2(printIndent), "1", work_supplies2_target2(printIndent), 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(areaKey), supplies2_2(areaKey), "1", work_supplies2_target2(areaKey), 0)
 
                     ' 率計上額に落札率を乗じる
-                    work_supplies2_cost2(printIndent) = Int(work_supplies2_cost3(printIndent) * _rakusatuRate)
+                    work_supplies2_cost2(areaKey) = Int(work_supplies2_cost3(areaKey) * _rakusatuRate)
 
                     ' 掛け率（乗率）を設定
-                    work_supplies2_rate2(printIndent) = supplies2_2(printIndent).RateAssignment
+                    work_supplies2_rate2(areaKey) = supplies2_2(areaKey).RateAssignment
 
                 End If
 
-                If _dispExpensesDirectT2(printIndent, "00") <> 0 Then
-                    _workExpensesBasic(printIndent).FirstOrChange = 2
+                If _dispExpensesDirectT2(areaKey, "00") <> 0 Then
+                    _workExpensesBasic(areaKey).FirstOrChange = 2
                     ReplaceToWork(areaCnt, _directConstructionCostsT2, _commonTemporaryConstructionT2, _workAllChokuT2, _dispExpensesDirectT2, _dispExpensesCommonT2)
                     ' 対象額取得
-                    supplies2(printIndent) = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun,
+                    supplies2(areaKey) = CommonDocumentPrint.CulcCommonTempExDisposal(_initData.WorkKubun,
                                                                                           _directConstructionCostsT2,
                                                                                           _commonTemporaryConstructionT2)
 
-                    work_supplies1_2(printIndent).OrderOrgan = _initData.OrderOrgan
-                    work_supplies1_2(printIndent).WorkKubun = _initData.WorkKubun
+                    work_supplies1_2(areaKey).OrderOrgan = _initData.OrderOrgan
+                    work_supplies1_2(areaKey).WorkKubun = _initData.WorkKubun
 
                     ' 処分費算出
-                    work_supplies1_rat(printIndent) = CommonDocumentPrint.CalcDisposalCosts(work_supplies1_2(printIndent),
+                    work_supplies1_rat(areaKey) = CommonDocumentPrint.CalcDisposalCosts(work_supplies1_2(areaKey),
                                                                                             _directConstructionCostsT2,
                                                                                             _commonTemporaryConstructionT2,
-                                                                                            supplies2(printIndent))
+                                                                                            supplies2(areaKey))
 
                     ' 計上額を対象額とする
-                    work_supplies2_target1(printIndent) = supplies2(printIndent) + work_supplies1_rat(printIndent)
-                    supplies2_1(printIndent).TargetAmountForMoney = work_supplies2_target1(printIndent)
-                    supplies2_1(printIndent).TargetAmountForRate = work_supplies2_target1(printIndent)
+                    work_supplies2_target1(areaKey) = supplies2(areaKey) + work_supplies1_rat(areaKey)
+                    supplies2_1(areaKey).TargetAmountForMoney = work_supplies2_target1(areaKey)
+                    supplies2_1(areaKey).TargetAmountForRate = work_supplies2_target1(areaKey)
 
                     ' 率計上分算出
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(printIndent), supplies2_1(printIndent), "1", work_supplies2_target1(printIndent), 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(areaKey), supplies2_1(areaKey), "1", work_supplies2_target1(areaKey), 0)
 
                     ' 掛け率（乗率）を設定
-                    work_supplies2_rate1(printIndent) = supplies2_1(printIndent).RateAssignment
+                    work_supplies2_rate1(areaKey) = supplies2_1(areaKey).RateAssignment
 
                     ' 率計上額を設定
-                    work_supplies2_cost1(printIndent) = supplies2_1(printIndent).Costs
+                    work_supplies2_cost1(areaKey) = supplies2_1(areaKey).Costs
 
                     ' 行名表示の時のみ計算実行
-                    If _dispExpensesDirectT1(printIndent, "00") <> 0 Then
+                    If _dispExpensesDirectT1(areaKey, "00") <> 0 Then
                         ' T2 is scaled from T1 by target and rate: T2 target × T1 cost ÷ T1 target
                         ' × T2 rate ÷ T1 rate, evaluated left to right, then passed to TC. With a
                         ' T2 target of 2,000,000, a T1 target of 1,000,000, a T1 cost of 150,000
                         ' and equal rates, the value before TC is 300,000. Decimal division throws
                         ' DivideByZeroException if the T1 target or rate is zero. When the T1 pass
                         ' did not run, the T2 cost stays as CalcExpenseRatio set it.
-                        work_supplies2_cost1(printIndent) = TC(work_supplies2_target1(printIndent) * work_supplies2_cost2(printIndent) / work_supplies2_target2(printIndent) * work_supplies2_rate1(printIndent) / work_supplies2_rate2(printIndent), 1)
+                        work_supplies2_cost1(areaKey) = TC(work_supplies2_target1(areaKey) * work_supplies2_cost2(areaKey) / work_supplies2_target2(areaKey) * work_supplies2_rate1(areaKey) / work_supplies2_rate2(areaKey), 1)
                     End If
 
                 End If
@@ -295,84 +295,84 @@ Namespace Forms
                 Dim work_supplies3_rate2 As New Dictionary(Of String, Decimal)
                 Dim work_supplies3_rate3 As New Dictionary(Of String, Decimal)
 
-                supplies3_2.Add(printIndent, DocumentPrint2)
+                supplies3_2.Add(areaKey, DocumentPrint2)
                 ' supplies3_3 holds the same entity as supplies3_2, so the T2 pass overwrites the
                 ' T1 targets and results on it. The T1 figures survive only in the
                 ' work_supplies3_*2 dictionaries.
-                supplies3_3.Add(printIndent, DocumentPrint2)
-                supplies3_1.Add(printIndent, DocumentPrint3)
+                supplies3_3.Add(areaKey, DocumentPrint2)
+                supplies3_1.Add(areaKey, DocumentPrint3)
 
-                work_supplies3_target2.Add(printIndent, 0)
-                work_supplies3_target3.Add(printIndent, 0)
-                work_supplies3_target1.Add(printIndent, 0)
+                work_supplies3_target2.Add(areaKey, 0)
+                work_supplies3_target3.Add(areaKey, 0)
+                work_supplies3_target1.Add(areaKey, 0)
 
-                work_supplies3_cost2.Add(printIndent, 0)
-                work_supplies3_cost3.Add(printIndent, 0)
-                work_supplies3_cost1.Add(printIndent, 0)
+                work_supplies3_cost2.Add(areaKey, 0)
+                work_supplies3_cost3.Add(areaKey, 0)
+                work_supplies3_cost1.Add(areaKey, 0)
 
-                work_supplies3_rate2.Add(printIndent, 0)
-                work_supplies3_rate3.Add(printIndent, 0)
-                work_supplies3_rate1.Add(printIndent, 0)
+                work_supplies3_rate2.Add(areaKey, 0)
+                work_supplies3_rate3.Add(areaKey, 0)
+                work_supplies3_rate1.Add(areaKey, 0)
 
                 ' 現場環境改善費計算処理
-                If _dispExpensesDirectT1(printIndent, "00") <> 0 Then
-                    _workExpensesBasic(printIndent).FirstOrChange = 1
+                If _dispExpensesDirectT1(areaKey, "00") <> 0 Then
+                    _workExpensesBasic(areaKey).FirstOrChange = 1
                     ReplaceToWork(areaCnt, _directConstructionCostsS1, _commonTemporaryConstructionS1, _workAllChokuS1, _dispExpensesDirectS1, _dispExpensesCommonS1)
                     ' 対象額取得
-                    work_supplies3_target1(printIndent) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(supplies3_1(printIndent),
+                    work_supplies3_target1(areaKey) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(supplies3_1(areaKey),
                                                                                                            _directConstructionCostsS1,
                                                                                                            _commonTemporaryConstructionS1)
-                    supplies3_1(printIndent).TargetAmountForMoney = work_supplies3_target1(printIndent)
-                    supplies3_1(printIndent).TargetAmountForRate = work_supplies3_target1(printIndent)
+                    supplies3_1(areaKey).TargetAmountForMoney = work_supplies3_target1(areaKey)
+                    supplies3_1(areaKey).TargetAmountForRate = work_supplies3_target1(areaKey)
 
                     ' 率計上分算出
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(printIndent), supplies3_1(printIndent), "4", work_supplies3_target1(printIndent), 0)
-                    work_supplies3_cost1(printIndent) = supplies3_1(printIndent).Costs
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(areaKey), supplies3_1(areaKey), "4", work_supplies3_target1(areaKey), 0)
+                    work_supplies3_cost1(areaKey) = supplies3_1(areaKey).Costs
 
                     ' 掛け率（乗率）を設定
-                    work_supplies3_rate1(printIndent) = supplies3_1(printIndent).RateAssignment
+                    work_supplies3_rate1(areaKey) = supplies3_1(areaKey).RateAssignment
                     ReplaceToWork(areaCnt, _directConstructionCostsT1, _commonTemporaryConstructionT1, _workAllChokuT1, _dispExpensesDirectT1, _dispExpensesCommonT1)
                     ' 対象額取得
-                    work_supplies3_target2(printIndent) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(supplies3_2(printIndent),
+                    work_supplies3_target2(areaKey) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(supplies3_2(areaKey),
                                                                                                            _directConstructionCostsT1,
                                                                                                            _commonTemporaryConstructionT1)
-                    supplies3_2(printIndent).TargetAmountForMoney = work_supplies3_target2(printIndent)
-                    supplies3_2(printIndent).TargetAmountForRate = work_supplies3_target2(printIndent)
+                    supplies3_2(areaKey).TargetAmountForMoney = work_supplies3_target2(areaKey)
+                    supplies3_2(areaKey).TargetAmountForRate = work_supplies3_target2(areaKey)
 
                     ' 率計上分算出
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(printIndent), supplies3_2(printIndent), "4", work_supplies3_target2(printIndent), 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(areaKey), supplies3_2(areaKey), "4", work_supplies3_target2(areaKey), 0)
 
                     ' 率計上額に落札率を乗じる
-                    work_supplies3_cost2(printIndent) = Int(work_supplies3_cost1(printIndent) * _rakusatuRate)
+                    work_supplies3_cost2(areaKey) = Int(work_supplies3_cost1(areaKey) * _rakusatuRate)
 
                     ' 掛け率（乗率）を設定
-                    work_supplies3_rate2(printIndent) = supplies3_2(printIndent).RateAssignment
+                    work_supplies3_rate2(areaKey) = supplies3_2(areaKey).RateAssignment
                 End If
 
-                If _dispExpensesDirectT2(printIndent, "00") <> 0 Then
-                    _workExpensesBasic(printIndent).FirstOrChange = 2
+                If _dispExpensesDirectT2(areaKey, "00") <> 0 Then
+                    _workExpensesBasic(areaKey).FirstOrChange = 2
                     ReplaceToWork(areaCnt, _directConstructionCostsT2, _commonTemporaryConstructionT2, _workAllChokuT2, _dispExpensesDirectT2, _dispExpensesCommonT2)
                     ' 対象額取得
-                    work_supplies3_target3(printIndent) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(supplies3_3(printIndent),
+                    work_supplies3_target3(areaKey) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(supplies3_3(areaKey),
                                                                                                            _directConstructionCostsT2,
                                                                                                            _commonTemporaryConstructionT2)
-                    supplies3_3(printIndent).TargetAmountForMoney = work_supplies3_target3(printIndent)
-                    supplies3_3(printIndent).TargetAmountForRate = work_supplies3_target3(printIndent)
+                    supplies3_3(areaKey).TargetAmountForMoney = work_supplies3_target3(areaKey)
+                    supplies3_3(areaKey).TargetAmountForRate = work_supplies3_target3(areaKey)
 
                     ' 率計上分算出
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(printIndent), supplies3_3(printIndent), "4", work_supplies3_target3(printIndent), 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(areaKey), supplies3_3(areaKey), "4", work_supplies3_target3(areaKey), 0)
 
                     ' 掛け率（乗率）を設定
-                    work_supplies3_rate3(printIndent) = supplies3_3(printIndent).RateAssignment
+                    work_supplies3_rate3(areaKey) = supplies3_3(areaKey).RateAssignment
 
                     ' 率計上額を設定
-                    work_supplies3_cost3(printIndent) = supplies3_3(printIndent).Costs
+                    work_supplies3_cost3(areaKey) = supplies3_3(areaKey).Costs
 
                     ' 行名表示の時のみ計算実行
-                    If _dispExpensesDirectT1(printIndent, "00") <> 0 Then
+                    If _dispExpensesDirectT1(areaKey, "00") <> 0 Then
                         ' This is the same proportional scaling, with the T1 environment target,
                         ' cost and rate as the base and divisors.
-                        work_supplies3_cost3(printIndent) = TC(work_supplies3_target3(printIndent) * work_supplies3_cost2(printIndent) / work_supplies3_target2(printIndent) * work_supplies3_rate3(printIndent) / work_supplies3_rate2(printIndent), 1)
+                        work_supplies3_cost3(areaKey) = TC(work_supplies3_target3(areaKey) * work_supplies3_cost2(areaKey) / work_supplies3_target2(areaKey) * work_supplies3_rate3(areaKey) / work_supplies3_rate2(areaKey), 1)
                     End If
                 End If
 
@@ -380,14 +380,14 @@ Namespace Forms
                 Dim work_supplies1_sekisan2 As New Dictionary(Of String, Decimal)
                 Dim work_supplies1_sekisan3 As New Dictionary(Of String, Decimal)
 
-                work_supplies1_sekisan1.Add(printIndent, 0)
-                work_supplies1_sekisan2.Add(printIndent, 0)
-                work_supplies1_sekisan3.Add(printIndent, 0)
+                work_supplies1_sekisan1.Add(areaKey, 0)
+                work_supplies1_sekisan2.Add(areaKey, 0)
+                work_supplies1_sekisan3.Add(areaKey, 0)
 
                 ' 集計対象額
-                work_supplies1_sekisan1(printIndent) = _dispExpensesCommonT2(printIndent, "20") + _dispExpensesCommonT2(printIndent, AllFTotalCode) + work_supplies2_cost1(printIndent) + work_supplies3_cost3(printIndent)
-                work_supplies1_sekisan2(printIndent) = _dispExpensesCommonT1(printIndent, "20") + _dispExpensesCommonT1(printIndent, AllFTotalCode) + work_supplies2_cost2(printIndent) + work_supplies3_cost2(printIndent)
-                work_supplies1_sekisan3(printIndent) = _dispExpensesCommonS1(printIndent, "20") + _dispExpensesCommonS1(printIndent, AllFTotalCode) + work_supplies2_cost3(printIndent) + work_supplies3_cost1(printIndent)
+                work_supplies1_sekisan1(areaKey) = _dispExpensesCommonT2(areaKey, "20") + _dispExpensesCommonT2(areaKey, AllFTotalCode) + work_supplies2_cost1(areaKey) + work_supplies3_cost3(areaKey)
+                work_supplies1_sekisan2(areaKey) = _dispExpensesCommonT1(areaKey, "20") + _dispExpensesCommonT1(areaKey, AllFTotalCode) + work_supplies2_cost2(areaKey) + work_supplies3_cost2(areaKey)
+                work_supplies1_sekisan3(areaKey) = _dispExpensesCommonS1(areaKey, "20") + _dispExpensesCommonS1(areaKey, AllFTotalCode) + work_supplies2_cost3(areaKey) + work_supplies3_cost1(areaKey)
 
                 cnt += 1
 
@@ -403,11 +403,11 @@ Namespace Forms
                 uchiwakeEntity.Volume1 = "1.000"
                 uchiwakeEntity.Tani = "式"
                 uchiwakeEntity.Tanka1 = ""
-                uchiwakeEntity.Kingaku1 = work_supplies3_cost2(printIndent)
+                uchiwakeEntity.Kingaku1 = work_supplies3_cost2(areaKey)
                 uchiwakeEntity.Volume2 = "1.000"
                 uchiwakeEntity.Tanka2 = ""
-                uchiwakeEntity.Kingaku2 = work_supplies3_cost3(printIndent)
-                SetUchiwakeDetailData(uchiwakeEntity, data, printIndent)
+                uchiwakeEntity.Kingaku2 = work_supplies3_cost3(areaKey)
+                SetUchiwakeDetailData(uchiwakeEntity, data, areaKey)
 
                 cnt += 1
 
@@ -420,11 +420,11 @@ Namespace Forms
                 uchiwakeEntity.Volume1 = "1.000"
                 uchiwakeEntity.Tani = "式"
                 uchiwakeEntity.Tanka1 = ""
-                uchiwakeEntity.Kingaku1 = work_supplies2_cost2(printIndent)
+                uchiwakeEntity.Kingaku1 = work_supplies2_cost2(areaKey)
                 uchiwakeEntity.Volume2 = "1.000"
                 uchiwakeEntity.Tanka2 = ""
-                uchiwakeEntity.Kingaku2 = work_supplies2_cost1(printIndent)
-                SetUchiwakeDetailData(uchiwakeEntity, data, printIndent)
+                uchiwakeEntity.Kingaku2 = work_supplies2_cost1(areaKey)
+                SetUchiwakeDetailData(uchiwakeEntity, data, areaKey)
 
                 ' 共通仮設費集計
                 uchiwakeEntity.Indent = 1
@@ -439,11 +439,11 @@ Namespace Forms
                 uchiwakeEntity.Volume1 = "1.000"
                 uchiwakeEntity.Tani = "式"
                 uchiwakeEntity.Tanka1 = ""
-                uchiwakeEntity.Kingaku1 = work_supplies1_sekisan2(printIndent)
+                uchiwakeEntity.Kingaku1 = work_supplies1_sekisan2(areaKey)
                 uchiwakeEntity.Volume2 = "1.000"
                 uchiwakeEntity.Tanka2 = ""
-                uchiwakeEntity.Kingaku2 = work_supplies1_sekisan1(printIndent)
-                SetUchiwakeDetailData(uchiwakeEntity, data, printIndent)
+                uchiwakeEntity.Kingaku2 = work_supplies1_sekisan1(areaKey)
+                SetUchiwakeDetailData(uchiwakeEntity, data, areaKey)
 
                 uchiwakeEntity.Indent = 2
                 uchiwakeEntity.Nbr = _directConstructionDataCnt + 3
@@ -456,26 +456,26 @@ Namespace Forms
                 uchiwakeEntity.Tanka1 = ""
                 ' The total minus the rate-based part, which leaves item 20, the group F total
                 ' and the environment cost: 630,000 − 300,000 = 330,000 with the figures above.
-                uchiwakeEntity.Kingaku1 = work_supplies1_sekisan2(printIndent) - work_supplies2_cost2(printIndent)
+                uchiwakeEntity.Kingaku1 = work_supplies1_sekisan2(areaKey) - work_supplies2_cost2(areaKey)
                 uchiwakeEntity.Volume2 = "1.000"
                 uchiwakeEntity.Tanka2 = ""
-                uchiwakeEntity.Kingaku2 = work_supplies1_sekisan1(printIndent) - work_supplies2_cost1(printIndent)
-                SetUchiwakeDetailData(uchiwakeEntity, data, printIndent)
+                uchiwakeEntity.Kingaku2 = work_supplies1_sekisan1(areaKey) - work_supplies2_cost1(areaKey)
+                SetUchiwakeDetailData(uchiwakeEntity, data, areaKey)
 
                 Dim work_genba1 As New Dictionary(Of String, Decimal)
                 Dim work_genba2 As New Dictionary(Of String, Decimal)
                 Dim work_genba3 As New Dictionary(Of String, Decimal)
 
-                work_genba1.Add(printIndent, 0)
-                work_genba2.Add(printIndent, 0)
-                work_genba3.Add(printIndent, 0)
+                work_genba1.Add(areaKey, 0)
+                work_genba2.Add(areaKey, 0)
+                work_genba3.Add(areaKey, 0)
 
                 ' Pure work cost per basis is the direct total plus the common temporary total,
                 ' e.g. 5,000,000 + 630,000 = 5,630,000. The direct total is converted through its
                 ' string form.
-                work_genba1(printIndent) = Convert.ToDecimal(_workAllChokuT2(printIndent).ToString) + work_supplies1_sekisan1(printIndent)
-                work_genba2(printIndent) = Convert.ToDecimal(_workAllChokuT1(printIndent).ToString) + work_supplies1_sekisan2(printIndent)
-                work_genba3(printIndent) = Convert.ToDecimal(_workAllChokuS1(printIndent).ToString) + work_supplies1_sekisan3(printIndent)
+                work_genba1(areaKey) = Convert.ToDecimal(_workAllChokuT2(areaKey).ToString) + work_supplies1_sekisan1(areaKey)
+                work_genba2(areaKey) = Convert.ToDecimal(_workAllChokuT1(areaKey).ToString) + work_supplies1_sekisan2(areaKey)
+                work_genba3(areaKey) = Convert.ToDecimal(_workAllChokuS1(areaKey).ToString) + work_supplies1_sekisan3(areaKey)
 
                 cnt += 1
 
@@ -488,11 +488,11 @@ Namespace Forms
                 uchiwakeEntity.Volume1 = "1.000"
                 uchiwakeEntity.Tani = "式"
                 uchiwakeEntity.Tanka1 = ""
-                uchiwakeEntity.Kingaku1 = work_genba2(printIndent)
+                uchiwakeEntity.Kingaku1 = work_genba2(areaKey)
                 uchiwakeEntity.Volume2 = "1.000"
                 uchiwakeEntity.Tanka2 = ""
-                uchiwakeEntity.Kingaku2 = work_genba1(printIndent)
-                SetUchiwakeDetailData(uchiwakeEntity, data, printIndent)
+                uchiwakeEntity.Kingaku2 = work_genba1(areaKey)
+                SetUchiwakeDetailData(uchiwakeEntity, data, areaKey)
 
                 Dim work_genkanri1_1 As New Dictionary(Of String, DocumentPrintEntity)
                 Dim work_genkanri1_2 As New Dictionary(Of String, DocumentPrintEntity)
@@ -510,70 +510,70 @@ Namespace Forms
                 Dim work_genkanri1_rate2 As New Dictionary(Of String, Decimal)
                 Dim work_genkanri1_rate3 As New Dictionary(Of String, Decimal)
 
-                work_genkanri1_3.Add(printIndent, DocumentPrint1)
-                work_genkanri1_2.Add(printIndent, DocumentPrint2)
-                work_genkanri1_1.Add(printIndent, DocumentPrint3)
+                work_genkanri1_3.Add(areaKey, DocumentPrint1)
+                work_genkanri1_2.Add(areaKey, DocumentPrint2)
+                work_genkanri1_1.Add(areaKey, DocumentPrint3)
 
-                work_genkanri1_cost3.Add(printIndent, 0)
-                work_genkanri1_cost2.Add(printIndent, 0)
-                work_genkanri1_cost1.Add(printIndent, 0)
+                work_genkanri1_cost3.Add(areaKey, 0)
+                work_genkanri1_cost2.Add(areaKey, 0)
+                work_genkanri1_cost1.Add(areaKey, 0)
 
-                work_genkanri1_rate3.Add(printIndent, 0)
-                work_genkanri1_rate2.Add(printIndent, 0)
-                work_genkanri1_rate1.Add(printIndent, 0)
+                work_genkanri1_rate3.Add(areaKey, 0)
+                work_genkanri1_rate2.Add(areaKey, 0)
+                work_genkanri1_rate1.Add(areaKey, 0)
 
 
                 ' Site management is guarded by the direct totals instead of the display amounts
                 ' used above. S1 again precedes T1, because the T1 cost is derived from it.
-                If _workAllChokuS1(printIndent) <> 0 Then
-                    _workExpensesBasic(printIndent).FirstOrChange = 1
+                If _workAllChokuS1(areaKey) <> 0 Then
+                    _workExpensesBasic(areaKey).FirstOrChange = 1
 
                     ReplaceToWork(areaCnt, _directConstructionCostsS1, _commonTemporaryConstructionS1, _workAllChokuS1, _dispExpensesDirectS1, _dispExpensesCommonS1)
                     ' Each basis passes its own disposal figure from the common temporary block:
                     ' ave for S1, dis for T1 and rat for T2.
-                    work_genkanri1_kingaku1(printIndent) = CommonDocumentPrint.Genbakanritaisyogaku(printIndent, work_supplies1_ave(printIndent), work_genba3(printIndent), _directConstructionCostsS1, _commonTemporaryConstructionS1, Nothing)
-                    work_genkanri1_1(printIndent).TargetAmountForMoney = work_genkanri1_kingaku1(printIndent)
-                    work_genkanri1_1(printIndent).TargetAmountForRate = work_genkanri1_kingaku1(printIndent)
+                    work_genkanri1_kingaku1(areaKey) = CommonDocumentPrint.Genbakanritaisyogaku(areaKey, work_supplies1_ave(areaKey), work_genba3(areaKey), _directConstructionCostsS1, _commonTemporaryConstructionS1, Nothing)
+                    work_genkanri1_1(areaKey).TargetAmountForMoney = work_genkanri1_kingaku1(areaKey)
+                    work_genkanri1_1(areaKey).TargetAmountForRate = work_genkanri1_kingaku1(areaKey)
 
                     ' 率計上分算出
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(printIndent), work_genkanri1_1(printIndent), "2", work_genkanri1_kingaku1(printIndent), 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(areaKey), work_genkanri1_1(areaKey), "2", work_genkanri1_kingaku1(areaKey), 0)
                     ' Copy Costs at once, because DocumentPrint3 is shared with other
                     ' dictionaries.
-                    work_genkanri1_cost1(printIndent) = work_genkanri1_1(printIndent).Costs
+                    work_genkanri1_cost1(areaKey) = work_genkanri1_1(areaKey).Costs
                     ' 掛け率（乗率）を設定
-                    work_genkanri1_rate1(printIndent) = work_genkanri1_1(printIndent).RateAssignment
+                    work_genkanri1_rate1(areaKey) = work_genkanri1_1(areaKey).RateAssignment
 
                     ReplaceToWork(areaCnt, _directConstructionCostsT1, _commonTemporaryConstructionT1, _workAllChokuT1, _dispExpensesDirectT1, _dispExpensesCommonT1)
-                    work_genkanri1_kingaku2(printIndent) = CommonDocumentPrint.Genbakanritaisyogaku(printIndent, work_supplies1_dis(printIndent), work_genba2(printIndent), _directConstructionCostsT1, _commonTemporaryConstructionT1, Nothing)
-                    work_genkanri1_2(printIndent).TargetAmountForMoney = work_genkanri1_kingaku2(printIndent)
-                    work_genkanri1_2(printIndent).TargetAmountForRate = work_genkanri1_kingaku2(printIndent)
+                    work_genkanri1_kingaku2(areaKey) = CommonDocumentPrint.Genbakanritaisyogaku(areaKey, work_supplies1_dis(areaKey), work_genba2(areaKey), _directConstructionCostsT1, _commonTemporaryConstructionT1, Nothing)
+                    work_genkanri1_2(areaKey).TargetAmountForMoney = work_genkanri1_kingaku2(areaKey)
+                    work_genkanri1_2(areaKey).TargetAmountForRate = work_genkanri1_kingaku2(areaKey)
                     ' 率計上分算出
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(printIndent), work_genkanri1_2(printIndent), "2", work_genkanri1_kingaku2(printIndent), 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(areaKey), work_genkanri1_2(areaKey), "2", work_genkanri1_kingaku2(areaKey), 0)
 
                     ' 掛け率（乗率）を設定
-                    work_genkanri1_rate2(printIndent) = work_genkanri1_2(printIndent).RateAssignment
+                    work_genkanri1_rate2(areaKey) = work_genkanri1_2(areaKey).RateAssignment
 
                     ' The T1 site management cost is the S1 cost times _rakusatuRate, floored.
-                    work_genkanri1_cost2(printIndent) = Int(work_genkanri1_cost1(printIndent) * _rakusatuRate)
+                    work_genkanri1_cost2(areaKey) = Int(work_genkanri1_cost1(areaKey) * _rakusatuRate)
 
                 End If
 
-                If _workAllChokuT2(printIndent) <> 0 Then
-                    _workExpensesBasic(printIndent).FirstOrChange = 2
+                If _workAllChokuT2(areaKey) <> 0 Then
+                    _workExpensesBasic(areaKey).FirstOrChange = 2
                     ReplaceToWork(areaCnt, _directConstructionCostsT2, _commonTemporaryConstructionT2, _workAllChokuT2, _dispExpensesDirectT2, _dispExpensesCommonT2)
-                    work_genkanri1_kingaku3(printIndent) = CommonDocumentPrint.Genbakanritaisyogaku(printIndent, work_supplies1_rat(printIndent), work_genba1(printIndent), _directConstructionCostsT2, _commonTemporaryConstructionT2, Nothing)
-                    work_genkanri1_3(printIndent).TargetAmountForMoney = work_genkanri1_kingaku3(printIndent)
-                    work_genkanri1_3(printIndent).TargetAmountForRate = work_genkanri1_kingaku3(printIndent)
+                    work_genkanri1_kingaku3(areaKey) = CommonDocumentPrint.Genbakanritaisyogaku(areaKey, work_supplies1_rat(areaKey), work_genba1(areaKey), _directConstructionCostsT2, _commonTemporaryConstructionT2, Nothing)
+                    work_genkanri1_3(areaKey).TargetAmountForMoney = work_genkanri1_kingaku3(areaKey)
+                    work_genkanri1_3(areaKey).TargetAmountForRate = work_genkanri1_kingaku3(areaKey)
                     ' 率計上分算出
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(printIndent), work_genkanri1_3(printIndent), "2", work_genkanri1_kingaku3(printIndent), 0)
-                    work_genkanri1_rate3(printIndent) = work_genkanri1_3(printIndent).RateAssignment
-                    work_genkanri1_cost3(printIndent) = work_genkanri1_3(printIndent).Costs
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(areaKey), work_genkanri1_3(areaKey), "2", work_genkanri1_kingaku3(areaKey), 0)
+                    work_genkanri1_rate3(areaKey) = work_genkanri1_3(areaKey).RateAssignment
+                    work_genkanri1_cost3(areaKey) = work_genkanri1_3(areaKey).Costs
 
                     ' 行名表示の時のみ計算実行
-                    If _workAllChokuS1(printIndent) <> 0 Then
+                    If _workAllChokuS1(areaKey) <> 0 Then
                         ' This is the same scaling for site management. The guard matches the one
                         ' under which the T1 kingaku, cost and rate were filled in.
-                        work_genkanri1_cost3(printIndent) = TC(work_genkanri1_kingaku3(printIndent) * work_genkanri1_cost2(printIndent) / work_genkanri1_kingaku2(printIndent) * work_genkanri1_rate3(printIndent) / work_genkanri1_rate2(printIndent), 1)
+                        work_genkanri1_cost3(areaKey) = TC(work_genkanri1_kingaku3(areaKey) * work_genkanri1_cost2(areaKey) / work_genkanri1_kingaku2(areaKey) * work_genkanri1_rate3(areaKey) / work_genkanri1_rate2(areaKey), 1)
                     End If
 
                 End If
@@ -589,27 +589,27 @@ Namespace Forms
                 uchiwakeEntity.Volume1 = "1.000"
                 uchiwakeEntity.Tani = "式"
                 uchiwakeEntity.Tanka1 = ""
-                uchiwakeEntity.Kingaku1 = work_genkanri1_cost2(printIndent)
+                uchiwakeEntity.Kingaku1 = work_genkanri1_cost2(areaKey)
                 uchiwakeEntity.Volume2 = "1.000"
                 uchiwakeEntity.Tanka2 = ""
-                uchiwakeEntity.Kingaku2 = work_genkanri1_cost3(printIndent)
-                SetUchiwakeDetailData(uchiwakeEntity, data, printIndent)
+                uchiwakeEntity.Kingaku2 = work_genkanri1_cost3(areaKey)
+                SetUchiwakeDetailData(uchiwakeEntity, data, areaKey)
 
                 ' Work cost is pure work cost plus site management. The area value is also added
                 ' into the "00" entry, which grows with each call. That entry must hold zero
                 ' before the first area, and an area processed twice is counted twice.
-                _workConstructionT2(printIndent) = work_genba1(printIndent) + work_genkanri1_cost3(printIndent)
-                _workConstructionT1(printIndent) = work_genba2(printIndent) + work_genkanri1_cost2(printIndent)
-                _workConstructionS1(printIndent) = work_genba3(printIndent) + work_genkanri1_cost1(printIndent)
+                _workConstructionT2(areaKey) = work_genba1(areaKey) + work_genkanri1_cost3(areaKey)
+                _workConstructionT1(areaKey) = work_genba2(areaKey) + work_genkanri1_cost2(areaKey)
+                _workConstructionS1(areaKey) = work_genba3(areaKey) + work_genkanri1_cost1(areaKey)
 
-                _workConstructionT1("00") += _workConstructionT1(printIndent)
-                _workConstructionT2("00") += _workConstructionT2(printIndent)
-                _workConstructionS1("00") += _workConstructionS1(printIndent)
+                _workConstructionT1("00") += _workConstructionT1(areaKey)
+                _workConstructionT2("00") += _workConstructionT2(areaKey)
+                _workConstructionS1("00") += _workConstructionS1(areaKey)
 
 
                 ' For "01" this row shows the running "00" totals, so it includes only the areas
                 ' processed up to this point.
-                If printIndent.Equals("01") Then
+                If areaKey.Equals("01") Then
                     cnt += 1
 
                     uchiwakeEntity.Indent = 1
@@ -641,20 +641,20 @@ Namespace Forms
                     uchiwakeEntity.Volume1 = "1.000"
                     uchiwakeEntity.Tani = "式"
                     uchiwakeEntity.Tanka1 = ""
-                    uchiwakeEntity.Kingaku1 = _workConstructionT1(printIndent)
+                    uchiwakeEntity.Kingaku1 = _workConstructionT1(areaKey)
                     uchiwakeEntity.Volume2 = "1.000"
                     uchiwakeEntity.Tanka2 = ""
-                    uchiwakeEntity.Kingaku2 = _workConstructionT2(printIndent)
+                    uchiwakeEntity.Kingaku2 = _workConstructionT2(areaKey)
                     uchiwakeEntity.KeihiKbn = ""
                     uchiwakeEntity.Tekiyo1 = ""
                     uchiwakeEntity.Tekiyo2 = ""
                     uchiwakeEntity.Tekiyo3 = ""
                 End If
-                SetUchiwakeDetailData(uchiwakeEntity, data, printIndent)
+                SetUchiwakeDetailData(uchiwakeEntity, data, areaKey)
 
                 '総工事費計算
 
-                If printIndent.Equals("01") Then
+                If areaKey.Equals("01") Then
 
                     Dim work_ipankanrihi_total_T1 As Decimal = 0
                     Dim work_ipankanrihi_total_T2 As Decimal = 0

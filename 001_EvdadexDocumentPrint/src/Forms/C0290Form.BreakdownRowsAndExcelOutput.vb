@@ -327,9 +327,9 @@ Partial Public Class C0290Form
         Try
             '工事のみ帳票操作用表2の生成
             '帳票操作用テーブル
-            Dim suffix As String = SetTableName(7) & Temp & areaCnt
-            Call RemoveTable(suffix)
-            Dim tblf As New DataTable(suffix)
+            Dim tableName As String = SetTableName(7) & Temp & areaCnt
+            Call RemoveTable(tableName)
+            Dim tblf As New DataTable(tableName)
 
             If MakeReportDataFooterCenter(tblf) Then
                 '工種をテーブルAddするときに2つめのテーブルをAddする
@@ -349,13 +349,13 @@ Partial Public Class C0290Form
     ''' <returns></returns>
     Private Function CheckSyubetsuCode(Optional ByVal KoujiName As String = "") As Boolean
         Try
-            Using usingStatement As New PrintConstructionEstimate(_initData.WorkKubun, _initData.TypeNbr,
+            Using estimate As New PrintConstructionEstimate(_initData.WorkKubun, _initData.TypeNbr,
                     _initData.ConstructionNumber, Nothing, 0, 0)
                 Dim inputMissingDoujiSyubes As List(Of Integer) = Nothing
                 Dim inputMissingKyoutushys As List(Of Integer) = Nothing
                 ' True means codes are missing. Each list names row numbers joined by commas, and
                 ' the two messages appear on separate lines.
-                If usingStatement.IsCheckCommonCodeInput(
+                If estimate.IsCheckCommonCodeInput(
                     inputMissingDoujiSyubes, inputMissingKyoutushys) Then
                     Dim errors As New List(Of String)()
                     If inputMissingDoujiSyubes.Count > 0 Then
@@ -552,10 +552,10 @@ Partial Public Class C0290Form
         Dim resultTableBreakDownTitle As DataTable = Nothing
         ' The work area number becomes a two-digit key, for example 3 becomes "03"; a missing key
         ' throws KeyNotFoundException.
-        Dim keihiKbn As String = workAreaOp.ToString().PadLeft(2, "0"c)
+        Dim areaKey As String = workAreaOp.ToString().PadLeft(2, "0"c)
         Try
             resultTableBreakDownTitle = dop.GetConstructionBreakdownTitleData(
-                _workExpensesBasic(keihiKbn))
+                _workExpensesBasic(areaKey))
         Catch ex As Exception
             Logger.WriteError(ex)
             Throw
@@ -567,10 +567,10 @@ Partial Public Class C0290Form
                                             workAreaOp As Integer) As DataTable
         Dim resultBreakDownDetain As DataTable = Nothing
 
-        Dim keihiKbn As String = workAreaOp.ToString().PadLeft(2, "0"c)
+        Dim areaKey As String = workAreaOp.ToString().PadLeft(2, "0"c)
         Try
             resultBreakDownDetain = dop.GetConstructionBreakDownDetailData(
-                _workExpensesBasic(keihiKbn))
+                _workExpensesBasic(areaKey))
         Catch ex As Exception
             Logger.WriteError(ex)
             Throw

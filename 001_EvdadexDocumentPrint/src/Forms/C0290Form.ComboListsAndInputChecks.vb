@@ -359,25 +359,25 @@ Partial Public Class C0290Form
             ' With no initialization data, nothing is loaded.
             If InitializeData Is Nothing Then Exit Sub
 
-            Dim [cstr] As DataTable = GetconstructionData()
+            Dim constructionData As DataTable = GetconstructionData()
 
-            If [cstr] IsNot Nothing AndAlso [cstr].Rows.Count > 0 Then
+            If constructionData IsNot Nothing AndAlso constructionData.Rows.Count > 0 Then
                 ' _initData is updated from the first construction row before the form is filled.
                 ' Only row 0 is used.
-                _initData.OrderOrgan = [cstr].Rows(0)("hatyu").ToString
+                _initData.OrderOrgan = constructionData.Rows(0)("hatyu").ToString
                 '夏季平均単価比率(当初)
-                _initData.HotsummerRateFirst = [cstr].Rows(0)("hotsummer_rate").ToString
+                _initData.HotsummerRateFirst = constructionData.Rows(0)("hotsummer_rate").ToString
                 '夏季平均単価比率(変更)
-                _initData.HotsummerRateChange = [cstr].Rows(0)("hotsummer_rate2").ToString
+                _initData.HotsummerRateChange = constructionData.Rows(0)("hotsummer_rate2").ToString
                 'ICT対象有無
-                _initData.IctFlagFirst = [cstr].Rows(0)("ict_flag").ToString
-                _initData.IctFlagChange = [cstr].Rows(0)("ict_flag2").ToString
+                _initData.IctFlagFirst = constructionData.Rows(0)("ict_flag").ToString
+                _initData.IctFlagChange = constructionData.Rows(0)("ict_flag2").ToString
 
                 '取得したデータをフォームに表示する
-                DisplayData(Me, [cstr])
+                DisplayData(Me, constructionData)
 
                 '落札率チェック
-                Call RakusatuCheck([cstr])
+                Call RakusatuCheck(constructionData)
 
             End If
         Catch ex As Exception

@@ -32,14 +32,14 @@ Partial Public Class C0290Form
             Dim rows As DataRow() = breakdownTitleData.Select(whereString)
 
             If Not IsNull(rows) AndAlso rows.Count > 0 Then
-                Dim uchiwakeId As String = String.Format("{0} = {1}", "uchiwake_id", Parse.ToInteger(rows(0).Item("uchiwake_id")))
-                Dim detailRowFilter As DataRow() = breakdownDetailData.Select(uchiwakeId)
+                Dim uchiwakeIdFilter As String = String.Format("{0} = {1}", "uchiwake_id", Parse.ToInteger(rows(0).Item("uchiwake_id")))
+                Dim detailRows As DataRow() = breakdownDetailData.Select(uchiwakeIdFilter)
                 Dim listValueSekoutanka As New List(Of String)
                 ' Read once before the loop, so later reassignments of rows do not change the
                 ' divisor. A zero suryo does not throw: Double division gives Infinity or NaN.
                 Dim titleSuryo As Double = Parse.ToDouble(rows(0).Item("suryo"))
-                If Not IsNull(detailRowFilter) AndAlso detailRowFilter.Count > 0 Then
-                    For Each row In detailRowFilter
+                If Not IsNull(detailRows) AndAlso detailRows.Count > 0 Then
+                    For Each row In detailRows
                         Dim commonCodeDetail As String = Parse.ToString(row.Item("meisai_common_code")).Trim
 
                         Dim hiritu As Double
@@ -149,14 +149,13 @@ Partial Public Class C0290Form
                             End If
                         Else
                             If MatchingValues(commonCodeDetail.Substring(0, 1), "U", "T") Then
-                                Dim idue As String = commonCodeDetail
-                                Dim combibe As String = Parse.ToString(row("taiwa_kumiawase")).Trim
+                                Dim detailCombination As String = Parse.ToString(row("taiwa_kumiawase")).Trim
                                 ' The child's quantities are the parent's quantities times this
                                 ' row's share. Example: quantity1 2 with hiritu 0.5 sends 1 to the
                                 ' nested breakdown.
                                 Dim quantity1e As Double = quantity1 * hiritu
                                 Dim quantity2e As Double = quantity2 * hiritu
-                                AdditionSekoUchiawakeDataDirect(NewStructFlg, idue, combibe, quantity1e, quantity2e, breakdownTitleData, breakdownDetailData)
+                                AdditionSekoUchiawakeDataDirect(NewStructFlg, commonCodeDetail, detailCombination, quantity1e, quantity2e, breakdownTitleData, breakdownDetailData)
                             End If
                         End If
                     Next
@@ -177,14 +176,14 @@ Partial Public Class C0290Form
             Dim whereString = String.Format("{0} = '{1}' And {2} = '{3}'", "common_code", commonCode, "taiwa_kumiawase", combinationText)
             Dim rows As DataRow() = breakdownTitleData.Select(whereString)
             If Not IsNull(rows) AndAlso rows.Count > 0 Then
-                Dim uchiwakeId As String = String.Format("{0} = {1}", "uchiwake_id", Parse.ToInteger(rows(0).Item("uchiwake_id")))
-                Dim detailRowFilter As DataRow() = breakdownDetailData.Select(uchiwakeId)
+                Dim uchiwakeIdFilter As String = String.Format("{0} = {1}", "uchiwake_id", Parse.ToInteger(rows(0).Item("uchiwake_id")))
+                Dim detailRows As DataRow() = breakdownDetailData.Select(uchiwakeIdFilter)
                 Dim listValueSekoutanka As New List(Of String)
                 Dim titleSuryo As Double = Parse.ToDouble(rows(0).Item("suryo"))
                 Dim titleTaniName As String = rows(0).Item("tani_name").ToString
 
-                If Not IsNull(detailRowFilter) AndAlso detailRowFilter.Count > 0 Then
-                    For Each row In detailRowFilter
+                If Not IsNull(detailRows) AndAlso detailRows.Count > 0 Then
+                    For Each row In detailRows
                         Dim commonCodeDetail As String = Parse.ToString(row.Item("meisai_common_code")).Trim
                         Dim hiritu As Double = 0
                         If titleTaniName = "C1" Then
@@ -298,11 +297,10 @@ Partial Public Class C0290Form
                             End If
                         Else
                             If MatchingValues(commonCodeDetail.Substring(0, 1), "U", "T") Then
-                                Dim idue As String = commonCodeDetail
-                                Dim combibe As String = Parse.ToString(row("taiwa_kumiawase")).Trim
+                                Dim detailCombination As String = Parse.ToString(row("taiwa_kumiawase")).Trim
                                 Dim quantity1e As Double = quantity1 * hiritu
                                 Dim quantity2e As Double = quantity2 * hiritu
-                                AdditionSekoUchiawakeDataCommon(NewStructFlg, himokuNbr, idue, combibe, quantity1e, quantity2e, breakdownTitleData, breakdownDetailData)
+                                AdditionSekoUchiawakeDataCommon(NewStructFlg, himokuNbr, commonCodeDetail, detailCombination, quantity1e, quantity2e, breakdownTitleData, breakdownDetailData)
                             End If
                         End If
                     Next
@@ -353,16 +351,16 @@ Partial Public Class C0290Form
             ' duplicates. The number is raised by 1 until no row in data has it, with one Select
             ' per try.
             If ent.Nbr > 10000 Then
-                Dim nbr As Boolean = False
+                Dim nbrIsFree As Boolean = False
                 Do
                     Dim whereStringFilterDuplicateNbr1 As String = String.Format("{0}={1}", "Nbr", ent.Nbr)
                     Dim duplicateRow1 As DataRow() = data.Select(whereStringFilterDuplicateNbr1)
                     If IsNull(duplicateRow1) OrElse duplicateRow1.Count = 0 Then
-                        nbr = True
+                        nbrIsFree = True
                     Else
                         ent.Nbr += 1
                     End If
-                Loop Until nbr
+                Loop Until nbrIsFree
             End If
         Catch ex As Exception
             Logger.WriteError(ex)

@@ -278,7 +278,7 @@ Partial Public Class C0290Form
             ' The slashes are removed from the current culture's short date text, so the suffix
             ' follows whatever date format the culture uses.
             Dim reportName As String = _initData.ConstructionNumber & "_" & Replace(Today, "/", "")
-            Dim celebrateJesusNumber As String = String.Empty '工事番号を格納する
+            Dim constructionNumber As String = String.Empty '工事番号を格納する
 
             Dim setSplit As String() = Me.KojiNbrLabelEx2.Text.Split(","c)
 
@@ -293,11 +293,11 @@ Partial Public Class C0290Form
                      EnumReportPattern.細分第18号の2様式
 
                     reportName = setSplit(0) & "_" & Replace(Today, "/", "")
-                    celebrateJesusNumber = setSplit(0)
+                    constructionNumber = setSplit(0)
 
                 Case Else
                     reportName = _initData.ConstructionNumber & "_" & Replace(Today, "/", "")
-                    celebrateJesusNumber = _initData.ConstructionNumber
+                    constructionNumber = _initData.ConstructionNumber
 
             End Select
 
@@ -336,7 +336,7 @@ Partial Public Class C0290Form
                 ' values stay as they were. A style outside the four cases leaves the template
                 ' name empty.
                 inputfile = Evdadex.Common.Utilities.MakeReportTemplatePath(reportFileName)
-                outputfile = Evdadex.Common.Utilities.MakeOutputReportDirectory(celebrateJesusNumber, reportName)
+                outputfile = Evdadex.Common.Utilities.MakeOutputReportDirectory(constructionNumber, reportName)
             End If
         Catch ex As Exception
             Logger.WriteError(ex)

@@ -29,7 +29,7 @@ Namespace Forms
             Dim Syouhizei As Decimal
             Dim Genkakanrihi As Decimal
 
-            Dim NextKei1Price As String
+            Dim expenseCode As String
 
             Try
                 ' Every value column is a string. Numbers and labels both go into the Hiritsu and
@@ -95,94 +95,94 @@ Namespace Forms
 
                     ' Every Case below overwrites this value, so the "01" default is replaced on
                     ' each pass.
-                    NextKei1Price = "01"
+                    expenseCode = "01"
                     Select Case i
                         Case 5
                             Print_DataNo = "5"
                             Print_DataName = _keihiList.Keihi("02")
-                            NextKei1Price = "02"
+                            expenseCode = "02"
                             Print_DataKingaku = ""
                         Case 6
                             Print_DataNo = "6"
                             Print_DataName = _keihiList.Keihi("03")
-                            NextKei1Price = "03"
+                            expenseCode = "03"
                             Print_DataKingaku = ""
                         Case 7
                             Print_DataNo = "7"
                             Print_DataName = _keihiList.Keihi("04")
-                            NextKei1Price = "04"
+                            expenseCode = "04"
                             Print_DataKingaku = ""
                         Case 8
                             Print_DataNo = "8"
                             Print_DataName = _keihiList.Keihi("07")
-                            NextKei1Price = "07"
+                            expenseCode = "07"
                             Print_DataKingaku = ""
                         Case 9
                             Print_DataNo = "9"
                             Print_DataName = _keihiList.Keihi("05")
-                            NextKei1Price = "05"
+                            expenseCode = "05"
                             Print_DataKingaku = ""
                         Case 10
                             Print_DataNo = "10"
                             Print_DataName = _keihiList.Keihi("06")
-                            NextKei1Price = "06"
+                            expenseCode = "06"
                             Print_DataKingaku = ""
                         Case 11
                             Print_DataNo = "11"
                             Print_DataName = _keihiList.Keihi("08")
-                            NextKei1Price = "08"
+                            expenseCode = "08"
                             Print_DataKingaku = ""
                         Case 12
                             Print_DataNo = "12"
                             Print_DataName = _keihiList.Keihi("09")
-                            NextKei1Price = "09"
+                            expenseCode = "09"
                             Print_DataKingaku = ""
                         Case 13
                             Print_DataNo = "13"
                             Print_DataName = _keihiList.Keihi("10")
-                            NextKei1Price = "10"
+                            expenseCode = "10"
                             Print_DataKingaku = ""
                         Case 14
                             Print_DataNo = "14"
                             Print_DataName = _keihiList.Keihi("11")
-                            NextKei1Price = "11"
+                            expenseCode = "11"
                             Print_DataKingaku = ""
                         Case Else
 
                     End Select
                     ' The test uses the total column "00", not the column being printed, so both
                     ' pages show the same set of rows.
-                    If _dispExpensesDirectT2("00", NextKei1Price) <> 0 Then
+                    If _dispExpensesDirectT2("00", expenseCode) <> 0 Then
                         If reportCnt = 1 Then
                             returnData.Himoku1 = ""
                             returnData.Himoku2 = Print_DataName
                             returnData.Hiritsu00 = Print_DataKingaku
-                            returnData.Kingaku00 = _dispExpensesDirectT2("00", NextKei1Price)
+                            returnData.Kingaku00 = _dispExpensesDirectT2("00", expenseCode)
                             returnData.Hiritsu01 = ""
-                            returnData.Kingaku01 = _dispExpensesDirectT2("01", NextKei1Price)
+                            returnData.Kingaku01 = _dispExpensesDirectT2("01", expenseCode)
                             returnData.Hiritsu02 = ""
-                            returnData.Kingaku02 = _dispExpensesDirectT2("02", NextKei1Price)
+                            returnData.Kingaku02 = _dispExpensesDirectT2("02", expenseCode)
                             returnData.Hiritsu03 = ""
-                            returnData.Kingaku03 = _dispExpensesDirectT2("03", NextKei1Price)
+                            returnData.Kingaku03 = _dispExpensesDirectT2("03", expenseCode)
                             returnData.Hiritsu04 = ""
-                            returnData.Kingaku04 = _dispExpensesDirectT2("04", NextKei1Price)
+                            returnData.Kingaku04 = _dispExpensesDirectT2("04", expenseCode)
                             returnData.Hiritsu05 = ""
-                            returnData.Kingaku05 = _dispExpensesDirectT2("05", NextKei1Price)
+                            returnData.Kingaku05 = _dispExpensesDirectT2("05", expenseCode)
                         Else
                             returnData.Himoku1 = ""
                             returnData.Himoku2 = Print_DataName
                             returnData.Hiritsu00 = ""
                             returnData.Kingaku00 = ""
                             returnData.Hiritsu01 = ""
-                            returnData.Kingaku01 = _dispExpensesDirectT2("06", NextKei1Price)
+                            returnData.Kingaku01 = _dispExpensesDirectT2("06", expenseCode)
                             returnData.Hiritsu02 = ""
-                            returnData.Kingaku02 = _dispExpensesDirectT2("07", NextKei1Price)
+                            returnData.Kingaku02 = _dispExpensesDirectT2("07", expenseCode)
                             returnData.Hiritsu03 = ""
-                            returnData.Kingaku03 = _dispExpensesDirectT2("08", NextKei1Price)
+                            returnData.Kingaku03 = _dispExpensesDirectT2("08", expenseCode)
                             returnData.Hiritsu04 = ""
-                            returnData.Kingaku04 = _dispExpensesDirectT2("09", NextKei1Price)
+                            returnData.Kingaku04 = _dispExpensesDirectT2("09", expenseCode)
                             returnData.Hiritsu05 = ""
-                            returnData.Kingaku05 = _dispExpensesDirectT2("10", NextKei1Price)
+                            returnData.Kingaku05 = _dispExpensesDirectT2("10", expenseCode)
                         End If
                         SetStandardValueDetailData(returnData, retDatatable, 99)
                     End If
@@ -522,94 +522,94 @@ Namespace Forms
                 ' Row 24 uses the same item code "49" as row 23.
                 For i102 = 15 To 24
 
-                    NextKei1Price = "01"
+                    expenseCode = "01"
                     Select Case i102
                         Case 15
                             Print_DataNo = "15"
                             Print_DataName = _himokuList.n("6")
-                            NextKei1Price = "20"
+                            expenseCode = "20"
                             Print_DataKingaku = "積上分"
                         Case 16
                             Print_DataNo = "16"
                             Print_DataName = _keihiList.Keihi("07")
-                            NextKei1Price = "27"
+                            expenseCode = "27"
                             Print_DataKingaku = "事業損失"
                         Case 17
                             Print_DataNo = "17"
                             Print_DataName = _keihiList.Keihi("05")
-                            NextKei1Price = "25"
+                            expenseCode = "25"
                             Print_DataKingaku = "事業損失"
                         Case 18
                             Print_DataNo = "18"
                             Print_DataName = _keihiList.Keihi("09")
-                            NextKei1Price = "29"
+                            expenseCode = "29"
                             Print_DataKingaku = "事業損失"
                         Case 19
                             Print_DataNo = "19"
                             Print_DataName = _himokuList.n("F")
-                            NextKei1Price = AllFTotalCode
+                            expenseCode = AllFTotalCode
                             Print_DataKingaku = "積上分"
                         Case 20
                             Print_DataNo = "20"
                             ' Substring(0, 3) throws ArgumentOutOfRangeException if this name is
                             ' shorter than three characters.
                             Print_DataName = _keihiList.Keihi("02").ToString().Substring(0, 3)
-                            NextKei1Price = "42"
+                            expenseCode = "42"
                             Print_DataKingaku = ""
                         Case 21
                             Print_DataNo = "21"
                             Print_DataName = _keihiList.Keihi("13")
-                            NextKei1Price = "53"
+                            expenseCode = "53"
                             Print_DataKingaku = ""
                         Case 22
                             Print_DataNo = "22"
                             Print_DataName = _keihiList.Keihi("05")
-                            NextKei1Price = "45"
+                            expenseCode = "45"
                             Print_DataKingaku = ""
                         Case 23
                             Print_DataNo = "23"
                             Print_DataName = _keihiList.Keihi("09")
-                            NextKei1Price = "49"
+                            expenseCode = "49"
                             Print_DataKingaku = "その他"
                         Case 24
                             Print_DataNo = "24"
                             Print_DataName = _keihiList.Keihi("14")
-                            NextKei1Price = "49"
+                            expenseCode = "49"
                             Print_DataKingaku = ""
                     End Select
-                    If _dispExpensesCommonT2("00", NextKei1Price) <> 0 OrElse _dispExpensesCommonT2("00", NextKei1Price) <> 0 Then
+                    If _dispExpensesCommonT2("00", expenseCode) <> 0 OrElse _dispExpensesCommonT2("00", expenseCode) <> 0 Then
                         If reportCnt = 1 Then
                             returnData.Himoku1 = ""
                             returnData.Himoku2 = Print_DataName
                             ' On page one, column 00's rate cell carries the label text (積上分,
                             ' 事業損失, その他), not a rate.
                             returnData.Hiritsu00 = Print_DataKingaku
-                            returnData.Kingaku00 = _dispExpensesCommonT2("00", NextKei1Price)
+                            returnData.Kingaku00 = _dispExpensesCommonT2("00", expenseCode)
                             returnData.Hiritsu01 = ""
-                            returnData.Kingaku01 = _dispExpensesCommonT2("01", NextKei1Price)
+                            returnData.Kingaku01 = _dispExpensesCommonT2("01", expenseCode)
                             returnData.Hiritsu02 = ""
-                            returnData.Kingaku02 = _dispExpensesCommonT2("02", NextKei1Price)
+                            returnData.Kingaku02 = _dispExpensesCommonT2("02", expenseCode)
                             returnData.Hiritsu03 = ""
-                            returnData.Kingaku03 = _dispExpensesCommonT2("03", NextKei1Price)
+                            returnData.Kingaku03 = _dispExpensesCommonT2("03", expenseCode)
                             returnData.Hiritsu04 = ""
-                            returnData.Kingaku04 = _dispExpensesCommonT2("04", NextKei1Price)
+                            returnData.Kingaku04 = _dispExpensesCommonT2("04", expenseCode)
                             returnData.Hiritsu05 = ""
-                            returnData.Kingaku05 = _dispExpensesCommonT2("05", NextKei1Price)
+                            returnData.Kingaku05 = _dispExpensesCommonT2("05", expenseCode)
                         Else
                             returnData.Himoku1 = ""
                             returnData.Himoku2 = Print_DataName
                             returnData.Hiritsu00 = ""
                             returnData.Kingaku00 = ""
                             returnData.Hiritsu01 = ""
-                            returnData.Kingaku01 = _dispExpensesCommonT2("06", NextKei1Price)
+                            returnData.Kingaku01 = _dispExpensesCommonT2("06", expenseCode)
                             returnData.Hiritsu02 = ""
-                            returnData.Kingaku02 = _dispExpensesCommonT2("07", NextKei1Price)
+                            returnData.Kingaku02 = _dispExpensesCommonT2("07", expenseCode)
                             returnData.Hiritsu03 = ""
-                            returnData.Kingaku03 = _dispExpensesCommonT2("08", NextKei1Price)
+                            returnData.Kingaku03 = _dispExpensesCommonT2("08", expenseCode)
                             returnData.Hiritsu04 = ""
-                            returnData.Kingaku04 = _dispExpensesCommonT2("09", NextKei1Price)
+                            returnData.Kingaku04 = _dispExpensesCommonT2("09", expenseCode)
                             returnData.Hiritsu05 = ""
-                            returnData.Kingaku05 = _dispExpensesCommonT2("10", NextKei1Price)
+                            returnData.Kingaku05 = _dispExpensesCommonT2("10", expenseCode)
                         End If
                         ' Row 24 fills returnData but is not added. The next block overwrites
                         ' every field, so nothing carries over.

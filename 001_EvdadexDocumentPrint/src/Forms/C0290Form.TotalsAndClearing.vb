@@ -95,21 +95,21 @@ Namespace Forms
 
             Try
 
-                Dim maxKousyuNbr As Integer = 0
+                Dim minKousyuNbr As Integer = 0
                 Dim val As Object
 
-                ' This takes the lowest KousyuNbr, although the variable is named maxKousyuNbr.
-                ' When the table is empty or the column holds only nulls, Compute returns DBNull,
-                ' the value stays 0, and only rows with KousyuNbr 0 are read.
+                ' This takes the lowest KousyuNbr. When the table is empty or the column holds
+                ' only nulls, Compute returns DBNull, the value stays 0, and only rows with
+                ' KousyuNbr 0 are read.
                 val = data.Compute(String.Format("Min({0})", "KousyuNbr"), String.Empty)
 
                 If CommonFunctions.IsNull(val) = False Then
-                    maxKousyuNbr = CInt(val)
+                    minKousyuNbr = CInt(val)
                 End If
 
                 Dim dr() As DataRow
 
-                dr = data.Select("KousyuNbr = " & maxKousyuNbr.ToString())
+                dr = data.Select("KousyuNbr = " & minKousyuNbr.ToString())
 
                 If dr IsNot Nothing AndAlso dr.Count > 0 Then
 
