@@ -1805,7 +1805,7 @@ Namespace Forms
         ''' </summary>
         Private Sub ChangeTableNameOutputReport()
 
-            Dim StrFileName As String = String.Empty
+            Dim templatePath As String = String.Empty
             Dim _outputFile As String = String.Empty
             Try
                 Dim view As DataView = New DataView(_tempData.Tables(TempDetail))
@@ -1825,7 +1825,7 @@ Namespace Forms
                 Dim dtSortDistinct As DataTable = view.ToTable(distinct, column)
 
 
-                Dim sortNoK As String = String.Empty
+                Dim detailsTableName As String = String.Empty
                 Dim commonCodeK As String = String.Empty
 
                 Dim roumuK As String = String.Empty
@@ -1846,9 +1846,9 @@ Namespace Forms
                     Dim tableCount As Integer = 1
                     ' 区分ごとに前行のキーを戻す（前の区分の最終行と同じコードの先頭行を飛ばさない）
                     commonCodeK = String.Empty
-                    sortNoK = String.Format("{0}_DETAILS", rowHead("DKbn"))
+                    detailsTableName = String.Format("{0}_DETAILS", rowHead("DKbn"))
                     Dim dt As DataTable = _tempData.Tables(TempDetail).Clone
-                    dt.TableName = sortNoK
+                    dt.TableName = detailsTableName
 
                     For Each rowCommon As DataRow In dtsortNo.Rows
 
@@ -1997,7 +1997,7 @@ Namespace Forms
                 Next rowHead
 
                 '出力ファイルパス設定
-                Me.SetReportPath(StrFileName, _outputFile, kbn:="0")
+                Me.SetReportPath(templatePath, _outputFile, kbn:="0")
 
                 If Not CommonDocumentPrint._hasExcelWindowList Is Nothing Then
                     CommonDocumentPrint._hasExcelWindowList.Clear()
@@ -2022,7 +2022,7 @@ Namespace Forms
                 End If
 
                 ' MultiOutput is True for the usage list and False for the statements.
-                Me.MakeExcelReport(StrFileName, _outputFile, True, _reportData)
+                Me.MakeExcelReport(templatePath, _outputFile, True, _reportData)
                 OutputReport.FileOpen(_outputFile)
 
             Catch ex As Exception
@@ -2044,20 +2044,20 @@ Namespace Forms
 
                 Dim nbrs As New ArrayList
 
-                Dim strFileName As String = String.Empty
+                Dim templatePath As String = String.Empty
                 Dim outputFile As String = String.Empty
 
                 Dim himokuKbName As String = "KU"
-                Dim detailSortNo As String = String.Format("{0}_DETAILS", himokuKbName)
-                Dim detailSortNoLebel1 As String = "WK_" & String.Format("{0}_DETAILS", "KU")
-                Dim detailSortNoLebel2 As String = "WK_" & String.Format("{0}_DETAILS", "KK")
+                Dim detailsTableName As String = String.Format("{0}_DETAILS", himokuKbName)
+                Dim directWorkTableName As String = "WK_" & String.Format("{0}_DETAILS", "KU")
+                Dim indirectWorkTableName As String = "WK_" & String.Format("{0}_DETAILS", "KK")
 
                 Dim dt As DataTable = _tempData.Tables(TempDetail).Clone
-                dt.TableName = detailSortNo
+                dt.TableName = detailsTableName
                 _reportData.Tables.Add(MakeHeaderDataMain(himokuKbName))
 
 
-                For Each rowCommon As DataRow In _reportData.Tables(detailSortNoLebel1).Rows
+                For Each rowCommon As DataRow In _reportData.Tables(directWorkTableName).Rows
 
 
                     dt.ImportRow(rowCommon)
@@ -2066,7 +2066,7 @@ Namespace Forms
 
                 Dim detailCount As Integer = 0
 
-                For Each rowCommon As DataRow In _reportData.Tables(detailSortNoLebel2).Rows
+                For Each rowCommon As DataRow In _reportData.Tables(indirectWorkTableName).Rows
 
                     If detailCount = 0 Then
 
@@ -2081,14 +2081,14 @@ Namespace Forms
                         drAll("Volume1") = ""
                         drAll("Tani") = ""
                         drAll("Tanka1") = ""
-                        drAll("Kingaku1") = _reportData.Tables(detailSortNoLebel2).Compute("SUM(SumKingaku)", filter)
+                        drAll("Kingaku1") = _reportData.Tables(indirectWorkTableName).Compute("SUM(SumKingaku)", filter)
                         drAll("Volume2") = ""
                         drAll("Tanka2") = ""
                         drAll("Kingaku2") = ""
                         drAll("Tekiyo1") = ""
                         drAll("Tekiyo2") = ""
                         drAll("Tekiyo3") = ""
-                        drAll("SumKingaku") = _reportData.Tables(detailSortNoLebel2).Compute("SUM(SumKingaku)", filter)
+                        drAll("SumKingaku") = _reportData.Tables(indirectWorkTableName).Compute("SUM(SumKingaku)", filter)
 
                         dt.Rows.Add(drAll)
 
@@ -2104,7 +2104,7 @@ Namespace Forms
 
                 Me.MakeReportDataHeader(_reportData, himokuKbName)
                 Me.MakeReportDataFooterLeft(_reportData, himokuKbName)
-                Me.SetReportPath(strFileName, outputFile, kbn:="1")
+                Me.SetReportPath(templatePath, outputFile, kbn:="1")
 
                 If Not CommonDocumentPrint._hasExcelWindowList Is Nothing Then
                     CommonDocumentPrint._hasExcelWindowList.Clear()
@@ -2123,7 +2123,7 @@ Namespace Forms
 
                 End If
 
-                Me.MakeExcelReport(strFileName, outputFile, False, _reportData)
+                Me.MakeExcelReport(templatePath, outputFile, False, _reportData)
                 OutputReport.FileOpen(outputFile)
 
             Catch ex As Exception
@@ -2164,13 +2164,13 @@ Namespace Forms
                     End If
                 Next
 
-                Dim sortNoK As String = String.Empty
+                Dim previousCommonCode As String = String.Empty
 
-                Dim detailSortNo As String = String.Empty
-                detailSortNo = "WK_" & String.Format("{0}_DETAILS", himokuKbName)
+                Dim workTableName As String = String.Empty
+                workTableName = "WK_" & String.Format("{0}_DETAILS", himokuKbName)
 
                 Dim dt As DataTable = _tempData.Tables(TempDetail).Clone
-                dt.TableName = detailSortNo
+                dt.TableName = workTableName
 
                 ' With no rows for this side, an empty working table is still added, so
                 ' ChangeTableNameOutputReportLv1 can find it.
@@ -2284,7 +2284,7 @@ Namespace Forms
                             For Each row As DataRow In rowTemps
                                 If row("DKbn").ToString() <> dKbnOld Then
                                     detailNbr = 0
-                                    sortNoK = String.Empty
+                                    previousCommonCode = String.Empty
                                     Dim dr1 As DataRow = dt.NewRow()
                                     Dim keihi As String = String.Empty
 
@@ -2330,7 +2330,7 @@ Namespace Forms
                                 End If
 
 
-                                If sortNoK <> CType(row("CommonCode").ToString, String) Then
+                                If previousCommonCode <> CType(row("CommonCode").ToString, String) Then
 
                                     Dim dr1 As DataRow = dt.NewRow()
                                     ' dr1 becomes the source row from dtHimokuKbn, so the numbered
@@ -2348,7 +2348,7 @@ Namespace Forms
                                             dr1("Himoku2") = "　　" & "    " & dr1("Himoku2")
                                             dr1("Himoku3") = "　　" & "    " & dr1("Himoku3")
                                         End If
-                                        sortNoK = row("CommonCode").ToString
+                                        previousCommonCode = row("CommonCode").ToString
                                         detailNbr = detailNbr + 1
                                     End If
 
@@ -2368,7 +2368,7 @@ Namespace Forms
                                     dr1("sumVolume") = dtHimokuKbn.Compute("SUM(SumVolume)", filterChildRe)
                                     dr1("sumKingaku") = dtHimokuKbn.Compute("SUM(SumKingaku)", filterChildRe)
                                     dt.ImportRow(dr1)
-                                    sortNoK = row("CommonCode").ToString
+                                    previousCommonCode = row("CommonCode").ToString
                                 End If
                             Next
                         End If
