@@ -287,7 +287,6 @@ Namespace Forms
                     ' indexes of the remaining rows valid.
                     For i As Integer = Me._tempData.Tables(TempDetail).Rows.Count - 1 To 0 Step -1
                         Me._tempData.Tables(TempDetail).Rows(i).Delete()
-                        Dim c As Integer = Me._tempData.Tables(TempDetail).Rows.Count - 1
                     Next
                 End If
 
@@ -1235,7 +1234,7 @@ Namespace Forms
                 ' keihiTemp must be numeric text. Values above 8, other than 12, mark supplied
                 ' goods and are written at once whatever the code type. So "09" goes straight to
                 ' the SK block, while "05" and "12" go on to the code type switch.
-                If CType(keihiTemp, Integer) > CType("08", Integer) AndAlso (CType(keihiTemp, Double) <> CType("12", Integer)) Then
+                If CType(keihiTemp, Integer) > 8 AndAlso (CType(keihiTemp, Double) <> 12) Then
                     keihiSupply = True
                     Me.OutputReportDataToWork(In_Detail, keihiSupply, keihiGeneratedProduct)
                 Else
@@ -1262,7 +1261,7 @@ Namespace Forms
 
                     ' Class 12 sets the generated-product flag, and OutputReportDataToWork then
                     ' books the amount as negative.
-                    If CType(keihiTemp, Double) = CType("12", Integer) Then
+                    If CType(keihiTemp, Double) = 12 Then
                         keihiGeneratedProduct = True
                     End If
 
@@ -1785,9 +1784,9 @@ Namespace Forms
             Try
 
                 If taniCode = "C1" Then
-                    Return TC(CType(CType(volume / New Decimal(100), Decimal) * tanka, Decimal), 1)
+                    Return TC(volume / New Decimal(100) * tanka, 1)
                 Else
-                    Return TC(CType((volume * tanka), Decimal), 1)
+                    Return TC(volume * tanka, 1)
                 End If
 
             Catch ex As Exception
@@ -2289,7 +2288,7 @@ Namespace Forms
                                     Dim keihi As String = String.Empty
 
                                     Dim rowfilter As String = String.Empty
-                                    Select Case CType(row("DKbn").ToString(), String)
+                                    Select Case row("DKbn").ToString()
                                         Case "K"
                                             keihi = "　　　　機械費"
                                         Case "Z"
@@ -2330,7 +2329,7 @@ Namespace Forms
                                 End If
 
 
-                                If previousCommonCode <> CType(row("CommonCode").ToString, String) Then
+                                If previousCommonCode <> row("CommonCode").ToString Then
 
                                     Dim dr1 As DataRow = dt.NewRow()
                                     ' dr1 becomes the source row from dtHimokuKbn, so the numbered
@@ -2543,7 +2542,7 @@ Namespace Forms
 
                 If detail.KadouKbn1 = 0 Then
 
-                    rtnKingaku = CType(StandardSonryoCalc(detail, data, machineRentFor, T0), Decimal)
+                    rtnKingaku = StandardSonryoCalc(detail, data, machineRentFor, T0)
 
                 Else
 
@@ -2553,11 +2552,11 @@ Namespace Forms
                     If T1 >= 0.8 * T0 And T1 <= 1.2 * T0 Then
 
                         T0 = GetStandardRunningTime(data)
-                        rtnKingaku = CType(StandardSonryoCalc(detail, data, machineRentFor, T0), Decimal)
+                        rtnKingaku = StandardSonryoCalc(detail, data, machineRentFor, T0)
 
                     Else
 
-                        rtnKingaku = CType(StandardSonryoCalcOther(detail, data, machineRentFor, T0, T1), Decimal)
+                        rtnKingaku = StandardSonryoCalcOther(detail, data, machineRentFor, T0, T1)
 
                     End If
 
@@ -2580,7 +2579,7 @@ Namespace Forms
                 machineRentFor.SurvivalRate = CType(data.SurvivalRate / 100, Integer)
                 machineRentFor.ControlCostRate = CType(data.ControlCostRate / 100, Integer)
                 machineRentFor.MaintenanceRepairRatio = CType(data.MaintenanceRepairRatio / 100, Integer)
-                machineRentFor.StandardUseYear = CType(data.StandardUseYear, Double)
+                machineRentFor.StandardUseYear = data.StandardUseYear
                 Dim DuringYearStandardData As Double
                 If data.StandardRunningTime > 0 Then
                     DuringYearStandardData = data.StandardRunningTime
@@ -2589,24 +2588,24 @@ Namespace Forms
                 Else
                     DuringYearStandardData = data.StandardCommonUseDay
                 End If
-                machineRentFor.DuringYearStandard = CType(DuringYearStandardData, Double)
+                machineRentFor.DuringYearStandard = DuringYearStandardData
 
                 Dim beforeMaintenanceCorrection As Double
                 Dim afterMaintenanceCorrection As Double
 
                 Select Case CInt(detail.KadouKbn3)
-                    Case CType("0", Integer)
+                    Case 0
                         beforeMaintenanceCorrection = 1.0
                         afterMaintenanceCorrection = 1.0
-                    Case CType("1", Integer)
+                    Case 1
                         beforeMaintenanceCorrection = 1.05
                         afterMaintenanceCorrection = 1.1
-                    Case CType("2", Integer)
+                    Case 2
                         beforeMaintenanceCorrection = 1.125
                         afterMaintenanceCorrection = 1.25
                     Case Else
-                        beforeMaintenanceCorrection = CType(1.0 + detail.KadouKbn3 / 200.0, Double)
-                        afterMaintenanceCorrection = CType(1.0 + detail.KadouKbn3 / 100.0, Double)
+                        beforeMaintenanceCorrection = 1.0 + detail.KadouKbn3 / 200.0
+                        afterMaintenanceCorrection = 1.0 + detail.KadouKbn3 / 100.0
                 End Select
 
                 machineRentFor.RockCorrection1 = beforeMaintenanceCorrection
@@ -2628,7 +2627,7 @@ Namespace Forms
             Dim rtnKingaku As Decimal
 
             Dim sonryoKikai As Double = 0
-            Dim tankaSon As Double = CType(data.BasePrice, Double)
+            Dim tankaSon As Double = data.BasePrice
 
             Dim son1 As Decimal
             Dim kikaiTeiSon As Integer
@@ -2860,7 +2859,7 @@ Namespace Forms
             Dim rtnKingaku As Decimal
 
             Dim sonryoKikai As Double = 0
-            Dim tankaSon As Double = CType(data.BasePrice, Double)
+            Dim tankaSon As Double = data.BasePrice
 
             Dim son1 As Decimal
             Dim kikaiTeiSon As Integer
@@ -2965,7 +2964,7 @@ Namespace Forms
 
                     Case 3
 
-                        son1 = CType(TT5, Decimal)
+                        son1 = TT5
                         kikaiTeiSon = KIKBN
                         rtnKingaku = SonryoRound(son1, kikaiTeiSon)
 
@@ -3000,7 +2999,7 @@ Namespace Forms
                         End If
 
                         sonryoKikai = CType(Round(CType(sonryoKikai, Decimal), 1), Double)
-                        son1 = CType(CType(sonryoKikai * 1.0E-06 * tankaSon * 1000.0, Decimal), Decimal)
+                        son1 = CType(sonryoKikai * 1.0E-06 * tankaSon * 1000.0, Decimal)
                         kikaiTeiSon = KIKBN
                         rtnKingaku = SonryoRound(son1, kikaiTeiSon)
 
@@ -3019,7 +3018,7 @@ Namespace Forms
                         End If
 
                         sonryoKikai = CType(Round(CType(sonryoKikai, Decimal), 1), Double)
-                        son1 = CType(CType(sonryoKikai * 1.0E-06 * tankaSon * 1000.0, Decimal), Decimal)
+                        son1 = CType(sonryoKikai * 1.0E-06 * tankaSon * 1000.0, Decimal)
                         kikaiTeiSon = KIKBN
                         rtnKingaku = SonryoRound(son1, kikaiTeiSon)
 
@@ -3037,7 +3036,7 @@ Namespace Forms
                         End If
 
                         sonryoKikai = CType(Round(CType(sonryoKikai, Decimal), 1), Double)
-                        son1 = CType(CType(sonryoKikai * 1.0E-06 * tankaSon * 1000.0, Decimal), Decimal)
+                        son1 = CType(sonryoKikai * 1.0E-06 * tankaSon * 1000.0, Decimal)
                         kikaiTeiSon = KIKBN
                         rtnKingaku = SonryoRound(son1, kikaiTeiSon)
 
@@ -3063,9 +3062,9 @@ Namespace Forms
 
                 If CType(_initData.WorkKubun, Double) = 1 AndAlso CType(Me._baseConstraction(0).ConstructionOrder, Double) > 0 Then
 
-                    rtnKingaku = CType(data.StandardRunningTime / data.StandardCommonUseDay, Double)
+                    rtnKingaku = data.StandardRunningTime / data.StandardCommonUseDay
                     If Me._baseConstraction(0).ConstructionOrder = "01" Then
-                        rtnKingaku = CType(data.StandardRunningTime / data.StandardCommonUseDay, Double)
+                        rtnKingaku = data.StandardRunningTime / data.StandardCommonUseDay
                     Else
                         rtnKingaku = CType(Round(CType(data.StandardRunningTime / data.StandardCommonUseDay, Decimal), 1), Double)
                     End If
