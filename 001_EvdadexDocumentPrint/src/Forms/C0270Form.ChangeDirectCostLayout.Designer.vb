@@ -3,7 +3,7 @@ Partial Public Class C0270Form
     Inherits Evdadex.Systems.Updater.Forms.ApplicationBaseForm
 
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart4()
+    Private Sub InitializeChangeDirectCostLayout()
         Me.HenNewChokuKeihiGaiTextBoxEx.MaxLength = 12
         Me.HenNewChokuKeihiGaiTextBoxEx.Name = "HenNewChokuKeihiGaiTextBoxEx"
         Me.HenNewChokuKeihiGaiTextBoxEx.Required = True

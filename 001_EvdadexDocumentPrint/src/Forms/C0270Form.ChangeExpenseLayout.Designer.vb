@@ -6,7 +6,7 @@ Partial Public Class C0270Form
     'Windows フォーム デザイナーを使用して変更できます。  
     'コード エディターを使用して変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart3()
+    Private Sub InitializeChangeExpenseLayout()
         '
         'HenFirstOtherShikyuHinHiOtherTextBoxEx
         '

@@ -15,7 +15,7 @@ Namespace Forms
         ' Windows フォーム デザイナを使用して変更できます。
         ' コード エディタを使って変更しないでください。
         <System.Diagnostics.DebuggerStepThrough()> _
-        Private Sub InitializeComponentPart8()
+        Private Sub InitializeDayOffAndFormLayout()
             '
             'sekChokuKeihiGaiTextBoxEx
             '

@@ -756,13 +756,13 @@ Partial Class C0270Form
         '
         Me.CloseButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.CloseButton.Image = My.Resources.Resources.close
-        Me.InitializeComponentPart2()
-        Me.InitializeComponentPart3()
-        Me.InitializeComponentPart4()
-        Me.InitializeComponentPart5()
-        Me.InitializeComponentPart6()
-        Me.InitializeComponentPart7()
-        Me.InitializeComponentPart8()
+        Me.InitializeHeaderAndChangeGroupLayout()
+        Me.InitializeChangeExpenseLayout()
+        Me.InitializeChangeDirectCostLayout()
+        Me.InitializeCaptionsAndOriginalGroupLayout()
+        Me.InitializeOriginalExpenseLayout()
+        Me.InitializeOriginalDirectCostLayout()
+        Me.InitializeDayOffAndFormLayout()
     End Sub
 
 End Class

@@ -6,7 +6,7 @@ Partial Public Class C0270Form
     'Windows フォーム デザイナーを使用して変更できます。  
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart2()
+    Private Sub InitializeHeaderAndChangeGroupLayout()
         Me.CloseButton.Location = New System.Drawing.Point(1127, 3)
         Me.CloseButton.Name = "CloseButton"
         Me.CloseButton.Size = New System.Drawing.Size(125, 39)

@@ -6,7 +6,7 @@ Partial Class C0270Form
   'Windows フォーム デザイナーを使用して変更できます。  
   'コード エディターを使って変更しないでください。
   <System.Diagnostics.DebuggerStepThrough()> _
-  Private Sub InitializeComponentPart7()
+  Private Sub InitializeOriginalDirectCostLayout()
         '
         'NewFirstChokuKouHiLabelEx1
         '

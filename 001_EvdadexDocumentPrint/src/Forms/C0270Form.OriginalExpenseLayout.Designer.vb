@@ -7,7 +7,7 @@ Partial Class C0270Form
     '''このメソッドの内容をコード エディターで変更しないでください。
     '''</summary>
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart6()
+    Private Sub InitializeOriginalExpenseLayout()
         '
         'NewJigyoGenIppanGaiTextBoxEx
         '
