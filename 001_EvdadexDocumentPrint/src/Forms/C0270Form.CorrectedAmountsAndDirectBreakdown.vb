@@ -81,8 +81,8 @@ Partial Public Class C0270Form
                     If CDec(calcTanka(0)) >= 1000 Then
                         calcTanka(0) = CDec(Int(CDec(calcTanka(0)))).ToString()
                     ElseIf CDec(calcTanka(0)) >= 100 Then
-                        ' FontSize is 10, so this keeps one decimal place.
-                        calcTanka(0) = Int(CDec(calcTanka(0)) * 10) / CDbl(FontSize.ToString())
+                        ' Dividing by 10 keeps one decimal place.
+                        calcTanka(0) = Int(CDec(calcTanka(0)) * 10) / 10.0
                     Else
                         calcTanka(0) = Int(CDec(calcTanka(0)) * 100) / CDbl(100.ToString())
 
@@ -90,7 +90,7 @@ Partial Public Class C0270Form
                     If CDec(calcTanka(1)) >= 1000 Then
                         calcTanka(1) = CDec(Int(CDec(calcTanka(1)))).ToString()
                     ElseIf CDec(calcTanka(1)) >= 100 Then
-                        calcTanka(1) = Int(CDec(calcTanka(1)) * 10) / CDbl(FontSize.ToString())
+                        calcTanka(1) = Int(CDec(calcTanka(1)) * 10) / 10.0
                     Else
                         calcTanka(1) = Int(CDec(calcTanka(1)) * 100) / CDbl(100.ToString())
 
@@ -157,14 +157,14 @@ Partial Public Class C0270Form
                     If CDec(calcTanka(0)) >= 1000 Then
                         calcTanka(0) = CDec(Int(CDec(calcTanka(0)))).ToString()
                     ElseIf CDec(calcTanka(0)) >= 100 Then
-                        calcTanka(0) = Int(CDec(calcTanka(0)) * 10) / CDbl(FontSize.ToString())
+                        calcTanka(0) = Int(CDec(calcTanka(0)) * 10) / 10.0
                     Else
                         calcTanka(0) = Int(CDec(calcTanka(0)) * 100) / CDbl(100.ToString())
                     End If
                     If CDec(calcTanka(1)) >= 1000 Then
                         calcTanka(1) = CDec(Int(CDec(calcTanka(1)))).ToString()
                     ElseIf CDec(calcTanka(1)) >= 100 Then
-                        calcTanka(1) = Int(CDec(calcTanka(1)) * 10) / CDbl(FontSize.ToString())
+                        calcTanka(1) = Int(CDec(calcTanka(1)) * 10) / 10.0
                     Else
                         calcTanka(1) = Int(CDec(calcTanka(1)) * 100) / CDbl(100.ToString())
                     End If
@@ -239,7 +239,7 @@ Partial Public Class C0270Form
                     If CDec(calcTanka(0)) >= 1000 Then
                         calcTanka(0) = CDec(Int(CDec(calcTanka(0)))).ToString()
                     ElseIf CDec(calcTanka(0)) >= 100 Then
-                        calcTanka(0) = Int(CDec(calcTanka(0)) * 10) / CDbl(FontSize.ToString())
+                        calcTanka(0) = Int(CDec(calcTanka(0)) * 10) / 10.0
                     Else
                         calcTanka(0) = Int(CDec(calcTanka(0)) * 100) / CDbl(100.ToString())
 
@@ -247,7 +247,7 @@ Partial Public Class C0270Form
                     If CDec(calcTanka(1)) >= 1000 Then
                         calcTanka(1) = CDec(Int(CDec(calcTanka(1)))).ToString()
                     ElseIf CDec(calcTanka(1)) >= 100 Then
-                        calcTanka(1) = Int(CDec(calcTanka(1)) * 10) / CDbl(FontSize.ToString())
+                        calcTanka(1) = Int(CDec(calcTanka(1)) * 10) / 10.0
                     Else
                         calcTanka(1) = Int(CDec(calcTanka(1)) * 100) / CDbl(100.ToString())
 

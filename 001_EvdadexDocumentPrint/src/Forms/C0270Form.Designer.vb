@@ -374,7 +374,7 @@ Partial Class C0270Form
         Me.KojiGenbaTextBoxEx.Location = New System.Drawing.Point(81, 106)
         Me.KojiGenbaTextBoxEx.Name = "KojiGenbaTextBoxEx"
         Me.KojiGenbaTextBoxEx.Size = New System.Drawing.Size(600, 20)
-        Me.KojiGenbaTextBoxEx.TabIndex = FontSize
+        Me.KojiGenbaTextBoxEx.TabIndex = 10
         '
         'KojiNameTextBoxEx
         '

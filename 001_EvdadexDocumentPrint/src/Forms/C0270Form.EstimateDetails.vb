@@ -67,7 +67,7 @@ Namespace Forms
                             keihiNo1 = 9
                             keihiName = _keihiList.Keihi("05")
                         Case 10
-                            keihiNo1 = FontSize
+                            keihiNo1 = 10
                             keihiName = _keihiList.Keihi("06")
                         Case 11
                             keihiNo1 = 11

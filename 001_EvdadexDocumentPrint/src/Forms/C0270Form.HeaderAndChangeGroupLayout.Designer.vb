@@ -123,7 +123,7 @@ Partial Public Class C0270Form
         Me.TousyoRakusatuRitsuTextBoxEx.BackColor = System.Drawing.SystemColors.Window
         Me.TousyoRakusatuRitsuTextBoxEx.CallNameLinkingLabel = "TousyoRakusatuRituLabelEx"
         Me.TousyoRakusatuRitsuTextBoxEx.ClearType = Tortalix.Standard.Controls.Definition.ClearTypes.Zero
-        Me.TousyoRakusatuRitsuTextBoxEx.DecimalPlacesDigits = FontSize
+        Me.TousyoRakusatuRitsuTextBoxEx.DecimalPlacesDigits = 10
         Me.TousyoRakusatuRitsuTextBoxEx.DefaultValue = "0"
         Me.TousyoRakusatuRitsuTextBoxEx.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TousyoRakusatuRitsuTextBoxEx.InputCharacterType = Tortalix.Standard.Controls.TextBoxEx.InputCharacterTypes.NumericSign
