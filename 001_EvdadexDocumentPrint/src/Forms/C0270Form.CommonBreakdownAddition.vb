@@ -174,14 +174,13 @@ Partial Public Class C0270Form
                             End If
                         Else
                             If MatchingValues(detailCommonCode.Substring(0, 1), "U", "T") Then
-                                Dim newCommonCode As String = detailCommonCode
                                 Dim newCombinationText As String = Parse.ToString(uchiwakeDetailRow("taiwa_kumiawase"), False).Trim()
                                 ' The child's multipliers carry this row's per-unit quantity down,
                                 ' e.g. quantity1 4 and quantity 0.25 pass 1 to the nested
                                 ' breakdown.
                                 Dim newQuantity1 As Double = quantity1 * quantity
                                 Dim newQuantity2 As Double = quantity2 * quantity
-                                AdditionSekoUchiawakeDataCommon(NewStructFlg, himokuNbr, newCommonCode, newCombinationText, newQuantity1, newQuantity2, breakdownTitleData, breakdownDetailData)
+                                AdditionSekoUchiawakeDataCommon(NewStructFlg, himokuNbr, detailCommonCode, newCombinationText, newQuantity1, newQuantity2, breakdownTitleData, breakdownDetailData)
                             End If
                         End If
                     Next

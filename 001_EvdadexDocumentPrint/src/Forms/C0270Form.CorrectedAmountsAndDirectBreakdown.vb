@@ -84,7 +84,7 @@ Partial Public Class C0270Form
                         ' Dividing by 10 keeps one decimal place.
                         calcTanka(0) = Int(CDec(calcTanka(0)) * 10) / 10.0
                     Else
-                        calcTanka(0) = Int(CDec(calcTanka(0)) * 100) / CDbl(100.ToString())
+                        calcTanka(0) = Int(CDec(calcTanka(0)) * 100) / 100.0
 
                     End If
                     If CDec(calcTanka(1)) >= 1000 Then
@@ -92,7 +92,7 @@ Partial Public Class C0270Form
                     ElseIf CDec(calcTanka(1)) >= 100 Then
                         calcTanka(1) = Int(CDec(calcTanka(1)) * 10) / 10.0
                     Else
-                        calcTanka(1) = Int(CDec(calcTanka(1)) * 100) / CDbl(100.ToString())
+                        calcTanka(1) = Int(CDec(calcTanka(1)) * 100) / 100.0
 
                     End If
 
@@ -159,14 +159,14 @@ Partial Public Class C0270Form
                     ElseIf CDec(calcTanka(0)) >= 100 Then
                         calcTanka(0) = Int(CDec(calcTanka(0)) * 10) / 10.0
                     Else
-                        calcTanka(0) = Int(CDec(calcTanka(0)) * 100) / CDbl(100.ToString())
+                        calcTanka(0) = Int(CDec(calcTanka(0)) * 100) / 100.0
                     End If
                     If CDec(calcTanka(1)) >= 1000 Then
                         calcTanka(1) = CDec(Int(CDec(calcTanka(1)))).ToString()
                     ElseIf CDec(calcTanka(1)) >= 100 Then
                         calcTanka(1) = Int(CDec(calcTanka(1)) * 10) / 10.0
                     Else
-                        calcTanka(1) = Int(CDec(calcTanka(1)) * 100) / CDbl(100.ToString())
+                        calcTanka(1) = Int(CDec(calcTanka(1)) * 100) / 100.0
                     End If
                     '歩掛            
                     If detailRow("tani_name").ToString = "C1" Then
@@ -241,7 +241,7 @@ Partial Public Class C0270Form
                     ElseIf CDec(calcTanka(0)) >= 100 Then
                         calcTanka(0) = Int(CDec(calcTanka(0)) * 10) / 10.0
                     Else
-                        calcTanka(0) = Int(CDec(calcTanka(0)) * 100) / CDbl(100.ToString())
+                        calcTanka(0) = Int(CDec(calcTanka(0)) * 100) / 100.0
 
                     End If
                     If CDec(calcTanka(1)) >= 1000 Then
@@ -249,7 +249,7 @@ Partial Public Class C0270Form
                     ElseIf CDec(calcTanka(1)) >= 100 Then
                         calcTanka(1) = Int(CDec(calcTanka(1)) * 10) / 10.0
                     Else
-                        calcTanka(1) = Int(CDec(calcTanka(1)) * 100) / CDbl(100.ToString())
+                        calcTanka(1) = Int(CDec(calcTanka(1)) * 100) / 100.0
 
                     End If
 

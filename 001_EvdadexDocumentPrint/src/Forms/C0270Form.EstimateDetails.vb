@@ -225,7 +225,7 @@ Namespace Forms
                 ' When ImageUp is not above zero, the four environment-improvement entities stay
                 ' as newly constructed. Their Costs still enter the common temporary works totals
                 ' and print in the improvement row.
-                If (CInt(_workExpensesBasic.ImageUp) > CInt("0")) Then
+                If (CInt(_workExpensesBasic.ImageUp) > 0) Then
                     kankyouKaizenTemp1.TargetAmountForMoney = CommonDocumentPrint.CalcImageUpCostsTargetAmount(_workExpensesBasic, _directConstructionCostsS1, _commonTemporaryConstructionS1)
                     kankyouKaizenTemp1.TargetAmountForRate = kankyouKaizenTemp1.TargetAmountForMoney
 

@@ -53,7 +53,7 @@ Partial Public Class C0270Form
     Private Sub InitializeLocalForm()
 
         '作業区分を設定
-        Dim workKbn As DocumentPrintDefinition.WorkKbn = CInt(Int32.Parse(Me._initData.WorkKubun.ToString))
+        Dim workKbn As DocumentPrintDefinition.WorkKbn = Int32.Parse(Me._initData.WorkKubun.ToString)
         ' WorkKubun must be integer text, or the parse above throws. The enum member name is the
         ' lookup key. A value with no enum member gives its bare digits as the key.
         Dim workKbnName As String = EstimateDivisionNames.GetValue(workKbn.ToString)

@@ -193,7 +193,6 @@ Namespace Forms
                             Console.WriteLine("※※※　直工施工単価　START ※※※" + r("syubetsu_nbr").ToString().Trim())
                             If MatchingValues(commonCode.Trim().Substring(0, 1), {"U", "T"}) Then
                                 Evdadex.Common.Utilities.GetMasterTypeOfCommonCode(commonCode, True)
-                                Dim masterCommonCode As String = commonCode
                                 Dim masterDairoCode As String = Parse.ToString(r("taiwa_kumiawase")).Trim()
                                 Dim masterSuryo As New List(Of Double)
                                 ' Unit C1 quantities are divided by 100 before they are passed on.
@@ -215,7 +214,7 @@ Namespace Forms
                                     newKensetsuControl = True
                                 End If
                                 '0079 施工内訳追加 2020/08/31 --begin--
-                                AdditionSekoUchiawakeDataDirect(newKensetsuControl, masterCommonCode, masterDairoCode, masterSuryo(0), masterSuryo(1), reports_title, reports_detail)
+                                AdditionSekoUchiawakeDataDirect(newKensetsuControl, commonCode, masterDairoCode, masterSuryo(0), masterSuryo(1), reports_title, reports_detail)
                                 '0079 施工内訳追加 2020/08/31 --end--
                             End If
 

@@ -23,7 +23,7 @@ Partial Public Class C0270Form
     ' the row unchanged. For example, 1234567 becomes "( 1,234,567 )". Non-numeric amounts throw.
     Try
       '経費コード　＞　08の場合、括弧が必要
-      If CInt(CommonDocumentPrint.JudgeExpensesCode(ent.KeihiKbn)) > CInt("08") Then
+      If CInt(CommonDocumentPrint.JudgeExpensesCode(ent.KeihiKbn)) > 8 Then
         '額
         editRow("Kingaku1") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0"))
         '消費税額
