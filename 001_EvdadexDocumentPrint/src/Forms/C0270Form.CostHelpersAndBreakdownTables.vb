@@ -194,7 +194,7 @@ Namespace Forms
             End Try
         End Sub
         Private Function MakeUchiwakeDataTitle() As DataTable
-            Dim tableName As String = SetTableName(1)
+            Dim tableName As String = SetTableName(ReportClass.Header)
             Dim dic As New DataTable(tableName)
 
             Try
@@ -231,7 +231,7 @@ Namespace Forms
             Return dic
         End Function
         Private Function MakeUchiwakeDataDetail() As DataTable
-            Dim tableName As String = SetTableName(2)
+            Dim tableName As String = SetTableName(ReportClass.Body_Body)
             Dim dic As New DataTable(tableName)
 
             Try

@@ -585,7 +585,7 @@ Partial Public Class C0270Form
                 '0.6未満または1.0を超える場合，エラーとする
 
                 inputerror.Add(TyokkinRakusatuRitTextBoxEx.Name, TyokkinRakusatuRituLabelEx.Text, _
-                               String.Format("{0}は{1}を入力して下さい。", "落札率", "0.6以上1.0以下"))
+                               String.Format("{0}は{1}を入力して下さい。", ConstantWord.RakusatsuRate, ConstantWord.More01))
 
                 TyokkinRakusatuRitTextBoxEx.InputErrorFlag = InputErrorFlags.Display
 

@@ -243,7 +243,7 @@ Partial Public Class C0270Form
         Result = String.Format(tableNamePattern, reportPrefix)
 
         '処理対象区分が6以外であれば入力に使用したテーブルをデータセットから削除する
-        If Category <> 6 Then
+        If Category <> ReportClass.Body_Body_Origin Then
             ' Dropping an existing table of the same name lets the caller's Tables.Add run again
             ' on a repeated output without a duplicate-name error. Category 6 keeps its table.
             ' Exit For stops the loop right after Remove shrinks the collection.

@@ -351,7 +351,7 @@ Partial Public Class C0270Form
     ''' <remarks></remarks>
     Private Sub MakeMitumoriDataFooterLeft()
 
-        Dim dt As New DataTable(SetTableName(5))
+        Dim dt As New DataTable(SetTableName(ReportClass.Footer_Left))
         Try
             dt.Columns.Add(Footerfield.font, GetType(String))
             dt.Columns.Add(Footerfield.fontSize, GetType(String))
