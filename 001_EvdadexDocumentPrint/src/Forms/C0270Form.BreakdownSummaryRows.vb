@@ -562,18 +562,18 @@ Namespace Forms
                 '工事区分 = 03 かつ 該当行の標準見積区分 = 001:予定　なら 落札結果transferから取得：採用額（計上額）×共通仮設費
                 CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic,
                                                koujiGenkaCost1, dpGenbaCommon5.Costs,
-                                               Hosyohi1, keihi1, backTargetAmountForMoneyS1, _yoteiKingaku1, _workExpensesCommon1("1", 24))
+                                               Hosyohi1, keihi1, backTargetAmountForMoneyS1, _yoteiKingaku1, _workExpensesCommon1("1", DisplayItemNo.OtherIkkatuKeijyoPrice))
                 ' The revised sets pass 0 instead of a planned or awarded amount. Each set's
                 ' 一括計上価格 amount goes in from column 24 under its own key.
                 CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic,
                                                koujiGenkaCost2, dpGenbaCommon6.Costs,
-                                               Hosyohi2, keihi2, backTargetAmountForMoneyT1, _rakusatuKingaku1, _workExpensesCommon1("7", 24))
+                                               Hosyohi2, keihi2, backTargetAmountForMoneyT1, _rakusatuKingaku1, _workExpensesCommon1("7", DisplayItemNo.OtherIkkatuKeijyoPrice))
                 CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic,
                                                koujiGenkaCost3, dpGenbaCommon7.Costs,
-                                               Hosyohi3, keihi3, backTargetAmountForMoneyS2, 0, _workExpensesCommon1("4", 24))
+                                               Hosyohi3, keihi3, backTargetAmountForMoneyS2, 0, _workExpensesCommon1("4", DisplayItemNo.OtherIkkatuKeijyoPrice))
                 CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic,
                                                koujiGenkaCost4, dpGenbaCommon8.Costs,
-                                               Hosyohi4, keihi4, backTargetAmountForMoneyT2, 0, _workExpensesCommon1("8", 24))
+                                               Hosyohi4, keihi4, backTargetAmountForMoneyT2, 0, _workExpensesCommon1("8", DisplayItemNo.OtherIkkatuKeijyoPrice))
 
                 uchiwakeCnt += 1
                 uchiwake.Indent = 2   ' １１
@@ -595,8 +595,8 @@ Namespace Forms
 
                 ' The line appears when key 7 or 8 in column 24 is non-zero, and it prints
                 ' keys 7 and 8.
-                If _workExpensesCommon1("7", 24) <> 0 OrElse
-                   _workExpensesCommon1("8", 24) <> 0 Then
+                If _workExpensesCommon1("7", DisplayItemNo.OtherIkkatuKeijyoPrice) <> 0 OrElse
+                   _workExpensesCommon1("8", DisplayItemNo.OtherIkkatuKeijyoPrice) <> 0 Then
                     uchiwakeCnt += 1
                     uchiwake.Indent = 2   ' １１
                     uchiwake.Nbr = uchiwakeCnt
@@ -616,10 +616,10 @@ Namespace Forms
                     uchiwake.Tani = "式"
 
                     uchiwake.Tanka1 = ""
-                    uchiwake.Kingaku1 = _workExpensesCommon1("7", 24)
+                    uchiwake.Kingaku1 = _workExpensesCommon1("7", DisplayItemNo.OtherIkkatuKeijyoPrice)
                     uchiwake.Volume2 = 1
                     uchiwake.Tanka2 = ""
-                    uchiwake.Kingaku2 = _workExpensesCommon1("8", 24)
+                    uchiwake.Kingaku2 = _workExpensesCommon1("8", DisplayItemNo.OtherIkkatuKeijyoPrice)
                     uchiwake.Tekiyo1 = ""
                     uchiwake.Tekiyo2 = ""
                     uchiwake.Tekiyo3 = ""

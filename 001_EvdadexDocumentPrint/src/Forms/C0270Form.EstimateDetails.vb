@@ -575,12 +575,12 @@ Namespace Forms
                 ' The ippankanri and koujikakaku variables start at 0 and are printed after this
                 ' call. The third-from-last argument is the planned price for original design, the
                 ' winning-bid price for original contract, and 0 for both changed columns. The
-                ' last argument is the advance-payment item for that column: key 1, 2+3, 4, then
+                ' last argument is the 一括計上価格 amount for that column: key 1, 2+3, 4, then
                 ' 5+6.
-                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic, koujigenkaTemp1, kankanikanrihitemp1.Costs, keiyakuhoshouhi1, ippankanriTemp1, koujikakakuTemp1, _yoteiKingaku1, _workExpensesCommon1("1", DisplayItemNo.ZenbaraiKin))
-                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic, koujigenkaTemp2, kankanikanrihitemp2.Costs, keiyakuhoshouhi2, ippankanriTemp2, koujikakakuTemp2, _rakusatuKingaku1, _workExpensesCommon1("2", DisplayItemNo.ZenbaraiKin) + _workExpensesCommon1("3", DisplayItemNo.ZenbaraiKin))
-                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic, koujigenkaTemp3, kankanikanrihitemp3.Costs, keiyakuhoshouhi3, ippankanriTemp3, koujikakakuTemp3, 0, _workExpensesCommon1("4", DisplayItemNo.ZenbaraiKin))
-                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic, koujigenkaTemp4, kankanikanrihitemp4.Costs, keiyakuhoshouhi4, ippankanriTemp4, koujikakakuTemp4, 0, _workExpensesCommon1("5", DisplayItemNo.ZenbaraiKin) + _workExpensesCommon1("6", DisplayItemNo.ZenbaraiKin))
+                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic, koujigenkaTemp1, kankanikanrihitemp1.Costs, keiyakuhoshouhi1, ippankanriTemp1, koujikakakuTemp1, _yoteiKingaku1, _workExpensesCommon1("1", DisplayItemNo.OtherIkkatuKeijyoPrice))
+                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic, koujigenkaTemp2, kankanikanrihitemp2.Costs, keiyakuhoshouhi2, ippankanriTemp2, koujikakakuTemp2, _rakusatuKingaku1, _workExpensesCommon1("2", DisplayItemNo.OtherIkkatuKeijyoPrice) + _workExpensesCommon1("3", DisplayItemNo.OtherIkkatuKeijyoPrice))
+                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic, koujigenkaTemp3, kankanikanrihitemp3.Costs, keiyakuhoshouhi3, ippankanriTemp3, koujikakakuTemp3, 0, _workExpensesCommon1("4", DisplayItemNo.OtherIkkatuKeijyoPrice))
+                CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic, koujigenkaTemp4, kankanikanrihitemp4.Costs, keiyakuhoshouhi4, ippankanriTemp4, koujikakakuTemp4, 0, _workExpensesCommon1("5", DisplayItemNo.OtherIkkatuKeijyoPrice) + _workExpensesCommon1("6", DisplayItemNo.OtherIkkatuKeijyoPrice))
 
                 mt.Indent = 0
                 mt.Himoku1 = "一般管理費"
@@ -614,14 +614,14 @@ Namespace Forms
                 mt.CngTotal = keiyakuhoshouhi4
                 SetMitumoriDetailData(mt, data)
 
-                ' The advance-payment row appears only when a key from 1 to 6 is non-zero. Its two
+                ' The 一括計上価格 row appears only when a key from 1 to 6 is non-zero. Its two
                 ' totals are summed from 2+3 and 5+6, the same sums passed to IPankanrihikeisan.
-                If (_workExpensesCommon1("1", DisplayItemNo.ZenbaraiKin) <> 0) OrElse _
-                  (_workExpensesCommon1("2", DisplayItemNo.ZenbaraiKin) <> 0) OrElse _
-                  (_workExpensesCommon1("3", DisplayItemNo.ZenbaraiKin) <> 0) OrElse _
-                  (_workExpensesCommon1("4", DisplayItemNo.ZenbaraiKin) <> 0) OrElse _
-                  (_workExpensesCommon1("5", DisplayItemNo.ZenbaraiKin) <> 0) OrElse _
-                  (_workExpensesCommon1("6", DisplayItemNo.ZenbaraiKin) <> 0) Then
+                If (_workExpensesCommon1("1", DisplayItemNo.OtherIkkatuKeijyoPrice) <> 0) OrElse _
+                  (_workExpensesCommon1("2", DisplayItemNo.OtherIkkatuKeijyoPrice) <> 0) OrElse _
+                  (_workExpensesCommon1("3", DisplayItemNo.OtherIkkatuKeijyoPrice) <> 0) OrElse _
+                  (_workExpensesCommon1("4", DisplayItemNo.OtherIkkatuKeijyoPrice) <> 0) OrElse _
+                  (_workExpensesCommon1("5", DisplayItemNo.OtherIkkatuKeijyoPrice) <> 0) OrElse _
+                  (_workExpensesCommon1("6", DisplayItemNo.OtherIkkatuKeijyoPrice) <> 0) Then
 
                     mt.Indent = 0
                     ' The label depends on the first character of OrderOrgan being 0. A
@@ -635,14 +635,14 @@ Namespace Forms
                     mt.Himoku2 = ""
                     mt.Volume = 1
                     mt.Tani = "式"
-                    mt.FirstKingaku = _workExpensesCommon1("1", DisplayItemNo.ZenbaraiKin)
-                    mt.FirstTosho = _workExpensesCommon1("2", DisplayItemNo.ZenbaraiKin)
-                    mt.FirstSinki = _workExpensesCommon1("3", DisplayItemNo.ZenbaraiKin)
-                    mt.FirstTotal = _workExpensesCommon1("2", DisplayItemNo.ZenbaraiKin) + _workExpensesCommon1("3", DisplayItemNo.ZenbaraiKin)
-                    mt.CngKingaku = _workExpensesCommon1("4", DisplayItemNo.ZenbaraiKin)
-                    mt.CngTosho = _workExpensesCommon1("5", DisplayItemNo.ZenbaraiKin)
-                    mt.CngSinki = _workExpensesCommon1("6", DisplayItemNo.ZenbaraiKin)
-                    mt.CngTotal = _workExpensesCommon1("5", DisplayItemNo.ZenbaraiKin) + _workExpensesCommon1("6", DisplayItemNo.ZenbaraiKin)
+                    mt.FirstKingaku = _workExpensesCommon1("1", DisplayItemNo.OtherIkkatuKeijyoPrice)
+                    mt.FirstTosho = _workExpensesCommon1("2", DisplayItemNo.OtherIkkatuKeijyoPrice)
+                    mt.FirstSinki = _workExpensesCommon1("3", DisplayItemNo.OtherIkkatuKeijyoPrice)
+                    mt.FirstTotal = _workExpensesCommon1("2", DisplayItemNo.OtherIkkatuKeijyoPrice) + _workExpensesCommon1("3", DisplayItemNo.OtherIkkatuKeijyoPrice)
+                    mt.CngKingaku = _workExpensesCommon1("4", DisplayItemNo.OtherIkkatuKeijyoPrice)
+                    mt.CngTosho = _workExpensesCommon1("5", DisplayItemNo.OtherIkkatuKeijyoPrice)
+                    mt.CngSinki = _workExpensesCommon1("6", DisplayItemNo.OtherIkkatuKeijyoPrice)
+                    mt.CngTotal = _workExpensesCommon1("5", DisplayItemNo.OtherIkkatuKeijyoPrice) + _workExpensesCommon1("6", DisplayItemNo.OtherIkkatuKeijyoPrice)
                     SetMitumoriDetailData(mt, data)
                 End If
 

@@ -83,8 +83,6 @@ Partial Public Class C0270Form
         OtherIkkatuKeijyoPrice = 24
         ''' <summary>支給品費（除く光ケーブル）</summary>
         SuppliesCosts_Special = 25
-        ''' <summary>一括計上価格（一般管理費計算に渡す額。C0270Form.BreakdownSummaryRows.vb は 24 と直接書く）</summary>
-        ZenbaraiKin = 24
     End Enum
 
     ''' <summary>帳票テーブル分類（CommonDocumentPrint.SetTableName と同じ番号）</summary>
