@@ -20,11 +20,11 @@ Partial Public Class C0270Form
     ''' </summary>
     Private Sub RecalculationUchiwakeDetailData(ByRef data As DataTable,
                                                       uchiwakeData As DataTable)
-        Dim syubtsuNbr As Integer, plusKousyuNbr As Integer = 0
+        Dim nextKousyuNbr As Integer, rowKousyuNbr As Integer = 0
         Dim nbr As Integer = 0
 
-        Dim sumcode As Object
-        Dim sumkingaku As Object
+        Dim sumKingaku2 As Object
+        Dim sumKingaku1 As Object
 
         Try
             ' dresult is used only for the rounding lookup on detail rows.
@@ -96,29 +96,29 @@ Partial Public Class C0270Form
             ' before the parent above them reads their SumKingaku values. This relies on data
             ' being in ascending Nbr order.
             For iLoop As Integer = data.Rows.Count - 1 To 0 Step -1
-                plusKousyuNbr = data.Rows(iLoop)("KousyuNbr").ToString
+                rowKousyuNbr = data.Rows(iLoop)("KousyuNbr").ToString
                 nbr = Integer.Parse(data.Rows(iLoop)("Nbr").ToString)
                 Dim strExpressions As String = String.Empty
 
-                Select Case plusKousyuNbr
+                Select Case rowKousyuNbr
                     Case 6
                         strExpressions = CommonDocumentPrint.JudgeExpensesCode(data.Rows(iLoop)("KeihiKbn").ToString)
                         If String.IsNullOrEmpty(strExpressions) Then
                             Console.WriteLine("経費区分変換エラー :" & data.Rows(iLoop)("KeihiKbn").ToString)
                             ' The row adds nothing; at the start of a block it restarts both
-                            ' totals at 0. syubtsuNbr is still set to 6 below.
-                            If syubtsuNbr < 6 Then
+                            ' totals at 0. nextKousyuNbr is still set to 6 below.
+                            If nextKousyuNbr < 6 Then
                                 sukin1 = 0
                                 sukin2 = 0
                             End If
                             Exit Select
                         End If
 
-                        ' syubtsuNbr holds the KousyuNbr of the row visited just before, which is
+                        ' nextKousyuNbr holds the KousyuNbr of the row visited just before, which is
                         ' the next row in Nbr order. A value below 6 means this is the last detail
                         ' row of its block, so the totals restart. Otherwise the totals keep
                         ' adding.
-                        If syubtsuNbr < 6 Then
+                        If nextKousyuNbr < 6 Then
                             ' This is a string comparison, so it assumes two-digit zero-padded
                             ' codes: "08" and above are left out of the parent total. At the start
                             ' of a block, an excluded row resets both totals to 0.
@@ -144,7 +144,7 @@ Partial Public Class C0270Form
                     Case Else
                         ' A parent row directly above a block of detail rows takes the totals
                         ' collected from that block.
-                        If syubtsuNbr = 6 Then
+                        If nextKousyuNbr = 6 Then
                             data.Rows(iLoop)("Kingaku1") = sukin1
                             data.Rows(iLoop)("SumKingaku1") = sukin1
                             data.Rows(iLoop)("Kingaku2") = sukin2
@@ -153,7 +153,7 @@ Partial Public Class C0270Form
                             Dim frows As DataRow()
                             ' Find the next row at the same level. Its Nbr is the upper bound of
                             ' this parent's children.
-                            frows = data.Select("KousyuNbr=" & plusKousyuNbr & " AND " & nbr & " < Nbr", "Nbr")
+                            frows = data.Select("KousyuNbr=" & rowKousyuNbr & " AND " & nbr & " < Nbr", "Nbr")
                             If frows.Count > 0 Then
                                 iItemDetailCnt = frows(0)("Nbr").ToString
                             Else
@@ -166,33 +166,33 @@ Partial Public Class C0270Form
                             ' Sums rows one level deeper that lie strictly between this row and
                             ' the next same-level row. Example: a level-2 row with Nbr 3 and the
                             ' next level-2 row at Nbr 10 sums the level-3 rows with Nbr 4 to 9.
-                            DottedRange = "KousyuNbr = " & (plusKousyuNbr + 1).ToString() & " and " & nbr.ToString() & " < Nbr and Nbr < " & iItemDetailCnt.ToString()
+                            DottedRange = "KousyuNbr = " & (rowKousyuNbr + 1).ToString() & " and " & nbr.ToString() & " < Nbr and Nbr < " & iItemDetailCnt.ToString()
 
                             ' Both amount columns are recomputed, whatever the value of
                             ' FirstOrChange.
                             Select Case CDbl(_workExpensesBasic.FirstOrChange)
                                 Case 1
-                                    sumkingaku = data.Compute("Sum(SumKingaku1)", DottedRange)
-                                    data.Rows(iLoop)("Kingaku1") = sumkingaku
-                                    data.Rows(iLoop)("SumKingaku1") = sumkingaku
+                                    sumKingaku1 = data.Compute("Sum(SumKingaku1)", DottedRange)
+                                    data.Rows(iLoop)("Kingaku1") = sumKingaku1
+                                    data.Rows(iLoop)("SumKingaku1") = sumKingaku1
 
-                                    sumcode = data.Compute("Sum(SumKingaku2)", DottedRange)
-                                    data.Rows(iLoop)("Kingaku2") = sumcode
-                                    data.Rows(iLoop)("SumKingaku2") = sumcode
+                                    sumKingaku2 = data.Compute("Sum(SumKingaku2)", DottedRange)
+                                    data.Rows(iLoop)("Kingaku2") = sumKingaku2
+                                    data.Rows(iLoop)("SumKingaku2") = sumKingaku2
 
                                 Case Else
-                                    sumkingaku = data.Compute("Sum(SumKingaku1)", DottedRange)
-                                    data.Rows(iLoop)("Kingaku1") = sumkingaku
-                                    data.Rows(iLoop)("SumKingaku1") = sumkingaku
+                                    sumKingaku1 = data.Compute("Sum(SumKingaku1)", DottedRange)
+                                    data.Rows(iLoop)("Kingaku1") = sumKingaku1
+                                    data.Rows(iLoop)("SumKingaku1") = sumKingaku1
 
-                                    sumcode = data.Compute("Sum(SumKingaku2)", DottedRange)
-                                    data.Rows(iLoop)("Kingaku2") = sumcode
-                                    data.Rows(iLoop)("SumKingaku2") = sumcode
+                                    sumKingaku2 = data.Compute("Sum(SumKingaku2)", DottedRange)
+                                    data.Rows(iLoop)("Kingaku2") = sumKingaku2
+                                    data.Rows(iLoop)("SumKingaku2") = sumKingaku2
                             End Select
                         End If
 
                 End Select
-                syubtsuNbr = plusKousyuNbr
+                nextKousyuNbr = rowKousyuNbr
             Next
 
         Catch ex As Exception
