@@ -348,23 +348,23 @@ Partial Public Class C0270Form
 
                 ' This is read once, before the loop. titleRows is reassigned inside the loop for
                 ' dialog items, but the divisor stays the outer title's quantity. A zero quantity
-                ' makes canter Infinity or NaN, because Double division does not throw.
-                Dim WORKSUM As Double = Parse.ToDouble(titleRows(0)("suryo"), False)
+                ' makes share Infinity or NaN, because Double division does not throw.
+                Dim titleQuantity As Double = Parse.ToDouble(titleRows(0)("suryo"), False)
 
 
                 If IsNull(detailRows) = False AndAlso detailRows.Count > 0 Then
                     For Each detailRow As DataRow In detailRows '追加分を内訳に計算
-                        Dim canter As Double = 0.0R
+                        Dim share As Double = 0.0R
                         Dim meisai_common_code As String = Parse.ToString(detailRow("meisai_common_code"), False).Trim
 
                         '単位を確認し、単位がCの場合、音率100で割る
                         If detailRow("tani_name").ToString = "C1" Then
                             ' This is one row's share per unit of the title quantity. For example,
-                            ' suryo 250 in C1 becomes 2.5, and with WORKSUM 5 the share is 0.5.
-                            canter = Parse.ToDouble(detailRow("suryo"), False) / 100 / WORKSUM
+                            ' suryo 250 in C1 becomes 2.5, and with titleQuantity 5 the share is 0.5.
+                            share = Parse.ToDouble(detailRow("suryo"), False) / 100 / titleQuantity
 
                         Else
-                            canter = Parse.ToDouble(detailRow("suryo"), False) / WORKSUM
+                            share = Parse.ToDouble(detailRow("suryo"), False) / titleQuantity
 
                         End If
 
@@ -414,15 +414,15 @@ Partial Public Class C0270Form
                                     ' The stored amount is prorated by quantity over title
                                     ' quantity and truncated, e.g. 10000 / 4 * 2 = 5000. The
                                     ' displayed prices are empty in this mode.
-                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / WORKSUM * quantity1), False)
-                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / WORKSUM * quantity2), False)
+                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / titleQuantity * quantity1), False)
+                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / titleQuantity * quantity2), False)
                                     hoseikingaku.Add("")
                                     hoseikingaku.Add("")
                                 Else
                                     ' Unit price times share times quantity, truncated by Int,
                                     ' e.g. 1500 * 0.5 * 3 = 2250.
-                                    kingaku1 = Parse.ToDouble(Int(tanka1 * canter * quantity1), False)
-                                    kingaku2 = Parse.ToDouble(Int(tanka2 * canter * quantity2), False)
+                                    kingaku1 = Parse.ToDouble(Int(tanka1 * share * quantity1), False)
+                                    kingaku2 = Parse.ToDouble(Int(tanka2 * share * quantity2), False)
                                     hoseikingaku.Add(tanka1.ToString)
                                     hoseikingaku.Add(tanka2.ToString)
 
@@ -444,22 +444,22 @@ Partial Public Class C0270Form
                                 Call CalcHoseiKingaku_Sekotanka(NewStructFlg, detailRow, tankaList, calcTanka, lastAddFlg)
 
                                 If lastAddFlg = True Then
-                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / WORKSUM * quantity1), False)
-                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / WORKSUM * quantity2), False)
+                                    kingaku1 = Parse.ToDouble(Int(kingaku1 / titleQuantity * quantity1), False)
+                                    kingaku2 = Parse.ToDouble(Int(kingaku2 / titleQuantity * quantity2), False)
                                     ' Here tankaList holds the rate-adjusted, truncated amounts,
                                     ' which are then prorated the same way as kingaku.
-                                    tankaList(0) = Parse.ToDouble(Int(CDec(tankaList(0)) / WORKSUM * quantity1), False)
-                                    tankaList(1) = Parse.ToDouble(Int(CDec(tankaList(1)) / WORKSUM * quantity2), False)
+                                    tankaList(0) = Parse.ToDouble(Int(CDec(tankaList(0)) / titleQuantity * quantity1), False)
+                                    tankaList(1) = Parse.ToDouble(Int(CDec(tankaList(1)) / titleQuantity * quantity2), False)
                                     hoseikingaku.Add("")
                                     hoseikingaku.Add("")
                                 Else
-                                    kingaku1 = Parse.ToDouble(Int(tanka1 * canter * quantity1), False)
-                                    kingaku2 = Parse.ToDouble(Int(tanka2 * canter * quantity2), False)
+                                    kingaku1 = Parse.ToDouble(Int(tanka1 * share * quantity1), False)
+                                    kingaku2 = Parse.ToDouble(Int(tanka2 * share * quantity2), False)
                                     ' This overwrites what CalcHoseiKingaku_Sekotanka put in
                                     ' tankaList with the rounded price times share times quantity,
                                     ' e.g. 142.5 * 0.5 * 4 = 285.
-                                    tankaList(0) = Parse.ToDouble(Int(CDbl(calcTanka(0)) * canter * quantity1), False)
-                                    tankaList(1) = Parse.ToDouble(Int(CDbl(calcTanka(1)) * canter * quantity2), False)
+                                    tankaList(0) = Parse.ToDouble(Int(CDbl(calcTanka(0)) * share * quantity1), False)
+                                    tankaList(1) = Parse.ToDouble(Int(CDbl(calcTanka(1)) * share * quantity2), False)
                                     hoseikingaku.Add(calcTanka(0))
                                     hoseikingaku.Add(calcTanka(1))
 
@@ -467,12 +467,12 @@ Partial Public Class C0270Form
                                 ' A zero share or zero quantity adds nothing to that quantity's
                                 ' totals. S takes the amount from the stored price, while F and T
                                 ' take the amount from the rate-adjusted price.
-                                If canter * quantity1 <> 0 Then
+                                If share * quantity1 <> 0 Then
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS1, keihi, CDec(kingaku1.ToString()))
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsF1, keihi, tankaList(0))
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT1, keihi, tankaList(0))
                                 End If
-                                If canter * quantity2 <> 0 Then
+                                If share * quantity2 <> 0 Then
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsS2, keihi, CDec(kingaku2.ToString()))
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsF2, keihi, tankaList(1))
                                     CommonDocumentPrint.CalcReportDirectExpensesCostsSekoutanka(_reportDirectConstructionCostsT2, keihi, tankaList(1))
@@ -487,9 +487,9 @@ Partial Public Class C0270Form
                                 ' Rows in categories 10000000 and 70000000 are not totalled
                                 ' themselves. A U or T row recurses into its own breakdown with
                                 ' both quantities scaled by this row's share, so nested shares
-                                ' multiply: quantity1 3 and canter 0.5 pass 1.5 down. A breakdown
+                                ' multiply: quantity1 3 and share 0.5 pass 1.5 down. A breakdown
                                 ' that refers back to itself would recurse without end.
-                                AdditionSekoUchiawakeDataDirect(NewStructFlg, meisai_common_code, Parse.ToString(detailRow("taiwa_kumiawase"), False).Trim, quantity1 * canter, quantity2 * canter, breakdownTitleData, breakdownDetailData)
+                                AdditionSekoUchiawakeDataDirect(NewStructFlg, meisai_common_code, Parse.ToString(detailRow("taiwa_kumiawase"), False).Trim, quantity1 * share, quantity2 * share, breakdownTitleData, breakdownDetailData)
                             End If
 
                         End If
