@@ -136,28 +136,28 @@ Namespace Forms
             End Try
         End Sub
         Private Function CalcChangeCorrectionTou(ByVal kingaku As Decimal) As Decimal
-            Dim _CalcExtractChangeNumber As Decimal = 0D
+            Dim _CalcChangeCorrectionTou As Decimal = 0D
 
             Try
                 ' The amount passes through Double before Int, and Int rounds toward negative
                 ' infinity. For example, 12,345 * 0.95 = 11,727.75 gives 11,727, while -12.5 gives
                 ' -13.
-                _CalcExtractChangeNumber = Int(CDbl(kingaku) * _workExpensesBasic.TyokkinRakusatsuRate)
+                _CalcChangeCorrectionTou = Int(CDbl(kingaku) * _workExpensesBasic.TyokkinRakusatsuRate)
             Catch ex As Exception
                 Logger.WriteError(ex)
                 Throw ex
             End Try
 
-            Return _CalcExtractChangeNumber
+            Return _CalcChangeCorrectionTou
         End Function
         Private Function CalcChangeCorrectionHen(ByVal tou As DocumentPrintEntity, ByVal hen As DocumentPrintEntity) As Decimal
-            Dim _CalcExtractChangeNumber As Decimal = 0D
+            Dim _CalcChangeCorrectionHen As Decimal = 0D
 
             Try
                 ' Both values are divisors below, so a zero in either returns 0 without dividing.
                 If tou.TargetAmountForMoney = 0 OrElse tou.RateAssignment = 0 Then
-                    _CalcExtractChangeNumber = 0
-                    Return _CalcExtractChangeNumber
+                    _CalcChangeCorrectionHen = 0
+                    Return _CalcChangeCorrectionHen
                 End If
 
                 ' The original cost is scaled by the change in target amount, then by the change
@@ -169,9 +169,9 @@ Namespace Forms
                 ' The rounding function depends on WorkKubun: 3 goes through RO and every other
                 ' value through TC, both with argument 1.
                 If _workExpensesBasic.WorkKubun = 3 Then
-                    _CalcExtractChangeNumber = RO(_changeCorrection, 1)
+                    _CalcChangeCorrectionHen = RO(_changeCorrection, 1)
                 Else
-                    _CalcExtractChangeNumber = TC(_changeCorrection, 1)
+                    _CalcChangeCorrectionHen = TC(_changeCorrection, 1)
                 End If
 
             Catch ex As Exception
@@ -179,7 +179,7 @@ Namespace Forms
                 Throw ex
             End Try
 
-            Return _CalcExtractChangeNumber
+            Return _CalcChangeCorrectionHen
         End Function
 #Region "内訳データ"
         Private Sub SelectDirectConstructionCostsReport()
