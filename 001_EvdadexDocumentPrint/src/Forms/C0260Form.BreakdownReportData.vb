@@ -647,8 +647,8 @@ Partial Public Class C0260Form
             commonTemporaryConstruction("E", "7") = 0
             commonTemporaryConstruction("E", "8") = workExpensesCommon(strArea, "28") + workExpensesCommon(strArea, "29")
 
-            ' Maebarai is "40", so F "11" takes the common expense stored under "40".
-            commonTemporaryConstruction("F", "11") = workExpensesCommon(strArea, Maebarai)
+            ' F "11" takes the group F total, the common expense stored under "40".
+            commonTemporaryConstruction("F", "11") = workExpensesCommon(strArea, AllFTotalCode)
             commonTemporaryConstruction("F", "2") = workExpensesCommon(strArea, "42")
             commonTemporaryConstruction("F", "5") = workExpensesCommon(strArea, "45") + workExpensesCommon(strArea, "44") + workExpensesCommon(strArea, "47")
             commonTemporaryConstruction("F", "6") = workExpensesCommon(strArea, "47") + workExpensesCommon(strArea, "45") + workExpensesCommon(strArea, "48") + workExpensesCommon(strArea, "49")

@@ -149,11 +149,11 @@ Namespace Forms
 
                                 Else
                                     _reportCommonTemporaryConstruction1(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
-                                    _reportCommonTemporaryConstruction1("F", Maebarai) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
+                                    _reportCommonTemporaryConstruction1("F", AllFTotalCode) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
 
                                     If FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                                         _reportCommonTemporaryConstruction2(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
-                                        _reportCommonTemporaryConstruction2("F", Maebarai) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
+                                        _reportCommonTemporaryConstruction2("F", AllFTotalCode) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
                                     End If
 
                                 End If
@@ -235,11 +235,11 @@ Namespace Forms
                             Else
 
                                 _reportCommonTemporaryConstruction1(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
-                                _reportCommonTemporaryConstruction1("F", Maebarai) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
+                                _reportCommonTemporaryConstruction1("F", AllFTotalCode) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku"), False))
 
                                 If FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                                     _reportCommonTemporaryConstruction2(KeishuCode, "00") += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
-                                    _reportCommonTemporaryConstruction2("F", Maebarai) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
+                                    _reportCommonTemporaryConstruction2("F", AllFTotalCode) += OriginalFunctions.Function_TP(keihiKubun, ParseUtil.ToDouble(row("kingaku2"), False))
                                 End If
                             End If
                         End If

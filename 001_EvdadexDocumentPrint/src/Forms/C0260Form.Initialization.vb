@@ -44,11 +44,15 @@ Partial Public Class C0260Form
     '2018/02/22  ADD START
     Private Const NewKojiNbr As String = "999"
     ''' <summary>
-    ''' This value is both the default advance-payment rate and the key "40" for the common-cost
-    ''' totals.
+    ''' The default advance-payment rate (前払率) of a new job.
     ''' </summary>
     Private Const Maebarai As String = "40"
     '2018/02/22  ADD END
+    ''' <summary>
+    ''' Code "40" of group "F" (HimokuCode.AllF, 運搬費～現場環境改善費): the key of that group's
+    ''' total among the common-cost items, shown on grid row 19.
+    ''' </summary>
+    Private Const AllFTotalCode As String = "40"
 
 #End Region '項目宣言
 
@@ -271,8 +275,8 @@ Partial Public Class C0260Form
             Next
             Me._dispExpensesCommon1("00", "20") = 0
             Me._dispExpensesCommon2("00", "20") = 0
-            Me._dispExpensesCommon1("00", Maebarai) = 0
-            Me._dispExpensesCommon2("00", Maebarai) = 0
+            Me._dispExpensesCommon1("00", AllFTotalCode) = 0
+            Me._dispExpensesCommon2("00", AllFTotalCode) = 0
             ' Areas are numbered 1 to _workAreaCnt, with keys "01" upward. With no areas every
             ' total stays 0.
             For l As Integer = 1 To Me._workAreaCnt
@@ -311,8 +315,8 @@ Partial Public Class C0260Form
                 Next
                 Me._dispExpensesCommon1("00", "20") += Me._dispExpensesCommon1(sIntKa, "20")
                 Me._dispExpensesCommon2("00", "20") += Me._dispExpensesCommon2(sIntKa, "20")
-                Me._dispExpensesCommon1("00", Maebarai) += Me._dispExpensesCommon1(sIntKa, Maebarai)
-                Me._dispExpensesCommon2("00", Maebarai) += Me._dispExpensesCommon2(sIntKa, Maebarai)
+                Me._dispExpensesCommon1("00", AllFTotalCode) += Me._dispExpensesCommon1(sIntKa, AllFTotalCode)
+                Me._dispExpensesCommon2("00", AllFTotalCode) += Me._dispExpensesCommon2(sIntKa, AllFTotalCode)
             Next
         Catch ex As Exception
             Logger.WriteError(ex)

@@ -57,7 +57,7 @@ Partial Public Class C0260Form
             _dispExpensesCommon("00", "27") = 0
             _dispExpensesCommon("00", "25") = 0
             _dispExpensesCommon("00", "29") = 0
-            _dispExpensesCommon("00", Maebarai) = 0
+            _dispExpensesCommon("00", AllFTotalCode) = 0
             _dispExpensesCommon("00", "42") = 0
             _dispExpensesCommon("00", "44") = 0
             _dispExpensesCommon("00", "45") = 0
@@ -127,7 +127,7 @@ Partial Public Class C0260Form
                 _dispExpensesCommon(workUnitGuid, "27") = CType(sourceGridEx.Rows(16).Cells(subCnt).Value, Decimal)
                 _dispExpensesCommon(workUnitGuid, "25") = CType(sourceGridEx.Rows(17).Cells(subCnt).Value, Decimal)
                 _dispExpensesCommon(workUnitGuid, "29") = CType(sourceGridEx.Rows(18).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, Maebarai) = CType(sourceGridEx.Rows(19).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(workUnitGuid, AllFTotalCode) = CType(sourceGridEx.Rows(19).Cells(subCnt).Value, Decimal)
                 _dispExpensesCommon(workUnitGuid, "42") = CType(sourceGridEx.Rows(20).Cells(subCnt).Value, Decimal)
                 _dispExpensesCommon(workUnitGuid, "44") = CType(sourceGridEx.Rows(21).Cells(subCnt).Value, Decimal)
                 _dispExpensesCommon(workUnitGuid, "53") = _dispExpensesCommon(workUnitGuid, "44") ' 行21はDispKoukuTabが"53"から表示する
@@ -153,7 +153,7 @@ Partial Public Class C0260Form
                 _dispExpensesCommon("00", "27") += _dispExpensesCommon(workUnitGuid, "27")
                 _dispExpensesCommon("00", "25") += _dispExpensesCommon(workUnitGuid, "25")
                 _dispExpensesCommon("00", "29") += _dispExpensesCommon(workUnitGuid, "29")
-                _dispExpensesCommon("00", Maebarai) += _dispExpensesCommon(workUnitGuid, Maebarai)
+                _dispExpensesCommon("00", AllFTotalCode) += _dispExpensesCommon(workUnitGuid, AllFTotalCode)
                 _dispExpensesCommon("00", "42") += _dispExpensesCommon(workUnitGuid, "42")
                 _dispExpensesCommon("00", "44") += _dispExpensesCommon(workUnitGuid, "44")
                 _dispExpensesCommon("00", "45") += _dispExpensesCommon(workUnitGuid, "45")

@@ -414,7 +414,7 @@ Namespace Forms
                             wHiritsu = "事業損失"
                         Case 19
                             Debug.WriteLine(19)
-                            wKeihiCodeTemp1 = Maebarai  '"F11重複カウント額"
+                            wKeihiCodeTemp1 = AllFTotalCode  '"F11重複カウント額"
                             wKeihiNameTemp1 = _himokuList.n("F")
                             wHiritsu = "積上分"
                         Case 20

@@ -118,7 +118,7 @@ Partial Public Class C0260Form
                             (shikyu_hin.Substring(0, 1) = "7" AndAlso shikyu_hin.Substring(7, 1) = "0") Then
                             ' A row is added to the "20" totals only while the carried-over
                             ' keihiKbn is "6"; every other value, including the initial empty
-                            ' string, sends it to the Maebarai totals.
+                            ' string, sends it to the "40" totals.
                             If keihiKbn = "6" Then
                                 ''ひとつ上に出力
                                 maebaraiValue += Int(suryo1 * tanka)
@@ -168,12 +168,12 @@ Partial Public Class C0260Form
                 Next
                 ''事業損失防止施設費をtani2に設定
                 _dispExpensesCommon1(areaNo, "20") = maebaraiValue
-                ' These overwrite the area's "20" and Maebarai values with the kousyu 6 totals.
+                ' These overwrite the area's "20" and "40" values with the kousyu 6 totals.
                 ' Those totals already carry the rate through the truncated unit prices, so the
                 ' rate is not applied to them again.
                 _dispExpensesCommon2(areaNo, "20") = maebaraiValue2
-                _dispExpensesCommon1(areaNo, Maebarai) = maebaraiValue_tani2
-                _dispExpensesCommon2(areaNo, Maebarai) = maebaraiValue2_tani2
+                _dispExpensesCommon1(areaNo, AllFTotalCode) = maebaraiValue_tani2
+                _dispExpensesCommon2(areaNo, AllFTotalCode) = maebaraiValue2_tani2
             End If
 
         Catch ex As Exception
@@ -220,7 +220,7 @@ Partial Public Class C0260Form
             JigyoSikyuTextBoxEx.Text = _dispExpensesCommon("00", "29").ToString("#,0")
 
             ''画面初期表示（現場管理費）
-            OtherSummaryTextBoxEx.Text = _dispExpensesCommon("00", Maebarai).ToString("#,0")
+            OtherSummaryTextBoxEx.Text = _dispExpensesCommon("00", AllFTotalCode).ToString("#,0")
             OtherShobunHiTextBoxEx.Text = _dispExpensesCommon("00", "42").ToString("#,0")
             OtherGenbaKanriHiTextBoxEx.Text = _dispExpensesCommon("00", "44").ToString("#,0")
             OtherKeihiGaiTextBoxEx.Text = _dispExpensesCommon("00", "45").ToString("#,0")
@@ -280,7 +280,7 @@ Partial Public Class C0260Form
             KoukuDataGridViewEx.Rows(17).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaNo, "25")
             KoukuDataGridViewEx.Rows(18).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaNo, "29")
 
-            KoukuDataGridViewEx.Rows(19).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaNo, Maebarai)
+            KoukuDataGridViewEx.Rows(19).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaNo, AllFTotalCode)
 
             KoukuDataGridViewEx.Rows(20).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaNo, "42")
             KoukuDataGridViewEx.Rows(21).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaNo, "53")
@@ -308,7 +308,7 @@ Partial Public Class C0260Form
             dispExpensesCommon("00", "25") += KoukuDataGridViewEx.Rows(17).Cells(workAreaCnt - 1).Value
             dispExpensesCommon("00", "29") += KoukuDataGridViewEx.Rows(18).Cells(workAreaCnt - 1).Value
 
-            dispExpensesCommon("00", Maebarai) += KoukuDataGridViewEx.Rows(19).Cells(workAreaCnt - 1).Value
+            dispExpensesCommon("00", AllFTotalCode) += KoukuDataGridViewEx.Rows(19).Cells(workAreaCnt - 1).Value
 
             dispExpensesCommon("00", "42") += KoukuDataGridViewEx.Rows(20).Cells(workAreaCnt - 1).Value
             ' Row 21 is filled from key "53" and added to key "44", the key that
