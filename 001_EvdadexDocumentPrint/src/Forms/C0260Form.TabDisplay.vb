@@ -42,10 +42,10 @@ Partial Public Class C0260Form
             dt = GetDetailData()
 
             ''前払い用を作成
-            Dim maebaraiValue As Decimal = 0
-            Dim maebaraiValue2 As Decimal = 0
-            Dim maebaraiValue_tani2 As Decimal = 0
-            Dim maebaraiValue2_tani2 As Decimal = 0
+            Dim businessLossValue As Decimal = 0
+            Dim businessLossValue2 As Decimal = 0
+            Dim allFTotalValue As Decimal = 0
+            Dim allFTotalValue2 As Decimal = 0
 
             ' When the detail query returns no rows, this area's display values are left as they
             ' were and the unit-price rate is not applied to them.
@@ -121,14 +121,14 @@ Partial Public Class C0260Form
                             ' string, sends it to the "40" totals.
                             If keihiKbn = "6" Then
                                 ''ひとつ上に出力
-                                maebaraiValue += Int(suryo1 * tanka)
-                                maebaraiValue2 += Int(suryo2 * tanka2)
+                                businessLossValue += Int(suryo1 * tanka)
+                                businessLossValue2 += Int(suryo2 * tanka2)
                             Else
                                 ' Each product is truncated before it is added. For example, a
                                 ' unit price of 1250 at rate 0.95 becomes Int(1187.5) = 1187, and
                                 ' 2.5 × 1187 = 2967.5 adds 2967.
-                                maebaraiValue_tani2 += Int(suryo1 * tanka)
-                                maebaraiValue2_tani2 += Int(suryo2 * tanka2)
+                                allFTotalValue += Int(suryo1 * tanka)
+                                allFTotalValue2 += Int(suryo2 * tanka2)
                             End If
                         End If
 
@@ -167,13 +167,13 @@ Partial Public Class C0260Form
                     End If
                 Next
                 ''事業損失防止施設費をtani2に設定
-                _dispExpensesCommon1(areaNo, "20") = maebaraiValue
+                _dispExpensesCommon1(areaNo, "20") = businessLossValue
                 ' These overwrite the area's "20" and "40" values with the kousyu 6 totals.
                 ' Those totals already carry the rate through the truncated unit prices, so the
                 ' rate is not applied to them again.
-                _dispExpensesCommon2(areaNo, "20") = maebaraiValue2
-                _dispExpensesCommon1(areaNo, AllFTotalCode) = maebaraiValue_tani2
-                _dispExpensesCommon2(areaNo, AllFTotalCode) = maebaraiValue2_tani2
+                _dispExpensesCommon2(areaNo, "20") = businessLossValue2
+                _dispExpensesCommon1(areaNo, AllFTotalCode) = allFTotalValue
+                _dispExpensesCommon2(areaNo, AllFTotalCode) = allFTotalValue2
             End If
 
         Catch ex As Exception
