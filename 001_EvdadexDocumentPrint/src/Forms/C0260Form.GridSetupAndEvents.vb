@@ -49,21 +49,21 @@ Partial Public Class C0260Form
     Private Sub SettingKoukuDataGridViewEx()
 
         Try
-            Const BODYWARI_ROW As Integer = 2
+            Const AREA_CORRECTION_ROW As Integer = 2
             Const IMAGEUP_ROW As Integer = 3
-            Const GEISO_ROW As Integer = 4
-            Const TORAI_ROW As Integer = 5
+            Const CHOKU_KOU_HI_ROW As Integer = 4
+            Const CHOKU_SHOBUN_ROW As Integer = 5
             Const KANTOUGAI_ROW As Integer = 6
             Const KYOKASEKANRIGAI_ROW As Integer = 7
-            Const KEIHIGAI_ROW As Integer = 8
-            Const ONBASYAJYUUGAI_ROW As Integer = 17
+            Const CHOKU_GEN_IPPAN_GAI_ROW As Integer = 8
+            Const JIGYO_KEIHI_GAI_ROW As Integer = 17
 
-            Const KANRIBARU3_ROW = 20
-            Const KANRIBARU8_ROW = 21
-            Const KANRIBARU4_ROW = 22
-            Const KANRIBARU9_ROW = 23
+            Const OTHER_SHOBUN_HI_ROW = 20
+            Const OTHER_GENBA_KANRI_HI_ROW = 21
+            Const OTHER_KEIHI_GAI_ROW = 22
+            Const OTHER_SHIKYU_HIN_HI_ROW = 23
 
-            Const YORI18_ROW = 18
+            Const JIGYO_SIKYU_ROW = 18
 
 
             'データグリッドの行数設定
@@ -75,7 +75,7 @@ Partial Public Class C0260Form
 
                 .Rows(0).HeaderCell.Value = "地区名"
                 .Rows(1).HeaderCell.Value = "工種名"
-                .Rows(BODYWARI_ROW).HeaderCell.Value = "地区補正"
+                .Rows(AREA_CORRECTION_ROW).HeaderCell.Value = "地区補正"
                 ' WorkKubun is converted with CDbl, so a non-numeric value throws here; the catch
                 ' logs it and rethrows.
                 If CDbl(_initData.WorkKubun) = 4 Then
@@ -83,11 +83,11 @@ Partial Public Class C0260Form
                 Else
                     .Rows(IMAGEUP_ROW).HeaderCell.Value = "現場環境改善費"
                 End If
-                .Rows(GEISO_ROW).HeaderCell.Value = "全体直工費"
-                .Rows(TORAI_ROW).HeaderCell.Value = "処分費"
+                .Rows(CHOKU_KOU_HI_ROW).HeaderCell.Value = "全体直工費"
+                .Rows(CHOKU_SHOBUN_ROW).HeaderCell.Value = "処分費"
                 .Rows(KANTOUGAI_ROW).HeaderCell.Value = "共通仮設費対象外"
                 .Rows(KYOKASEKANRIGAI_ROW).HeaderCell.Value = "共通仮設・現場管理費対象外"
-                .Rows(KEIHIGAI_ROW).HeaderCell.Value = "現場管理費・一般管理費対象外"
+                .Rows(CHOKU_GEN_IPPAN_GAI_ROW).HeaderCell.Value = "現場管理費・一般管理費対象外"
                 .Rows(9).HeaderCell.Value = "経費対象外"
                 .Rows(10).HeaderCell.Value = "管材費"
                 .Rows(11).HeaderCell.Value = "無償貸付機械評価額"
@@ -98,13 +98,13 @@ Partial Public Class C0260Form
                 .Rows(16).HeaderCell.Value = "現場・一般対象外"
                 ' Several headers repeat (経費対象外 on rows 9, 17 and 22, 処分費 on rows 5 and 20); rows
                 ' are told apart by index, not by header text.
-                .Rows(ONBASYAJYUUGAI_ROW).HeaderCell.Value = "経費対象外"
-                .Rows(YORI18_ROW).HeaderCell.Value = "支給品費"
+                .Rows(JIGYO_KEIHI_GAI_ROW).HeaderCell.Value = "経費対象外"
+                .Rows(JIGYO_SIKYU_ROW).HeaderCell.Value = "支給品費"
                 .Rows(19).HeaderCell.Value = "運搬費～現場環境改善費計"
-                .Rows(KANRIBARU3_ROW).HeaderCell.Value = "処分費"
-                .Rows(KANRIBARU8_ROW).HeaderCell.Value = "現場管理費対象外"
-                .Rows(KANRIBARU4_ROW).HeaderCell.Value = "経費対象外"
-                .Rows(KANRIBARU9_ROW).HeaderCell.Value = "支給品費"
+                .Rows(OTHER_SHOBUN_HI_ROW).HeaderCell.Value = "処分費"
+                .Rows(OTHER_GENBA_KANRI_HI_ROW).HeaderCell.Value = "現場管理費対象外"
+                .Rows(OTHER_KEIHI_GAI_ROW).HeaderCell.Value = "経費対象外"
+                .Rows(OTHER_SHIKYU_HIN_HI_ROW).HeaderCell.Value = "支給品費"
 
                 ' The same "01" rule sets this header in HatKikanComboBoxEx_SelectedIndexChanged;
                 ' both must agree.
