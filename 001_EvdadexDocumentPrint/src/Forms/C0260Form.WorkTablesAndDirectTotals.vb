@@ -327,9 +327,8 @@ Partial Public Class C0260Form
                 Me._dispExpensesDirect.Item(addKey, CommonDocumentPrint.ChangeStrings(12, 2)) = 0
                 Me._dispExpensesDirect.Item(addKey, CommonDocumentPrint.ChangeStrings(13, 2)) = 0
                 Me._dispExpensesDirect.Item(addKey, CommonDocumentPrint.ChangeStrings(14, 2)) = 0
-                ' Key 25 comes from ListRowNumber, the detail area row count, not from the 4 to 14
-                ' run above.
-                Me._dispExpensesDirect.Item(addKey, CommonDocumentPrint.ChangeStrings(ListRowNumber, 2)) = 0
+                ' Key 25 lies outside the 4 to 14 run above.
+                Me._dispExpensesDirect.Item(addKey, CommonDocumentPrint.ChangeStrings(25, 2)) = 0
 
                 ' Common display keys run from 15 to 24.
                 Me._dispExpensesCommon.Item(addKey, CommonDocumentPrint.ChangeStrings(15, 2)) = 0
