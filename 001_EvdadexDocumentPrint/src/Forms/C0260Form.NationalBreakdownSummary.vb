@@ -396,12 +396,12 @@ Partial Public Class C0260Form
             '  現場管理費
 
             '   保持用変数
-            Dim generalManagementCostsTotal1List As New Dictionary(Of String, Decimal)
-            Dim generalManagementCostsTotal2List As New Dictionary(Of String, Decimal)
+            Dim netConstructionCosts1List As New Dictionary(Of String, Decimal)
+            Dim netConstructionCosts2List As New Dictionary(Of String, Decimal)
             For cnt As Integer = 0 To 10
                 Dim cntStr As String = CommonDocumentPrint.ChangeStrings(cnt, 2)
-                generalManagementCostsTotal1List.Add(cntStr, 0)
-                generalManagementCostsTotal2List.Add(cntStr, 0)
+                netConstructionCosts1List.Add(cntStr, 0)
+                netConstructionCosts2List.Add(cntStr, 0)
             Next
 
             '   格納
@@ -410,9 +410,9 @@ Partial Public Class C0260Form
 
                 ' The 純工事費 for each area is the direct total plus the total 共通仮設費, e.g. 5,000,000
                 ' + 650,000 = 5,650,000. It is printed as the 純工事費 row and is the base of 工事原価.
-                generalManagementCostsTotal1List(calcnt6Str) = _workAllChoku1(calcnt6Str) + repFukukin13(calcnt6Str)
+                netConstructionCosts1List(calcnt6Str) = _workAllChoku1(calcnt6Str) + repFukukin13(calcnt6Str)
 
-                generalManagementCostsTotal2List(calcnt6Str) = _workAllChoku2(calcnt6Str) + repFukukin14(calcnt6Str)
+                netConstructionCosts2List(calcnt6Str) = _workAllChoku2(calcnt6Str) + repFukukin14(calcnt6Str)
 
             Next
             Dim repFukukin15 As New Dictionary(Of String, DocumentPrintEntity)
@@ -447,7 +447,7 @@ Partial Public Class C0260Form
 
                     ' This gives the target amount for the "2" ratio call below. It uses this
                     ' area's disposal amount repFukukin1 and the 純工事費 just computed.
-                    repFukukin17(calcnt10Str) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, repFukukin1(calcnt10Str), generalManagementCostsTotal1List(calcnt10Str), _directConstructionCosts1, _commonTemporaryConstruction1, Nothing)
+                    repFukukin17(calcnt10Str) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, repFukukin1(calcnt10Str), netConstructionCosts1List(calcnt10Str), _directConstructionCosts1, _commonTemporaryConstruction1, Nothing)
 
                     '  保持データ設定
                     repFukukin15(calcnt10Str).TargetAmountForMoney = repFukukin17(calcnt10Str)
@@ -459,7 +459,7 @@ Partial Public Class C0260Form
 
                         ReplaceToWork(calcnt10, _directConstructionCosts2, _commonTemporaryConstruction2, _workAllChoku2, _dispExpensesDirect2, _dispExpensesCommon2)
 
-                        repFukukin18(calcnt10Str) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, repFukukin2(calcnt10Str), generalManagementCostsTotal2List(calcnt10Str), _directConstructionCosts2, _commonTemporaryConstruction2, Nothing)
+                        repFukukin18(calcnt10Str) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, repFukukin2(calcnt10Str), netConstructionCosts2List(calcnt10Str), _directConstructionCosts2, _commonTemporaryConstruction2, Nothing)
 
                         '  保持データ設定
                         repFukukin16(calcnt10Str).TargetAmountForMoney = repFukukin18(calcnt10Str)
@@ -511,16 +511,16 @@ Partial Public Class C0260Form
                 ' 工事原価 = 純工事費 + site management Costs, e.g. 5,650,000 + 850,000 = 6,500,000. Key
                 ' "00" starts at 0 and the loop starts at 1, so "00" collects the sum over all
                 ' areas without adding itself.
-                costs1List(calcnt13Str) = generalManagementCostsTotal1List(calcnt13Str) + repFukukin19(calcnt13Str)
+                costs1List(calcnt13Str) = netConstructionCosts1List(calcnt13Str) + repFukukin19(calcnt13Str)
 
                 costs1List("00") += costs1List(calcnt13Str)
 
-                costs2List(calcnt13Str) = generalManagementCostsTotal2List(calcnt13Str) + repFukukin20(calcnt13Str)
+                costs2List(calcnt13Str) = netConstructionCosts2List(calcnt13Str) + repFukukin20(calcnt13Str)
 
                 costs2List("00") += costs2List(calcnt13Str)
 
-                System.Console.WriteLine("工事原価1 ( " & calcnt13Str & " ) " & costs1List(calcnt13Str) & " = " & generalManagementCostsTotal1List(calcnt13Str) & " + " & repFukukin15(calcnt13Str).Costs)
-                System.Console.WriteLine("工事原価2 ( " & calcnt13Str & " ) " & costs2List(calcnt13Str) & " = " & generalManagementCostsTotal2List(calcnt13Str) & " + " & repFukukin16(calcnt13Str).Costs)
+                System.Console.WriteLine("工事原価1 ( " & calcnt13Str & " ) " & costs1List(calcnt13Str) & " = " & netConstructionCosts1List(calcnt13Str) & " + " & repFukukin15(calcnt13Str).Costs)
+                System.Console.WriteLine("工事原価2 ( " & calcnt13Str & " ) " & costs2List(calcnt13Str) & " = " & netConstructionCosts2List(calcnt13Str) & " + " & repFukukin16(calcnt13Str).Costs)
             Next
             '    一般管理費等計算
 
@@ -862,10 +862,10 @@ Partial Public Class C0260Form
                 ConstructionDetailData.Volume1 = 1
                 ConstructionDetailData.Tani = "式"
                 ConstructionDetailData.Tanka1 = ""
-                ConstructionDetailData.Kingaku1 = generalManagementCostsTotal1List(workAreaCntStr)
+                ConstructionDetailData.Kingaku1 = netConstructionCosts1List(workAreaCntStr)
                 ConstructionDetailData.Volume2 = ""
                 ConstructionDetailData.Tanka2 = ""
-                ConstructionDetailData.Kingaku2 = SetChangeItem(generalManagementCostsTotal2List(workAreaCntStr))
+                ConstructionDetailData.Kingaku2 = SetChangeItem(netConstructionCosts2List(workAreaCntStr))
                 ConstructionDetailData.KeihiKbn = ""
                 ConstructionDetailData.Tekiyo1 = ""
                 ConstructionDetailData.Tekiyo2 = ""
