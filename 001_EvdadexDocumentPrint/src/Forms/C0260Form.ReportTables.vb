@@ -29,7 +29,7 @@ Partial Public Class C0260Form
 
         Dim sourceGridEx As DataGridView = Me.KoukuDataGridViewEx
         '作業単位GUID
-        Dim workUnitGuid As String = String.Empty
+        Dim areaKey As String = String.Empty
         '画面ループ合わせためサブカウント
         Dim subCnt As Integer = 0
 
@@ -69,96 +69,96 @@ Partial Public Class C0260Form
             For cnt As Integer = 1 To workArea
                 ' Grid column cnt-1 belongs to the area keyed by ChangeStrings(cnt, 2). If that
                 ' key were "00", the area would be added into the total with itself.
-                workUnitGuid = CommonDocumentPrint.ChangeStrings(cnt, 2)
+                areaKey = CommonDocumentPrint.ChangeStrings(cnt, 2)
                 subCnt = cnt - 1
                 '直接作業ワークを作る
-                _workExpensesBasic(workUnitGuid).AreaCode = CType(sourceGridEx.Rows(0).Cells(subCnt).Value, String)
-                _workExpensesBasic(workUnitGuid).Kousyu = CType(sourceGridEx.Rows(1).Cells(subCnt).Value, String)
-                _workExpensesBasic(workUnitGuid).AreaCorrection = CType(sourceGridEx.Rows(2).Cells(subCnt).Value, String)
-                _workExpensesBasic(workUnitGuid).ImageUp = CType(sourceGridEx.Rows(3).Cells(subCnt).Value, String)
-                _workExpensesBasic(workUnitGuid).AreaName = CType(sourceGridEx.Rows(0).Cells(subCnt).FormattedValue, String)
-                _workExpensesBasic(workUnitGuid).KousyuName = CType(sourceGridEx.Rows(1).Cells(subCnt).FormattedValue, String)
-                _workExpensesBasic(workUnitGuid).TikuHoseiName = CType(sourceGridEx.Rows(2).Cells(subCnt).FormattedValue, String)
-                _workExpensesBasic(workUnitGuid).ImageUpName = CType(sourceGridEx.Rows(3).Cells(subCnt).FormattedValue, String)
+                _workExpensesBasic(areaKey).AreaCode = CType(sourceGridEx.Rows(0).Cells(subCnt).Value, String)
+                _workExpensesBasic(areaKey).Kousyu = CType(sourceGridEx.Rows(1).Cells(subCnt).Value, String)
+                _workExpensesBasic(areaKey).AreaCorrection = CType(sourceGridEx.Rows(2).Cells(subCnt).Value, String)
+                _workExpensesBasic(areaKey).ImageUp = CType(sourceGridEx.Rows(3).Cells(subCnt).Value, String)
+                _workExpensesBasic(areaKey).AreaName = CType(sourceGridEx.Rows(0).Cells(subCnt).FormattedValue, String)
+                _workExpensesBasic(areaKey).KousyuName = CType(sourceGridEx.Rows(1).Cells(subCnt).FormattedValue, String)
+                _workExpensesBasic(areaKey).TikuHoseiName = CType(sourceGridEx.Rows(2).Cells(subCnt).FormattedValue, String)
+                _workExpensesBasic(areaKey).ImageUpName = CType(sourceGridEx.Rows(3).Cells(subCnt).FormattedValue, String)
 
                 ' A blank or non-numeric rate is replaced in the box by "1.0" and treated as 1.
                 ' Because this runs inside the loop, later areas read the replaced text.
                 If Me.TankaRateTextBoxEx.TextLength > 0 AndAlso IsNumeric(Me.TankaRateTextBoxEx.Text) Then
 
-                    _workExpensesBasic(workUnitGuid).TankaHiritsu = Parse.ToDouble(Me.TankaRateTextBoxEx.Text, False)
+                    _workExpensesBasic(areaKey).TankaHiritsu = Parse.ToDouble(Me.TankaRateTextBoxEx.Text, False)
 
                 Else
                     '単価率に値がセットされていない場合は1を設定しておく
                     Me.TankaRateTextBoxEx.Text = "1.0"
 
-                    _workExpensesBasic(workUnitGuid).TankaHiritsu = 1
+                    _workExpensesBasic(areaKey).TankaHiritsu = 1
                 End If
 
                 ' The half option stores 0, and every other choice stores 1.
                 If Me.HalfRadioButtonEx.Checked Then
                     '半掛けを選択した時は「0」をセット
-                    _workExpensesBasic(workUnitGuid).ImageUpForWaterAndSewage = 0
+                    _workExpensesBasic(areaKey).ImageUpForWaterAndSewage = 0
                 Else
                     '半掛けを選択しない時は「1」をセット(親エンティティと同じ処理にする)
-                    _workExpensesBasic(workUnitGuid).ImageUpForWaterAndSewage = 1
+                    _workExpensesBasic(areaKey).ImageUpForWaterAndSewage = 1
                 End If
 
                 '単価率を掛ける項目と掛けない項目があるためワークのフィールドで両方持つ
                 '一時作業ワーク
 
                 '直接作業
-                _workAllChoku(workUnitGuid) = sourceGridEx.Rows(4).Cells(subCnt).Value
+                _workAllChoku(areaKey) = sourceGridEx.Rows(4).Cells(subCnt).Value
                 ' Grid row 4 holds the direct total, rows 5 to 14 the direct items and rows 15 to
                 ' 24 the common items. The keys follow the grid row order, so "07" comes before
                 ' "05".
-                _dispExpensesDirect(workUnitGuid, "00") = CType(sourceGridEx.Rows(4).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "02") = CType(sourceGridEx.Rows(5).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "03") = CType(sourceGridEx.Rows(6).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "04") = CType(sourceGridEx.Rows(7).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "07") = CType(sourceGridEx.Rows(8).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "05") = CType(sourceGridEx.Rows(9).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "06") = CType(sourceGridEx.Rows(10).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "08") = CType(sourceGridEx.Rows(11).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "09") = CType(sourceGridEx.Rows(12).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "10") = CType(sourceGridEx.Rows(13).Cells(subCnt).Value, Decimal)
-                _dispExpensesDirect(workUnitGuid, "11") = CType(sourceGridEx.Rows(14).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "00") = CType(sourceGridEx.Rows(4).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "02") = CType(sourceGridEx.Rows(5).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "03") = CType(sourceGridEx.Rows(6).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "04") = CType(sourceGridEx.Rows(7).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "07") = CType(sourceGridEx.Rows(8).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "05") = CType(sourceGridEx.Rows(9).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "06") = CType(sourceGridEx.Rows(10).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "08") = CType(sourceGridEx.Rows(11).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "09") = CType(sourceGridEx.Rows(12).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "10") = CType(sourceGridEx.Rows(13).Cells(subCnt).Value, Decimal)
+                _dispExpensesDirect(areaKey, "11") = CType(sourceGridEx.Rows(14).Cells(subCnt).Value, Decimal)
 
-                _dispExpensesCommon(workUnitGuid, "20") = CType(sourceGridEx.Rows(15).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, "27") = CType(sourceGridEx.Rows(16).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, "25") = CType(sourceGridEx.Rows(17).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, "29") = CType(sourceGridEx.Rows(18).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, AllFTotalCode) = CType(sourceGridEx.Rows(19).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, "42") = CType(sourceGridEx.Rows(20).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, "44") = CType(sourceGridEx.Rows(21).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, "53") = _dispExpensesCommon(workUnitGuid, "44") ' 行21はDispKoukuTabが"53"から表示する
-                _dispExpensesCommon(workUnitGuid, "45") = CType(sourceGridEx.Rows(22).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, "49") = CType(sourceGridEx.Rows(23).Cells(subCnt).Value, Decimal)
-                _dispExpensesCommon(workUnitGuid, "54") = CType(sourceGridEx.Rows(24).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, "20") = CType(sourceGridEx.Rows(15).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, "27") = CType(sourceGridEx.Rows(16).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, "25") = CType(sourceGridEx.Rows(17).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, "29") = CType(sourceGridEx.Rows(18).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, AllFTotalCode) = CType(sourceGridEx.Rows(19).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, "42") = CType(sourceGridEx.Rows(20).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, "44") = CType(sourceGridEx.Rows(21).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, "53") = _dispExpensesCommon(areaKey, "44") ' 行21はDispKoukuTabが"53"から表示する
+                _dispExpensesCommon(areaKey, "45") = CType(sourceGridEx.Rows(22).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, "49") = CType(sourceGridEx.Rows(23).Cells(subCnt).Value, Decimal)
+                _dispExpensesCommon(areaKey, "54") = CType(sourceGridEx.Rows(24).Cells(subCnt).Value, Decimal)
 
-                _workAllChoku("00") += _workAllChoku(workUnitGuid)
+                _workAllChoku("00") += _workAllChoku(areaKey)
 
-                _dispExpensesDirect("00", "00") += _dispExpensesDirect(workUnitGuid, "00")
-                _dispExpensesDirect("00", "02") += _dispExpensesDirect(workUnitGuid, "02")
-                _dispExpensesDirect("00", "03") += _dispExpensesDirect(workUnitGuid, "03")
-                _dispExpensesDirect("00", "04") += _dispExpensesDirect(workUnitGuid, "04")
-                _dispExpensesDirect("00", "07") += _dispExpensesDirect(workUnitGuid, "07")
-                _dispExpensesDirect("00", "05") += _dispExpensesDirect(workUnitGuid, "05")
-                _dispExpensesDirect("00", "06") += _dispExpensesDirect(workUnitGuid, "06")
-                _dispExpensesDirect("00", "08") += _dispExpensesDirect(workUnitGuid, "08")
-                _dispExpensesDirect("00", "09") += _dispExpensesDirect(workUnitGuid, "09")
-                _dispExpensesDirect("00", "10") += _dispExpensesDirect(workUnitGuid, "10")
-                _dispExpensesDirect("00", "11") += _dispExpensesDirect(workUnitGuid, "11")
+                _dispExpensesDirect("00", "00") += _dispExpensesDirect(areaKey, "00")
+                _dispExpensesDirect("00", "02") += _dispExpensesDirect(areaKey, "02")
+                _dispExpensesDirect("00", "03") += _dispExpensesDirect(areaKey, "03")
+                _dispExpensesDirect("00", "04") += _dispExpensesDirect(areaKey, "04")
+                _dispExpensesDirect("00", "07") += _dispExpensesDirect(areaKey, "07")
+                _dispExpensesDirect("00", "05") += _dispExpensesDirect(areaKey, "05")
+                _dispExpensesDirect("00", "06") += _dispExpensesDirect(areaKey, "06")
+                _dispExpensesDirect("00", "08") += _dispExpensesDirect(areaKey, "08")
+                _dispExpensesDirect("00", "09") += _dispExpensesDirect(areaKey, "09")
+                _dispExpensesDirect("00", "10") += _dispExpensesDirect(areaKey, "10")
+                _dispExpensesDirect("00", "11") += _dispExpensesDirect(areaKey, "11")
 
-                _dispExpensesCommon("00", "20") += _dispExpensesCommon(workUnitGuid, "20")
-                _dispExpensesCommon("00", "27") += _dispExpensesCommon(workUnitGuid, "27")
-                _dispExpensesCommon("00", "25") += _dispExpensesCommon(workUnitGuid, "25")
-                _dispExpensesCommon("00", "29") += _dispExpensesCommon(workUnitGuid, "29")
-                _dispExpensesCommon("00", AllFTotalCode) += _dispExpensesCommon(workUnitGuid, AllFTotalCode)
-                _dispExpensesCommon("00", "42") += _dispExpensesCommon(workUnitGuid, "42")
-                _dispExpensesCommon("00", "44") += _dispExpensesCommon(workUnitGuid, "44")
-                _dispExpensesCommon("00", "45") += _dispExpensesCommon(workUnitGuid, "45")
-                _dispExpensesCommon("00", "49") += _dispExpensesCommon(workUnitGuid, "49")
-                _dispExpensesCommon("00", "54") += _dispExpensesCommon(workUnitGuid, "54")
+                _dispExpensesCommon("00", "20") += _dispExpensesCommon(areaKey, "20")
+                _dispExpensesCommon("00", "27") += _dispExpensesCommon(areaKey, "27")
+                _dispExpensesCommon("00", "25") += _dispExpensesCommon(areaKey, "25")
+                _dispExpensesCommon("00", "29") += _dispExpensesCommon(areaKey, "29")
+                _dispExpensesCommon("00", AllFTotalCode) += _dispExpensesCommon(areaKey, AllFTotalCode)
+                _dispExpensesCommon("00", "42") += _dispExpensesCommon(areaKey, "42")
+                _dispExpensesCommon("00", "44") += _dispExpensesCommon(areaKey, "44")
+                _dispExpensesCommon("00", "45") += _dispExpensesCommon(areaKey, "45")
+                _dispExpensesCommon("00", "49") += _dispExpensesCommon(areaKey, "49")
+                _dispExpensesCommon("00", "54") += _dispExpensesCommon(areaKey, "54")
 
             Next
         Catch exp As Exception
@@ -291,7 +291,7 @@ Partial Public Class C0260Form
         ''一式かどうかを表すフラグ
         Dim foundIssikiFlag As Boolean = False
 
-        Dim workUnitGuid As String = CommonDocumentPrint.ChangeStrings(_workExpensesBasic(subKey).WorkKubun, 2)
+        Dim workKubunCode As String = CommonDocumentPrint.ChangeStrings(_workExpensesBasic(subKey).WorkKubun, 2)
 
         ''工種表示する、仮設単価率が設定された時に
         If _workExpensesBasic(subKey).HasuAdjustment AndAlso
