@@ -293,7 +293,7 @@ Partial Public Class C0260Form
             row("Kingaku") = ent.Kingaku
             ' An empty Hosei is written unchanged. A non-numeric value makes CDec throw, and the
             ' exception is logged and rethrown.
-            If Not (ent.Hosei = String.Empty Or ent.Hosei.ToString.Length = 0) Then
+            If Not (ent.Hosei = String.Empty Or ent.Hosei.Length = 0) Then
                 'パーセント表示に変換
                 Select Case expensesName
                     ' These kinds hold a fraction and are scaled to a percent, for example 0.0523

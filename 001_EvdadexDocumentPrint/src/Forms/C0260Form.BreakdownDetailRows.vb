@@ -271,11 +271,11 @@ Partial Public Class C0260Form
             Dim resultCode As String = CommonDocumentPrint.JudgeExpensesCode(ent.KeihiKbn)
             ' Bounds are exclusive, so the matched codes are 08–11, 28–31, 48–51, 15, 35 and 55.
             ' CInt throws if the judged code is not numeric.
-            If (CInt(resultCode) > CInt("07")) AndAlso (CInt(resultCode) < CInt("12")) OrElse _
-             ((CInt(resultCode) > CInt("27")) AndAlso (CInt(resultCode) < CInt("32"))) OrElse _
-             ((CInt(resultCode) > CInt("47")) AndAlso (CInt(resultCode) < CInt("52"))) OrElse _
-             (CInt(resultCode) = CInt("15")) OrElse (CInt(resultCode) = CInt("35")) OrElse _
-             (CInt(resultCode) = CInt("55")) Then
+            If (CInt(resultCode) > 7) AndAlso (CInt(resultCode) < 12) OrElse _
+             ((CInt(resultCode) > 27) AndAlso (CInt(resultCode) < 32)) OrElse _
+             ((CInt(resultCode) > 47) AndAlso (CInt(resultCode) < 52)) OrElse _
+             (CInt(resultCode) = 15) OrElse (CInt(resultCode) = 35) OrElse _
+             (CInt(resultCode) = 55) Then
                 ' 経費区分が材料買掛なし、2次製品買掛なし、機械経費、手持材、展開品、事務用品費の場合'H20/06/12追加
                 If CDbl(_initData.FirstOrChange) = 1 Then
                     ' 今回分の場合
@@ -283,7 +283,7 @@ Partial Public Class C0260Form
                 Else
                     ' 前回以前分の場合
                     editRow.Item("Kingaku1") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0")) '2011/02/21 追加
-                    If ent.KousyuNbr = 9 And DirectCast(FirstOrChangeComboBoxEx, Tortalix.Standard.Controls.ComboBoxEx).SelectedValue = DocumentPrintDef.KoujiKbn.change Then
+                    If ent.KousyuNbr = 9 And FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDef.KoujiKbn.change Then
                         ' 次月へ繰越の場合
                         editRow.Item("Kingaku2") = ""
                     End If
@@ -314,11 +314,11 @@ Partial Public Class C0260Form
                 For Each row As DataRow In rows
                     ' The unit price is derived again from the rate in the text box, and the
                     ' amount is then derived from that price and the volume.
-                    ent.CulcTanka1 = CommonDocumentPrint.TrancateNumber(row.Item("Tanka1".ToString()), TankaRateTextBoxEx.Text)
+                    ent.CulcTanka1 = CommonDocumentPrint.TrancateNumber(row.Item("Tanka1"), TankaRateTextBoxEx.Text)
                     ent.CulcKingaku1 = CommonDocumentPrint.TrancateNumber(ent.CulcTanka1.ToString, row.Item("Volume1").ToString)
                     If _initData.FirstOrChange = 2 Then
                         ' 前回分も取得する場合
-                        ent.CulcTanka2 = CommonDocumentPrint.TrancateNumber(row.Item("Tanka2".ToString()), TankaRateTextBoxEx.Text)
+                        ent.CulcTanka2 = CommonDocumentPrint.TrancateNumber(row.Item("Tanka2"), TankaRateTextBoxEx.Text)
                         ent.CulcKingaku2 = CommonDocumentPrint.TrancateNumber(ent.CulcTanka2.ToString, row.Item("Volume2").ToString)
                     End If
                     ent.KeihiKbn = row.Item("KeihiKbn").ToString
@@ -371,7 +371,7 @@ Partial Public Class C0260Form
                     Case CInt(DocumentPrintDef.KousyuLevelNumber.Level6)
                         ' The row below is not a detail row, so this is the lowest detail row of
                         ' its group and the running totals restart from it.
-                        If CInt(levelUpper) <> CInt(DocumentPrintDef.KousyuLevelNumber.Level6) Then
+                        If levelUpper <> CInt(DocumentPrintDef.KousyuLevelNumber.Level6) Then
                             ' 工事が内訳明細時の場合
                             If data.Rows(i).Item("KeihiKbn").ToString > "07" Then
                                 ' 経費区分が07以降の場合
@@ -396,7 +396,7 @@ Partial Public Class C0260Form
 
                     Case Else
                         '工種行の場合
-                        If CInt(levelUpper) = CInt(DocumentPrintDef.KousyuLevelNumber.Level6) Then
+                        If levelUpper = CInt(DocumentPrintDef.KousyuLevelNumber.Level6) Then
                             '内訳明細の金額をセット
                             data.Rows(i).Item("Kingaku1") = totalKinK1
                             data.Rows(i).Item("SumKingaku1") = totalKinK1

@@ -80,7 +80,7 @@ Namespace Forms
                 ' the level taken from KosyuSu, or at 1. Any other value leaves the data
                 ' unchanged.
                 Select Case _workExpensesBasic(keyString).WorkKubun
-                    Case CStr(3)
+                    Case "3"
 
                         maruFlg = 1
                         If _initData.ChangeTableOfCommon = 1 Then
@@ -92,7 +92,7 @@ Namespace Forms
                         Else
                             posFlg = 3
                         End If
-                    Case CStr(2)
+                    Case "2"
 
                         maruFlg = 0
                         If _initData.ChangeTableOfCommon = 1 Then
@@ -147,7 +147,7 @@ Namespace Forms
 
                         For Each workKousyuArrayrow As DataRow In workKousyuArray
 
-                            iSumKingaku = workKousyuArrayrow("SumKingaku1".ToString())
+                            iSumKingaku = workKousyuArrayrow("SumKingaku1")
 
 
                             ' Amounts that are already a multiple of 1000 are left as they are. A
@@ -270,7 +270,7 @@ Namespace Forms
                         For Each calckeihi In _calckeihiList.CalcKeihi
                             ' Keys must parse as integers. Categories below 07 are truncated with
                             ' parameter 1 and the rest with -2.
-                            If CInt(calckeihi.Key) < CInt("07") Then
+                            If CInt(calckeihi.Key) < 7 Then
                                 decimalParam = 1
                             Else
                                 decimalParam = -2
@@ -328,7 +328,7 @@ Namespace Forms
                 Dim workKousyuArray() As DataRow = Nothing
                 ' Only level-6 rows get their unit price and amount recomputed, from the rate in
                 ' TankaRateTextBoxEx and the row volume.
-                workKousyuArray = data.Select("KousyuNbr=" & CStr(6))
+                workKousyuArray = data.Select("KousyuNbr=6")
 
                 If workKousyuArray IsNot Nothing AndAlso workKousyuArray.Count > 0 Then
 
@@ -339,12 +339,12 @@ Namespace Forms
                         '変更前、変更後のどちらに数量と金額を設定するかのフラグにより項目の振り分け
                         If _initData.FirstOrChange = 1 Then
                             '2015/12/11　暫定～変更伝票作業費計上対応
-                            constructionDetail.CulcTanka1 = CommonDocumentPrint.TrancateNumber(workKousyuArrayrow("Tanka2".ToString()), TankaRateTextBoxEx.Text)
+                            constructionDetail.CulcTanka1 = CommonDocumentPrint.TrancateNumber(workKousyuArrayrow("Tanka2"), TankaRateTextBoxEx.Text)
                             constructionDetail.CulcKingaku1 = CommonDocumentPrint.TrancateNumber(constructionDetail.CulcTanka1.ToString(), workKousyuArrayrow("Volume2").ToString())
                         Else
-                            constructionDetail.CulcTanka1 = CommonDocumentPrint.TrancateNumber(workKousyuArrayrow("Tanka1".ToString()), TankaRateTextBoxEx.Text)
+                            constructionDetail.CulcTanka1 = CommonDocumentPrint.TrancateNumber(workKousyuArrayrow("Tanka1"), TankaRateTextBoxEx.Text)
                             constructionDetail.CulcKingaku1 = CommonDocumentPrint.TrancateNumber(constructionDetail.CulcTanka1.ToString(), workKousyuArrayrow("Volume1").ToString())
-                            constructionDetail.CulcTanka2 = CommonDocumentPrint.TrancateNumber(workKousyuArrayrow("Tanka2".ToString()), TankaRateTextBoxEx.Text)
+                            constructionDetail.CulcTanka2 = CommonDocumentPrint.TrancateNumber(workKousyuArrayrow("Tanka2"), TankaRateTextBoxEx.Text)
                             constructionDetail.CulcKingaku2 = CommonDocumentPrint.TrancateNumber(constructionDetail.CulcTanka2.ToString(), workKousyuArrayrow("Volume2").ToString())
                         End If
 

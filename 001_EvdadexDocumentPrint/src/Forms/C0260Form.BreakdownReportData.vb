@@ -77,7 +77,7 @@ Partial Public Class C0260Form
         Dim resultString As String = String.Empty
         Try
             ' データが入っていない場合はそのまま返却
-            If hosei = String.Empty OrElse hosei.ToString().Length = 0 Then
+            If hosei = String.Empty OrElse hosei.Length = 0 Then
                 Exit Try
             End If
             ' 整形処理を分岐
@@ -438,11 +438,11 @@ Partial Public Class C0260Form
 
             SetUchiwakeDataColumn(uchiwakeDetailData)
 
-            Dim workNbrArry() As String = KojiNbrLabelEx2.Text.ToString.Split(","c)
+            Dim workNbrArry() As String = KojiNbrLabelEx2.Text.Split(","c)
             ' areaCnt is 1-based: area 1 reads the first comma-separated number in
             ' KojiNbrLabelEx2. With 0, or with more areas than numbers in the label, the index is
             ' out of range, and the exception is logged and rethrown by the Catch below.
-            _initData.ConstructionNumber = workNbrArry(areaCnt - 1).ToString()
+            _initData.ConstructionNumber = workNbrArry(areaCnt - 1)
 
             detailData = GetDetailData()
 

@@ -26,7 +26,7 @@ Partial Public Class C0260Form
     Private Sub SetCodeMasterComboboxList(ByVal comboboxKind As ComboboxKinds, ByRef dop As CodeDataMasterDataOperator, ByVal effectiveDate As String)
 
         ' With no data operator, nothing is queried and every list is left as it is.
-        If DirectCast(dop, CodeDataMasterDataOperator) Is Nothing Then Return
+        If dop Is Nothing Then Return
 
         Try
             ' The effective date limits the code master rows to those valid on that date.
@@ -236,7 +236,7 @@ Partial Public Class C0260Form
 
             ' A work kubun of "3" preselects three types of work. Any other value, empty included,
             ' preselects two. One is never preselected.
-            If _initData.WorkKubun = CStr(3) Then
+            If _initData.WorkKubun = "3" Then
                 TypeOfWorkComboBoxEx.SelectedValue = "3"
             Else
                 TypeOfWorkComboBoxEx.SelectedValue = "2"

@@ -52,7 +52,7 @@ Namespace Forms
                 For i As Integer = 0 To vls.Length - 1
                     _calcReprtFlag = False
                     Dim data As System.Data.DataTable
-                    _initData.ConstructionNumber = vls(i).ToString
+                    _initData.ConstructionNumber = vls(i)
                     data = GetConstractionData()
 
                     Dim rekey As String
@@ -79,13 +79,13 @@ Namespace Forms
 
                                 ' Work kubun 3 selects type "3". Every other value, 4 included,
                                 ' selects "2".
-                                If _initData.WorkKubun = CStr(3) Then
+                                If _initData.WorkKubun = "3" Then
                                     Me.TypeOfWorkComboBoxEx.SelectedValue = "3"
                                 Else
                                     Me.TypeOfWorkComboBoxEx.SelectedValue = "2"
                                 End If
 
-                                KojiNbrLabelEx2.Text = returnentity.C0250TransData.ToString
+                                KojiNbrLabelEx2.Text = returnentity.C0250TransData
 
                                 Call SettingKoukuDataGridViewExToSetComboboxList()
 
@@ -384,7 +384,7 @@ Namespace Forms
                     Exit Sub
                 End If
 
-                If Not Convert.ToString(Me.KoukuDataGridViewEx.Rows(4).Cells(CInt("01")).Value).Equals(String.Empty) Then
+                If Not Convert.ToString(Me.KoukuDataGridViewEx.Rows(4).Cells(1).Value).Equals(String.Empty) Then
                     '工事種別コードチェック
                     Dim kbnflag As Boolean = CheckSyubetsuCode("")
                     If kbnflag = False Then

@@ -500,7 +500,7 @@ Partial Public Class C0260Form
                 If (_himokuD.Key = "E" Or _himokuD.Key = "F") Then
                 Else
                     ' 項目が８未満の場合に加算
-                    If Int(_himokuD.Key) < CInt("8") Then
+                    If Int(_himokuD.Key) < 8 Then
                         directConstructionCost += _commonTemporaryConstruction(_himokuD.Key, "00") + _commonTemporaryConstruction(_himokuD.Key, "02") + _commonTemporaryConstruction(_himokuD.Key, "03") + _commonTemporaryConstruction(_himokuD.Key, "05")
                     End If
                 End If

@@ -31,7 +31,7 @@ Partial Public Class C0260Form
     Private Sub MakeUchiwakeDataDetailInitC(construction As DataTable, Optional areaCnt As Integer = 0)
         Dim uchiwakeDir As New DataTable("WK_DETAILS")
 
-        Dim areaCntStr As String = areaCnt.ToString().PadLeft(2, CChar("0"))
+        Dim areaCntStr As String = areaCnt.ToString().PadLeft(2, "0"c)
 
         Try
             Dim detailData As DataTable = Nothing
@@ -229,7 +229,7 @@ Partial Public Class C0260Form
     Private Sub MakeUchiwakeDataDetailInitC2(areaCnt As Integer)
         Dim uchiwakeDir As New DataTable("WK_DETAILS")
 
-        Dim areaCntStr As String = areaCnt.ToString().PadLeft(2, CChar("0"))
+        Dim areaCntStr As String = areaCnt.ToString().PadLeft(2, "0"c)
         Try
             Dim detailData As DataTable = Nothing
 
@@ -302,7 +302,7 @@ Partial Public Class C0260Form
     ''' <remarks></remarks>
     Private Sub RecalculationUchiwakeDetailDataRound(ByRef inputTbl As DataTable,
                                                      areaCnt As Integer)
-        Dim areaCntStr As String = areaCnt.ToString().PadLeft(2, CChar("0"))
+        Dim areaCntStr As String = areaCnt.ToString().PadLeft(2, "0"c)
 
         Dim keta19Kousyu1 As Integer = 1 ' 19桁表示の場合の丸め対象工種区分
         Dim keta19Kousyu2 As Integer = 1 ' 19桁表示の場合の丸め対象工種区分

@@ -36,7 +36,7 @@ Partial Public Class C0260Form
             End If
 
             Dim findChokuRows As DataRow() = Nothing
-            findChokuRows = data.Select("KousyuNbr=" + CStr(6))
+            findChokuRows = data.Select("KousyuNbr=6")
 
             Dim commonDC As New Hashtable
             commonDC = CommonDocumentPrint.MakeReportExpensesSaveTable()
@@ -63,7 +63,7 @@ Partial Public Class C0260Form
             Next expRow
 
             If _initData.WorkKubun = 3 Then
-                findChokuRows = data.Select("KousyuNbr=" + CStr(3))
+                findChokuRows = data.Select("KousyuNbr=3")
 
                 reportDirectConstructionCosts("01") = 0
                 reportDirectConstructionCosts("00") = _saveDirectTotal
@@ -127,7 +127,7 @@ Partial Public Class C0260Form
             Dim lc_strHimokuNo1 As String = String.Empty
             Dim lc_SekoNo As String = String.Empty
             Dim keisenKasetuRow As DataRow
-            If koujiKbn = CStr(1) Then
+            If koujiKbn = "1" Then
                 lc_SekoNo = "SumKingaku1"
             Else
                 lc_SekoNo = "SumKingaku2"
@@ -136,7 +136,7 @@ Partial Public Class C0260Form
             ' 6 rows after it are booked under that item until the next KousyuNbr 1 row. A 6 row
             ' before any 1 row gets an empty item number.
             For Each keisenKasetuRow In data.Rows()
-                If keisenKasetuRow("KousyuNbr").ToString = CStr(1) Then
+                If keisenKasetuRow("KousyuNbr").ToString = "1" Then
                     Dim lc_strHimoku1 As String = keisenKasetuRow("Himoku1").ToString
                     For Each lc_strHimokuNo In expItem.n
                         ' Key "8" also matches any item whose name contains 業務委託料, not only an
@@ -151,7 +151,7 @@ Partial Public Class C0260Form
                     If lc_strHimoku1 = "事業損失施設防止費" Or lc_strHimoku1 = "事業損失防止施設費" Then '項目に”事業損失施設防止費”があれば
                         lc_strHimokuNo1 = "6"
                     End If
-                ElseIf keisenKasetuRow("KousyuNbr").ToString = CStr(6) Then
+                ElseIf keisenKasetuRow("KousyuNbr").ToString = "6" Then
                     If lc_strHimokuNo1 = "6" Then
                         Call CommonDocumentPrint.CalcKasetsuBussinessLossExpensesCosts(commonTemporaryConstruction, keisenKasetuRow("KeihiKbn").ToString, CType(keisenKasetuRow.Item(lc_SekoNo).ToString, Decimal), lc_strHimokuNo1, Parse.ToInteger(keisenKasetuRow.Item("BreakdownDetailDataFlag"), False))
                     Else
@@ -184,7 +184,7 @@ Partial Public Class C0260Form
             Dim keisenKasetuRow As DataRow
             For Each keisenKasetuRow In data.Rows()
                 '④工種='1'（計画工種）'
-                If keisenKasetuRow("KousyuNbr").ToString = CStr(1) Then
+                If keisenKasetuRow("KousyuNbr").ToString = "1" Then
                     Dim lc_strHimoku1 As String = keisenKasetuRow("Himoku1").ToString
                     For Each lc_strHimokuNo In _himokuList.n
 
@@ -265,17 +265,17 @@ Partial Public Class C0260Form
             If sekoUchiwakeDEditRows IsNot Nothing AndAlso (sekoUchiwakeDEditRows.Rows.Count > 0) Then
                 For Each sekoUchiwakeDEditRow As DataRow In sekoUchiwakeDEditRows.Rows
 
-                    subSekoUchiwakeDEdit = CommonDocumentPrint.SaveSekoUchiwakeDEdit(CType(sekoUchiwakeDEditRow, DataRow))
+                    subSekoUchiwakeDEdit = CommonDocumentPrint.SaveSekoUchiwakeDEdit(sekoUchiwakeDEditRow)
 
                     ' A detail whose common code starts with "T" points to another temporary-works
                     ' breakdown and is costed through that breakdown. Any other detail is a leaf
                     ' priced as quantity times unit price.
-                    If subSekoUchiwakeDEdit.MeisaiCommonCode.ToString.StartsWith("T", StringComparison.Ordinal) Then 't列共通コードがTで始まる工事内訳詳細を呼びもど
+                    If subSekoUchiwakeDEdit.MeisaiCommonCode.StartsWith("T", StringComparison.Ordinal) Then 't列共通コードがTで始まる工事内訳詳細を呼びもど
 
                         entH.WorkKbn = _initData.WorkKubun      '処理区分
                         entH.TypeNbr = _initData.TypeNbr        '種別No
                         entH.KoujiNbr = _initData.ConstructionNumber    '工事No
-                        entH.CommonCode = subSekoUchiwakeDEdit.MeisaiCommonCode.ToString()  '内訳共通コード
+                        entH.CommonCode = subSekoUchiwakeDEdit.MeisaiCommonCode  '内訳共通コード
                         entH.TaiwaKumiawase = entH.TaiwaKumiawase
                         entH.HiyoShubetsu = 2 '費用種別＝2(計画仮設費用)
 

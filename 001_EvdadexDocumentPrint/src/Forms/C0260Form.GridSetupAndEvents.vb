@@ -212,13 +212,13 @@ Partial Public Class C0260Form
             ConsumptionTaxTextBoxEx.Text = "8"
 
             '直接工事費
-            CpcChokuTextBoxEx.Text = CStr(97)
+            CpcChokuTextBoxEx.Text = "97"
 
             '間接工事費
-            CpcKasetuTextBoxEx.Text = CStr(90)
+            CpcKasetuTextBoxEx.Text = "90"
 
             '現場管理費
-            CpcGenbaTextBoxEx.Text = CStr(90)
+            CpcGenbaTextBoxEx.Text = "90"
 
             '一般管理費
             If HatKikanComboBoxEx.SelectedValue = "01" _
@@ -227,9 +227,9 @@ Partial Public Class C0260Form
             Then
                 ' Categories 01–03 default to 68, all others to 75;
                 ' HatKikanComboBoxEx_SelectedIndexChanged applies the same rule.
-                CpcIppanTextBoxEx.Text = CStr(68)
+                CpcIppanTextBoxEx.Text = "68"
             Else
-                CpcIppanTextBoxEx.Text = CStr(75)
+                CpcIppanTextBoxEx.Text = "75"
             End If
 
             '一括計上価格
@@ -602,9 +602,9 @@ Partial Public Class C0260Form
                 Then
                     ' Changing the category overwrites any general management rate already typed
                     ' in.
-                    CpcIppanTextBoxEx.Text = CStr(68)
+                    CpcIppanTextBoxEx.Text = "68"
                 Else
-                    CpcIppanTextBoxEx.Text = CStr(75)
+                    CpcIppanTextBoxEx.Text = "75"
                 End If
 
             End If

@@ -713,9 +713,9 @@ Partial Public Class C0260Form
 
                     GetTotalIpankanrihi(repFukukin25("00"), repFukukin32a("00"), repFukukin31("00"), repFukukin30("00"), costs1List("00"))
 
-                    ' CInt("00") is 0, the slot that summed every 一括計上価格 or 業務委託料 amount in the
+                    ' Slot 0 is the one that summed every 一括計上価格 or 業務委託料 amount in the
                     ' copy loop.
-                    CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), costs1List("00"), repFukukin25("00").Costs, repFukukin32a("00"), repFukukin33("00"), repFukukin34("00"), 0, SouKatuTotal1(CInt("00")))
+                    CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), costs1List("00"), repFukukin25("00").Costs, repFukukin32a("00"), repFukukin33("00"), repFukukin34("00"), 0, SouKatuTotal1(0))
 
                 End If
                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
@@ -728,7 +728,7 @@ Partial Public Class C0260Form
 
                         GetTotalIpankanrihi(repFukukin26("00"), repFukukin37("00"), repFukukin36("00"), repFukukin35("00"), costs2List("00"))
 
-                        CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), costs2List("00"), repFukukin26("00").Costs, repFukukin37("00"), repFukukin38("00"), repFukukin39("00"), 0, SouKatuTotal2(CInt("00")))
+                        CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), costs2List("00"), repFukukin26("00").Costs, repFukukin37("00"), repFukukin38("00"), repFukukin39("00"), 0, SouKatuTotal2(0))
                     End If
                 End If
 
@@ -1035,7 +1035,7 @@ Partial Public Class C0260Form
                 End If
 
             ElseIf areaCnt = 1 Then
-                If SouKatuTotal1(CInt("00")) <> 0 OrElse SouKatuTotal2(CInt("00")) <> 0 Then
+                If SouKatuTotal1(0) <> 0 OrElse SouKatuTotal2(0) <> 0 Then
                     NbrCnt += 1
                     If _reportKbn = 3 Then
                         ConstructionDetailData.Indent = 2
@@ -1050,10 +1050,10 @@ Partial Public Class C0260Form
                     ConstructionDetailData.Volume1 = 1
                     ConstructionDetailData.Tani = "式"
                     ConstructionDetailData.Tanka1 = ""
-                    ConstructionDetailData.Kingaku1 = SouKatuTotal1(CInt("00"))
+                    ConstructionDetailData.Kingaku1 = SouKatuTotal1(0)
                     ConstructionDetailData.Volume2 = ""
                     ConstructionDetailData.Tanka2 = ""
-                    ConstructionDetailData.Kingaku2 = SetChangeItem(SouKatuTotal2(CInt("00")))
+                    ConstructionDetailData.Kingaku2 = SetChangeItem(SouKatuTotal2(0))
                     ConstructionDetailData.KeihiKbn = ""
                     ConstructionDetailData.Tekiyo1 = ""
                     ConstructionDetailData.Tekiyo2 = ""

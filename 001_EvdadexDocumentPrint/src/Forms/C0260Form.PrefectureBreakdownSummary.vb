@@ -420,7 +420,7 @@ Partial Public Class C0260Form
 
                 For Each line As KeyValuePair(Of String, String) In _himokuList.n
                     'E,F以外
-                    If Not line.Key = "E" AndAlso Not line.Key = "F" AndAlso CInt(line.Key) < CInt("8") AndAlso _dispExpensesCommon(areaNbr, line.Key) <> 0 Then
+                    If Not line.Key = "E" AndAlso Not line.Key = "F" AndAlso CInt(line.Key) < 8 AndAlso _dispExpensesCommon(areaNbr, line.Key) <> 0 Then
                         With constDetEnt
                             .Indent = 3
                             .Nbr += 1
@@ -613,7 +613,7 @@ Partial Public Class C0260Form
                         .KousyuNbr = 9
                         ' The label comes from the area's own OrderOrgan: first digit 0 gives
                         ' 業務委託料, anything else gives 一括計上価格.
-                        If _workExpensesBasic(areaNbr).OrderOrgan.ToString.Substring(0, 1) = 0 Then
+                        If _workExpensesBasic(areaNbr).OrderOrgan.Substring(0, 1) = 0 Then
                             .Himoku1 = "業務委託料"
                         Else
                             .Himoku1 = "一括計上価格"
@@ -696,7 +696,7 @@ Partial Public Class C0260Form
                             .KousyuNbr = 9
                             ' The label reads the area's OrderOrgan while the amount comes from
                             ' "00".
-                            If _workExpensesBasic(areaNbr).OrderOrgan.ToString.Substring(0, 1) = 0 Then
+                            If _workExpensesBasic(areaNbr).OrderOrgan.Substring(0, 1) = 0 Then
                                 .Himoku1 = "業務委託料"
                             Else
                                 .Himoku1 = "一括計上価格"

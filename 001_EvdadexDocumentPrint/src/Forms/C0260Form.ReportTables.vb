@@ -468,7 +468,7 @@ Partial Public Class C0260Form
                     ' with two decimals and converted to full-width characters. For example,
                     ' 150000 against 1200000 gives 12.5, printed as "１２．５０".
                     strZeroPadKingaku = StrConv(CDbl(OriginalFunctions.RO(dKingaku / _workAllChoku(subKey) * 100, 3)).ToString("##0.00"), VbStrConv.Wide)
-                    newRow.Item("Rate") = "'" & strZeroPadKingaku.ToString()
+                    newRow.Item("Rate") = "'" & strZeroPadKingaku
                 Else
                     newRow.Item("Rate") = ""
                     foundIssikiFlag = True

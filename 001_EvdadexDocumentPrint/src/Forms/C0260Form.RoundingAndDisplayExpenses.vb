@@ -65,7 +65,7 @@ Namespace Forms
                 ' "00" totals untouched.
                 Select Case _workExpensesBasic(workAreaCnt).WorkKubun
 
-                    Case CStr(3)
+                    Case "3"
                         ' 半端処理区分()
                         workKubun = 1
                         If _workExpensesBasic(workAreaCnt).ChangeTableOfCommon = 1 Then
@@ -75,7 +75,7 @@ Namespace Forms
                         End If
 
 
-                    Case CStr(2)
+                    Case "2"
                         workKubun = 0
                         If _workExpensesBasic(workAreaCnt).ChangeTableOfCommon = 1 Then
                             KousyuSu = 2
@@ -166,7 +166,7 @@ Namespace Forms
 
                         For Each row As DataRow In rowsForConsumption
 
-                            workSumKingaku1 = CDec(row("SumKingaku1".ToString))
+                            workSumKingaku1 = CDec(row("SumKingaku1"))
                             ' Only amounts that are not whole thousands are adjusted. Decimal Mod
                             ' keeps the dividend's sign, so a negative amount gives a remainder of
                             ' zero or below and is written back unchanged.
@@ -354,7 +354,7 @@ Namespace Forms
         Private Sub SetDispExpensesTableDirect(workAreaCnt As String, directConstructionCosts As Hashtable, ByRef dispExpensesDirect As Dic3(Of String, String, Decimal))
 
             ' 対象工区を2ケタへ
-            workAreaCnt = workAreaCnt.ToString.PadLeft(2, "0"c)
+            workAreaCnt = workAreaCnt.PadLeft(2, "0"c)
 
             Try
 

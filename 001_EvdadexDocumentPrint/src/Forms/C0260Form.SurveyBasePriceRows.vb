@@ -188,7 +188,7 @@ Namespace Forms
 
 						' Miscellaneous material cost is computed only for areas whose ImageUp is
 						' positive. Other areas keep Costs at zero.
-						If _workExpensesBasic(strKey).ImageUp > CInt("0") Then
+						If _workExpensesBasic(strKey).ImageUp > 0 Then
 
 							Call ReplaceToWork(declWork, _directConstructionCosts, _commonTemporaryConstruction, _workAllChoku, _dispExpensesDirect, _dispExpensesCommon)
 
@@ -214,7 +214,7 @@ Namespace Forms
 
 					If _workAllChoku(strKey) <> 0 Then
 
-						If _workExpensesBasic(strKey).ImageUp > CInt("0") Then
+						If _workExpensesBasic(strKey).ImageUp > 0 Then
 							CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(strKey), entZatuzairyouhi(strKey), "4", entZatuzairyouhi(strKey).TargetAmountForRate, 0)
 						End If
 
@@ -509,7 +509,7 @@ Namespace Forms
 				Dim kaisyuukingakuIpankanritu3Total As Decimal = 0
 
 
-				If _workExpensesBasic("00").OrderOrgan.ToString.Substring(0, 1) = 1 Then
+				If _workExpensesBasic("00").OrderOrgan.Substring(0, 1) = 1 Then
 
 					' WorkKubun = 1 selects the branch where GetTotalIpankanrihi1 fills the
 					' per-area figures directly. Otherwise the "00" totals are split by target
@@ -696,7 +696,7 @@ Namespace Forms
 
 					' A leading "0" in OrderOrgan picks the first label. Any other value picks the
 					' second.
-					If _workExpensesBasic("00").OrderOrgan.ToString.Substring(0, 1) = 0 Then
+					If _workExpensesBasic("00").OrderOrgan.Substring(0, 1) = 0 Then
 						constructionEstimatesEntity.Himoku2 = "業務委託料"
 					Else
 						constructionEstimatesEntity.Himoku2 = "一括計上価格"

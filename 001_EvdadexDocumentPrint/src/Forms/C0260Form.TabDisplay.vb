@@ -60,7 +60,7 @@ Partial Public Class C0260Form
                     Dim kousyu_nbr As String = Parse.ToString(dr("kousyu_nbr"))
 
                     ''工種が'1'の場合
-                    If kousyu_nbr = CStr(1) Then
+                    If kousyu_nbr = "1" Then
 
                         ''項目名称が'事業損失施設防止費'の場合
                         Dim dataHimoku = dr("meisyo").ToString()
@@ -87,7 +87,7 @@ Partial Public Class C0260Form
                             keihiKbn = "8"
                         End If
 
-                    ElseIf kousyu_nbr = CStr(6) Then
+                    ElseIf kousyu_nbr = "6" Then
                         ''工種が'6'の場合
                         ''地区コードを取得
                         Dim kasetu_kbn As String = Parse.ToString(dr("syubetsu_nbr"))

@@ -80,13 +80,13 @@ Partial Public Class C0260Form
             ' one, so a negative "00" amount skips the contract guarantee figures but still runs
             ' the others. ImageUp on the "00" basic record must also be above zero.
             If CInt(_workAllChoku("00")) > 0 AndAlso
-               CInt(_workExpensesBasic("00").ImageUp) > CInt("0") Then
+               CInt(_workExpensesBasic("00").ImageUp) > 0 Then
                 con.WorkKubun = _workExpensesBasic("00").WorkKubun.ToString
                 con.TypeNbr = _workExpensesBasic("00").TypeNbr.ToString
                 con.OrderOrgan = _workExpensesBasic("00").OrderOrgan.ToString
                 ' Each entity is flagged with "1" in FirstOrChange before its calculation. The
                 ' general management entity gets the same flag further down.
-                con.FirstOrChange = CStr(1)
+                con.FirstOrChange = "1"
                 con.ImageUpForWaterAndSewage = 0
 
                 con.TargetAmountForMoney = CommonDocumentPrint.CalcImageUpCostsTargetAmount(con,
@@ -124,7 +124,7 @@ Partial Public Class C0260Form
             If _workAllChoku("00") <> 0 Then
 
                 '時限的措置のため動荒表示か判定
-                entProspectiveCost.FirstOrChange = CStr(1)
+                entProspectiveCost.FirstOrChange = "1"
                 Dim prospectiveCostAtEndOfPeriod As Decimal
                 Dim prospectiveBeforeTotalKeijyou As Decimal
                 Dim displayText As String = Nothing
@@ -150,7 +150,7 @@ Partial Public Class C0260Form
 
 
             '一般管理費の対象額
-            entGeneralManagementCosts.FirstOrChange = CStr(1)
+            entGeneralManagementCosts.FirstOrChange = "1"
             ' 点在見積書（一般管理費のみ合併）: 共通仮設費・現場管理費は工区ごとに算出するため、一般管理費の
             ' 対象額は各工区の工事原価の合計（koujiGenka）から求める。以前は合併額で率を取り直した
             ' totalKingaku を使い、印刷する工事原価と食い違っていた（一般管理費・契約保証費がずれた）。
