@@ -125,31 +125,24 @@ Partial Public Class C0260Form
             row("Indent") = 0
             row("Himoku1") = ent.Himoku1                                                    '項目１
             row("Himoku2") = ent.Himoku2                                                    '項目2
-            Dim hosei As String
             ' expensesName is an Integer and turns into its plain digits, so 8 matches "8". A code
             ' with a leading zero can never be produced.
-            hosei = ChangeStandardValueRateForDisplay(ent.Hiritsu00, expensesName)
-            row("Hiritsu00") = hosei
+            row("Hiritsu00") = ChangeStandardValueRateForDisplay(ent.Hiritsu00, expensesName)
             row("Kingaku00") = ChangeDbNull(ent.Kingaku00)                                  '金額00
 
-            hosei = ChangeStandardValueRateForDisplay(ent.Hiritsu01, expensesName)
-            row("Hiritsu01") = hosei
+            row("Hiritsu01") = ChangeStandardValueRateForDisplay(ent.Hiritsu01, expensesName)
             row("Kingaku01") = ChangeDbNull(ent.Kingaku01)                                  '金額01
 
-            hosei = ChangeStandardValueRateForDisplay(ent.Hiritsu02, expensesName)
-            row("Hiritsu02") = hosei
+            row("Hiritsu02") = ChangeStandardValueRateForDisplay(ent.Hiritsu02, expensesName)
             row("Kingaku02") = ChangeDbNull(ent.Kingaku02)                                  '金額02
 
-            hosei = ChangeStandardValueRateForDisplay(ent.Hiritsu03, expensesName)
-            row("Hiritsu03") = hosei
+            row("Hiritsu03") = ChangeStandardValueRateForDisplay(ent.Hiritsu03, expensesName)
             row("Kingaku03") = ChangeDbNull(ent.Kingaku03)                                  '金額03
 
-            hosei = ChangeStandardValueRateForDisplay(ent.Hiritsu04, expensesName)
-            row("Hiritsu04") = hosei
+            row("Hiritsu04") = ChangeStandardValueRateForDisplay(ent.Hiritsu04, expensesName)
             row("Kingaku04") = ChangeDbNull(ent.Kingaku04)                                  '金額04
 
-            hosei = ChangeStandardValueRateForDisplay(ent.Hiritsu05, expensesName)
-            row("Hiritsu05") = hosei
+            row("Hiritsu05") = ChangeStandardValueRateForDisplay(ent.Hiritsu05, expensesName)
             row("Kingaku05") = ChangeDbNull(ent.Kingaku05)                                  '金額05
 
             ' The row is added only after all six rate and amount pairs are set. A missing column

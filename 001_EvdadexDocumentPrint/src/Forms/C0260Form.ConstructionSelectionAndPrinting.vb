@@ -128,13 +128,11 @@ Namespace Forms
                             '各工事の工事価格を計算
                             CalcTotalCostPerItemForDispInit(data, i + 1)
 
-                            Dim w_key As String
-                            w_key = CommonDocumentPrint.ChangeStrings(i + 1, 2)
                             '各工事の画面表示を行う
                             DispKoukuTab(i + 1, _dispExpensesDirect1, _dispExpensesCommon1)
 
                             '経過措置対象工事（改定前）については、改定後単価を表示・スプレッドに書き込む(新規時の呼び出し）
-                            If _workExpensesBasic(w_key).FirstOrChange = 2 Then
+                            If _workExpensesBasic(rekey).FirstOrChange = 2 Then
                                 DispKoukuTab(i + 1, _dispExpensesDirect2, _dispExpensesCommon2)
                             End If
 
