@@ -77,7 +77,7 @@ Partial Public Class C0260Form
             '契約保証費の率
             Dim con As DocumentPrintEntity = New DocumentPrintEntity
             ' This gate requires a positive amount, while the other blocks only require a non-zero
-            ' one, so a negative "00" amount skips the contract guarantee figures but still runs
+            ' one, so a negative "00" amount skips the 現場環境改善費 figures but still runs
             ' the others. ImageUp on the "00" basic record must also be above zero.
             If CInt(_workAllChoku("00")) > 0 AndAlso
                CInt(_workExpensesBasic("00").ImageUp) > 0 Then
@@ -162,7 +162,7 @@ Partial Public Class C0260Form
             '一般管理費の率
             entGeneralManagementCosts.TargetAmountForRate = entGeneralManagementCosts.TargetAmountForMoney
             ' Each CalcExpenseRatio call passes its own code: "1" for the miscellaneous subtotal,
-            ' "4" for the contract guarantee, "2" for site management and "3" here.
+            ' "4" for 現場環境改善費, "2" for site management and "3" here.
             Call CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic("00"), entGeneralManagementCosts, "3",
                                                       entGeneralManagementCosts.TargetAmountForRate,
                                                       1)
