@@ -122,8 +122,8 @@ Partial Public Class C0260Form
             '   処分費
             Dim documentPrintGokeiDic1 As New Dictionary(Of String, DocumentPrintEntity)
             Dim documentPrintGokeiDic2 As New Dictionary(Of String, DocumentPrintEntity)
-            Dim repFukukin1 As New Dictionary(Of String, Decimal)
-            Dim repFukukin2 As New Dictionary(Of String, Decimal)
+            Dim disposalCosts1 As New Dictionary(Of String, Decimal)
+            Dim disposalCosts2 As New Dictionary(Of String, Decimal)
             For cnt As Integer = 0 To 10
                 Dim cntStr As String = CommonDocumentPrint.ChangeStrings(cnt, 2)
 
@@ -132,8 +132,8 @@ Partial Public Class C0260Form
                 documentPrintGokeiDic1.Add(cntStr, documentPrintEntity)
                 Dim documentPrintEntity2 As DocumentPrintEntity = New DocumentPrintEntity
                 documentPrintGokeiDic2.Add(cntStr, documentPrintEntity2)
-                repFukukin1.Add(cntStr, 0)
-                repFukukin2.Add(cntStr, 0)
+                disposalCosts1.Add(cntStr, 0)
+                disposalCosts2.Add(cntStr, 0)
             Next
 
             ' Each block below calls ReplaceToWork with the area number right before reading
@@ -154,7 +154,7 @@ Partial Public Class C0260Form
                     documentPrintGokeiDic1(workcCountStr).OrderOrgan = _initData.OrderOrgan
 
                     ' 処分費計上額
-                    repFukukin1(workcCountStr) = CommonDocumentPrint.CalcDisposalCosts(documentPrintGokeiDic1(workcCountStr), _directConstructionCosts1, _commonTemporaryConstruction1, commonTempGokeiTable1(workcCountStr))
+                    disposalCosts1(workcCountStr) = CommonDocumentPrint.CalcDisposalCosts(documentPrintGokeiDic1(workcCountStr), _directConstructionCosts1, _commonTemporaryConstruction1, commonTempGokeiTable1(workcCountStr))
                 End If
 
 
@@ -171,7 +171,7 @@ Partial Public Class C0260Form
                     documentPrintGokeiDic2(workcCountStr).OrderOrgan = _initData.OrderOrgan
 
                     ' 処分費計上額
-                    repFukukin2(workcCountStr) = CommonDocumentPrint.CalcDisposalCosts(documentPrintGokeiDic2(workcCountStr), _directConstructionCosts2, _commonTemporaryConstruction2, commonTempGokeiTable2(workcCountStr))
+                    disposalCosts2(workcCountStr) = CommonDocumentPrint.CalcDisposalCosts(documentPrintGokeiDic2(workcCountStr), _directConstructionCosts2, _commonTemporaryConstruction2, commonTempGokeiTable2(workcCountStr))
 
                 End If
 
@@ -180,8 +180,8 @@ Partial Public Class C0260Form
             '   共通仮設費（率計上）
             Dim documentPrintGokeiDic3 As New Dictionary(Of String, DocumentPrintEntity)
             Dim documentPrintGokeiDic4 As New Dictionary(Of String, DocumentPrintEntity)
-            Dim repFukukin3 As New Dictionary(Of String, Decimal)
-            Dim repFukukin4 As New Dictionary(Of String, Decimal)
+            Dim commonTempRateCosts1 As New Dictionary(Of String, Decimal)
+            Dim commonTempRateCosts2 As New Dictionary(Of String, Decimal)
             For calCnt As Integer = 0 To 10
                 Dim calCntStr As String = CommonDocumentPrint.ChangeStrings(calCnt, 2)
 
@@ -190,8 +190,8 @@ Partial Public Class C0260Form
                 Dim documentPrintEntity2 As DocumentPrintEntity = New DocumentPrintEntity
                 documentPrintGokeiDic3.Add(calCntStr, documentPrintEntity)
                 documentPrintGokeiDic4.Add(calCntStr, documentPrintEntity2)
-                repFukukin3.Add(calCntStr, 0)
-                repFukukin4.Add(calCntStr, 0)
+                commonTempRateCosts1.Add(calCntStr, 0)
+                commonTempRateCosts2.Add(calCntStr, 0)
                 costs1Dic.Add(calCntStr, 0)
                 costs2Dic.Add(calCntStr, 0)
             Next
@@ -203,7 +203,7 @@ Partial Public Class C0260Form
                     ' The rate target for 共通仮設費 is the common temporary total without disposal
                     ' plus the disposal amount, e.g. 1,200,000 + 300,000 = 1,500,000. The
                     ' Hashtable value is an Object and is added here as a number.
-                    costs1Dic(calCntStr) = commonTempGokeiTable1(calCntStr) + repFukukin1(calCntStr)
+                    costs1Dic(calCntStr) = commonTempGokeiTable1(calCntStr) + disposalCosts1(calCntStr)
                     documentPrintGokeiDic3(calCntStr).TargetAmountForMoney = costs1Dic(calCntStr)
                     documentPrintGokeiDic3(calCntStr).TargetAmountForRate = costs1Dic(calCntStr)
                 End If
@@ -211,7 +211,7 @@ Partial Public Class C0260Form
                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
 
                     If _workAllChoku2(calCntStr) <> 0 Then
-                        costs2Dic(calCntStr) = commonTempGokeiTable2(calCntStr) + repFukukin2(calCntStr)
+                        costs2Dic(calCntStr) = commonTempGokeiTable2(calCntStr) + disposalCosts2(calCntStr)
                         documentPrintGokeiDic4(calCntStr).TargetAmountForMoney = costs2Dic(calCntStr)
                         documentPrintGokeiDic4(calCntStr).TargetAmountForRate = costs2Dic(calCntStr)
                     End If
@@ -234,7 +234,7 @@ Partial Public Class C0260Form
                                                     costs1Dic(calCntStr2), 0)
 
                     ' データ格納
-                    repFukukin3(calCntStr2) = documentPrintGokeiDic3(calCntStr2).Costs
+                    commonTempRateCosts1(calCntStr2) = documentPrintGokeiDic3(calCntStr2).Costs
 
                 End If
                 '  項目区分が「変更後」で変更後金額が存在する場合
@@ -248,7 +248,7 @@ Partial Public Class C0260Form
                                                    costs2Dic(calCntStr2), 0)
 
                         ' データ格納
-                        repFukukin4(calCntStr2) = documentPrintGokeiDic4(calCntStr2).Costs
+                        commonTempRateCosts2(calCntStr2) = documentPrintGokeiDic4(calCntStr2).Costs
 
                     End If
                 End If
@@ -257,12 +257,12 @@ Partial Public Class C0260Form
             '   現場環境改善費（率計上）
             Dim documentPrintEntity5 As New Dictionary(Of String, DocumentPrintEntity)
             Dim documentPrintEntity6 As New Dictionary(Of String, DocumentPrintEntity)
-            Dim repFukukin7 As New Dictionary(Of String, Decimal)
-            Dim repFukukin8 As New Dictionary(Of String, Decimal)
-            Dim repFukukin9 As New Dictionary(Of String, Decimal)
-            Dim repFukukin10 As New Dictionary(Of String, Decimal)
-            Dim repFukukin11 As New Dictionary(Of String, Decimal)
-            Dim repFukukin12 As New Dictionary(Of String, Decimal)
+            Dim imageUpTargetAmount1 As New Dictionary(Of String, Decimal)
+            Dim imageUpTargetAmount2 As New Dictionary(Of String, Decimal)
+            Dim imageUpCosts1 As New Dictionary(Of String, Decimal)
+            Dim imageUpCosts2 As New Dictionary(Of String, Decimal)
+            Dim imageUpRate1 As New Dictionary(Of String, Decimal)
+            Dim imageUpRate2 As New Dictionary(Of String, Decimal)
             For calcnt4 As Integer = 0 To 10
                 Dim calcntStr4 As String = CommonDocumentPrint.ChangeStrings(calcnt4, 2)
                 '内訳項目保持
@@ -270,12 +270,12 @@ Partial Public Class C0260Form
                 Dim documentPrintEntity8 As DocumentPrintEntity = New DocumentPrintEntity
                 documentPrintEntity5.Add(calcntStr4, documentPrintEntity7)
                 documentPrintEntity6.Add(calcntStr4, documentPrintEntity8)
-                repFukukin7.Add(calcntStr4, 0)
-                repFukukin8.Add(calcntStr4, 0)
-                repFukukin9.Add(calcntStr4, 0)
-                repFukukin10.Add(calcntStr4, 0)
-                repFukukin11.Add(calcntStr4, 0)
-                repFukukin12.Add(calcntStr4, 0)
+                imageUpTargetAmount1.Add(calcntStr4, 0)
+                imageUpTargetAmount2.Add(calcntStr4, 0)
+                imageUpCosts1.Add(calcntStr4, 0)
+                imageUpCosts2.Add(calcntStr4, 0)
+                imageUpRate1.Add(calcntStr4, 0)
+                imageUpRate2.Add(calcntStr4, 0)
 
             Next
             For calcnt4 As Integer = 1 To _workAreaCnt
@@ -289,11 +289,11 @@ Partial Public Class C0260Form
                     documentPrintEntity5(calcntStr4).TypeNbr = _workExpensesBasic(calcntStr4).TypeNbr.ToString
                     documentPrintEntity5(calcntStr4).OrderOrgan = _workExpensesBasic(calcntStr4).OrderOrgan.ToString
                     documentPrintEntity5(calcntStr4).ImageUpForWaterAndSewage = _workExpensesBasic(calcntStr4).ImageUpForWaterAndSewage
-                    repFukukin7(calcntStr4) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(documentPrintEntity5(calcntStr4), _directConstructionCosts1, _commonTemporaryConstruction1)
+                    imageUpTargetAmount1(calcntStr4) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(documentPrintEntity5(calcntStr4), _directConstructionCosts1, _commonTemporaryConstruction1)
 
                     '  保持データ設定
-                    documentPrintEntity5(calcntStr4).TargetAmountForMoney = repFukukin7(calcntStr4)
-                    documentPrintEntity5(calcntStr4).TargetAmountForRate = repFukukin7(calcntStr4)
+                    documentPrintEntity5(calcntStr4).TargetAmountForMoney = imageUpTargetAmount1(calcntStr4)
+                    documentPrintEntity5(calcntStr4).TargetAmountForRate = imageUpTargetAmount1(calcntStr4)
                 End If
 
                 '2  項目区分が「変更後」で変更後金額が存在する場合
@@ -306,11 +306,11 @@ Partial Public Class C0260Form
                             documentPrintEntity6(calcntStr4).TypeNbr = _workExpensesBasic(calcntStr4).TypeNbr.ToString
                             documentPrintEntity6(calcntStr4).OrderOrgan = _workExpensesBasic(calcntStr4).OrderOrgan.ToString
                             documentPrintEntity6(calcntStr4).ImageUpForWaterAndSewage = _workExpensesBasic(calcntStr4).ImageUpForWaterAndSewage
-                            repFukukin8(calcntStr4) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(documentPrintEntity6(calcntStr4), _directConstructionCosts2, _commonTemporaryConstruction2)
+                            imageUpTargetAmount2(calcntStr4) = CommonDocumentPrint.CalcImageUpCostsTargetAmount(documentPrintEntity6(calcntStr4), _directConstructionCosts2, _commonTemporaryConstruction2)
 
                             '  保持データ設定
-                            documentPrintEntity6(calcntStr4).TargetAmountForMoney = repFukukin8(calcntStr4)
-                            documentPrintEntity6(calcntStr4).TargetAmountForRate = repFukukin8(calcntStr4)
+                            documentPrintEntity6(calcntStr4).TargetAmountForMoney = imageUpTargetAmount2(calcntStr4)
+                            documentPrintEntity6(calcntStr4).TargetAmountForRate = imageUpTargetAmount2(calcntStr4)
                         End If
                     End If
                 End If
@@ -327,12 +327,12 @@ Partial Public Class C0260Form
                     _workExpensesBasic(calCntStr2).FirstOrChange = 1
 
                     CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(calCntStr2), documentPrintEntity5(calCntStr2), "4",
-                                                    repFukukin7(calCntStr2), 0)
+                                                    imageUpTargetAmount1(calCntStr2), 0)
 
                     ' データ格納
-                    repFukukin9(calCntStr2) = documentPrintEntity5(calCntStr2).Costs
+                    imageUpCosts1(calCntStr2) = documentPrintEntity5(calCntStr2).Costs
                     ' 補填分補正
-                    repFukukin11(calCntStr2) = documentPrintEntity5(calCntStr2).RateAssignment
+                    imageUpRate1(calCntStr2) = documentPrintEntity5(calCntStr2).RateAssignment
                 End If
                 '  項目区分が「変更後」で変更後金額が存在する場合
                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
@@ -342,55 +342,55 @@ Partial Public Class C0260Form
                         _workExpensesBasic(calCntStr2).FirstOrChange = 2
 
                         CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(calCntStr2), documentPrintEntity6(calCntStr2), "4",
-                                                   repFukukin8(calCntStr2), 0)
+                                                   imageUpTargetAmount2(calCntStr2), 0)
 
                         ' データ格納
-                        repFukukin10(calCntStr2) = documentPrintEntity6(calCntStr2).Costs
+                        imageUpCosts2(calCntStr2) = documentPrintEntity6(calCntStr2).Costs
                         ' 補填分補正
-                        repFukukin12(calCntStr2) = documentPrintEntity6(calCntStr2).RateAssignment
+                        imageUpRate2(calCntStr2) = documentPrintEntity6(calCntStr2).RateAssignment
                     End If
                 End If
             Next
 
             '   共通仮設費計
-            Dim repFukukin13 As New Dictionary(Of String, Decimal)
-            Dim repFukukin14 As New Dictionary(Of String, Decimal)
+            Dim commonTemporaryTotal1 As New Dictionary(Of String, Decimal)
+            Dim commonTemporaryTotal2 As New Dictionary(Of String, Decimal)
             Dim calcnt5 As Integer, calcnt5Str As String
 
             For calcnt5 = 0 To 10
                 calcnt5Str = CommonDocumentPrint.ChangeStrings(calcnt5, 2)
 
-                repFukukin13.Add(calcnt5Str, 0)
-                repFukukin14.Add(calcnt5Str, 0)
+                commonTemporaryTotal1.Add(calcnt5Str, 0)
+                commonTemporaryTotal2.Add(calcnt5Str, 0)
             Next
 
             ' This loop has no direct-total or combo check, so both sides are summed for every
-            ' area. repFukukin3, 4, 9 and 10 are 0 for areas skipped above. The ("E","11") and
-            ' ("F","11") entries still come from ReplaceToWork for this area, e.g. 100,000 +
-            ' 200,000 + 300,000 + 50,000 = 650,000.
+            ' area. The rate-based and 現場環境改善費 costs are 0 for areas skipped above. The
+            ' ("E","11") and ("F","11") entries still come from ReplaceToWork for this area, e.g.
+            ' 100,000 + 200,000 + 300,000 + 50,000 = 650,000.
             For calcnt As Integer = 1 To _workAreaCnt
                 Dim calcntStr As String = CommonDocumentPrint.ChangeStrings(calcnt, 2)
                 ReplaceToWork(calcnt, _directConstructionCosts1, _commonTemporaryConstruction1, _workAllChoku1, _dispExpensesDirect1, _dispExpensesCommon1)
 
                 ' 共通仮設費計 ( 1 )
-                repFukukin13(calcntStr) = Decimal.Add(Decimal.Add(
+                commonTemporaryTotal1(calcntStr) = Decimal.Add(Decimal.Add(
                                         Decimal.Add(_commonTemporaryConstruction1("E", "11"),
                                                      _commonTemporaryConstruction1("F", "11")),
-                                                      repFukukin3(calcntStr)),
-                                              repFukukin9(calcntStr))
+                                                      commonTempRateCosts1(calcntStr)),
+                                              imageUpCosts1(calcntStr))
                 System.Console.WriteLine("(国) G9=E11+F11+G5+G8  " & _
-                                         repFukukin13(calcntStr) & " = " & _commonTemporaryConstruction1("E", "11") & " + " & _commonTemporaryConstruction1("F", "11") & " + " & _
-                                          repFukukin3(calcntStr) & " + " & repFukukin9(calcntStr))
+                                         commonTemporaryTotal1(calcntStr) & " = " & _commonTemporaryConstruction1("E", "11") & " + " & _commonTemporaryConstruction1("F", "11") & " + " & _
+                                          commonTempRateCosts1(calcntStr) & " + " & imageUpCosts1(calcntStr))
                 ReplaceToWork(calcnt, _directConstructionCosts2, _commonTemporaryConstruction2, _workAllChoku2, _dispExpensesDirect2, _dispExpensesCommon2)
 
                 ' 共通仮設費計 ( 2 )
-                repFukukin14(calcntStr) = Decimal.Add(Decimal.Add(
+                commonTemporaryTotal2(calcntStr) = Decimal.Add(Decimal.Add(
                                         Decimal.Add(_commonTemporaryConstruction2("E", "11"),
                                                     _commonTemporaryConstruction2("F", "11")),
-                                                      repFukukin4(calcntStr)),
-                                             repFukukin10(calcntStr))
-                System.Console.WriteLine("共通仮設費計 ( " & calcntStr & " ) " & repFukukin14(calcntStr) & " = " & _commonTemporaryConstruction1("E", "11") & " + " & _commonTemporaryConstruction1("F", "11") & " + " & _
-                                         repFukukin4(calcntStr) & " + " & repFukukin10(calcntStr))
+                                                      commonTempRateCosts2(calcntStr)),
+                                             imageUpCosts2(calcntStr))
+                System.Console.WriteLine("共通仮設費計 ( " & calcntStr & " ) " & commonTemporaryTotal2(calcntStr) & " = " & _commonTemporaryConstruction1("E", "11") & " + " & _commonTemporaryConstruction1("F", "11") & " + " & _
+                                         commonTempRateCosts2(calcntStr) & " + " & imageUpCosts2(calcntStr))
 
             Next
             '  現場管理費
@@ -410,31 +410,31 @@ Partial Public Class C0260Form
 
                 ' The 純工事費 for each area is the direct total plus the total 共通仮設費, e.g. 5,000,000
                 ' + 650,000 = 5,650,000. It is printed as the 純工事費 row and is the base of 工事原価.
-                netConstructionCosts1List(calcnt6Str) = _workAllChoku1(calcnt6Str) + repFukukin13(calcnt6Str)
+                netConstructionCosts1List(calcnt6Str) = _workAllChoku1(calcnt6Str) + commonTemporaryTotal1(calcnt6Str)
 
-                netConstructionCosts2List(calcnt6Str) = _workAllChoku2(calcnt6Str) + repFukukin14(calcnt6Str)
+                netConstructionCosts2List(calcnt6Str) = _workAllChoku2(calcnt6Str) + commonTemporaryTotal2(calcnt6Str)
 
             Next
-            Dim repFukukin15 As New Dictionary(Of String, DocumentPrintEntity)
-            Dim repFukukin16 As New Dictionary(Of String, DocumentPrintEntity)
-            Dim repFukukin17 As New Dictionary(Of String, Decimal)
-            Dim repFukukin18 As New Dictionary(Of String, Decimal)
-            Dim repFukukin19 As New Dictionary(Of String, Decimal)
-            Dim repFukukin20 As New Dictionary(Of String, Decimal)
-            Dim repFukukin21 As New Dictionary(Of String, Decimal)
-            Dim repFukukin22 As New Dictionary(Of String, Decimal)
+            Dim fieldOverheadExpenses1 As New Dictionary(Of String, DocumentPrintEntity)
+            Dim fieldOverheadExpenses2 As New Dictionary(Of String, DocumentPrintEntity)
+            Dim fieldOverheadTargetAmount1 As New Dictionary(Of String, Decimal)
+            Dim fieldOverheadTargetAmount2 As New Dictionary(Of String, Decimal)
+            Dim fieldOverheadCosts1 As New Dictionary(Of String, Decimal)
+            Dim fieldOverheadCosts2 As New Dictionary(Of String, Decimal)
+            Dim fieldOverheadRate1 As New Dictionary(Of String, Decimal)
+            Dim fieldOverheadRate2 As New Dictionary(Of String, Decimal)
             For cnt As Integer = 0 To 10
                 Dim cntStr As String = CommonDocumentPrint.ChangeStrings(cnt, 2)
                 Dim documentPrintEntity As DocumentPrintEntity = New DocumentPrintEntity
                 Dim documentPrintEntity2 As DocumentPrintEntity = New DocumentPrintEntity
-                repFukukin15.Add(cntStr, documentPrintEntity)
-                repFukukin16.Add(cntStr, documentPrintEntity2)
-                repFukukin17.Add(cntStr, 0)
-                repFukukin18.Add(cntStr, 0)
-                repFukukin19.Add(cntStr, 0)
-                repFukukin20.Add(cntStr, 0)
-                repFukukin21.Add(cntStr, 0)
-                repFukukin22.Add(cntStr, 0)
+                fieldOverheadExpenses1.Add(cntStr, documentPrintEntity)
+                fieldOverheadExpenses2.Add(cntStr, documentPrintEntity2)
+                fieldOverheadTargetAmount1.Add(cntStr, 0)
+                fieldOverheadTargetAmount2.Add(cntStr, 0)
+                fieldOverheadCosts1.Add(cntStr, 0)
+                fieldOverheadCosts2.Add(cntStr, 0)
+                fieldOverheadRate1.Add(cntStr, 0)
+                fieldOverheadRate2.Add(cntStr, 0)
             Next
             '  初期表示対象項目のみ設定
             For calcnt10 As Integer = 1 To _workAreaCnt
@@ -446,12 +446,12 @@ Partial Public Class C0260Form
                     ReplaceToWork(calcnt10, _directConstructionCosts1, _commonTemporaryConstruction1, _workAllChoku1, _dispExpensesDirect1, _dispExpensesCommon1)
 
                     ' This gives the target amount for the "2" ratio call below. It uses this
-                    ' area's disposal amount repFukukin1 and the 純工事費 just computed.
-                    repFukukin17(calcnt10Str) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, repFukukin1(calcnt10Str), netConstructionCosts1List(calcnt10Str), _directConstructionCosts1, _commonTemporaryConstruction1, Nothing)
+                    ' area's disposal amount and the 純工事費 just computed.
+                    fieldOverheadTargetAmount1(calcnt10Str) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, disposalCosts1(calcnt10Str), netConstructionCosts1List(calcnt10Str), _directConstructionCosts1, _commonTemporaryConstruction1, Nothing)
 
                     '  保持データ設定
-                    repFukukin15(calcnt10Str).TargetAmountForMoney = repFukukin17(calcnt10Str)
-                    repFukukin15(calcnt10Str).TargetAmountForRate = repFukukin17(calcnt10Str)
+                    fieldOverheadExpenses1(calcnt10Str).TargetAmountForMoney = fieldOverheadTargetAmount1(calcnt10Str)
+                    fieldOverheadExpenses1(calcnt10Str).TargetAmountForRate = fieldOverheadTargetAmount1(calcnt10Str)
                 End If
                 '  項目区分が「変更後」の場合
                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
@@ -459,11 +459,11 @@ Partial Public Class C0260Form
 
                         ReplaceToWork(calcnt10, _directConstructionCosts2, _commonTemporaryConstruction2, _workAllChoku2, _dispExpensesDirect2, _dispExpensesCommon2)
 
-                        repFukukin18(calcnt10Str) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, repFukukin2(calcnt10Str), netConstructionCosts2List(calcnt10Str), _directConstructionCosts2, _commonTemporaryConstruction2, Nothing)
+                        fieldOverheadTargetAmount2(calcnt10Str) = CommonDocumentPrint.Genbakanritaisyogaku(_initData.WorkKubun, disposalCosts2(calcnt10Str), netConstructionCosts2List(calcnt10Str), _directConstructionCosts2, _commonTemporaryConstruction2, Nothing)
 
                         '  保持データ設定
-                        repFukukin16(calcnt10Str).TargetAmountForMoney = repFukukin18(calcnt10Str)
-                        repFukukin16(calcnt10Str).TargetAmountForRate = repFukukin18(calcnt10Str)
+                        fieldOverheadExpenses2(calcnt10Str).TargetAmountForMoney = fieldOverheadTargetAmount2(calcnt10Str)
+                        fieldOverheadExpenses2(calcnt10Str).TargetAmountForRate = fieldOverheadTargetAmount2(calcnt10Str)
                     End If
                 End If
             Next
@@ -474,11 +474,11 @@ Partial Public Class C0260Form
 
                     _workExpensesBasic(calcntStr8).FirstOrChange = 1
 
-                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(calcntStr8), repFukukin15(calcntStr8), "2", repFukukin17(calcntStr8), 0)
+                    CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(calcntStr8), fieldOverheadExpenses1(calcntStr8), "2", fieldOverheadTargetAmount1(calcntStr8), 0)
                     '   補填分補正
-                    repFukukin21(calcntStr8) = repFukukin15(calcntStr8).RateAssignment
+                    fieldOverheadRate1(calcntStr8) = fieldOverheadExpenses1(calcntStr8).RateAssignment
                     ' データ格納
-                    repFukukin19(calcntStr8) = repFukukin15(calcntStr8).Costs
+                    fieldOverheadCosts1(calcntStr8) = fieldOverheadExpenses1(calcntStr8).Costs
                 End If
                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
                     '項目区分が「変更後」の場合
@@ -486,11 +486,11 @@ Partial Public Class C0260Form
 
                         _workExpensesBasic(calcntStr8).FirstOrChange = 2
 
-                        CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(calcntStr8), repFukukin16(calcntStr8), "2", repFukukin18(calcntStr8), 0)
+                        CommonDocumentPrint.CalcExpenseRatio(_workExpensesBasic(calcntStr8), fieldOverheadExpenses2(calcntStr8), "2", fieldOverheadTargetAmount2(calcntStr8), 0)
                         '   補填分補正
-                        repFukukin22(calcntStr8) = repFukukin16(calcntStr8).RateAssignment
+                        fieldOverheadRate2(calcntStr8) = fieldOverheadExpenses2(calcntStr8).RateAssignment
                         ' データ格納
-                        repFukukin20(calcntStr8) = repFukukin16(calcntStr8).Costs
+                        fieldOverheadCosts2(calcntStr8) = fieldOverheadExpenses2(calcntStr8).Costs
                     End If
                 End If
             Next
@@ -511,43 +511,43 @@ Partial Public Class C0260Form
                 ' 工事原価 = 純工事費 + site management Costs, e.g. 5,650,000 + 850,000 = 6,500,000. Key
                 ' "00" starts at 0 and the loop starts at 1, so "00" collects the sum over all
                 ' areas without adding itself.
-                costs1List(calcnt13Str) = netConstructionCosts1List(calcnt13Str) + repFukukin19(calcnt13Str)
+                costs1List(calcnt13Str) = netConstructionCosts1List(calcnt13Str) + fieldOverheadCosts1(calcnt13Str)
 
                 costs1List("00") += costs1List(calcnt13Str)
 
-                costs2List(calcnt13Str) = netConstructionCosts2List(calcnt13Str) + repFukukin20(calcnt13Str)
+                costs2List(calcnt13Str) = netConstructionCosts2List(calcnt13Str) + fieldOverheadCosts2(calcnt13Str)
 
                 costs2List("00") += costs2List(calcnt13Str)
 
-                System.Console.WriteLine("工事原価1 ( " & calcnt13Str & " ) " & costs1List(calcnt13Str) & " = " & netConstructionCosts1List(calcnt13Str) & " + " & repFukukin15(calcnt13Str).Costs)
-                System.Console.WriteLine("工事原価2 ( " & calcnt13Str & " ) " & costs2List(calcnt13Str) & " = " & netConstructionCosts2List(calcnt13Str) & " + " & repFukukin16(calcnt13Str).Costs)
+                System.Console.WriteLine("工事原価1 ( " & calcnt13Str & " ) " & costs1List(calcnt13Str) & " = " & netConstructionCosts1List(calcnt13Str) & " + " & fieldOverheadExpenses1(calcnt13Str).Costs)
+                System.Console.WriteLine("工事原価2 ( " & calcnt13Str & " ) " & costs2List(calcnt13Str) & " = " & netConstructionCosts2List(calcnt13Str) & " + " & fieldOverheadExpenses2(calcnt13Str).Costs)
             Next
             '    一般管理費等計算
 
-            Dim repFukukin25 As New Dictionary(Of String, DocumentPrintEntity)
-            Dim repFukukin26 As New Dictionary(Of String, DocumentPrintEntity)
-            Dim repFukukin27 As New Dictionary(Of String, Decimal)
-            Dim repFukukin28 As New Dictionary(Of String, Decimal)
-            Dim repFukukin29 As New Dictionary(Of String, Decimal)
-            Dim repFukukin32 As New Dictionary(Of String, Decimal)
+            Dim generalManagementExpenses1 As New Dictionary(Of String, DocumentPrintEntity)
+            Dim generalManagementExpenses2 As New Dictionary(Of String, DocumentPrintEntity)
+            Dim generalManagementTargetAmount1 As New Dictionary(Of String, Decimal)
+            Dim generalManagementTargetAmount2 As New Dictionary(Of String, Decimal)
+            Dim generalManagementCost1 As New Dictionary(Of String, Decimal)
+            Dim generalManagementCost2 As New Dictionary(Of String, Decimal)
 
             For cnt As Integer = 0 To 10
                 Dim cntStr As String = CommonDocumentPrint.ChangeStrings(cnt, 2)
                 Dim documentPrintEntity As DocumentPrintEntity = New DocumentPrintEntity
                 Dim documentPrintEntity2 As DocumentPrintEntity = New DocumentPrintEntity
 
-                repFukukin25.Add(cntStr, documentPrintEntity)
-                repFukukin26.Add(cntStr, documentPrintEntity2)
+                generalManagementExpenses1.Add(cntStr, documentPrintEntity)
+                generalManagementExpenses2.Add(cntStr, documentPrintEntity2)
 
-                repFukukin27.Add(cntStr, 0)
-                repFukukin28.Add(cntStr, 0)
-                repFukukin29.Add(cntStr, 0)
-                repFukukin32.Add(cntStr, 0)
+                generalManagementTargetAmount1.Add(cntStr, 0)
+                generalManagementTargetAmount2.Add(cntStr, 0)
+                generalManagementCost1.Add(cntStr, 0)
+                generalManagementCost2.Add(cntStr, 0)
 
             Next
 
             ' Per-area general administrative targets are built only when OrderOrgan starts with
-            ' 1. Otherwise repFukukin25 to repFukukin28 keep their zeroed entries.
+            ' 1. Otherwise the general management entities and targets keep their zeroed entries.
             If (CDbl(_workExpensesBasic("00").OrderOrgan.Substring(0, 1)) = 1) Then
                 For calcnt6 As Integer = 1 To _workAreaCnt
                     Dim calcnt6Str As String = CommonDocumentPrint.ChangeStrings(calcnt6, 2)
@@ -556,14 +556,14 @@ Partial Public Class C0260Form
 
                         ReplaceToWork(calcnt6, _directConstructionCosts1, _commonTemporaryConstruction1, _workAllChoku1, _dispExpensesDirect1, _dispExpensesCommon1)
 
-                        repFukukin27(calcnt6Str) = CommonDocumentPrint.CalcGeneralManagementCostAmount(costs1List(calcnt6Str), _directConstructionCosts1, _commonTemporaryConstruction1, repFukukin1(calcnt6Str))
+                        generalManagementTargetAmount1(calcnt6Str) = CommonDocumentPrint.CalcGeneralManagementCostAmount(costs1List(calcnt6Str), _directConstructionCosts1, _commonTemporaryConstruction1, disposalCosts1(calcnt6Str))
 
-                        repFukukin25(calcnt6Str).TargetAmountForMoney = repFukukin27(calcnt6Str)
-                        repFukukin25(calcnt6Str).TargetAmountForRate = repFukukin27(calcnt6Str)
+                        generalManagementExpenses1(calcnt6Str).TargetAmountForMoney = generalManagementTargetAmount1(calcnt6Str)
+                        generalManagementExpenses1(calcnt6Str).TargetAmountForRate = generalManagementTargetAmount1(calcnt6Str)
 
                         ' This is the sum of all area targets, used as the divisor of the
                         ' proportional split further down.
-                        repFukukin27("00") += repFukukin27(calcnt6Str)
+                        generalManagementTargetAmount1("00") += generalManagementTargetAmount1(calcnt6Str)
 
                     End If
                     If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
@@ -572,12 +572,12 @@ Partial Public Class C0260Form
 
                             ReplaceToWork(calcnt6, _directConstructionCosts2, _commonTemporaryConstruction2, _workAllChoku2, _dispExpensesDirect2, _dispExpensesCommon2)
 
-                            repFukukin28(calcnt6Str) = CommonDocumentPrint.CalcGeneralManagementCostAmount(costs2List(calcnt6Str), _directConstructionCosts2, _commonTemporaryConstruction2, repFukukin2(calcnt6Str))
+                            generalManagementTargetAmount2(calcnt6Str) = CommonDocumentPrint.CalcGeneralManagementCostAmount(costs2List(calcnt6Str), _directConstructionCosts2, _commonTemporaryConstruction2, disposalCosts2(calcnt6Str))
 
-                            repFukukin26(calcnt6Str).TargetAmountForMoney = repFukukin28(calcnt6Str)
-                            repFukukin26(calcnt6Str).TargetAmountForRate = repFukukin28(calcnt6Str)
+                            generalManagementExpenses2(calcnt6Str).TargetAmountForMoney = generalManagementTargetAmount2(calcnt6Str)
+                            generalManagementExpenses2(calcnt6Str).TargetAmountForRate = generalManagementTargetAmount2(calcnt6Str)
 
-                            repFukukin28("00") += repFukukin28(calcnt6Str)
+                            generalManagementTargetAmount2("00") += generalManagementTargetAmount2(calcnt6Str)
 
                         End If
                     End If
@@ -585,29 +585,29 @@ Partial Public Class C0260Form
             End If
 
 
-            Dim repFukukin30 As New Dictionary(Of String, String)
-            Dim repFukukin31 As New Dictionary(Of String, Decimal)
-            Dim repFukukin32a As New Dictionary(Of String, Decimal)
-            Dim repFukukin33 As New Dictionary(Of String, Decimal)
-            Dim repFukukin34 As New Dictionary(Of String, Decimal)
-            Dim repFukukin35 As New Dictionary(Of String, String)
-            Dim repFukukin36 As New Dictionary(Of String, Decimal)
-            Dim repFukukin37 As New Dictionary(Of String, Decimal)
-            Dim repFukukin38 As New Dictionary(Of String, Decimal)
-            Dim repFukukin39 As New Dictionary(Of String, Decimal)
+            Dim contractIndemnifyName1 As New Dictionary(Of String, String)
+            Dim contractIndemnifyRate1 As New Dictionary(Of String, Decimal)
+            Dim contractIndemnifyCostTargetAmount1 As New Dictionary(Of String, Decimal)
+            Dim generalManagementCostCulcAfter1 As New Dictionary(Of String, Decimal)
+            Dim constructionPrice1 As New Dictionary(Of String, Decimal)
+            Dim contractIndemnifyName2 As New Dictionary(Of String, String)
+            Dim contractIndemnifyRate2 As New Dictionary(Of String, Decimal)
+            Dim contractIndemnifyCostTargetAmount2 As New Dictionary(Of String, Decimal)
+            Dim generalManagementCostCulcAfter2 As New Dictionary(Of String, Decimal)
+            Dim constructionPrice2 As New Dictionary(Of String, Decimal)
 
             For cnt As Integer = 0 To 10
                 Dim cntStr As String = CommonDocumentPrint.ChangeStrings(cnt, 2)
-                repFukukin30.Add(cntStr, "")
-                repFukukin31.Add(cntStr, 0)
-                repFukukin32a.Add(cntStr, 0)
-                repFukukin33.Add(cntStr, 0)
-                repFukukin34.Add(cntStr, 0)
-                repFukukin35.Add(cntStr, "")
-                repFukukin36.Add(cntStr, 0)
-                repFukukin37.Add(cntStr, 0)
-                repFukukin38.Add(cntStr, 0)
-                repFukukin39.Add(cntStr, 0)
+                contractIndemnifyName1.Add(cntStr, "")
+                contractIndemnifyRate1.Add(cntStr, 0)
+                contractIndemnifyCostTargetAmount1.Add(cntStr, 0)
+                generalManagementCostCulcAfter1.Add(cntStr, 0)
+                constructionPrice1.Add(cntStr, 0)
+                contractIndemnifyName2.Add(cntStr, "")
+                contractIndemnifyRate2.Add(cntStr, 0)
+                contractIndemnifyCostTargetAmount2.Add(cntStr, 0)
+                generalManagementCostCulcAfter2.Add(cntStr, 0)
+                constructionPrice2.Add(cntStr, 0)
             Next
             If (CDbl(_workExpensesBasic("00").OrderOrgan.Substring(0, 1)) = 1) Then
                 ' The per-area calculation runs when WorkKubun of "00" is 1 and OldIppanCheckBoxEx
@@ -622,13 +622,13 @@ Partial Public Class C0260Form
 
                         _workExpensesBasic(workAreaCntStr).FirstOrChange = 1
 
-                        GetTotalIpankanrihi1(repFukukin25, repFukukin32a, repFukukin31, repFukukin30)
+                        GetTotalIpankanrihi1(generalManagementExpenses1, contractIndemnifyCostTargetAmount1, contractIndemnifyRate1, contractIndemnifyName1)
 
-                        ' repFukukin33 and repFukukin34 are assigned nowhere else in this method.
-                        ' The 一般管理費等, 工事価格, tax and total rows therefore show whatever this call,
-                        ' or the matching calls in the branches below, leave in them. They stay 0
-                        ' for an area that skips all of these calls.
-                        CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workAreaCntStr), costs1List(workAreaCntStr), repFukukin25(workAreaCntStr).Costs, repFukukin32a(workAreaCntStr), repFukukin33(workAreaCntStr), repFukukin34(workAreaCntStr), 0, SouKatuTotal1(CInt(workAreaCntStr)))
+                        ' generalManagementCostCulcAfter1 and constructionPrice1 are assigned nowhere
+                        ' else in this method. The 一般管理費等, 工事価格, tax and total rows therefore
+                        ' show whatever this call, or the matching calls in the branches below, leave
+                        ' in them. They stay 0 for an area that skips all of these calls.
+                        CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workAreaCntStr), costs1List(workAreaCntStr), generalManagementExpenses1(workAreaCntStr).Costs, contractIndemnifyCostTargetAmount1(workAreaCntStr), generalManagementCostCulcAfter1(workAreaCntStr), constructionPrice1(workAreaCntStr), 0, SouKatuTotal1(CInt(workAreaCntStr)))
 
                     End If
                     If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
@@ -637,9 +637,9 @@ Partial Public Class C0260Form
 
                             _workExpensesBasic(workAreaCntStr).FirstOrChange = 2
 
-                            GetTotalIpankanrihi1(repFukukin26, repFukukin37, repFukukin36, repFukukin35)
+                            GetTotalIpankanrihi1(generalManagementExpenses2, contractIndemnifyCostTargetAmount2, contractIndemnifyRate2, contractIndemnifyName2)
 
-                            CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workAreaCntStr), costs2List(workAreaCntStr), repFukukin26(workAreaCntStr).Costs, repFukukin37(workAreaCntStr), repFukukin38(workAreaCntStr), repFukukin39(workAreaCntStr), 0, SouKatuTotal2(CInt(workAreaCntStr)))
+                            CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workAreaCntStr), costs2List(workAreaCntStr), generalManagementExpenses2(workAreaCntStr).Costs, contractIndemnifyCostTargetAmount2(workAreaCntStr), generalManagementCostCulcAfter2(workAreaCntStr), constructionPrice2(workAreaCntStr), 0, SouKatuTotal2(CInt(workAreaCntStr)))
                         End If
                     End If
 
@@ -657,22 +657,22 @@ Partial Public Class C0260Form
                         ' workAreaCntStr. Both are restored at the end.
                         _workExpensesBasic("00").FirstOrChange = 1
 
-                        GetTotalIpankanrihi(repFukukin25("00"), repFukukin32a("00"), repFukukin31("00"), repFukukin30("00"), costs1List("00"))
+                        GetTotalIpankanrihi(generalManagementExpenses1("00"), contractIndemnifyCostTargetAmount1("00"), contractIndemnifyRate1("00"), contractIndemnifyName1("00"), costs1List("00"))
 
-                        repFukukin29("00") = repFukukin25("00").Costs
+                        generalManagementCost1("00") = generalManagementExpenses1("00").Costs
 
                         ' Splits the combined cost by this area's share of the target amount.
                         ' Example: combined Costs 900,000, with this area's target 2,000,000 out
                         ' of a summed 6,000,000, gives Int(900,000 × 2,000,000 / 6,000,000) =
-                        ' 300,000. This is Decimal division, so a zero repFukukin27("00") raises
+                        ' 300,000. This is Decimal division, so a zero "00" target raises
                         ' DivideByZeroException, which the DbException handler below does not
                         ' catch.
-                        repFukukin29(workAreaCntStr) = Int(repFukukin29("00") * repFukukin27(workAreaCntStr) / repFukukin27("00"))
+                        generalManagementCost1(workAreaCntStr) = Int(generalManagementCost1("00") * generalManagementTargetAmount1(workAreaCntStr) / generalManagementTargetAmount1("00"))
 
                         ' 一般管理費等
-                        repFukukin32a(workAreaCntStr) = Int(repFukukin32a("00") * repFukukin27(workAreaCntStr) / repFukukin27("00"))
+                        contractIndemnifyCostTargetAmount1(workAreaCntStr) = Int(contractIndemnifyCostTargetAmount1("00") * generalManagementTargetAmount1(workAreaCntStr) / generalManagementTargetAmount1("00"))
 
-                        CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workAreaCntStr), costs1List(workAreaCntStr), repFukukin29(workAreaCntStr), repFukukin32a(workAreaCntStr), repFukukin33(workAreaCntStr), repFukukin34(workAreaCntStr), 0, SouKatuTotal1(CInt(workAreaCntStr)))
+                        CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workAreaCntStr), costs1List(workAreaCntStr), generalManagementCost1(workAreaCntStr), contractIndemnifyCostTargetAmount1(workAreaCntStr), generalManagementCostCulcAfter1(workAreaCntStr), constructionPrice1(workAreaCntStr), 0, SouKatuTotal1(CInt(workAreaCntStr)))
 
                     End If
                     If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
@@ -683,18 +683,19 @@ Partial Public Class C0260Form
 
                             _workExpensesBasic("00").FirstOrChange = 2
 
-                            GetTotalIpankanrihi(repFukukin26("00"), repFukukin37("00"), repFukukin36("00"), repFukukin35("00"), costs2List("00"))
-                            repFukukin32("00") = repFukukin26("00").Costs
+                            GetTotalIpankanrihi(generalManagementExpenses2("00"), contractIndemnifyCostTargetAmount2("00"), contractIndemnifyRate2("00"), contractIndemnifyName2("00"), costs2List("00"))
+                            generalManagementCost2("00") = generalManagementExpenses2("00").Costs
 
-                            ' The changed amounts are split the same way, with repFukukin28("00")
-                            ' as the divisor. The result goes to repFukukin32, and repFukukin37 is
-                            ' split the same way on the next step.
-                            repFukukin32(workAreaCntStr) = Int(repFukukin26("00").Costs * repFukukin28(workAreaCntStr) / repFukukin28("00"))
+                            ' The changed amounts are split the same way, with the "00" target as
+                            ' the divisor. The result goes to generalManagementCost2, and
+                            ' contractIndemnifyCostTargetAmount2 is split the same way on the next
+                            ' step.
+                            generalManagementCost2(workAreaCntStr) = Int(generalManagementExpenses2("00").Costs * generalManagementTargetAmount2(workAreaCntStr) / generalManagementTargetAmount2("00"))
 
                             ' 一般管理費等
-                            repFukukin37(workAreaCntStr) = Int(repFukukin37("00") * repFukukin28(workAreaCntStr) / repFukukin28("00"))
+                            contractIndemnifyCostTargetAmount2(workAreaCntStr) = Int(contractIndemnifyCostTargetAmount2("00") * generalManagementTargetAmount2(workAreaCntStr) / generalManagementTargetAmount2("00"))
 
-                            CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workAreaCntStr), costs2List(workAreaCntStr), repFukukin32(workAreaCntStr), repFukukin37(workAreaCntStr), repFukukin38(workAreaCntStr), repFukukin39(workAreaCntStr), 0, SouKatuTotal2(CInt(workAreaCntStr)))
+                            CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic(workAreaCntStr), costs2List(workAreaCntStr), generalManagementCost2(workAreaCntStr), contractIndemnifyCostTargetAmount2(workAreaCntStr), generalManagementCostCulcAfter2(workAreaCntStr), constructionPrice2(workAreaCntStr), 0, SouKatuTotal2(CInt(workAreaCntStr)))
                         End If
                     End If
                 End If
@@ -711,11 +712,11 @@ Partial Public Class C0260Form
 
                     _workExpensesBasic("00").FirstOrChange = 1
 
-                    GetTotalIpankanrihi(repFukukin25("00"), repFukukin32a("00"), repFukukin31("00"), repFukukin30("00"), costs1List("00"))
+                    GetTotalIpankanrihi(generalManagementExpenses1("00"), contractIndemnifyCostTargetAmount1("00"), contractIndemnifyRate1("00"), contractIndemnifyName1("00"), costs1List("00"))
 
                     ' Slot 0 is the one that summed every 一括計上価格 or 業務委託料 amount in the
                     ' copy loop.
-                    CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), costs1List("00"), repFukukin25("00").Costs, repFukukin32a("00"), repFukukin33("00"), repFukukin34("00"), 0, SouKatuTotal1(0))
+                    CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), costs1List("00"), generalManagementExpenses1("00").Costs, contractIndemnifyCostTargetAmount1("00"), generalManagementCostCulcAfter1("00"), constructionPrice1("00"), 0, SouKatuTotal1(0))
 
                 End If
                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then
@@ -726,9 +727,9 @@ Partial Public Class C0260Form
 
                         _workExpensesBasic("00").FirstOrChange = 2
 
-                        GetTotalIpankanrihi(repFukukin26("00"), repFukukin37("00"), repFukukin36("00"), repFukukin35("00"), costs2List("00"))
+                        GetTotalIpankanrihi(generalManagementExpenses2("00"), contractIndemnifyCostTargetAmount2("00"), contractIndemnifyRate2("00"), contractIndemnifyName2("00"), costs2List("00"))
 
-                        CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), costs2List("00"), repFukukin26("00").Costs, repFukukin37("00"), repFukukin38("00"), repFukukin39("00"), 0, SouKatuTotal2(0))
+                        CommonDocumentPrint.IPankanrihikeisan(_workExpensesBasic("00"), costs2List("00"), generalManagementExpenses2("00").Costs, contractIndemnifyCostTargetAmount2("00"), generalManagementCostCulcAfter2("00"), constructionPrice2("00"), 0, SouKatuTotal2(0))
                     End If
                 End If
 
@@ -757,10 +758,10 @@ Partial Public Class C0260Form
                 ConstructionDetailData.Volume1 = 1
                 ConstructionDetailData.Tani = "式"
                 ConstructionDetailData.Tanka1 = ""
-                ConstructionDetailData.Kingaku1 = repFukukin13(workAreaCntStr)
+                ConstructionDetailData.Kingaku1 = commonTemporaryTotal1(workAreaCntStr)
                 ConstructionDetailData.Volume2 = ""
                 ConstructionDetailData.Tanka2 = ""
-                ConstructionDetailData.Kingaku2 = SetChangeItem(repFukukin14(workAreaCntStr))
+                ConstructionDetailData.Kingaku2 = SetChangeItem(commonTemporaryTotal2(workAreaCntStr))
                 ConstructionDetailData.KeihiKbn = ""
                 ConstructionDetailData.Tekiyo1 = ""
                 ConstructionDetailData.Tekiyo2 = ""
@@ -772,8 +773,8 @@ Partial Public Class C0260Form
 
             ' This is the total 共通仮設費 minus its rate-based part, e.g. 650,000 - 300,000 = 350,000.
             ' Its row is written only when either side is nonzero.
-            Dim diff1 As Decimal = repFukukin13(workAreaCntStr) - documentPrintGokeiDic3(workAreaCntStr).Costs
-            Dim diff2 As Decimal = repFukukin14(workAreaCntStr) - documentPrintGokeiDic4(workAreaCntStr).Costs
+            Dim diff1 As Decimal = commonTemporaryTotal1(workAreaCntStr) - documentPrintGokeiDic3(workAreaCntStr).Costs
+            Dim diff2 As Decimal = commonTemporaryTotal2(workAreaCntStr) - documentPrintGokeiDic4(workAreaCntStr).Costs
 
             If Not diff1 = 0 Or Not diff2 = 0 Then
                 ConstructionDetailData.Indent = 2
@@ -809,10 +810,10 @@ Partial Public Class C0260Form
                 ConstructionDetailData.Volume1 = 1
                 ConstructionDetailData.Tani = "式"
                 ConstructionDetailData.Tanka1 = ""
-                ConstructionDetailData.Kingaku1 = repFukukin9(workAreaCntStr)
+                ConstructionDetailData.Kingaku1 = imageUpCosts1(workAreaCntStr)
                 ConstructionDetailData.Volume2 = ""
                 ConstructionDetailData.Tanka2 = ""
-                ConstructionDetailData.Kingaku2 = SetChangeItem(repFukukin10(workAreaCntStr))
+                ConstructionDetailData.Kingaku2 = SetChangeItem(imageUpCosts2(workAreaCntStr))
                 ConstructionDetailData.KeihiKbn = ""
                 ConstructionDetailData.Tekiyo1 = ""
                 ConstructionDetailData.Tekiyo2 = ""
@@ -834,10 +835,10 @@ Partial Public Class C0260Form
                 ConstructionDetailData.Volume1 = 1
                 ConstructionDetailData.Tani = "式"
                 ConstructionDetailData.Tanka1 = ""
-                ConstructionDetailData.Kingaku1 = repFukukin3(workAreaCntStr)
+                ConstructionDetailData.Kingaku1 = commonTempRateCosts1(workAreaCntStr)
                 ConstructionDetailData.Volume2 = ""
                 ConstructionDetailData.Tanka2 = ""
-                ConstructionDetailData.Kingaku2 = SetChangeItem(repFukukin4(workAreaCntStr))
+                ConstructionDetailData.Kingaku2 = SetChangeItem(commonTempRateCosts2(workAreaCntStr))
                 ConstructionDetailData.KeihiKbn = ""
                 ConstructionDetailData.Tekiyo1 = ""
                 ConstructionDetailData.Tekiyo2 = ""
@@ -886,10 +887,10 @@ Partial Public Class C0260Form
                 ConstructionDetailData.Volume1 = 1
                 ConstructionDetailData.Tani = "式"
                 ConstructionDetailData.Tanka1 = ""
-                ConstructionDetailData.Kingaku1 = repFukukin19(workAreaCntStr)
+                ConstructionDetailData.Kingaku1 = fieldOverheadCosts1(workAreaCntStr)
                 ConstructionDetailData.Volume2 = ""
                 ConstructionDetailData.Tanka2 = ""
-                ConstructionDetailData.Kingaku2 = SetChangeItem(repFukukin20(workAreaCntStr))
+                ConstructionDetailData.Kingaku2 = SetChangeItem(fieldOverheadCosts2(workAreaCntStr))
                 ConstructionDetailData.KeihiKbn = ""
                 ConstructionDetailData.Tekiyo1 = ""
                 ConstructionDetailData.Tekiyo2 = ""
@@ -963,21 +964,21 @@ Partial Public Class C0260Form
                     ConstructionDetailData.Tani = "式"
 
                     ConstructionDetailData.Tanka1 = ""
-                    ' 一般管理費等 is repFukukin33 plus repFukukin32a. repFukukin32a is the proportional
-                    ' share when the split branch ran; otherwise it is whatever
-                    ' GetTotalIpankanrihi1 left for the area.
-                    ConstructionDetailData.Kingaku1 = repFukukin33(workAreaCntStr) + repFukukin32a(workAreaCntStr)
+                    ' 一般管理費等 is generalManagementCostCulcAfter1 plus
+                    ' contractIndemnifyCostTargetAmount1, the proportional share when the split
+                    ' branch ran; otherwise whatever GetTotalIpankanrihi1 left for the area.
+                    ConstructionDetailData.Kingaku1 = generalManagementCostCulcAfter1(workAreaCntStr) + contractIndemnifyCostTargetAmount1(workAreaCntStr)
 
                     ConstructionDetailData.Volume2 = ""
                     ConstructionDetailData.Tanka2 = ""
-                    ConstructionDetailData.Kingaku2 = SetChangeItem(repFukukin38(workAreaCntStr) + repFukukin37(workAreaCntStr))
+                    ConstructionDetailData.Kingaku2 = SetChangeItem(generalManagementCostCulcAfter2(workAreaCntStr) + contractIndemnifyCostTargetAmount2(workAreaCntStr))
                     ConstructionDetailData.KeihiKbn = ""
                     ConstructionDetailData.Tekiyo1 = ""
                     ConstructionDetailData.Tekiyo2 = ""
                     ConstructionDetailData.Tekiyo3 = ""
                     ' 内訳明細データ追加
                     SetUchiwakeDetailData(ConstructionDetailData, data, areaCnt)
-                    Console.WriteLine("G18: " & repFukukin25(workAreaCntStr).Costs & "G19:" & repFukukin32a(workAreaCntStr))
+                    Console.WriteLine("G18: " & generalManagementExpenses1(workAreaCntStr).Costs & "G19:" & contractIndemnifyCostTargetAmount1(workAreaCntStr))
                 End If
             ElseIf areaCnt = 1 Then
 
@@ -992,17 +993,17 @@ Partial Public Class C0260Form
                 ConstructionDetailData.Volume1 = 1
                 ConstructionDetailData.Tani = "式"
                 ConstructionDetailData.Tanka1 = ""
-                ConstructionDetailData.Kingaku1 = repFukukin33("00") + repFukukin32a("00")
+                ConstructionDetailData.Kingaku1 = generalManagementCostCulcAfter1("00") + contractIndemnifyCostTargetAmount1("00")
                 ConstructionDetailData.Volume2 = ""
                 ConstructionDetailData.Tanka2 = ""
-                ConstructionDetailData.Kingaku2 = SetChangeItem(repFukukin38("00") + repFukukin37("00"))
+                ConstructionDetailData.Kingaku2 = SetChangeItem(generalManagementCostCulcAfter2("00") + contractIndemnifyCostTargetAmount2("00"))
                 ConstructionDetailData.KeihiKbn = ""
                 ConstructionDetailData.Tekiyo1 = ""
                 ConstructionDetailData.Tekiyo2 = ""
                 ConstructionDetailData.Tekiyo3 = ""
                 ' 内訳明細データ追加
                 SetUchiwakeDetailData(ConstructionDetailData, data, areaCnt)
-                Console.WriteLine("G18:" & repFukukin25("00").Costs & "G19:" & repFukukin32a("00"))
+                Console.WriteLine("G18:" & generalManagementExpenses1("00").Costs & "G19:" & contractIndemnifyCostTargetAmount1("00"))
 
             End If
             '（内訳項目７）一括計上価格
@@ -1078,10 +1079,10 @@ Partial Public Class C0260Form
                 ConstructionDetailData.Volume1 = 1
                 ConstructionDetailData.Tani = "式"
                 ConstructionDetailData.Tanka1 = ""
-                ConstructionDetailData.Kingaku1 = repFukukin34(workAreaCntStr)
+                ConstructionDetailData.Kingaku1 = constructionPrice1(workAreaCntStr)
                 ConstructionDetailData.Volume2 = ""
                 ConstructionDetailData.Tanka2 = ""
-                ConstructionDetailData.Kingaku2 = repFukukin39(workAreaCntStr)
+                ConstructionDetailData.Kingaku2 = constructionPrice2(workAreaCntStr)
                 ConstructionDetailData.KeihiKbn = ""
                 ConstructionDetailData.Tekiyo1 = ""
                 ConstructionDetailData.Tekiyo2 = ""
@@ -1104,10 +1105,10 @@ Partial Public Class C0260Form
                 ConstructionDetailData.Tani = "式"
                 ConstructionDetailData.Tanka1 = ""
 
-                ConstructionDetailData.Kingaku1 = repFukukin34("00")
+                ConstructionDetailData.Kingaku1 = constructionPrice1("00")
                 ConstructionDetailData.Volume2 = ""
                 ConstructionDetailData.Tanka2 = ""
-                ConstructionDetailData.Kingaku2 = repFukukin39("00")
+                ConstructionDetailData.Kingaku2 = constructionPrice2("00")
                 ConstructionDetailData.KeihiKbn = ""
                 ConstructionDetailData.Tekiyo1 = ""
                 ConstructionDetailData.Tekiyo2 = ""
@@ -1117,19 +1118,19 @@ Partial Public Class C0260Form
 
             End If
             '（内訳項目10）消費税相当額
-            Dim repFukukin43 As Decimal = 0
-            Dim repFukukin44 As Decimal = 0
+            Dim consumptionTax1 As Decimal = 0
+            Dim consumptionTax2 As Decimal = 0
             '1区分
             If CDbl(_workExpensesBasic("00").OrderOrgan.Substring(0, 1)) = 1 Then
 
                 ' Tax = TC(工事価格 × ShohiZei / 100, 1), e.g. 1,000,000 × 10 / 100 = 100,000 before
                 ' TC. ShohiZei must convert with CDec, or an InvalidCastException is raised. The
                 ' "00" branch still takes the rate from this area's entry.
-                repFukukin43 = OriginalFunctions.TC(repFukukin34(workAreaCntStr) * CDec(_workExpensesBasic(workAreaCntStr).ShohiZei) / 100, 1)
-                repFukukin44 = OriginalFunctions.TC(repFukukin39(workAreaCntStr) * CDec(_workExpensesBasic(workAreaCntStr).ShohiZei) / 100, 1)
+                consumptionTax1 = OriginalFunctions.TC(constructionPrice1(workAreaCntStr) * CDec(_workExpensesBasic(workAreaCntStr).ShohiZei) / 100, 1)
+                consumptionTax2 = OriginalFunctions.TC(constructionPrice2(workAreaCntStr) * CDec(_workExpensesBasic(workAreaCntStr).ShohiZei) / 100, 1)
             ElseIf areaCnt = 1 Then
-                repFukukin43 = OriginalFunctions.TC(repFukukin34("00") * CDec(_workExpensesBasic(workAreaCntStr).ShohiZei) / 100, 1)
-                repFukukin44 = OriginalFunctions.TC(repFukukin39("00") * CDec(_workExpensesBasic(workAreaCntStr).ShohiZei) / 100, 1)
+                consumptionTax1 = OriginalFunctions.TC(constructionPrice1("00") * CDec(_workExpensesBasic(workAreaCntStr).ShohiZei) / 100, 1)
+                consumptionTax2 = OriginalFunctions.TC(constructionPrice2("00") * CDec(_workExpensesBasic(workAreaCntStr).ShohiZei) / 100, 1)
             End If
 
             ' NbrCnt advances and the entity is filled even when the row is not added below. Only
@@ -1146,10 +1147,10 @@ Partial Public Class C0260Form
             ConstructionDetailData.Volume1 = 1
             ConstructionDetailData.Tani = "式"
             ConstructionDetailData.Tanka1 = ""
-            ConstructionDetailData.Kingaku1 = repFukukin43
+            ConstructionDetailData.Kingaku1 = consumptionTax1
             ConstructionDetailData.Volume2 = ""
             ConstructionDetailData.Tanka2 = ""
-            ConstructionDetailData.Kingaku2 = SetChangeItem(repFukukin44)
+            ConstructionDetailData.Kingaku2 = SetChangeItem(consumptionTax2)
             ConstructionDetailData.KeihiKbn = ""
             ConstructionDetailData.Tekiyo1 = ""
             ConstructionDetailData.Tekiyo2 = ""
@@ -1165,18 +1166,18 @@ Partial Public Class C0260Form
             End If
             '（内訳項目12）工事費計
 
-            Dim repFukukin45 As Decimal = 0
-            Dim repFukukin46 As Decimal = 0
+            Dim constructionCostTotal1 As Decimal = 0
+            Dim constructionCostTotal2 As Decimal = 0
 
             If CDbl(_workExpensesBasic("00").OrderOrgan.Substring(0, 1)) = 1 Then
                 ' 工事費計 = 工事価格 + tax, e.g. 1,000,000 + 100,000 = 1,100,000. Both stay 0 for areas
                 ' other than 1 when OrderOrgan does not start with 1.
-                repFukukin45 = repFukukin34(workAreaCntStr) + repFukukin43
-                repFukukin46 = repFukukin39(workAreaCntStr) + repFukukin44
+                constructionCostTotal1 = constructionPrice1(workAreaCntStr) + consumptionTax1
+                constructionCostTotal2 = constructionPrice2(workAreaCntStr) + consumptionTax2
             ElseIf areaCnt = 1 Then
 
-                repFukukin45 = repFukukin34("00") + repFukukin43
-                repFukukin46 = repFukukin39("00") + repFukukin44
+                constructionCostTotal1 = constructionPrice1("00") + consumptionTax1
+                constructionCostTotal2 = constructionPrice2("00") + consumptionTax2
             End If
             NbrCnt += 1
 
@@ -1191,10 +1192,10 @@ Partial Public Class C0260Form
             ConstructionDetailData.Volume1 = 1
             ConstructionDetailData.Tani = "式"
             ConstructionDetailData.Tanka1 = ""
-            ConstructionDetailData.Kingaku1 = repFukukin45
+            ConstructionDetailData.Kingaku1 = constructionCostTotal1
             ConstructionDetailData.Volume2 = ""
             ConstructionDetailData.Tanka2 = ""
-            ConstructionDetailData.Kingaku2 = SetChangeItem(repFukukin46)
+            ConstructionDetailData.Kingaku2 = SetChangeItem(constructionCostTotal2)
             ConstructionDetailData.KeihiKbn = ""
             ConstructionDetailData.Tekiyo1 = ""
             ConstructionDetailData.Tekiyo2 = ""
