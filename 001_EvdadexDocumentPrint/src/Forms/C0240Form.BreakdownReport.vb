@@ -641,7 +641,7 @@ ChokuKojikei:
             commonTemporaryConstruction("E", "7") = 0
             commonTemporaryConstruction("E", "8") = workExpensesCommon(strArea, "28") + workExpensesCommon(strArea, "29")
 
-            commonTemporaryConstruction("F", "11") = workExpensesCommon(strArea, Maebarai)
+            commonTemporaryConstruction("F", "11") = workExpensesCommon(strArea, AllFTotalCode)
             commonTemporaryConstruction("F", "2") = workExpensesCommon(strArea, "42")
             commonTemporaryConstruction("F", "5") = workExpensesCommon(strArea, "45") + workExpensesCommon(strArea, "44") + workExpensesCommon(strArea, "47")
             commonTemporaryConstruction("F", "6") = workExpensesCommon(strArea, "47") + workExpensesCommon(strArea, "45") + workExpensesCommon(strArea, "48") + workExpensesCommon(strArea, "49")

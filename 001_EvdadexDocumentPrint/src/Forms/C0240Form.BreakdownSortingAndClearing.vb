@@ -366,8 +366,8 @@ Namespace Forms
                         ' Every himoku key gets each calc item plus item "00".
                         commonTemporaryConstruction(kvp.Key, "00") = 0
                     Next
-                    ' The advance payment amount sits under himoku "F", item Maebarai.
-                    commonTemporaryConstruction("F", Maebarai) = 0
+                    ' Group F's total sits under himoku "F", item AllFTotalCode.
+                    commonTemporaryConstruction("F", AllFTotalCode) = 0
 
                     For Each kvp As KeyValuePair(Of String, String) In _himokuList.n
                         For Each key As String In _keihiList.Keihi.Keys

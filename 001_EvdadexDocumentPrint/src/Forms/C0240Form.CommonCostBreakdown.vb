@@ -129,7 +129,7 @@ Partial Public Class C0240Form
                                 '計算値
                                 _reportCommonTemporaryConstruction1.Item(zeikomi, "00") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
                                 ' The same rounded amount goes into three cells: ("8","00"),
-                                ' ("8","14") and ("F","54"). None of it goes into F Maebarai,
+                                ' ("8","14") and ("F","54"). None of it goes into ("F", AllFTotalCode),
                                 ' unlike the other compensation codes.
                                 _reportCommonTemporaryConstruction1.Item("8", "14") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
                                 _reportCommonTemporaryConstruction1.Item("F", "54") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
@@ -148,7 +148,7 @@ Partial Public Class C0240Form
 
                                 ''補償費（前・現）
                                 '20年度切り替え時にF：補償費に加算
-                                _reportCommonTemporaryConstruction1.Item("F", Maebarai) += _
+                                _reportCommonTemporaryConstruction1.Item("F", AllFTotalCode) += _
                                     OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
 
                                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change Then '2014/09/04 追加
@@ -156,7 +156,7 @@ Partial Public Class C0240Form
                                     '変更 
                                     _reportCommonTemporaryConstruction2.Item(zeikomi, "00") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                                     ''補償費（前・現）　２０年度切替時にF：補償費に加算
-                                    _reportCommonTemporaryConstruction2.Item("F", Maebarai) += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
+                                    _reportCommonTemporaryConstruction2.Item("F", AllFTotalCode) += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                                 End If
                             End If
                         End If
@@ -284,7 +284,7 @@ Partial Public Class C0240Form
                             _reportCommonTemporaryConstruction1.Item(zeikomi, "00") += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
                             ''補償費（前・現）
                             '20年度切り替え時にF：補償費に加算
-                            _reportCommonTemporaryConstruction1.Item("F", Maebarai) += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
+                            _reportCommonTemporaryConstruction1.Item("F", AllFTotalCode) += OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku"))) '切上
 
                             If FirstOrChangeComboBoxEx.SelectedValue =
                                DocumentPrintDefinition.KoujiKbn.change Then '2014/09/04 追加
@@ -292,7 +292,7 @@ Partial Public Class C0240Form
                                 _reportCommonTemporaryConstruction2.Item(zeikomi, "00") +=
                                     OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                                 ''補償費（前・現）　２０年度切替時にF：補償費に加算
-                                _reportCommonTemporaryConstruction2.Item("F", Maebarai) +=
+                                _reportCommonTemporaryConstruction2.Item("F", AllFTotalCode) +=
                                     OriginalFunctions.Function_TP(workKbn, Parse.ToDouble(row.Item("kingaku2"))) '切上
                             End If
                         End If

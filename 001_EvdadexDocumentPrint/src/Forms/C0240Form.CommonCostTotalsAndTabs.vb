@@ -51,7 +51,7 @@ Partial Public Class C0240Form
                 ' cKey is kept from row to row. Each kousyu 1 row sets the item key that the
                 ' kousyu 6 rows after it are filed under, so the rows must come header first. A
                 ' header whose name matches nothing keeps the previous key. Kousyu 6 rows before
-                ' any header see an empty key and go to the Maebarai totals.
+                ' any header see an empty key and go to the AllFTotalCode totals.
                 For Each dtRow As DataRow In detailTable.Rows
                     Dim kousyu_nbr As String = Parse.ToString(dtRow("kousyu_nbr"), False)
                     ' kousyu_nbr is a string compared with integer cases, so it is matched by
@@ -145,12 +145,12 @@ Partial Public Class C0240Form
 
                 '費目が6の合計金額を保存
                 _dispExpensesCommon1(pareaCnt, "20") = saun
-                ' Keys 20 and Maebarai lie outside the rescaled ranges above. They hold sums whose
+                ' Keys 20 and AllFTotalCode lie outside the rescaled ranges above. They hold sums whose
                 ' unit prices were already scaled, so they are not scaled a second time.
                 _dispExpensesCommon2(pareaCnt, "20") = saub
 
-                _dispExpensesCommon1(pareaCnt, Maebarai) = main
-                _dispExpensesCommon2(pareaCnt, Maebarai) = mainb
+                _dispExpensesCommon1(pareaCnt, AllFTotalCode) = main
+                _dispExpensesCommon2(pareaCnt, AllFTotalCode) = mainb
 
 
             End If
@@ -205,7 +205,7 @@ Partial Public Class C0240Form
             '共通input 工事原価
             Me.JigyoSikyuTextBoxEx.Text = _dispExpensesCommon("00", "29").ToString("#,0")
             '共通input 運搬費
-            Me.OtherSummaryTextBoxEx.Text = _dispExpensesCommon("00", Maebarai).ToString("#,0")
+            Me.OtherSummaryTextBoxEx.Text = _dispExpensesCommon("00", AllFTotalCode).ToString("#,0")
 
             '共通input 処分費
             Me.OtherShobunHiTextBoxEx.Text = _dispExpensesCommon("00", "42").ToString("#,0")
@@ -277,7 +277,7 @@ Partial Public Class C0240Form
             '共通  工事原価
             Me.KoukuDataGridViewEx.Rows(18).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaCnt, "29")
             '共通  運搬費
-            Me.KoukuDataGridViewEx.Rows(19).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaCnt, Maebarai)
+            Me.KoukuDataGridViewEx.Rows(19).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaCnt, AllFTotalCode)
             '共通  処分費
             Me.KoukuDataGridViewEx.Rows(20).Cells(workAreaCnt - 1).Value = dispExpensesCommon(areaCnt, "42")
             '共通  鑑査費（鑑査費(実績）（京都・送アスベスト））
@@ -321,7 +321,7 @@ Partial Public Class C0240Form
             '共通  工事原価
             dispExpensesCommon("00", "29") += Me.KoukuDataGridViewEx.Rows(18).Cells(workAreaCnt - 1).Value
             '共通  運搬費
-            dispExpensesCommon("00", Maebarai) += Me.KoukuDataGridViewEx.Rows(19).Cells(workAreaCnt - 1).Value
+            dispExpensesCommon("00", AllFTotalCode) += Me.KoukuDataGridViewEx.Rows(19).Cells(workAreaCnt - 1).Value
             '共通  処分費
             dispExpensesCommon("00", "42") += Me.KoukuDataGridViewEx.Rows(20).Cells(workAreaCnt - 1).Value
             '共通  鑑査費（鑑査費(実績）（京都・送アスベスト））

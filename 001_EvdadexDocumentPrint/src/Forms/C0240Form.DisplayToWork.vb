@@ -44,7 +44,7 @@ Partial Public Class C0240Form
                 _dispExpensesCommon("00", "27") = 0
                 _dispExpensesCommon("00", "25") = 0
                 _dispExpensesCommon("00", "29") = 0
-                _dispExpensesCommon("00", Maebarai) = 0
+                _dispExpensesCommon("00", AllFTotalCode) = 0
                 _dispExpensesCommon("00", "42") = 0
                 _dispExpensesCommon("00", "44") = 0
                 _dispExpensesCommon("00", "45") = 0
@@ -112,8 +112,8 @@ Partial Public Class C0240Form
                     _dispExpensesCommon(workAreaCode, "27") = CType(.Rows(16).Cells(workDispCnt).Value, Decimal) ' 安全対策費
                     _dispExpensesCommon(workAreaCode, "25") = CType(.Rows(17).Cells(workDispCnt).Value, Decimal) ' 役員報酬
                     _dispExpensesCommon(workAreaCode, "29") = CType(.Rows(18).Cells(workDispCnt).Value, Decimal) ' 従業員給与手当
-                    ' Grid row 19 is stored under Maebarai ("40").
-                    _dispExpensesCommon(workAreaCode, Maebarai) = CType(.Rows(19).Cells(workDispCnt).Value, Decimal) ' 前払金保障
+                    ' Grid row 19 is stored under AllFTotalCode ("40").
+                    _dispExpensesCommon(workAreaCode, AllFTotalCode) = CType(.Rows(19).Cells(workDispCnt).Value, Decimal) ' 前払金保障
                     _dispExpensesCommon(workAreaCode, "42") = CType(.Rows(20).Cells(workDispCnt).Value, Decimal) ' 地代家賃
                     _dispExpensesCommon(workAreaCode, "44") = CType(.Rows(21).Cells(workDispCnt).Value, Decimal) ' 保険料負担
                     _dispExpensesCommon(workAreaCode, "53") = _dispExpensesCommon(workAreaCode, "44") ' 行21はDispKoukuTabが"53"から表示する
@@ -142,7 +142,7 @@ Partial Public Class C0240Form
                     _dispExpensesCommon("00", "27") += _dispExpensesCommon(workAreaCode, "27") ' 安全対策費
                     _dispExpensesCommon("00", "25") += _dispExpensesCommon(workAreaCode, "25") ' 役員報酬
                     _dispExpensesCommon("00", "29") += _dispExpensesCommon(workAreaCode, "29") ' 従業員給与手当
-                    _dispExpensesCommon("00", Maebarai) += _dispExpensesCommon(workAreaCode, Maebarai) ' 前払金保障
+                    _dispExpensesCommon("00", AllFTotalCode) += _dispExpensesCommon(workAreaCode, AllFTotalCode) ' 前払金保障
                     _dispExpensesCommon("00", "42") += _dispExpensesCommon(workAreaCode, "42") ' 地代家賃
                     _dispExpensesCommon("00", "44") += _dispExpensesCommon(workAreaCode, "44") ' 保険料負担
                     _dispExpensesCommon("00", "45") += _dispExpensesCommon(workAreaCode, "45") ' 厚生福利費

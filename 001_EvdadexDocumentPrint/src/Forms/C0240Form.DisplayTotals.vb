@@ -288,7 +288,7 @@ Namespace Forms
                 dispExpensesCommon(workArea, "25") = ReportCommonTemporaryConstruction("E", "25")
                 dispExpensesCommon(workArea, "28") = ReportCommonTemporaryConstruction("E", "28")
                 dispExpensesCommon(workArea, "29") = ReportCommonTemporaryConstruction("E", "29")
-                dispExpensesCommon(workArea, Maebarai) = ReportCommonTemporaryConstruction("F", Maebarai)
+                dispExpensesCommon(workArea, AllFTotalCode) = ReportCommonTemporaryConstruction("F", AllFTotalCode)
                 dispExpensesCommon(workArea, "42") = ReportCommonTemporaryConstruction("F", "42")
                 dispExpensesCommon(workArea, "53") = ReportCommonTemporaryConstruction("F", "53")
                 dispExpensesCommon(workArea, "45") = ReportCommonTemporaryConstruction("F", "45")

@@ -203,7 +203,7 @@ Partial Public Class C0240Form
                 Me._dispExpensesDirect1("00", strSagyoKbn) = 0D
                 Me._dispExpensesDirect2("00", strSagyoKbn) = 0D
             Next
-            ' Common cost keys are 22-35 and 42-55 without 32 and 52, plus "20" and Maebarai. The
+            ' Common cost keys are 22-35 and 42-55 without 32 and 52, plus "20" and AllFTotalCode. The
             ' summing loops below must use the same key set, or "00" keeps stale values.
             For i As Integer = 22 To 35
                 If i = 32 Then Continue For
@@ -217,8 +217,8 @@ Partial Public Class C0240Form
             Next
             Me._dispExpensesCommon1("00", "20") = 0D
             Me._dispExpensesCommon2("00", "20") = 0D
-            Me._dispExpensesCommon1("00", Maebarai) = 0D
-            Me._dispExpensesCommon2("00", Maebarai) = 0D
+            Me._dispExpensesCommon1("00", AllFTotalCode) = 0D
+            Me._dispExpensesCommon2("00", AllFTotalCode) = 0D
 
             ' Totals are reset above and then summed here. If _workAreaCnt is 0 the loop is
             ' skipped and every "00" total stays 0.
@@ -262,8 +262,8 @@ Partial Public Class C0240Form
                 Me._dispExpensesCommon1("00", "20") += Me._dispExpensesCommon1(paddingCnt, "20")
                 Me._dispExpensesCommon2("00", "20") += Me._dispExpensesCommon2(paddingCnt, "20")
 
-                Me._dispExpensesCommon1("00", Maebarai) += Me._dispExpensesCommon1(paddingCnt, Maebarai)
-                Me._dispExpensesCommon2("00", Maebarai) += Me._dispExpensesCommon2(paddingCnt, Maebarai)
+                Me._dispExpensesCommon1("00", AllFTotalCode) += Me._dispExpensesCommon1(paddingCnt, AllFTotalCode)
+                Me._dispExpensesCommon2("00", AllFTotalCode) += Me._dispExpensesCommon2(paddingCnt, AllFTotalCode)
 
             Next
 

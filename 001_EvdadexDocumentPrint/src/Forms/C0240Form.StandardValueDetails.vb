@@ -437,7 +437,7 @@ Partial Public Class C0240Form
                         typeNbrValue = _keihiList.Keihi.Item("09")
                         hiritsuValue = "事業損失"
                     Case 19
-                        hiyouKubun = Maebarai
+                        hiyouKubun = AllFTotalCode
                         typeNbrValue = _himokuList.n(C_STR_F)
                         hiritsuValue = "積上分"
                     Case 20

@@ -153,6 +153,11 @@ Partial Public Class C0240Form
 
     ''' <summary>新規事番号用  前払い/出来高の場合に項目Ⅰの工事価格コード80000</summary>
     Private Const Maebarai As String = "40"
+    ''' <summary>
+    ''' Code "40" of group "F" (HimokuCode.AllF, 運搬費～現場環境改善費): the key of that group's
+    ''' total among the common-cost items, shown on grid row 19.
+    ''' </summary>
+    Private Const AllFTotalCode As String = "40"
     'verup20130315
     ''' <summary>消費税</summary>
     Private Const Shohizei As String = "8"
