@@ -528,7 +528,7 @@ Namespace Entities
         Friend Property KosyuSuName As String = String.Empty
 
         ''' <summary>
-        ''' 適用出力をする場合：True / しない場合 ： False
+        ''' 内訳書の摘要を出力しない場合：True / 出力する場合 ： False
         ''' </summary>
         Friend Property OutputTekiyo As Boolean = False
 
