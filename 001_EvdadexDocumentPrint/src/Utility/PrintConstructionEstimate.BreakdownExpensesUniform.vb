@@ -352,10 +352,10 @@ Namespace Utility
                 SetUchiwakeDetailData(entDetails, data)
 
                 '中項目　消費税相当額(14)
-                SyouhiZeiFORMarume = TC(KoujiKakaku2 * CDec(Trim(Trim(entHeader.ShohiZei.ToString))) / 100, 1)
+                SyouhiZeiFORMarume = TC(KoujiKakaku2 * CDec(Trim(entHeader.ShohiZei.ToString)) / 100, 1)
                 ' ShohiZei is a percentage. Example: 13,000,000 × 10 / 100 = 1,300,000 before TC.
                 ' A non-numeric value makes CDec throw.
-                SyouhiZeiFORMarumeSync = TC(KoujiKakaku22 * CDec(Trim(Trim(entHeader.ShohiZei.ToString))) / 100, 1)
+                SyouhiZeiFORMarumeSync = TC(KoujiKakaku22 * CDec(Trim(entHeader.ShohiZei.ToString)) / 100, 1)
                 startCell = startCell + 1
                 entDetails.Indent = 1
                 entDetails.Nbr = startCell

@@ -258,9 +258,9 @@ Partial Public Class PrintConstructionEstimate
             If _baseParameter.FirstOrChange = 1 Then  '初回の場合
                 ' SK_DETAILS receives only one side: the original for an original-only estimate,
                 ' otherwise the change side.
-                SetSanteiKonkyoData(entTemporaryAddUpExpense1, entDetail, CInt("1"))
+                SetSanteiKonkyoData(entTemporaryAddUpExpense1, entDetail, 1)
             Else
-                SetSanteiKonkyoData(entTemporaryAddUpExpense2, entDetail, CInt("1"))
+                SetSanteiKonkyoData(entTemporaryAddUpExpense2, entDetail, 1)
             End If
 
             'イメージアップ分
@@ -280,7 +280,7 @@ Partial Public Class PrintConstructionEstimate
             ' Image-up amounts are calculated only when ImageUp parses above zero. Otherwise both
             ' image-up Costs keep their initial values. The image-up row is written only if one of
             ' them is positive, yet both still enter the totals below.
-            If Parse.ToInteger(entHeader.ImageUp, False) > Parse.ToInteger("0", False) Then
+            If Parse.ToInteger(entHeader.ImageUp, False) > 0 Then
                 entImageUpCosts1.TargetAmountForMoney = CommonDocumentPrint.CalcImageUpCostsTargetAmount(entImageUpCosts1, allCommonTempory1, allDic1)
                 entImageUpCosts1.TargetAmountForRate = entImageUpCosts1.TargetAmountForMoney
                 ' A missing "D11" key gives Nothing from the Hashtable, and CDec(Nothing) is 0, so
@@ -303,9 +303,9 @@ Partial Public Class PrintConstructionEstimate
                 End If
 
                 If _baseParameter.FirstOrChange = 1 Then  '初回の場合
-                    SetSanteiKonkyoData(entImageUpCosts1, entDetail, CInt("4"))
+                    SetSanteiKonkyoData(entImageUpCosts1, entDetail, 4)
                 Else
-                    SetSanteiKonkyoData(entImageUpCosts2, entDetail, CInt("4"))
+                    SetSanteiKonkyoData(entImageUpCosts2, entDetail, 4)
                 End If
             End If
 
@@ -536,9 +536,9 @@ Partial Public Class PrintConstructionEstimate
 
             '現場管理費データ
             If _baseParameter.FirstOrChange = 1 Then  '初回の場合
-                SetSanteiKonkyoData(entSiteManagement1, entDetail, CInt("2"))
+                SetSanteiKonkyoData(entSiteManagement1, entDetail, 2)
             Else
-                SetSanteiKonkyoData(entSiteManagement2, entDetail, CInt("2"))
+                SetSanteiKonkyoData(entSiteManagement2, entDetail, 2)
             End If
 
             Dim strSiteManagement As String = String.Empty
@@ -704,9 +704,9 @@ Partial Public Class PrintConstructionEstimate
             End If
             '一般管理費等データ
             If _baseParameter.FirstOrChange = 1 Then  '初回の場合
-                SetSanteiKonkyoData(entTemporaryTargetAmount, entDetail, CInt("3"))
+                SetSanteiKonkyoData(entTemporaryTargetAmount, entDetail, 3)
             Else
-                SetSanteiKonkyoData(entGeneralManagementCosts2, entDetail, CInt("3"))
+                SetSanteiKonkyoData(entGeneralManagementCosts2, entDetail, 3)
             End If
 
 
@@ -823,8 +823,8 @@ Partial Public Class PrintConstructionEstimate
             SetUchiwakeDetailData(entUchiwakeDetailWork, data)
 
             '消費税相当額
-            Dim entVat1 As Decimal = OriginalFunctions.TC(IpanSum1 * CDec(Trim(Trim(entHeader.ShohiZei.ToString))) / 100, 1)
-            Dim entVat2 As Decimal = OriginalFunctions.TC(IpanSum2 * CDec(Trim(Trim(entHeader.ShohiZei.ToString))) / 100, 1)
+            Dim entVat1 As Decimal = OriginalFunctions.TC(IpanSum1 * CDec(Trim(entHeader.ShohiZei.ToString)) / 100, 1)
+            Dim entVat2 As Decimal = OriginalFunctions.TC(IpanSum2 * CDec(Trim(entHeader.ShohiZei.ToString)) / 100, 1)
 
             cntGyo = cntGyo + 1
             entUchiwakeDetailWork.Indent = "1"

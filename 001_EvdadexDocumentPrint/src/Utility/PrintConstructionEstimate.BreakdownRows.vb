@@ -47,7 +47,7 @@ Namespace Utility
             Try
                 ' Only KousyuNbr 6 rows carry quantity, unit, unit price and expense fields. Every
                 ' other level prints just its amounts and remarks.
-                If Parse.ToInteger(CType(row("kousyu_nbr").ToString(), String), False) = 6 Then
+                If Parse.ToInteger(row("kousyu_nbr").ToString(), False) = 6 Then
                     ent.Indent = row("kousyu_nbr").ToString
                     ent.Nbr = row("nbr").ToString
                     ent.KousyuNbr = row("kousyu_nbr").ToString()
@@ -393,7 +393,7 @@ Namespace Utility
                 End If
                 ' shinbankou must convert to an integer here. A non-numeric code raises an
                 ' exception that is logged and rethrown.
-                If CType(shinbankou, Integer) > CType("08", Integer) Then
+                If CType(shinbankou, Integer) > 8 Then
 
                     ' Rows with a code above 08 show their amounts in parentheses with thousands
                     ' separators, e.g. 12345 becomes "( 12,345 )". The Sum columns keep the plain
@@ -438,14 +438,14 @@ Namespace Utility
                         Dim ent As New ConstructionDetailEntity
                         For Each row In selectRows
                             ent.CulcTanka1 = CommonDocumentPrint.TrancateNumber(
-                                                                                row.Item("Tanka1".ToString()),
+                                                                                row.Item("Tanka1"),
                                                                                 _baseParameter.TankaHiritsu)
                             ent.CulcKingaku1 = CommonDocumentPrint.TrancateNumber(
                                                                                 ent.CulcTanka1.ToString(),
                                                                                 row.Item("Volume1").ToString())
                             If _baseParameter.FirstOrChange = 2 Then
                                 ent.CulcTanka2 = CommonDocumentPrint.TrancateNumber(
-                                                                                    row.Item("Tanka2".ToString()),
+                                                                                    row.Item("Tanka2"),
                                                                                     _baseParameter.TankaHiritsu)
                                 ent.CulcKingaku2 = CommonDocumentPrint.TrancateNumber(
                                                                                      ent.CulcTanka2.ToString(),
@@ -472,7 +472,7 @@ Namespace Utility
                                     EditSikyuHinKingaku(ent, selectedRow)
                                 End If
                             End If
-                            Console.WriteLine(row.Item("SyubetsuNbr".ToString()) & " " & ent.CulcKingaku1)
+                            Console.WriteLine(row.Item("SyubetsuNbr") & " " & ent.CulcKingaku1)
                         Next
                     End If
                 End If
@@ -516,7 +516,7 @@ Namespace Utility
                                 ' This is a string comparison. Codes above "08" are the ones
                                 ' EditSikyuHinKingaku shows in parentheses, and they add nothing
                                 ' to the run total.
-                                If shinbankou > CType("08", String) Then
+                                If shinbankou > "08" Then
                                     keihiNbr = 0
                                     shinNbr2 = 0
                                 Else
@@ -526,7 +526,7 @@ Namespace Utility
                                     shinNbr2 = CType(Int(data.Rows(i)("SumKingaku2").ToString()), Integer)
                                 End If
                             Else
-                                If shinbankou <= CType("08", String) Then
+                                If shinbankou <= "08" Then
                                     keihiNbr = keihiNbr + Int(data.Rows(i)("SumKingaku1").ToString())
                                     shinNbr2 = shinNbr2 + Int(data.Rows(i)("SumKingaku2").ToString())
                                 End If

@@ -290,7 +290,7 @@ Partial Public Class PrintConstructionEstimate
             CommonDocumentPrint.MakeReportKasetsuExpensesSaveTable()
 
             For Each davinciRow As DataRow In data.Rows
-                If davinciRow("KousyuNbr").ToString = CStr(1) Then
+                If davinciRow("KousyuNbr").ToString = "1" Then
                     meisho = davinciRow("Himoku1").ToString
 
                     For Each key As KeyValuePair(Of String, String) In _himokuList.n

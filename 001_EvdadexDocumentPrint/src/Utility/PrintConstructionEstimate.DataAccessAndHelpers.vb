@@ -577,7 +577,7 @@ Partial Public Class PrintConstructionEstimate
             ' Other values are converted as they are, so 2.5 gives "2.5".
             If inputValue = 0 Or inputValue = 1 Then
                 If identityIdCd = "4" Then
-                    retText = CStr(0)
+                    retText = "0"
                 Else
                     retText = "1.0"
                 End If

@@ -260,7 +260,7 @@ Partial Public Class PrintConstructionEstimate
             ' overhead. Leave both calculations above the overhead step.
             Dim DisposalCostsTime As New DocumentPrintEntity
             '見積書（土木諸雑費一律補正）共仮工事内訳
-            DisposalCostsTime.TargetAmountForMoney = CommonDocumentPrint.CalcDisposalCosts(DisposalCostsTime, workExpeses, CType(workKeihi, Dic3(Of String, String, Decimal)), commontransportation.TargetAmountForMoney)
+            DisposalCostsTime.TargetAmountForMoney = CommonDocumentPrint.CalcDisposalCosts(DisposalCostsTime, workExpeses, workKeihi, commontransportation.TargetAmountForMoney)
 
 
             Console.WriteLine("見積書（諸雑費一律）/共通仮設費")
@@ -404,7 +404,7 @@ Partial Public Class PrintConstructionEstimate
                             ' Every key other than 6, E and F must be numeric, or CInt throws
                             ' InvalidCastException. Only headings below 8 are listed here. Heading
                             ' 8 is read separately as the outsourcing or lump-sum amount.
-                            If CInt(p.Key) < CInt("8") Then
+                            If CInt(p.Key) < 8 Then
                                 '工種の計を出力
                                 For Each q In _keihiList.Keihi.Keys
                                     '工種計に内訳が存在する

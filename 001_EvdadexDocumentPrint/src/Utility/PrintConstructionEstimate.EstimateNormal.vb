@@ -149,7 +149,7 @@ Partial Public Class PrintConstructionEstimate : Implements IDisposable
             entimageup.ImageUpForWaterAndSewage = _initData.ImageUpForWaterAndSewage.ToString()
 
             ' イメージアップが0でない場合
-            If (Parse.ToInteger(entHeader.ImageUp, False) > Parse.ToInteger("0", False)) Then
+            If (Parse.ToInteger(entHeader.ImageUp, False) > 0) Then
                 ' イメージアップの対象額をセットする
                 entimageup.TargetAmountForMoney = CommonDocumentPrint.CalcImageUpCostsTargetAmount(entimageup,
                                                                                       ChangedHimokutable,
@@ -297,7 +297,7 @@ Partial Public Class PrintConstructionEstimate : Implements IDisposable
                         ' any other non-numeric key here throws InvalidCastException. Only numeric
                         ' keys below 8 are listed; key "8" gets its own row after the guarantee
                         ' cost.
-                        If (CInt(rowItem.Key) < CInt("8")) Then
+                        If (CInt(rowItem.Key) < 8) Then
                             For Each StrKoumoku2 As String In _keihiList.Keihi.Keys
                                 ' "00" is the group total row; "01" and "14" are never listed.
                                 If (StrKoumoku2 <> "01" AndAlso StrKoumoku2 <> "14") Then
@@ -693,7 +693,7 @@ Partial Public Class PrintConstructionEstimate : Implements IDisposable
             SetMitumoriDetailData(entMi, data)
 
             '消費税
-            Dim ShohiZei = OriginalFunctions.TC(SeikyuKakaku * CDec(Trim(Trim(entHeader.ShohiZei.ToString))) / 100, 1)
+            Dim ShohiZei = OriginalFunctions.TC(SeikyuKakaku * CDec(Trim(entHeader.ShohiZei.ToString)) / 100, 1)
 
             entMi.Indent = 0
             entMi.Himoku1 = "消費税"

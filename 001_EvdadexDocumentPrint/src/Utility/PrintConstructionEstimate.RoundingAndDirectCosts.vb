@@ -166,7 +166,7 @@ Namespace Utility
                                 ' positive remainder and is never rounded. For example, 12,345 is
                                 ' rounded but -12,345 is not. Machine rental (workKbn 0) uses TC
                                 ' and every other kind uses RO, both with -2.
-                                kingaku1 = wkRow("SumKingaku1".ToString())
+                                kingaku1 = wkRow("SumKingaku1")
 
                                 '丸め処理
                                 If kingaku1 Mod 1000 > 0 Then

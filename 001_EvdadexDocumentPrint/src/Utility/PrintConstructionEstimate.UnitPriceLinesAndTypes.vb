@@ -147,7 +147,7 @@ Namespace Utility
                             Else
                                 strWork2 = " t=" & CDbl(detailRow("kadou_kbn1").ToString) / 10
                             End If
-                            Select Case Integer.Parse(CType(detailRow("kadou_kbn3").ToString, String))
+                            Select Case Integer.Parse(detailRow("kadou_kbn3").ToString)
                                 Case 0
                                     ' Trim drops the leading space of the " t=" text, so the parts
                                     ' are joined by exactly one space.
