@@ -154,7 +154,7 @@ Namespace Utility
 
 
                     If Not row("syubetsu_nbr").Equals(String.Empty) Then
-                        Dim kadou_kbn1 As String
+                        Dim keijyoRitsu As String
                         Select Case Common.Utilities.GetMasterTypeOfCommonCode(row("syubetsu_nbr").ToString(), True)
                             Case "M"
                                 If Convert.ToDecimal(row("kadou_kbn1").ToString()) = 0 Then
@@ -210,13 +210,12 @@ Namespace Utility
                                         tekiyo2 = "夜間時間制約有"
                                 End Select
                         End Select
-                        ' kadou_kbn1 here holds keijyo_ritsu, not the kadou_kbn1 column.
-                        kadou_kbn1 = row("keijyo_ritsu").ToString()
+                        keijyoRitsu = row("keijyo_ritsu").ToString()
                         tekiyo3 = row("syubetsu_nbr").ToString()
-                        If Convert.ToDouble(kadou_kbn1) <> 1 Then
+                        If Convert.ToDouble(keijyoRitsu) <> 1 Then
                             ' A ratio other than 1 is appended after the type, e.g. 0.5 gives
                             ' "×0.500 " followed by bikou1.
-                            tekiyo3 = Trim(tekiyo3) + "×" & Convert.ToDouble(kadou_kbn1).ToString("#0.000 ") + row("bikou1").ToString()
+                            tekiyo3 = Trim(tekiyo3) + "×" & Convert.ToDouble(keijyoRitsu).ToString("#0.000 ") + row("bikou1").ToString()
                         Else
                             tekiyo3 = Trim(tekiyo3) + " " & row("bikou1").ToString()
                         End If
@@ -476,12 +475,12 @@ Namespace Utility
                         Next
                     End If
                 End If
-                Dim before As Integer
+                Dim rowNbr As Integer
                 Dim kabu As Integer
                 Dim befoKousyu As Integer
                 Dim kousyu As Integer
 
-                before = 0
+                rowNbr = 0
                 kabu = data.Rows.Count
                 befoKousyu = 0
                 kousyu = 0
@@ -489,14 +488,14 @@ Namespace Utility
                 Dim sumKingaku2 As Object = Nothing
 
                 Dim shinbankou As String = String.Empty
-                Dim keihiNbr As Integer = 0
-                Dim shinNbr2 As Integer = 0
+                Dim keihiTotal1 As Integer = 0
+                Dim keihiTotal2 As Integer = 0
 
                 'Detail
                 'フッターの計算時一番後ろから設定
                 For i As Integer = data.Rows.Count - 1 To 0 Step -1
                     kousyu = data.Rows(i)("KousyuNbr").ToString()
-                    before = Integer.Parse(data.Rows(i)("Nbr").ToString())
+                    rowNbr = Integer.Parse(data.Rows(i)("Nbr").ToString())
                     Select Case kousyu
                         Case 6
                             shinbankou = CommonDocumentPrint.JudgeExpensesCode(data.Rows(i)("KeihiKbn").ToString())
@@ -504,8 +503,8 @@ Namespace Utility
                             If String.IsNullOrEmpty(shinbankou) = True Then
                                 Console.WriteLine("経費区分変換エラー :" + data.Rows(i)("KeihiKbn").ToString())
                                 If befoKousyu <> 6 Then
-                                    keihiNbr = 0
-                                    shinNbr2 = 0
+                                    keihiTotal1 = 0
+                                    keihiTotal2 = 0
                                 End If
                                 Exit Select
                             End If
@@ -517,18 +516,18 @@ Namespace Utility
                                 ' EditSikyuHinKingaku shows in parentheses, and they add nothing
                                 ' to the run total.
                                 If shinbankou > "08" Then
-                                    keihiNbr = 0
-                                    shinNbr2 = 0
+                                    keihiTotal1 = 0
+                                    keihiTotal2 = 0
                                 Else
                                     ' Int drops any fraction before the amount enters the running
                                     ' total.
-                                    keihiNbr = CType(Int(data.Rows(i)("SumKingaku1").ToString()), Integer)
-                                    shinNbr2 = CType(Int(data.Rows(i)("SumKingaku2").ToString()), Integer)
+                                    keihiTotal1 = CType(Int(data.Rows(i)("SumKingaku1").ToString()), Integer)
+                                    keihiTotal2 = CType(Int(data.Rows(i)("SumKingaku2").ToString()), Integer)
                                 End If
                             Else
                                 If shinbankou <= "08" Then
-                                    keihiNbr = keihiNbr + Int(data.Rows(i)("SumKingaku1").ToString())
-                                    shinNbr2 = shinNbr2 + Int(data.Rows(i)("SumKingaku2").ToString())
+                                    keihiTotal1 = keihiTotal1 + Int(data.Rows(i)("SumKingaku1").ToString())
+                                    keihiTotal2 = keihiTotal2 + Int(data.Rows(i)("SumKingaku2").ToString())
                                 End If
                             End If
                         ' KousyuNbr 9 rows keep their amounts, but they still become befoKousyu
@@ -538,16 +537,16 @@ Namespace Utility
                             ' The row directly above a run of KousyuNbr 6 rows takes the run's
                             ' expense total instead of a Compute sum.
                             If befoKousyu = 6 Then
-                                data.Rows(i)("Kingaku1") = keihiNbr
-                                data.Rows(i)("SumKingaku1") = keihiNbr
+                                data.Rows(i)("Kingaku1") = keihiTotal1
+                                data.Rows(i)("SumKingaku1") = keihiTotal1
                                 If _baseParameter.FirstOrChange = 2 Then
-                                    data.Rows(i)("Kingaku2") = shinNbr2
-                                    data.Rows(i)("SumKingaku2") = shinNbr2
+                                    data.Rows(i)("Kingaku2") = keihiTotal2
+                                    data.Rows(i)("SumKingaku2") = keihiTotal2
                                 End If
                             Else
                                 ' Finds the next row of the same KousyuNbr below this one. Its Nbr
                                 ' is the upper bound of this row's children.
-                                Dim rowSelect As DataRow() = data.Select("KousyuNbr=" & kousyu & " AND " & before & " < Nbr", "Nbr")
+                                Dim rowSelect As DataRow() = data.Select("KousyuNbr=" & kousyu & " AND " & rowNbr & " < Nbr", "Nbr")
                                 If rowSelect.Count > 0 Then
                                     kabu = CType(rowSelect(0)("Nbr").ToString(), Integer)
                                 Else
@@ -559,7 +558,7 @@ Namespace Utility
                                 ' siblings. For example, a KousyuNbr 2 row with Nbr 10 whose next
                                 ' KousyuNbr 2 sibling has Nbr 15 sums the KousyuNbr 3 rows with
                                 ' Nbr 11 to 14.
-                                Dim fomula As String = "KousyuNbr = " & (kousyu + 1) & " and " & before & " < Nbr and Nbr < " & kabu
+                                Dim fomula As String = "KousyuNbr = " & (kousyu + 1) & " and " & rowNbr & " < Nbr and Nbr < " & kabu
                                 ' Compute returns DBNull when no row matches, and the row then
                                 ' keeps its own amounts.
                                 sumKingaku1 = data.Compute("Sum(SumKingaku1)", fomula)

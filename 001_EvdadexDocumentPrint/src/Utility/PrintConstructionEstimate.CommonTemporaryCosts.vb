@@ -40,28 +40,28 @@ Partial Public Class PrintConstructionEstimate
                 keihi = GetBreakdownDetailData(docOpe)
             End Using
 
-            ' tmpStr chooses which kousyu number is summed as a plain expense. It becomes 3 only
-            ' for reconstruction work when HasuAdjustment is on and the ratio is exactly 1.
-            ' Otherwise it stays 1.
-            Dim tmpStr As Integer = 1
+            ' expenseKousyuNbr chooses which kousyu number is summed as a plain expense. It
+            ' becomes 3 only for reconstruction work when HasuAdjustment is on and the ratio is
+            ' exactly 1. Otherwise it stays 1.
+            Dim expenseKousyuNbr As Integer = 1
 
-            ' tani is passed to Function_TP with every amount. Under the HasuAdjustment condition
-            ' it is replaced with "13" for reconstruction work or "12" for adding work.
-            Dim tani As String = CommonDocumentPrint.ChangeStrings(_baseParameter.WorkKubun, 2)
+            ' roundingCode is passed to Function_TP with every amount. Under the HasuAdjustment
+            ' condition it is replaced with "13" for reconstruction work or "12" for adding work.
+            Dim roundingCode As String = CommonDocumentPrint.ChangeStrings(_baseParameter.WorkKubun, 2)
             If _baseParameter.HasuAdjustment AndAlso _baseParameter.TankaHiritsu = 1 Then
                 If _initData.WorkKubun = EstimateDivisions.ReconstructionWork.ToString("D") Then
-                    tani = "13"
-                    tmpStr = 3
+                    roundingCode = "13"
+                    expenseKousyuNbr = 3
                 ElseIf _initData.WorkKubun = EstimateDivisions.AddingWork.ToString("D") Then
-                    tani = "12"
-                    tmpStr = 1
+                    roundingCode = "12"
+                    expenseKousyuNbr = 1
                 End If
             End If
 
-            ' himoku is declared outside the loop and is never reset per row. Kousyu 6 and tmpStr
-            ' rows therefore use the category of the last kousyu 1 row before them, so the row
-            ' order of GetDetailData matters. A kousyu 1 name with no match in _himokuList also
-            ' keeps the previous row's category.
+            ' himoku is declared outside the loop and is never reset per row. Kousyu 6 and
+            ' expenseKousyuNbr rows therefore use the category of the last kousyu 1 row before
+            ' them, so the row order of GetDetailData matters. A kousyu 1 name with no match in
+            ' _himokuList also keeps the previous row's category.
             For Each row As DataRow In GetDetailData().Rows
                 Select Case Parse.ToString(row("kousyu_nbr"))
                     Case 1
@@ -85,28 +85,28 @@ Partial Public Class PrintConstructionEstimate
                             himoku = "8"
                         End If
 
-                        If tmpStr = 1 Then
+                        If expenseKousyuNbr = 1 Then
                             'pettanが工事原価(8)と事業損失防止施設費、事業損失施設防止費の時に単価比率を乗じない
                             If himoku = "6" Then
                                 If kbn = 1 Then
-                                    _reportCommonTemporaryConstruction1("6", "00") = _reportCommonTemporaryConstruction1("6", "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku")))
+                                    _reportCommonTemporaryConstruction1("6", "00") = _reportCommonTemporaryConstruction1("6", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
                                     _reportCommonTemporaryConstruction1("E", "20") = _reportCommonTemporaryConstruction1("E", "20") + _reportCommonTemporaryConstruction1(himoku, "00")
                                 Else
-                                    _reportCommonTemporaryConstruction2("6", "00") = _reportCommonTemporaryConstruction2("6", "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku2")))
+                                    _reportCommonTemporaryConstruction2("6", "00") = _reportCommonTemporaryConstruction2("6", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
                                     _reportCommonTemporaryConstruction2("E", "20") = _reportCommonTemporaryConstruction2("E", "20") + _reportCommonTemporaryConstruction2(himoku, "00")
                                 End If
                             ElseIf himoku = "8" Then
                                 If kbn = 1 Then
-                                    _reportCommonTemporaryConstruction1("8", "00") = _reportCommonTemporaryConstruction1("8", "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku")))
+                                    _reportCommonTemporaryConstruction1("8", "00") = _reportCommonTemporaryConstruction1("8", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
                                 Else
-                                    _reportCommonTemporaryConstruction2("8", "00") = _reportCommonTemporaryConstruction2("8", "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku2")))
+                                    _reportCommonTemporaryConstruction2("8", "00") = _reportCommonTemporaryConstruction2("8", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
                                 End If
                             Else
                                 If kbn = 1 Then
-                                    _reportCommonTemporaryConstruction1(himoku, "00") = _reportCommonTemporaryConstruction1(himoku, "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku")))
+                                    _reportCommonTemporaryConstruction1(himoku, "00") = _reportCommonTemporaryConstruction1(himoku, "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
                                     _reportCommonTemporaryConstruction1("F", "40") = _reportCommonTemporaryConstruction1("F", "40") + _reportCommonTemporaryConstruction1(himoku, "00")
                                 Else
-                                    _reportCommonTemporaryConstruction2(himoku, "00") = _reportCommonTemporaryConstruction2(himoku, "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku2")))
+                                    _reportCommonTemporaryConstruction2(himoku, "00") = _reportCommonTemporaryConstruction2(himoku, "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
                                     _reportCommonTemporaryConstruction2("F", "40") = _reportCommonTemporaryConstruction2("F", "40") + _reportCommonTemporaryConstruction2(himoku, "00")
                                 End If
                             End If
@@ -116,7 +116,7 @@ Partial Public Class PrintConstructionEstimate
                     Case 6
                         '測量試験費
                         Dim syubetsuNbr = Parse.ToString(row("syubetsu_nbr"))
-                        Dim kingaku1 = Parse.ToString(row("keihi_kbn"))
+                        Dim keihiKbn = Parse.ToString(row("keihi_kbn"))
                         Dim suryo1 = Parse.ToDouble(row("suryo1"))
                         Dim suryo2 = Parse.ToDouble(row("suryo2"))
                         Dim kingaku = Parse.ToDouble(row("kingaku"))
@@ -126,18 +126,18 @@ Partial Public Class PrintConstructionEstimate
                         ' syubetsu_nbr starts with U or T, and all other such rows are ignored. An
                         ' empty syubetsu_nbr throws in Substring, and the Catch logs and rethrows
                         ' it.
-                        If Substring(kingaku1, 0, 1) <> "1" Then
+                        If Substring(keihiKbn, 0, 1) <> "1" Then
                             If himoku = "6" Then
                                 If kbn = 1 Then
-                                    CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, kingaku1, kingaku, himoku)    '事業損失
+                                    CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihiKbn, kingaku, himoku)    '事業損失
                                 Else
-                                    CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, kingaku1, kingaku2, himoku)    '事業損失
+                                    CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihiKbn, kingaku2, himoku)    '事業損失
                                 End If
                             Else
                                 If kbn = 1 Then
-                                    CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, kingaku1, kingaku, himoku)
+                                    CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction1, keihiKbn, kingaku, himoku)
                                 Else
-                                    CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, kingaku1, kingaku2, himoku)
+                                    CommonDocumentPrint.CalcReportKasetsuExpensesCosts(_reportCommonTemporaryConstruction2, keihiKbn, kingaku2, himoku)
                                 End If
                             End If
                         ElseIf MatchingValues(syubetsuNbr.Substring(0, 1), "U", "T") Then
@@ -163,33 +163,34 @@ Partial Public Class PrintConstructionEstimate
                                 CommonDocumentPrint.SumConstructionBreakdownCommon(kbn, _reportCommonTemporaryConstruction2, setubiSyubetsu, taiwaKumiawase, volume1, volume2, title, keihi, himoku)
                             End If
                         End If
-                    ' Select Case takes the first matching branch. When tmpStr is 1, kousyu 1 rows
-                    ' stop at Case 1 and never reach this branch. When tmpStr is 3, Case 1 adds
-                    ' nothing and kousyu 3 rows are summed here instead.
-                    Case tmpStr
+                    ' Select Case takes the first matching branch. When expenseKousyuNbr is 1,
+                    ' kousyu 1 rows stop at Case 1 and never reach this branch. When
+                    ' expenseKousyuNbr is 3, Case 1 adds nothing and kousyu 3 rows are summed here
+                    ' instead.
+                    Case expenseKousyuNbr
                         'pettanが工事原価(8)と事業損失防止施設費、事業損失施設防止費の時に単価比率を乗じない
                         If himoku = "6" Then
                             If kbn = 1 Then
-                                _reportCommonTemporaryConstruction1("6", "00") = _reportCommonTemporaryConstruction1("6", "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku")))
+                                _reportCommonTemporaryConstruction1("6", "00") = _reportCommonTemporaryConstruction1("6", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
 
                                 _reportCommonTemporaryConstruction1("E", "20") = _reportCommonTemporaryConstruction1("E", "20") + _reportCommonTemporaryConstruction1(himoku, "00")
                             Else
-                                _reportCommonTemporaryConstruction2("6", "00") = _reportCommonTemporaryConstruction2("6", "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku2")))
+                                _reportCommonTemporaryConstruction2("6", "00") = _reportCommonTemporaryConstruction2("6", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
                                 _reportCommonTemporaryConstruction2("E", "20") = _reportCommonTemporaryConstruction2("E", "20") + _reportCommonTemporaryConstruction2(himoku, "00")
                             End If
                         ElseIf himoku = "8" Then
                             If kbn = 1 Then
-                                _reportCommonTemporaryConstruction1("8", "00") = _reportCommonTemporaryConstruction1("8", "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku")))
+                                _reportCommonTemporaryConstruction1("8", "00") = _reportCommonTemporaryConstruction1("8", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
                             Else
-                                _reportCommonTemporaryConstruction2("8", "00") = _reportCommonTemporaryConstruction2("8", "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku2")))
+                                _reportCommonTemporaryConstruction2("8", "00") = _reportCommonTemporaryConstruction2("8", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
                             End If
                         Else
                             If kbn = 1 Then
-                                _reportCommonTemporaryConstruction1(himoku, "00") = _reportCommonTemporaryConstruction1(himoku, "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku")))
+                                _reportCommonTemporaryConstruction1(himoku, "00") = _reportCommonTemporaryConstruction1(himoku, "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
                                 '小計を集計
                                 _reportCommonTemporaryConstruction1("F", "40") = _reportCommonTemporaryConstruction1("F", "40") + _reportCommonTemporaryConstruction1(himoku, "00")
                             Else
-                                _reportCommonTemporaryConstruction2(himoku, "00") = _reportCommonTemporaryConstruction2(himoku, "00") + Operation.OriginalFunctions.Function_TP(tani, Parse.ToDouble(row("kingaku2")))
+                                _reportCommonTemporaryConstruction2(himoku, "00") = _reportCommonTemporaryConstruction2(himoku, "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
                                 '小計を集計
                                 _reportCommonTemporaryConstruction2("F", "40") = _reportCommonTemporaryConstruction2("F", "40") + _reportCommonTemporaryConstruction2(himoku, "00")
                             End If
@@ -289,9 +290,9 @@ Partial Public Class PrintConstructionEstimate
 
             CommonDocumentPrint.MakeReportKasetsuExpensesSaveTable()
 
-            For Each davinciRow As DataRow In data.Rows
-                If davinciRow("KousyuNbr").ToString = "1" Then
-                    meisho = davinciRow("Himoku1").ToString
+            For Each detailRow As DataRow In data.Rows
+                If detailRow("KousyuNbr").ToString = "1" Then
+                    meisho = detailRow("Himoku1").ToString
 
                     For Each key As KeyValuePair(Of String, String) In _himokuList.n
                         ' The outsourcing fee name maps to key 8 even when the list holds a
@@ -310,24 +311,24 @@ Partial Public Class PrintConstructionEstimate
                     ' completely.
                     If kbn = 1 Then
                         If himoku = "6" Then
-                            constructionCost += Parse.ToDecimal(davinciRow("Kingaku1"))
+                            constructionCost += Parse.ToDecimal(detailRow("Kingaku1"))
                             Continue For
                         ElseIf himoku = "8" Then
                             Continue For
                         End If
                         ' This line assigns rather than adds. If a category appears twice, its 00
                         ' cell holds the last amount, while F/40 counts both.
-                        reportCommonTemporaryConstruction(himoku, "00") = Parse.ToDecimal(davinciRow("Kingaku1"))
-                        cost += Parse.ToDecimal(davinciRow("Kingaku1"))
+                        reportCommonTemporaryConstruction(himoku, "00") = Parse.ToDecimal(detailRow("Kingaku1"))
+                        cost += Parse.ToDecimal(detailRow("Kingaku1"))
                     Else
                         If himoku = "6" Then
-                            constructionCost += Parse.ToDecimal(davinciRow("Kingaku2"))
+                            constructionCost += Parse.ToDecimal(detailRow("Kingaku2"))
                             Continue For
                         ElseIf himoku = "8" Then
                             Continue For
                         End If
-                        reportCommonTemporaryConstruction(himoku, "00") = Parse.ToDecimal(davinciRow("Kingaku2"))
-                        cost += Parse.ToDecimal(davinciRow("Kingaku2"))
+                        reportCommonTemporaryConstruction(himoku, "00") = Parse.ToDecimal(detailRow("Kingaku2"))
+                        cost += Parse.ToDecimal(detailRow("Kingaku2"))
                     End If
                 End If
             Next

@@ -233,47 +233,47 @@ Partial Public Class PrintConstructionEstimate
 
         Try
 
-            Dim reportName As String = String.Empty 'ファイル名
+            Dim templateName As String = String.Empty 'ファイル名
             ' The file name starts with the construction number and today's short date with "/"
             ' removed. Its form therefore depends on the current culture's date format.
-            Dim fileDateTime As String = _baseParameter.ConstructionNumber + "_" + Replace(CStr(Today), "/", "")
+            Dim outputName As String = _baseParameter.ConstructionNumber + "_" + Replace(CStr(Today), "/", "")
             Dim dtReportPath As DataTable = GetReportPath()
             ' When no report path rows come back, inputfile and outputfile keep the values the
             ' caller passed in.
             If dtReportPath IsNot Nothing AndAlso dtReportPath.Rows.Count > 0 Then
                 Select Case kbn
                     Case 1
-                        fileDateTime &= "工事見積書"
-                        reportName = "E0001_ReportTemplate.xlsx"
+                        outputName &= "工事見積書"
+                        templateName = "E0001_ReportTemplate.xlsx"
 
                     Case 2
                         ' OutputTekiyo = True selects the templates and file titles without the
                         ' summary column.
                         If _baseParameter.OutputTekiyo = True Then
-                            fileDateTime &= "工事内訳書(摘要なし)"
-                            reportName = "D0012_ReportTemplate.xlsx"
+                            outputName &= "工事内訳書(摘要なし)"
+                            templateName = "D0012_ReportTemplate.xlsx"
                         Else
-                            fileDateTime &= "工事内訳書"
-                            reportName = "D0010_ReportTemplate.xlsx"
+                            outputName &= "工事内訳書"
+                            templateName = "D0010_ReportTemplate.xlsx"
                         End If
 
                     Case 3
                         If _baseParameter.OutputTekiyo = True Then
-                            fileDateTime &= "工事内訳書(共通仮設費_摘要なし)"
-                            reportName = "D0013_ReportTemplate.xlsx"
+                            outputName &= "工事内訳書(共通仮設費_摘要なし)"
+                            templateName = "D0013_ReportTemplate.xlsx"
                         Else
-                            fileDateTime &= "工事内訳書（共通仮設費）"
-                            reportName = "D0011_ReportTemplate.xlsx"
+                            outputName &= "工事内訳書（共通仮設費）"
+                            templateName = "D0011_ReportTemplate.xlsx"
                         End If
                     Case 4
-                        fileDateTime &= "経費算定根拠"
-                        reportName = "E0011_ReportTemplate.xlsx"
+                        outputName &= "経費算定根拠"
+                        templateName = "E0011_ReportTemplate.xlsx"
                     ' Any other kbn leaves the template name empty and adds no title to the file
                     ' name.
                     Case Else
                 End Select
-                inputfile = MakeReportTemplatePath(reportName)
-                outputfile = MakeOutputReportDirectory(_baseParameter.ConstructionNumber, fileDateTime)
+                inputfile = MakeReportTemplatePath(templateName)
+                outputfile = MakeOutputReportDirectory(_baseParameter.ConstructionNumber, outputName)
 
             End If
 

@@ -146,7 +146,7 @@ Namespace Utility
                     _baseParameter.HasuAdjustmentLevel = kousyu_level
                     If _baseParameter.WorkKubun = 3 Then _baseParameter.KosyuSu = kousyu_level
 
-                    Dim suryo As Decimal = 0  '丸め後の値（Loop制御条件）
+                    Dim roundedTotal As Decimal = 0  '丸め後の値（Loop制御条件）
 
                     '１レベル以降
                     If Not dRows Is Nothing AndAlso dRows.Count > 0 Then
@@ -154,11 +154,11 @@ Namespace Utility
                         Dim calcEntity As New ConstructionDetailEntity
                         Dim kingaku1 As Decimal = 0
 
-                        ' suryo is the sum of the rounded amounts at the chosen level, and the
+                        ' roundedTotal is the sum of the rounded amounts at the chosen level, and the
                         ' pass repeats while that sum is zero. A zero sum lowers kousyu_su and
                         ' selects that level's rows until it reaches 0 (ChangeTableOfCommon = 1)
                         ' or 1, and then the loop ends.
-                        While suryo = 0
+                        While roundedTotal = 0
 
                             For Each wkRow As DataRow In dRows
                                 ' Amounts already a multiple of 1000 keep their value. Decimal Mod
@@ -181,7 +181,7 @@ Namespace Utility
                                 calcEntity.CulcKingaku1 = Convert.ToInt32(kingaku1)
                                 calcEntity.KeihiKbn = wkRow.Item("KeihiKbn").ToString()
                                 '丸め合計金額加算
-                                suryo = suryo + kingaku1
+                                roundedTotal = roundedTotal + kingaku1
 
                                 'reportDataへセット
                                 Dim targetrow = reportData.Tables(DetailsTable).Rows.Find(wkRow("Nbr").ToString)
@@ -197,7 +197,7 @@ Namespace Utility
 
                             Next
 
-                            If suryo = 0 Then
+                            If roundedTotal = 0 Then
                                 If _baseParameter.ChangeTableOfCommon = 1 Then
                                     If kousyu_su = 0 Then
                                         Exit While
@@ -216,7 +216,7 @@ Namespace Utility
                         End While
 
                         '丸め合計金額が０円？
-                        If suryo = 0 Then
+                        If roundedTotal = 0 Then
                             ' A zero rounded total stops here; the rounded amounts written above
                             ' stay, and parent rows are not recalculated.
                             Exit Sub
@@ -224,7 +224,7 @@ Namespace Utility
 
                     End If
 
-                    Console.WriteLine(" 指定した工種の丸め合計金額　= " & suryo)
+                    Console.WriteLine(" 指定した工種の丸め合計金額　= " & roundedTotal)
 
                     Dim Nbr As Integer = 0  '連番
                     Dim EndNbr As Integer = reportData.Tables(DetailsTable).Rows.Count  '連番（終点）
