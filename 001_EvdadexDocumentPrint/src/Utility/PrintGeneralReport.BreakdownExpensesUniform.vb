@@ -70,7 +70,7 @@ Namespace Utility
                     For Each item_M In _himokuList.n
                         If item_M.Value = row("Himoku1").ToString Then
                             If item_M.Key.Substring(0, 1) = "0" Then
-                                If CInt(item_M.Key) < CInt("8") Then
+                                If CInt(item_M.Key) < 8 Then
                                     kyotuKasetuhi_cnt = kyotuKasetuhi_cnt + 1
                                 End If
                             End If
@@ -86,13 +86,13 @@ Namespace Utility
                 If kyotuKasetuhi_cnt > 0 Then
                     maxNbr += 1
 
-                    entDetail.Indent = CStr(1)
+                    entDetail.Indent = "1"
                     entDetail.Nbr = maxNbr
                     entDetail.KousyuNbr = 9
                     entDetail.Himoku1 = "共通仮設費"
                     entDetail.Himoku2 = ""
                     entDetail.Himoku3 = ""
-                    entDetail.Volume1 = CStr(1)
+                    entDetail.Volume1 = "1"
                     entDetail.Tani = "式"
                     entDetail.Tanka1 = ""
                     entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", kyotuKasetuhi1)
@@ -115,13 +115,13 @@ Namespace Utility
 
                     maxNbr += 1
 
-                    entDetail.Indent = CStr(1)
+                    entDetail.Indent = "1"
                     entDetail.Nbr = maxNbr
                     entDetail.KousyuNbr = 9
                     entDetail.Himoku1 = "純工事費"
                     entDetail.Himoku2 = ""
                     entDetail.Himoku3 = ""
-                    entDetail.Volume1 = CStr(1)
+                    entDetail.Volume1 = "1"
                     entDetail.Tani = "式"
                     entDetail.Tanka1 = ""
                     entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", junkouzi1)
@@ -167,13 +167,13 @@ Namespace Utility
                 Syokeihikeisan(entHeader, junkouzi2, taisyogaku2, Keiyakuhosyo2, syohikei2, syokeihikei_D)
 
                 maxNbr += 1
-                entDetail.Indent = CStr(1)
+                entDetail.Indent = "1"
                 entDetail.Nbr = maxNbr
                 entDetail.KousyuNbr = 9
                 entDetail.Himoku1 = "諸経費"
                 entDetail.Himoku2 = ""
                 entDetail.Himoku3 = ""
-                entDetail.Volume1 = CStr(1)
+                entDetail.Volume1 = "1"
                 entDetail.Tani = "式"
                 entDetail.Tanka1 = ""
                 entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", syokeihi1)
@@ -189,13 +189,13 @@ Namespace Utility
 
                 '項目ずらし
                 maxNbr += 1
-                entDetail.Indent = CStr(1)
+                entDetail.Indent = "1"
                 entDetail.Nbr = maxNbr
                 entDetail.KousyuNbr = 9
                 entDetail.Himoku1 = "契約保証費"
                 entDetail.Himoku2 = ""
                 entDetail.Himoku3 = ""
-                entDetail.Volume1 = CStr(1)
+                entDetail.Volume1 = "1"
                 entDetail.Tani = "式"
                 entDetail.Tanka1 = ""
                 entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", Keiyakuhosyo1)
@@ -215,7 +215,7 @@ Namespace Utility
                 If _commonTemporaryConstruction1("8", "00") <> 0 _
          OrElse _commonTemporaryConstruction2("8", "00") <> 0 Then
                     maxNbr += 1
-                    entDetail.Indent = CStr(1)
+                    entDetail.Indent = "1"
                     entDetail.Nbr = maxNbr
                     entDetail.KousyuNbr = 9
                     ' The label depends on the first character of OrderOrgan: "0" gives 業務委託料, and
@@ -227,7 +227,7 @@ Namespace Utility
                     End If
                     entDetail.Himoku2 = ""
                     entDetail.Himoku3 = ""
-                    entDetail.Volume1 = CStr(1)
+                    entDetail.Volume1 = "1"
                     entDetail.Tani = "式"
                     entDetail.Tanka1 = ""
                     entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", _commonTemporaryConstruction1("8", "00"))
@@ -243,13 +243,13 @@ Namespace Utility
 
                 End If
                 maxNbr += 1
-                entDetail.Indent = CStr(1)
+                entDetail.Indent = "1"
                 entDetail.Nbr = maxNbr
                 entDetail.KousyuNbr = 9
                 entDetail.Himoku1 = "工事価格"
                 entDetail.Himoku2 = ""
                 entDetail.Himoku3 = ""
-                entDetail.Volume1 = CStr(1)
+                entDetail.Volume1 = "1"
                 entDetail.Tani = "式"
                 entDetail.Tanka1 = ""
                 entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", junkouzi1 + 0 + Keiyakuhosyo1 + _commonTemporaryConstruction1("8", "00"))
@@ -270,13 +270,13 @@ Namespace Utility
                 Dim syohizei2 As Decimal = TC(((junkouzi2 + 0 + Keiyakuhosyo2) * CDec(Trim(Trim(entHeader.ShohiZei.ToString)))) / 100, 1)
 
                 maxNbr += 1
-                entDetail.Indent = CStr(1)
+                entDetail.Indent = "1"
                 entDetail.Nbr = maxNbr
                 entDetail.KousyuNbr = 9
                 entDetail.Himoku1 = "消費税相当額"
                 entDetail.Himoku2 = ""
                 entDetail.Himoku3 = ""
-                entDetail.Volume1 = CStr(1)
+                entDetail.Volume1 = "1"
                 entDetail.Tani = "式"
                 entDetail.Tanka1 = ""
                 entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", syohizei1)
@@ -296,14 +296,14 @@ Namespace Utility
                 Dim tyousei2 As Decimal = junkouzi2 + 0 + Keiyakuhosyo2 + syohizei2
 
                 maxNbr += 1
-                entDetail.Indent = CStr(1)
+                entDetail.Indent = "1"
                 entDetail.Nbr = maxNbr
                 entDetail.KousyuNbr = 9
                 entDetail.Himoku1 = "工事費計"
 
                 entDetail.Himoku2 = ""
                 entDetail.Himoku3 = ""
-                entDetail.Volume1 = CStr(1)
+                entDetail.Volume1 = "1"
                 entDetail.Tani = "式"
                 entDetail.Tanka1 = ""
                 entDetail.Kingaku1 = CommonDocumentPrint.USNG(12, 0, 15, ",", tyousei1)

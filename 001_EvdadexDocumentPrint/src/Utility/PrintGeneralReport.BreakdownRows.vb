@@ -47,7 +47,7 @@ Partial Public Class PrintGeneralReport
             ' row whose name matches nothing keeps the previous column.
             For Each row As DataRow In data.Rows
                 Dim kousyuNo As String = row("KousyuNbr").ToString()
-                If kousyuNo = CStr(1) Then
+                If kousyuNo = "1" Then
                     '科目設定
                     Dim kasetuItem = row("Himoku1").ToString()
                     For Each hm In _himokuList.n
@@ -65,7 +65,7 @@ Partial Public Class PrintGeneralReport
                         targetKasetuColumn = "8"
                     End If
                 Else
-                    If kousyuNo = CStr(6) Then
+                    If kousyuNo = "6" Then
                         If targetKasetuColumn = "6" Then
                             'その他仮設
                             CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(reportCommonTemporaryConstruction, row("KeihiKbn").ToString(), row(targetNo).ToString(), targetKasetuColumn)
@@ -444,7 +444,7 @@ Partial Public Class PrintGeneralReport
 
             ' Codes above 08 are shown in brackets with thousands separators, so 1234567 becomes
             ' "( 1,234,567 )". CInt rounds halves to even, so 1234.5 shows as 1,234.
-            If CInt(keihiKbn) > CInt("08") Then
+            If CInt(keihiKbn) > 8 Then
                 '1．設計計算書の内訳明細単価(黄色)を比率単価に置き換える。
                 '2．比率金額=比率単価ｘ数量
                 '3．設計計算書の内訳明細金額(黄色)を比率金額に置き換える。
@@ -484,10 +484,10 @@ Partial Public Class PrintGeneralReport
                     ' The unit price is scaled by the header's TankaHiritsu, and the amount is
                     ' recomputed from that price and the quantity. The second estimate is
                     ' recalculated the same way, but only when it is a changed one.
-                    entCulc.CulcTanka1 = CommonDocumentPrint.TrancateNumber(rowselect("Tanka1".ToString), _entHeader.TankaHiritsu)
+                    entCulc.CulcTanka1 = CommonDocumentPrint.TrancateNumber(rowselect("Tanka1"), _entHeader.TankaHiritsu)
                     entCulc.CulcKingaku1 = CommonDocumentPrint.TrancateNumber(entCulc.CulcTanka1.ToString, rowselect("Volume1").ToString)
                     If _entHeader.FirstOrChange = 2 Then
-                        entCulc.CulcTanka2 = CommonDocumentPrint.TrancateNumber(rowselect("Tanka2".ToString), _entHeader.TankaHiritsu)
+                        entCulc.CulcTanka2 = CommonDocumentPrint.TrancateNumber(rowselect("Tanka2"), _entHeader.TankaHiritsu)
                         entCulc.CulcKingaku2 = CommonDocumentPrint.TrancateNumber(entCulc.CulcTanka2.ToString, rowselect("Volume2").ToString)
                     End If
                     entCulc.KeihiKbn = rowselect("KeihiKbn").ToString
@@ -513,7 +513,7 @@ Partial Public Class PrintGeneralReport
                             EditSikyuHinKingaku(entCulc, row)
                         End If
                     End If
-                    Console.WriteLine(rowselect("SyubetsuNbr".ToString) & " " & entCulc.CulcKingaku1)
+                    Console.WriteLine(rowselect("SyubetsuNbr") & " " & entCulc.CulcKingaku1)
 
                 Next
             End If

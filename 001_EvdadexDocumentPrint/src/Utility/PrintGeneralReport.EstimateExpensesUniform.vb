@@ -119,7 +119,7 @@ Namespace Utility
                         ' E and F must be excluded before CInt, because CInt throws on a
                         ' non-numeric key. Keys from 8 up are not listed here. Key 8 is handled
                         ' below as kai.
-                        If de.Key <> "E" AndAlso de.Key <> "F" AndAlso CInt(de.Key) < CInt("8") Then
+                        If de.Key <> "E" AndAlso de.Key <> "F" AndAlso CInt(de.Key) < 8 Then
 
                             For Each frow As String In _keihiList.Keihi.Keys
 
@@ -141,7 +141,7 @@ Namespace Utility
                                     entDetail.Tekiyo = "共通仮設費積上分内訳書"
                                     ' frow must be numeric. Keys above 07 get the not-counted note
                                     ' instead of the default one.
-                                    If CInt(frow) > CInt("07") Then
+                                    If CInt(frow) > 7 Then
                                         entDetail.Tekiyo = "金額は計上しない。"
                                     End If
                                     SetMitumoriDetailData(entDetail, data)

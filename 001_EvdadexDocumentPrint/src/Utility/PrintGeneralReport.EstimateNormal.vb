@@ -43,7 +43,7 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "直接工事費"
             detailEntity.Himoku2 = ""
             detailEntity.Himoku3 = ""
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             ' D11 is also the base of the net construction cost, so this row and that total agree.
             detailEntity.Kingaku = CStr(Convert.ToDecimal(directConstructionCosts1("D11").ToString))
@@ -72,7 +72,7 @@ Partial Public Class PrintGeneralReport
                         detailEntity.Himoku1 = ""
                         detailEntity.Himoku2 = _keihiList.Keihi(CStr(de.Key)).ToString
                         detailEntity.Himoku3 = ""
-                        detailEntity.Volume = CStr(1.0)
+                        detailEntity.Volume = "1"
                         detailEntity.Tani = "式"
                         detailEntity.Kingaku = CStr(Convert.ToDecimal(de.Value))
                         detailEntity.Tekiyo = ""
@@ -91,7 +91,7 @@ Partial Public Class PrintGeneralReport
             entTargetCommonProCostPer2.TargetAmountForMoney = CommonDocumentPrint.CalcDisposalCosts(entTargetCommonProCostPer2, directConstructionCosts1, commonTemporaryConstruction1, entTargetCommonProCostPer1.TargetAmountForMoney)
             '計算パーセンテージから共通仮設費を得た瞬間
             Dim entCommonTemporaryConstructionPercent As New DocumentPrintEntity
-            entCommonTemporaryConstructionPercent.FirstOrChange = CStr(CInt(1))
+            entCommonTemporaryConstructionPercent.FirstOrChange = "1"
             entCommonTemporaryConstructionPercent.TargetAmountForMoney = entTargetCommonProCostPer1.TargetAmountForMoney + entTargetCommonProCostPer2.TargetAmountForMoney
             entCommonTemporaryConstructionPercent.TargetAmountForRate = entCommonTemporaryConstructionPercent.TargetAmountForMoney
             ' Costs, RateAssignment and DistrictCorrection of this entity are read by the common
@@ -101,7 +101,7 @@ Partial Public Class PrintGeneralReport
             ent.WorkKubun = entHeader.WorkKubun.ToString
             ent.TypeNbr = entHeader.TypeNbr.ToString
             ent.OrderOrgan = entHeader.OrderOrgan.ToString
-            ent.FirstOrChange = CStr(CInt(1))
+            ent.FirstOrChange = "1"
             ' Only a positive ImageUp runs the ratio calculation. Otherwise ent keeps the values
             ' it was created with, and its Costs still enter the common temporary total.
             If Parse.ToInteger(entHeader.ImageUp, False) > Parse.ToInteger("0", False) Then
@@ -121,7 +121,7 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "共通仮設費"
             detailEntity.Himoku2 = ""
             detailEntity.Himoku3 = ""
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(commonTempConstruction)
             detailEntity.Tekiyo = ""
@@ -132,7 +132,7 @@ Partial Public Class PrintGeneralReport
                 ' AndAlso lets "E" and "F" drop out before CInt runs, so CInt never sees a letter
                 ' key. Every other key must be numeric. Key "8" and above is left out here and
                 ' printed as the lump sum row further down.
-                If de.Key <> "E" AndAlso de.Key <> "F" AndAlso CInt(de.Key) < CInt("8") Then
+                If de.Key <> "E" AndAlso de.Key <> "F" AndAlso CInt(de.Key) < 8 Then
                     For Each deKeihi As String In _keihiList.Keihi.Keys
                         ' Key "00" is the subtotal row of the category. Other keys are its
                         ' breakdown, and key "01" is never printed.
@@ -142,7 +142,7 @@ Partial Public Class PrintGeneralReport
                                 detailEntity.Himoku1 = ""
                                 detailEntity.Himoku2 = de.Value & "計"
                                 detailEntity.Himoku3 = ""
-                                detailEntity.Volume = CStr(1.0)
+                                detailEntity.Volume = "1"
                                 detailEntity.Tani = "式"
                                 ' Convert.ToInt32 rounds to nearest, ties to even (2.5 gives 2,
                                 ' 3.5 gives 4), and throws OverflowException past the Int32 range.
@@ -154,15 +154,15 @@ Partial Public Class PrintGeneralReport
                                 detailEntity.Himoku1 = ""
                                 detailEntity.Himoku2 = ""
                                 detailEntity.Himoku3 = ""
-                                detailEntity.Volume = CStr(1.0)
+                                detailEntity.Volume = "1"
                                 detailEntity.Tani = "式"
                                 detailEntity.Kingaku = CStr(commonTemporaryConstruction(de.Key, deKeihi))
                                 detailEntity.Tekiyo = "共通仮設費積上分内訳書"
                                 ' Keys above 07 show a note instead of a name. Keys 02 to 07 show
                                 ' their name from _keihiList.Keihi.
-                                If CInt(deKeihi) > CInt("07") Then
+                                If CInt(deKeihi) > 7 Then
                                     detailEntity.Tekiyo = "金額は計上しない。"
-                                ElseIf CInt(deKeihi) > CInt("01") Then
+                                ElseIf CInt(deKeihi) > 1 Then
                                     detailEntity.Himoku3 = _keihiList.Keihi(deKeihi)
                                 Else
                                     detailEntity.Himoku3 = "積上分"
@@ -185,14 +185,14 @@ Partial Public Class PrintGeneralReport
             End If
             ' A rate of 1000 or more counts as having no printable rate. The correction text is
             ' dropped, and the percentage is blanked further down.
-            If Len(Trim(imageCorrection)) > 0 AndAlso ent.RateAssignment < CDec(1000) Then
+            If Len(Trim(imageCorrection)) > 0 AndAlso ent.RateAssignment < 1000 Then
                 imageCorrectionText = " " & Trim(imageCorrection)
             End If
             detailEntity.Indent = "0"
             detailEntity.Himoku1 = ""
             detailEntity.Himoku2 = "現場環境改善費率分"
             detailEntity.Himoku3 = CommonDocumentPrint.USNG(5, 2, 5, ".", ent.RateAssignment) & " %"
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(ent.Costs)
             detailEntity.Tekiyo = "地区補正 " & SetBlankOrZero(ent.DistrictCorrection, "4") & imageCorrectionText
@@ -218,14 +218,14 @@ Partial Public Class PrintGeneralReport
             If weekCorrection <> "0" Then
                 weekCorrectionFromFile = "  週休2日制補正"
             End If
-            If Len(Trim(commonTemporaryCosts)) > 0 AndAlso entCommonTemporaryConstructionPercent.RateAssignment < CDec(1000) Then
+            If Len(Trim(commonTemporaryCosts)) > 0 AndAlso entCommonTemporaryConstructionPercent.RateAssignment < 1000 Then
                 commonTemporaryText = " " & Trim(commonTemporaryCosts)
             End If
             detailEntity.Indent = "0"
             detailEntity.Himoku1 = ""
             detailEntity.Himoku2 = "共通仮設費率分"
             detailEntity.Himoku3 = CommonDocumentPrint.USNG(5, 2, 5, ".", entCommonTemporaryConstructionPercent.RateAssignment) & " %"
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(entCommonTemporaryConstructionPercent.Costs)
             ' The {0} placeholder is filled just below with "+" or "*". Header texts are appended
@@ -244,14 +244,14 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "純工事費"
             detailEntity.Himoku2 = ""
             detailEntity.Himoku3 = ""
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(pureConstructionCost)
             detailEntity.Tekiyo = ""
             SetMitumoriDetailData(detailEntity, data)
             '------------- 純工事費　終了
             Dim entRateAssignment2 As New DocumentPrintEntity
-            entRateAssignment2.FirstOrChange = CStr(CInt(1))
+            entRateAssignment2.FirstOrChange = "1"
             ' This target depends on the net construction cost and on Per2's amount, so both must
             ' be computed first.
             entRateAssignment2.TargetAmountForMoney = CommonDocumentPrint.Genbakanritaisyogaku(_entHeader.WorkKubun, entTargetCommonProCostPer2.TargetAmountForMoney, pureConstructionCost, _directConstructionCosts1, _commonTemporaryConstruction1, Nothing)
@@ -267,7 +267,7 @@ Partial Public Class PrintGeneralReport
             If weekCorrection <> "0" Then
                 weekCorrectionFromFile = "  週休2日制補正"
             End If
-            If Len(Trim(siteManagementCosts)) > 0 AndAlso entRateAssignment2.RateAssignment < CDec(1000) Then
+            If Len(Trim(siteManagementCosts)) > 0 AndAlso entRateAssignment2.RateAssignment < 1000 Then
                 siteManagementText = " " & Trim(siteManagementCosts)
             End If
             '   現場管理費
@@ -275,12 +275,12 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "現場管理費"
             detailEntity.Himoku2 = ""
             detailEntity.Himoku3 = ""
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(entRateAssignment2.Costs)
             detailEntity.Tekiyo = ""
             ' Rates of 1000 or more leave the percentage column blank.
-            If entRateAssignment2.RateAssignment < CDec(1000) Then
+            If entRateAssignment2.RateAssignment < 1000 Then
                 detailEntity.Himoku3 = CommonDocumentPrint.USNG(5, 2, 5, ".", entRateAssignment2.RateAssignment) & " %"
             End If
             ' This has the same {0} rule as the common temporary row. The appended site management
@@ -304,7 +304,7 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "工事原価"
             detailEntity.Himoku2 = ""
             detailEntity.Himoku3 = ""
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(genpaCost)
             detailEntity.Tekiyo = ""
@@ -312,7 +312,7 @@ Partial Public Class PrintGeneralReport
 
             ' 一般管理費
             Dim entGeneralManagementCost As New DocumentPrintEntity
-            entGeneralManagementCost.FirstOrChange = CStr(CInt(1))
+            entGeneralManagementCost.FirstOrChange = "1"
             ' The general management base starts from cost price. It removes D2, D6, E/6, F/2 and
             ' F/6, adds back D8, E/8 and F/8, and adds Per2's amount.
             entGeneralManagementCost.TargetAmountForMoney = CDec(genpaCost - _directConstructionCosts1("D2") - _directConstructionCosts1("D6") + _directConstructionCosts1("D8") +
@@ -369,12 +369,12 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "一般管理費"
             detailEntity.Himoku2 = "前払金率 " + entHeader.BeforPayRate.ToString + " %"
             detailEntity.Himoku3 = " "
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(pFee)
             detailEntity.Tekiyo = generalManagementText
 
-            If entGeneralManagementCost.RateAssignment < CDec(1000) Then
+            If entGeneralManagementCost.RateAssignment < 1000 Then
                 detailEntity.Himoku3 = CommonDocumentPrint.USNG(5, 2, 5, ".", entGeneralManagementCost.RateAssignment) & " %"
             End If
 
@@ -384,7 +384,7 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "契約保証費"
             detailEntity.Himoku2 = rateOfContract
             detailEntity.Himoku3 = CommonDocumentPrint.USNG(5, 2, 5, ".", moneyRateOfContract) & " %"
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(contractGuaranteeCost)
             detailEntity.Tekiyo = ""
@@ -404,7 +404,7 @@ Partial Public Class PrintGeneralReport
                 detailEntity.Himoku2 = ""
                 detailEntity.Himoku3 = ""
 
-                detailEntity.Volume = CStr(1.0)
+                detailEntity.Volume = "1"
                 detailEntity.Tani = "式"
                 detailEntity.Kingaku = CStr(commonTemporaryConstruction1("8", "00"))
                 detailEntity.Tekiyo = ""
@@ -415,7 +415,7 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "工事価格"
             detailEntity.Himoku2 = ""
             detailEntity.Himoku3 = ""
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(beforeAfterAdjustMoneyRateOfContract)
             detailEntity.Tekiyo = "調整前"
@@ -426,7 +426,7 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "消費税"
             detailEntity.Himoku2 = ""
             detailEntity.Himoku3 = CommonDocumentPrint.USNG(5, 2, 5, ".", CDec(Trim(entHeader.ShohiZei.ToString))) & " %"
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(tax)
             detailEntity.Tekiyo = ""
@@ -438,7 +438,7 @@ Partial Public Class PrintGeneralReport
             detailEntity.Himoku1 = "請負工事費"
             detailEntity.Himoku2 = ""
             detailEntity.Himoku3 = ""
-            detailEntity.Volume = CStr(1.0)
+            detailEntity.Volume = "1"
             detailEntity.Tani = "式"
             detailEntity.Kingaku = CStr(ukeoiCostMade)
             detailEntity.Tekiyo = ""

@@ -212,7 +212,7 @@ Partial Public Class PrintGeneralReport
                 If kizon <> 0 Then
                     juryo = suryo / kizon
                 Else
-                    juryo = CDec(0)
+                    juryo = 0
                 End If
 
                 dtD = Nothing
@@ -534,7 +534,7 @@ Partial Public Class PrintGeneralReport
                 result.ReportD0003SortNo = 9
                 result.ReportD0003DKbn = String.Empty
                 result.ReportD0003Indent = 0
-                result.ReportD0003Nbr = CDec(0)
+                result.ReportD0003Nbr = 0
                 result.ReportD0003ItemName1 = dataName
                 result.ReportD0003ItemName2 = String.Empty
                 result.ReportD0003ItemName3 = String.Empty
@@ -546,8 +546,8 @@ Partial Public Class PrintGeneralReport
                 result.ReportD0003Tekiyo2 = String.Empty
                 result.ReportD0003Tekiyo3 = String.Empty
                 result.ReportD0003CommonCode = String.Empty
-                result.ReportD0003SumVolume = CDec(0)
-                result.ReportD0003SumKingaku = CDec(rowSum)
+                result.ReportD0003SumVolume = 0
+                result.ReportD0003SumKingaku = rowSum
 
                 Dim resultRow As DataRow
                 resultRow = SetReportTableItem(result, dtReportBottom)

@@ -514,7 +514,7 @@ Partial Public Class PrintGeneralReport
             ' An empty expense code means the row produces no output at all.
             If keihiKbnCode.ToString.Equals(String.Empty) Then
                 Return
-            ElseIf CInt(keihiKbnCode) > CInt("08") AndAlso keihiKbnCode <> CInt("12") Then
+            ElseIf CInt(keihiKbnCode) > 8 AndAlso keihiKbnCode <> 12 Then
                 keyComments = True
                 '作業用ワークテーブルへ出力
                 OutputReportDataToWork(sekouchiwakeEditEntity, keyComments, setHimakuZero)
@@ -537,7 +537,7 @@ Partial Public Class PrintGeneralReport
             End If
 
             '適用科目分類(1:資材 2:労務 3:機械 4:送材 5:汎材 6:仮設 7:経費 8:品・諸)　=12:金額科目
-            If keihiKbnCode = CInt("12") Then
+            If keihiKbnCode = 12 Then
                 '適用科目分類(1:資材 2:労務 3:機械 4:送材 5:汎材 6:仮設 7:経費 8:品・諸)が12:金額科目の場合、月末現在金額を出力する
                 setHimakuZero = True
             End If

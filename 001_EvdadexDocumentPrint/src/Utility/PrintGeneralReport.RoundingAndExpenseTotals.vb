@@ -148,7 +148,7 @@ Namespace Utility
 
               ' Only amounts that are not whole thousands are rounded, at digit -2. For example
               ' 12000 stays as is, while 12345 goes through TC or RO.
-              uKingaku = CDec(sourceRow("SumKingaku1".ToString))
+              uKingaku = CDec(sourceRow("SumKingaku1"))
               If uKingaku Mod 1000 > 0 Then
                 If kariageKbn = 0 Then
                   uKingaku = OriginalFunctions.TC(uKingaku, -2)
@@ -271,7 +271,7 @@ Namespace Utility
             Dim meisyoSumKingaku As Integer = 0
             For Each kv In _calckeihiList.CalcKeihi
 
-              If CInt(kv.Key) < CInt("07") Then
+              If CInt(kv.Key) < 7 Then
                 meisyoSumKingaku = 1
               Else
                 meisyoSumKingaku = -2
@@ -412,7 +412,7 @@ Namespace Utility
         End If
 
         ' Only level-6 rows carry an expense category, so only they feed the category totals.
-        For Each row As DataRow In data.Select("KousyuNbr=" + CType(6, String))
+        For Each row As DataRow In data.Select("KousyuNbr=6")
           CommonDocumentPrint.CalcDirectExpensesCosts(directConstructionCosts, row("KeihiKbn").ToString, CType(row(sum).ToString(), Decimal))
           Console.WriteLine(row("SyubetsuNbr").ToString() + " " + row(sum).ToString() + " " & directConstructionCosts("D11"))
         Next
@@ -436,7 +436,7 @@ Namespace Utility
           sum = "SumKingaku2"
         End If
 
-        For Each row As DataRow In data.Select("KousyuNbr=" + CType(6, String))
+        For Each row As DataRow In data.Select("KousyuNbr=6")
           CommonDocumentPrint.CalcReportDirectExpensesCosts(reportDirectConstructionCosts, row("KeihiKbn").ToString, CType(row(sum).ToString(), Decimal))
         Next
 
@@ -447,7 +447,7 @@ Namespace Utility
         Dim c4KeihiSumKingaku As Decimal = CType(reportDirectConstructionCosts("00"), Decimal) - CType(reportDirectConstructionCosts("12"), Decimal)
         reportDirectConstructionCosts("00") = c4KeihiSumKingaku
 
-        data.Select("KousyuNbr=" + CType(0, String))
+        data.Select("KousyuNbr=0")
 
       Catch over1 As Exception
         Logger.WriteError(over1)

@@ -89,7 +89,7 @@ Namespace Utility
 
             ' The bar is chosen from _baseParameter, while the cost kind used below comes from
             ' _initData.
-            Select Case CInt(_baseParameter.ChangeTableOfCommon)
+            Select Case _baseParameter.ChangeTableOfCommon
 
                 Case 1 : progressbar = CommonDocumentPrint.TankahyoDProgressBar
                 Case 2 : progressbar = CommonDocumentPrint.TankahyoCProgressBar
@@ -269,7 +269,7 @@ Namespace Utility
                         unitPriceRows = wk_sekouchiwake_edit.Select(condition)
 
                         '内訳データが存在する場合
-                        If (CommonFunctions.IsNull(unitPriceRows) = False) AndAlso (unitPriceRows.Count >> 0 <> 0) Then
+                        If (CommonFunctions.IsNull(unitPriceRows) = False) AndAlso (unitPriceRows.Count <> 0) Then
                             '内訳の内訳番号が設定されていない場合番号を設定する。
                             If Parse.ToString(unitPriceRows(0)("uchiwake_nbr"), False).Trim() = "" Then
                                 ' Nothing here resets _sekoCnt, so numbering continues across
