@@ -194,7 +194,7 @@ Partial Public Class PrintConstructionEstimate
             entMeisai.Himoku1 = "直接工事費"
             entMeisai.Himoku2 = ""
             entMeisai.Himoku3 = ""
-            entMeisai.Volume = CStr(1.0)
+            entMeisai.Volume = "1"
             entMeisai.Tani = "式"
             entMeisai.Kingaku = intKentikunAllIgaiChoku.ToString
             entMeisai.Tekiyo = ""
@@ -223,7 +223,7 @@ Partial Public Class PrintConstructionEstimate
                             entMeisai.Himoku1 = ""
                             entMeisai.Himoku2 = _keihiList.Keihi(strReturn).ToString
                             entMeisai.Himoku3 = ""
-                            entMeisai.Volume = CStr(1.0)
+                            entMeisai.Volume = "1"
                             entMeisai.Tani = "式"
                             entMeisai.Kingaku = curReturn
                             entMeisai.Tekiyo = ""
@@ -277,7 +277,7 @@ Partial Public Class PrintConstructionEstimate
                 entMeisai.Himoku1 = "共通仮設費"
                 entMeisai.Himoku2 = ""
                 entMeisai.Himoku3 = ""
-                entMeisai.Volume = CStr(1.0)
+                entMeisai.Volume = "1"
                 entMeisai.Tani = "式"
                 entMeisai.Kingaku = intKentikunKyotuKasetu
                 entMeisai.Tekiyo = ""
@@ -298,7 +298,7 @@ Partial Public Class PrintConstructionEstimate
                     entMeisai.Himoku1 = ""
                     entMeisai.Himoku2 = "事業損失施設防止費計"
                     entMeisai.Himoku3 = ""
-                    entMeisai.Volume = CStr(1.0)
+                    entMeisai.Volume = "1"
                     entMeisai.Tani = "式"
                     entMeisai.Kingaku = curReturn.ToString
                     entMeisai.Tekiyo = "共通仮設費積上分内訳書"
@@ -328,7 +328,7 @@ Partial Public Class PrintConstructionEstimate
                                 entMeisai.Himoku1 = ""
                                 entMeisai.Himoku2 = "　" & _keihiList.Keihi(strReturn2).ToString
                                 entMeisai.Himoku3 = ""
-                                entMeisai.Volume = CStr(1.0)
+                                entMeisai.Volume = "1"
                                 entMeisai.Tani = "式"
                                 entMeisai.Kingaku = curReturn
                                 entMeisai.Tekiyo = ""
@@ -353,7 +353,7 @@ Partial Public Class PrintConstructionEstimate
                         entMeisai.Himoku1 = ""
                         entMeisai.Himoku2 = "準備費～営繕費計"
                         entMeisai.Himoku3 = ""
-                        entMeisai.Volume = CStr(1.0)
+                        entMeisai.Volume = "1"
                         entMeisai.Tani = "式"
                         entMeisai.Kingaku = curReturn.ToString
                         entMeisai.Tekiyo = "共通仮設費積上分内訳書"
@@ -383,7 +383,7 @@ Partial Public Class PrintConstructionEstimate
                                     entMeisai.Himoku1 = ""
                                     entMeisai.Himoku2 = "　" & _keihiList.Keihi(strReturn2).ToString
                                     entMeisai.Himoku3 = ""
-                                    entMeisai.Volume = CStr(1.0)
+                                    entMeisai.Volume = "1"
                                     entMeisai.Tani = "式"
                                     entMeisai.Kingaku = curReturn.ToString
                                     entMeisai.Tekiyo = ""
@@ -424,7 +424,7 @@ Partial Public Class PrintConstructionEstimate
                                                 entMeisai.Himoku1 = ""
                                                 entMeisai.Himoku2 = p.Value + "計"
                                                 entMeisai.Himoku3 = ""
-                                                entMeisai.Volume = CStr(1.0)
+                                                entMeisai.Volume = "1"
                                                 entMeisai.Tani = "式"
                                                 entMeisai.Kingaku = curReturn.ToString
                                                 entMeisai.Tekiyo = "共通仮設費積上分内訳書"
@@ -435,7 +435,7 @@ Partial Public Class PrintConstructionEstimate
                                                 entMeisai.Himoku1 = ""
                                                 entMeisai.Himoku2 = "　" & _keihiList.Keihi(q)
                                                 entMeisai.Himoku3 = ""
-                                                entMeisai.Volume = CStr(1.0)
+                                                entMeisai.Volume = "1"
                                                 entMeisai.Tani = "式"
                                                 entMeisai.Kingaku = curReturn.ToString
                                                 entMeisai.Tekiyo = ""
@@ -461,7 +461,7 @@ Partial Public Class PrintConstructionEstimate
             entMeisai.Himoku1 = "純工事費"
             entMeisai.Himoku2 = ""
             entMeisai.Himoku3 = ""
-            entMeisai.Volume = CStr(1.0)
+            entMeisai.Volume = "1"
             entMeisai.Tani = "式"
             entMeisai.Kingaku = curKentikunKoujiA
             entMeisai.Tekiyo = ""
@@ -499,7 +499,7 @@ Partial Public Class PrintConstructionEstimate
             entMeisai.Himoku1 = ""
             entMeisai.Himoku2 = "諸経費"
             entMeisai.Himoku3 = USNG(5, 2, 5, ".", CType(entHeader.ExpensesCorrectionRate, Decimal)) + " %"
-            entMeisai.Volume = CStr(1.0)
+            entMeisai.Volume = "1"
             entMeisai.Tani = "式"
             entMeisai.Kingaku = curKentikunSyokeihi
             entMeisai.Tekiyo = ""
@@ -524,7 +524,7 @@ Partial Public Class PrintConstructionEstimate
                 End If
                 entMeisai.Himoku2 = ""
                 entMeisai.Himoku3 = ""
-                entMeisai.Volume = CStr(1.0)
+                entMeisai.Volume = "1"
                 entMeisai.Tani = "式"
                 entMeisai.Kingaku = curKentikunGennbaOut
                 entMeisai.Tekiyo = ""
@@ -539,7 +539,7 @@ Partial Public Class PrintConstructionEstimate
             entMeisai.Himoku1 = "工事価格"
             entMeisai.Himoku2 = ""
             entMeisai.Himoku3 = ""
-            entMeisai.Volume = CStr(1.0)
+            entMeisai.Volume = "1"
             entMeisai.Tani = "式"
             entMeisai.Kingaku = curKentikunKouji
             entMeisai.Tekiyo = ""
@@ -561,7 +561,7 @@ Partial Public Class PrintConstructionEstimate
             entMeisai.Himoku1 = "消費税"
             entMeisai.Himoku2 = ""
             entMeisai.Himoku3 = USNG(5, 2, 5, ".", CType(Trim(entHeader.ShohiZei.ToString), Decimal)) + " %"
-            entMeisai.Volume = CStr(1.0)
+            entMeisai.Volume = "1"
             entMeisai.Tani = "式"
             entMeisai.Kingaku = curMitumoriSyouhiZei
             entMeisai.Tekiyo = ""
@@ -579,7 +579,7 @@ Partial Public Class PrintConstructionEstimate
             entMeisai.Himoku1 = "請負工事費"
             entMeisai.Himoku2 = ""
             entMeisai.Himoku3 = ""
-            entMeisai.Volume = CStr(1.0)
+            entMeisai.Volume = "1"
             entMeisai.Tani = "式"
             entMeisai.Kingaku = curKentikunUkeoiKoujiHi
             entMeisai.Tekiyo = ""
