@@ -35,9 +35,9 @@ Namespace Utility
                 Dim ConstructionEntity As New Evdadex.DocumentPrint.Entities.ConstructionDetailEntity
                 Dim row As DataRow
 
-                For Each var As DataRow In reportData.Tables("KK_DETAILS").Rows
+                For Each sourceRow As DataRow In reportData.Tables("KK_DETAILS").Rows
                     row = data.NewRow
-                    row = var
+                    row = sourceRow
                     'Nbrは下で採番してキレイに並べる
                     cnt = cnt + 1
                     ' row refers to the KK_DETAILS row itself, so Nbr, KousyuNbr and Indent are
@@ -46,11 +46,11 @@ Namespace Utility
                     row("Nbr") = cnt
                     ' Every detail KousyuNbr rises by one. A blank or non-numeric value throws an
                     ' InvalidCastException, which the DbException handler does not catch.
-                    row("KousyuNbr") = Int(var("KousyuNbr").ToString) + 1
+                    row("KousyuNbr") = Int(sourceRow("KousyuNbr").ToString) + 1
                     ' Indent rises by 2 only when it is below 6: 3 becomes 5 and 5 becomes 7,
                     ' while 6 and above are kept. A blank or non-numeric Indent makes CDbl throw.
-                    If CDbl(var("Indent").ToString) < 6 Then
-                        row("Indent") = Int(var("Indent").ToString) + 2
+                    If CDbl(sourceRow("Indent").ToString) < 6 Then
+                        row("Indent") = Int(sourceRow("Indent").ToString) + 2
                     End If
                     data.ImportRow(row)
                 Next

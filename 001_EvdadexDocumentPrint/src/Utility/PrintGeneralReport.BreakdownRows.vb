@@ -32,12 +32,12 @@ Partial Public Class PrintGeneralReport
     Private Sub SetReportKasetuKeihiData(kbn As String, ByRef reportCommonTemporaryConstruction As Dic3(Of String, String, Decimal), data As DataTable)
         Try
             Dim targetKasetuColumn As String = String.Empty
-            Dim targetNo As String = String.Empty
+            Dim amountColumn As String = String.Empty
             '比率調整済のデータを採用するが、活成後データと最終データは同じ
             If kbn = 1 Then
-                targetNo = "SumKingaku1"
+                amountColumn = "SumKingaku1"
             Else
-                targetNo = "SumKingaku2"
+                amountColumn = "SumKingaku2"
             End If
 
             Dim kasetuKeihiData As New Dic3(Of String, String, Decimal)
@@ -68,9 +68,9 @@ Partial Public Class PrintGeneralReport
                     If kousyuNo = "6" Then
                         If targetKasetuColumn = "6" Then
                             'その他仮設
-                            CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(reportCommonTemporaryConstruction, row("KeihiKbn").ToString(), row(targetNo).ToString(), targetKasetuColumn)
+                            CommonDocumentPrint.CalcReportBussinessLossKasetsuExpensesCosts(reportCommonTemporaryConstruction, row("KeihiKbn").ToString(), row(amountColumn).ToString(), targetKasetuColumn)
                         Else
-                            CommonDocumentPrint.CalcReportKasetsuExpensesCosts(reportCommonTemporaryConstruction, row("KeihiKbn").ToString(), row(targetNo).ToString(), targetKasetuColumn)
+                            CommonDocumentPrint.CalcReportKasetsuExpensesCosts(reportCommonTemporaryConstruction, row("KeihiKbn").ToString(), row(amountColumn).ToString(), targetKasetuColumn)
                         End If
 
                     End If
@@ -88,11 +88,9 @@ Partial Public Class PrintGeneralReport
                                                                   reportCommonTemporaryConstruction(hm.Key, "11"))
 
             Next
-            Dim itemCount As Decimal = 0
             '一般管理費（調整後／Final）の計算
             For Each hm In _himokuList.n
-                itemCount = reportCommonTemporaryConstruction(hm.Key, "00") - reportCommonTemporaryConstruction(hm.Key, "12") '⑰の値を取得して
-                reportCommonTemporaryConstruction(hm.Key, "00") = itemCount
+                reportCommonTemporaryConstruction(hm.Key, "00") = reportCommonTemporaryConstruction(hm.Key, "00") - reportCommonTemporaryConstruction(hm.Key, "12") '⑰の値を取得して
             Next
 
         Catch ex As Exception
@@ -276,8 +274,8 @@ Partial Public Class PrintGeneralReport
                 If Not row("syubetsu_nbr").Equals(String.Empty) Then
                     Select Case Common.Utilities.GetMasterTypeOfCommonCode(Parse.ToString(row("syubetsu_nbr"), False).Trim, True)
                         Case "M"
-                            Dim hosei As String = row("kadou_kbn1").ToString
-                            If Convert.ToDecimal(hosei) = 0 Then
+                            Dim kadouKbn1 As String = row("kadou_kbn1").ToString
+                            If Convert.ToDecimal(kadouKbn1) = 0 Then
                                 tekiyo2 = "標準時間"
                             Else
                                 ' kadou_kbn1 is held in tenths, so 75 prints " t=7.5".
@@ -332,15 +330,15 @@ Partial Public Class PrintGeneralReport
                                     tekiyo2 = "夜間時間制約有"
                             End Select
                     End Select
-                    Dim nitsu As String = row("keijyo_ritsu").ToString
+                    Dim keijyoRitsu As String = row("keijyo_ritsu").ToString
                     tekiyo3 = row("syubetsu_nbr").ToString
                     ' A keijyo_ritsu of 1 prints syubetsu_nbr and bikou1 with a space between
                     ' them. Otherwise the ratio goes between them, so 0.5 gives syubetsu_nbr, then
                     ' "×0.500 ", then bikou1.
-                    If (CDbl(nitsu) = 1) Then
+                    If (CDbl(keijyoRitsu) = 1) Then
                         tekiyo3 = Trim(tekiyo3) & " " & row("bikou1").ToString
                     Else
-                        tekiyo3 = Trim(tekiyo3) & "" & "×" & CDbl(nitsu).ToString("#0.000 ") & row("bikou1").ToString
+                        tekiyo3 = Trim(tekiyo3) & "" & "×" & CDbl(keijyoRitsu).ToString("#0.000 ") & row("bikou1").ToString
                     End If
                 End If
             Else

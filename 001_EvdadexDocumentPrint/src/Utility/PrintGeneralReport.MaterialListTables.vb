@@ -216,16 +216,16 @@ Partial Public Class PrintGeneralReport
                 End If
 
                 dtD = Nothing
-                Dim Sedua = New KjSekouchiwakeDEditEntity()
-                Sedua.WorkKbn = sekoUchiwake.WorkKbn
-                Sedua.TypeNbr = sekoUchiwake.TypeNbr
-                Sedua.KoujiNbr = sekoUchiwake.KoujiNbr
-                Sedua.CommonCode = sekoUchiwake.CommonCode
+                Dim sekouchiwakeDEditEntity = New KjSekouchiwakeDEditEntity()
+                sekouchiwakeDEditEntity.WorkKbn = sekoUchiwake.WorkKbn
+                sekouchiwakeDEditEntity.TypeNbr = sekoUchiwake.TypeNbr
+                sekouchiwakeDEditEntity.KoujiNbr = sekoUchiwake.KoujiNbr
+                sekouchiwakeDEditEntity.CommonCode = sekoUchiwake.CommonCode
                 ' Only the first breakdown row found is used. Its uchiwake_id selects the detail
                 ' lines.
-                Sedua.UchiwakeId = Parse.ToInteger(dt.Rows(0).Item("uchiwake_id"), False)
+                sekouchiwakeDEditEntity.UchiwakeId = Parse.ToInteger(dt.Rows(0).Item("uchiwake_id"), False)
                 '施工内訳詳細データを取得
-                dtD = dop.GetkjSekoUchiwakeDEditData(Sedua)
+                dtD = dop.GetkjSekoUchiwakeDEditData(sekouchiwakeDEditEntity)
 
                 If dtD IsNot Nothing AndAlso dtD.Rows.Count > 0 Then
 
@@ -381,8 +381,8 @@ Partial Public Class PrintGeneralReport
             resultData = String.Empty
             strSemyuKbn = String.Empty
             strTatesyouKbn = String.Empty
-            Dim lastData7 As String = String.Empty
-            Dim lastData8 As String = String.Empty
+            Dim lastCommonCode As String = String.Empty
+            Dim lastRoumu As String = String.Empty
             Dim lastKadouKbn1 As String = String.Empty
             Dim lastKadouKbn2 As String = String.Empty
             Dim lastKadouKbn3 As String = String.Empty
@@ -414,8 +414,8 @@ Partial Public Class PrintGeneralReport
                         ' Roumu and TeikyomotoCode. A skipped row's amounts are already in the
                         ' sums of the first row of its key.
                         If Parse.ToString(row("DKbn"), False).Trim.Equals("K") Then
-                            If row("CommonCode").ToString = lastData7 AndAlso
-                                row("Roumu").ToString = lastData8 AndAlso
+                            If row("CommonCode").ToString = lastCommonCode AndAlso
+                                row("Roumu").ToString = lastRoumu AndAlso
                                 row("KadouKbn1").ToString = lastKadouKbn1 AndAlso
                                 row("KadouKbn2").ToString = lastKadouKbn2 AndAlso
                                 row("KadouKbn3").ToString = lastKadouKbn3 AndAlso
@@ -425,8 +425,8 @@ Partial Public Class PrintGeneralReport
                             End If
                         Else
 
-                            If row("CommonCode").ToString = lastData7 AndAlso
-                               row("Roumu").ToString = lastData8 AndAlso row("TeikyomotoCode").ToString = lastTeikyomotoCode Then
+                            If row("CommonCode").ToString = lastCommonCode AndAlso
+                               row("Roumu").ToString = lastRoumu AndAlso row("TeikyomotoCode").ToString = lastTeikyomotoCode Then
                                 Continue For
                             End If
 
@@ -483,8 +483,8 @@ Partial Public Class PrintGeneralReport
                         drReport("sumKingaku") = dtSort.Compute("SUM(SumKingaku)", FilterList)
 
                         dtReport.ImportRow(drReport)
-                        lastData7 = row("CommonCode").ToString
-                        lastData8 = row("Roumu").ToString
+                        lastCommonCode = row("CommonCode").ToString
+                        lastRoumu = row("Roumu").ToString
                         lastKadouKbn1 = row("KadouKbn1").ToString
                         lastKadouKbn2 = row("KadouKbn2").ToString
                         lastKadouKbn3 = row("KadouKbn3").ToString

@@ -352,7 +352,6 @@ Partial Public Class PrintGeneralReport
                 ' only added removes it from the collection at once.
                 For i As Integer = (_tempData.Tables(TempDetail).Rows.Count - 1) To 0 Step -1
                     _tempData.Tables(TempDetail).Rows(i).Delete()
-                    Dim cnt = _tempData.Tables(TempDetail).Rows.Count - 1
                 Next
             End If
 
@@ -505,7 +504,7 @@ Partial Public Class PrintGeneralReport
             sekouchiwakeEditEntity = SetDirectDetailData(detailRow, _suryo)
 
             ' 出力区分初期設定 (内訳書出力区分[0:出力しない 1:出力する])
-            Dim keyComments As Boolean = False
+            Dim keihiSupply As Boolean = False
             '金額、数量にゼロを含む行を設定
             Dim setHimakuZero As Boolean = False
             Dim keihiKbnCode As String
@@ -515,9 +514,9 @@ Partial Public Class PrintGeneralReport
             If keihiKbnCode.ToString.Equals(String.Empty) Then
                 Return
             ElseIf CInt(keihiKbnCode) > 8 AndAlso keihiKbnCode <> 12 Then
-                keyComments = True
+                keihiSupply = True
                 '作業用ワークテーブルへ出力
-                OutputReportDataToWork(sekouchiwakeEditEntity, keyComments, setHimakuZero)
+                OutputReportDataToWork(sekouchiwakeEditEntity, keihiSupply, setHimakuZero)
                 Return
             End If
 
@@ -546,7 +545,7 @@ Partial Public Class PrintGeneralReport
             Select Case masterType
                 Case "M"
                     '作業用ワークテーブルへ出力
-                    OutputReportDataToWork(sekouchiwakeEditEntity, keyComments, setHimakuZero)
+                    OutputReportDataToWork(sekouchiwakeEditEntity, keihiSupply, setHimakuZero)
                 Case "T", "N", "S", "U"
                     '経費の場合
 
@@ -598,13 +597,13 @@ Partial Public Class PrintGeneralReport
                         Return
                     End If
                     '作業用ワークテーブルへ出力
-                    OutputReportDataToWork(sekouchiwakeEditEntity, keyComments, setHimakuZero)
+                    OutputReportDataToWork(sekouchiwakeEditEntity, keihiSupply, setHimakuZero)
                 Case "R"
                     '作業用ワークテーブルへ出力
-                    OutputReportDataToWork(sekouchiwakeEditEntity, keyComments, setHimakuZero)
+                    OutputReportDataToWork(sekouchiwakeEditEntity, keihiSupply, setHimakuZero)
                 Case "D", "H"
                     '作業用ワークテーブルへ出力
-                    OutputReportDataToWork(sekouchiwakeEditEntity, keyComments, setHimakuZero)
+                    OutputReportDataToWork(sekouchiwakeEditEntity, keihiSupply, setHimakuZero)
                 Case "P"
                     ' Packages are expanded by SearchPackage using the computed quantity, not the
                     ' raw one.

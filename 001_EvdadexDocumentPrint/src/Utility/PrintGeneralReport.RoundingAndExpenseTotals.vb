@@ -34,26 +34,26 @@ Namespace Utility
     Private Sub RecalculationUchiwakeDetailData()
       '比較表の内訳書再計算
 
-      Dim s As String = String.Empty
+      Dim detailsTable As String = String.Empty
 
-      Dim kakko As String = String.Empty
+      Dim tableCode As String = String.Empty
 
       ' Detail table is KU_DETAILS when ChangeTableOfCommon is 1 and KK_DETAILS otherwise; every
       ' later Select and Compute reads that table.
-      s = "{0}_DETAILS"
+      detailsTable = "{0}_DETAILS"
 
       If _initData.ChangeTableOfCommon = 1 Then
-        kakko = "KU" '工事
+        tableCode = "KU" '工事
       Else
-        kakko = "KK" '工事環境整備工事
+        tableCode = "KK" '工事環境整備工事
       End If
 
-      s = String.Format(s, kakko)
+      detailsTable = String.Format(detailsTable, tableCode)
 
       Dim temp As New DataTable("WK_DETAILS")
       ' Copy taken before any rounding so the original SumKingaku1 values are still there when a
       ' parent row has no non-zero children.
-      temp = reportData.Tables(s).Copy
+      temp = reportData.Tables(detailsTable).Copy
       temp.TableName = SetTableName(6)
 
       Dim kariageKbn As Integer = 0
@@ -72,7 +72,7 @@ Namespace Utility
             kariageKbn = 1
 
             If _initData.ChangeTableOfCommon = 1 Then
-              If reportData.Tables(s).Rows(0)("meisyo").ToString.Substring(0, 1) = "直" Then
+              If reportData.Tables(detailsTable).Rows(0)("meisyo").ToString.Substring(0, 1) = "直" Then
                 kihonNbr = 3
               Else
                 kihonNbr = 3
@@ -96,18 +96,18 @@ Namespace Utility
 
         Dim condtion() As DataRow = Nothing
 
-        Dim koum As Integer = 0
+        Dim targetLevel As Integer = 0
 
         ' Table 1 looks one level above kihonNbr for the first search; other tables search at
         ' kihonNbr itself.
         If _initData.ChangeTableOfCommon = 1 Then
-          koum = kihonNbr - 1
+          targetLevel = kihonNbr - 1
         Else
-          koum = kihonNbr
+          targetLevel = kihonNbr
         End If
-        condtion = reportData.Tables(s).Select("KousyuNbr=" & koum)
+        condtion = reportData.Tables(detailsTable).Select("KousyuNbr=" & targetLevel)
         If condtion.Count > 0 Then
-          kihonNbr = koum
+          kihonNbr = targetLevel
         End If
 
         ' Steps the level down until rows are found. At level 1 it warns and stops, and condtion
@@ -121,14 +121,14 @@ Namespace Utility
               MsgBox("工種位置を確認してください。", MsgBoxStyle.Exclamation, "工種位置チェック")
               Exit While
             End If
-            condtion = reportData.Tables(s).Select("KousyuNbr=" & kihonNbr)
+            condtion = reportData.Tables(detailsTable).Select("KousyuNbr=" & kihonNbr)
           End If
         End While
 
-        ' From here koum is the level that was found, and it bounds the roll-up below.
-        koum = kihonNbr
+        ' From here targetLevel is the level that was found, and it bounds the roll-up below.
+        targetLevel = kihonNbr
         If _initData.WorkKubun = 3 Then
-          _initData.KosyuSu = koum
+          _initData.KosyuSu = targetLevel
         End If
 
 
@@ -136,11 +136,11 @@ Namespace Utility
 
         If condtion IsNot Nothing AndAlso condtion.Count > 0 Then
 
-          Dim chan As New ConstructionDetailEntity
+          Dim calcEntity As New ConstructionDetailEntity
           Dim uKingaku As Decimal = Nothing
           Dim condiRows() As DataRow = Nothing
           Dim sourceRow As DataRow
-          Dim rc4Row As DataRow
+          Dim targetRow As DataRow
 
           While rKingaku = 0
             condiRows = condtion
@@ -159,16 +159,16 @@ Namespace Utility
 
               ' CInt throws OverflowException for totals outside the Integer range; the Catch
               ' below logs it and rethrows.
-              chan.CulcKingaku1 = CInt(uKingaku)
-              chan.KeihiKbn = sourceRow("KeihiKbn").ToString()
+              calcEntity.CulcKingaku1 = CInt(uKingaku)
+              calcEntity.KeihiKbn = sourceRow("KeihiKbn").ToString()
 
               rKingaku = rKingaku + uKingaku
 
               ' Rows.Find needs a primary key on the table, looked up here by Nbr.
-              rc4Row = reportData.Tables(s).Rows.Find(New Object() {sourceRow("Nbr").ToString()})
-              If rc4Row IsNot Nothing Then
-                rc4Row("Kingaku1") = chan.CulcKingaku1
-                rc4Row("SumKingaku1") = chan.CulcKingaku1
+              targetRow = reportData.Tables(detailsTable).Rows.Find(New Object() {sourceRow("Nbr").ToString()})
+              If targetRow IsNot Nothing Then
+                targetRow("Kingaku1") = calcEntity.CulcKingaku1
+                targetRow("SumKingaku1") = calcEntity.CulcKingaku1
               End If
 
             Next
@@ -178,8 +178,8 @@ Namespace Utility
                 Exit While
               Else
                 kihonNbr -= 1
-                koum = kihonNbr
-                condtion = reportData.Tables(s).Select("KousyuNbr=" & kihonNbr)
+                targetLevel = kihonNbr
+                condtion = reportData.Tables(detailsTable).Select("KousyuNbr=" & kihonNbr)
               End If
 
             End If
@@ -192,67 +192,67 @@ Namespace Utility
         End If
         Console.WriteLine(" 指定した工種の丸め合計金額　= " & rKingaku)
 
-        Dim ChildRecordNumberA As Integer = 0
-        Dim chanFrom As Integer = reportData.Tables(s).Rows.Count
+        Dim rowNbr As Integer = 0
+        Dim endNbr As Integer = reportData.Tables(detailsTable).Rows.Count
 
-        Dim lbcKousyuk As Integer = 0
+        Dim rowKousyuNbr As Integer = 0
         Dim sumKingaku As Object = Nothing
 
         ' Walks from the last row up, so child rows, which have larger Nbr, already hold their new
         ' totals when their parent is summed.
-        For i As Integer = reportData.Tables(s).Rows.Count - 1 To 0 Step -1
+        For i As Integer = reportData.Tables(detailsTable).Rows.Count - 1 To 0 Step -1
 
-          lbcKousyuk = CInt(reportData.Tables(s).Rows(i)("KousyuNbr").ToString)
-          ChildRecordNumberA = Integer.Parse(reportData.Tables(s).Rows(i)("Nbr").ToString)
+          rowKousyuNbr = CInt(reportData.Tables(detailsTable).Rows(i)("KousyuNbr").ToString)
+          rowNbr = Integer.Parse(reportData.Tables(detailsTable).Rows(i)("Nbr").ToString)
 
-          Select Case lbcKousyuk
+          Select Case rowKousyuNbr
             ' Levels 6 and 9 keep their own amounts and are never overwritten by a roll-up.
             Case 6, 9
               Continue For
           End Select
 
           'レコード番号境界を得る
-          If lbcKousyuk < koum Then
+          If rowKousyuNbr < targetLevel Then
             ' The next row at the same level ends this parent's child range. With none, the range
             ' runs to Rows.Count. For example, a level-2 row Nbr 10 with the next level-2 row at
             ' Nbr 25 sums level-3 rows 11 to 24.
-            Dim filCondtion() As DataRow = reportData.Tables(s).Select("KousyuNbr=" & lbcKousyuk & " AND " & ChildRecordNumberA & " < Nbr", "Nbr")
+            Dim filCondtion() As DataRow = reportData.Tables(detailsTable).Select("KousyuNbr=" & rowKousyuNbr & " AND " & rowNbr & " < Nbr", "Nbr")
 
             If filCondtion.Count > 0 Then
-              chanFrom = CInt(filCondtion(0)("Nbr").ToString)
+              endNbr = CInt(filCondtion(0)("Nbr").ToString)
             Else
-              chanFrom = reportData.Tables(s).Rows.Count
+              endNbr = reportData.Tables(detailsTable).Rows.Count
             End If
 
-            Dim filter As String = "KousyuNbr = " & lbcKousyuk + 1 & " and " & ChildRecordNumberA & " < Nbr and Nbr < " & chanFrom
-            sumKingaku = reportData.Tables(s).Compute("Sum(SumKingaku1)", filter)
+            Dim filter As String = "KousyuNbr = " & rowKousyuNbr + 1 & " and " & rowNbr & " < Nbr and Nbr < " & endNbr
+            sumKingaku = reportData.Tables(detailsTable).Compute("Sum(SumKingaku1)", filter)
             If CommonFunctions.IsNull(sumKingaku) Then
               sumKingaku = 0
             End If
 
-            ' The level directly above koum always takes the child sum, even when it is zero.
-            If lbcKousyuk = koum - 1 Then  '３行目(31行目)
-              reportData.Tables(s).Rows(i)("Kingaku1") = sumKingaku
-              reportData.Tables(s).Rows(i)("SumKingaku1") = sumKingaku
+            ' The level directly above targetLevel always takes the child sum, even when it is zero.
+            If rowKousyuNbr = targetLevel - 1 Then  '３行目(31行目)
+              reportData.Tables(detailsTable).Rows(i)("Kingaku1") = sumKingaku
+              reportData.Tables(detailsTable).Rows(i)("SumKingaku1") = sumKingaku
             ElseIf sumKingaku = 0 Then
               ' A zero child sum keeps the pre-rounding amount from temp, rounded the same way;
               ' Kingaku1 is left unchanged.
-              Dim haSumKingaku() As DataRow = temp.Select("Nbr = " & reportData.Tables(s).Rows(i)("Nbr").ToString)
+              Dim originalRows() As DataRow = temp.Select("Nbr = " & reportData.Tables(detailsTable).Rows(i)("Nbr").ToString)
               Dim sumKing As Decimal = 0
-              For Each irow As DataRow In haSumKingaku
+              For Each irow As DataRow In originalRows
                 sumKing = CDec(irow("SumKingaku1").ToString)
                 If sumKing <> 0 Then
                   If kariageKbn = 0 Then
-                    reportData.Tables(s).Rows(i)("SumKingaku1") = OriginalFunctions.TC(sumKing, -2)
+                    reportData.Tables(detailsTable).Rows(i)("SumKingaku1") = OriginalFunctions.TC(sumKing, -2)
                   Else
-                    reportData.Tables(s).Rows(i)("SumKingaku1") = OriginalFunctions.RO(sumKing, -2)
+                    reportData.Tables(detailsTable).Rows(i)("SumKingaku1") = OriginalFunctions.RO(sumKing, -2)
                   End If
                 End If
               Next
 
             Else
-              reportData.Tables(s).Rows(i)("Kingaku1") = sumKingaku
-              reportData.Tables(s).Rows(i)("SumKingaku1") = sumKingaku
+              reportData.Tables(detailsTable).Rows(i)("Kingaku1") = sumKingaku
+              reportData.Tables(detailsTable).Rows(i)("SumKingaku1") = sumKingaku
 
             End If
 
@@ -260,7 +260,7 @@ Namespace Utility
 
         Next
 
-        Dim sumKingaku2 As Object = reportData.Tables(s).Compute("Sum(SumKingaku1)", "KousyuNbr = " & koum)
+        Dim sumKingaku2 As Object = reportData.Tables(detailsTable).Compute("Sum(SumKingaku1)", "KousyuNbr = " & targetLevel)
 
         Console.WriteLine(" 丸め後の１レベル合計金額　= " & sumKingaku2)
 
@@ -268,16 +268,16 @@ Namespace Utility
         ' and the rest use -2.
         If _initData.ChangeTableOfCommon = 1 Then
           If kariageKbn = 0 Then
-            Dim meisyoSumKingaku As Integer = 0
+            Dim roundDigit As Integer = 0
             For Each kv In _calckeihiList.CalcKeihi
 
               If CInt(kv.Key) < 7 Then
-                meisyoSumKingaku = 1
+                roundDigit = 1
               Else
-                meisyoSumKingaku = -2
+                roundDigit = -2
               End If
-              _directConstructionCosts1("D" & kv.Key) = OriginalFunctions.TC(_directConstructionCosts1("D" & kv.Key), meisyoSumKingaku)
-              _directConstructionCosts2("D" & kv.Key) = OriginalFunctions.TC(_directConstructionCosts2("D" & kv.Key), meisyoSumKingaku)
+              _directConstructionCosts1("D" & kv.Key) = OriginalFunctions.TC(_directConstructionCosts1("D" & kv.Key), roundDigit)
+              _directConstructionCosts2("D" & kv.Key) = OriginalFunctions.TC(_directConstructionCosts2("D" & kv.Key), roundDigit)
             Next
 
           Else
@@ -312,10 +312,10 @@ Namespace Utility
         End If
 
 
-      Catch over1 As Exception
+      Catch ex As Exception
         ' Errors are logged here and still propagate to the caller.
-        Logger.WriteError(over1)
-        Throw over1
+        Logger.WriteError(ex)
+        Throw ex
       End Try
     End Sub
 
@@ -360,9 +360,9 @@ Namespace Utility
 
         End If
 
-      Catch over1 As Exception
-        Logger.WriteError(over1)
-        Throw over1
+      Catch ex As Exception
+        Logger.WriteError(ex)
+        Throw ex
       End Try
     End Sub
 
@@ -393,9 +393,9 @@ Namespace Utility
         totalCost1 = data.Compute("Sum(SumKingaku1)", filter)
         totalCost2 = data.Compute("Sum(SumKingaku2)", filter)
 
-      Catch over1 As Exception
-        Logger.WriteError(over1)
-        Throw over1
+      Catch ex As Exception
+        Logger.WriteError(ex)
+        Throw ex
       End Try
     End Sub
 
@@ -417,9 +417,9 @@ Namespace Utility
           Console.WriteLine(row("SyubetsuNbr").ToString() + " " + row(sum).ToString() + " " & directConstructionCosts("D11"))
         Next
 
-      Catch over1 As Exception
-        Logger.WriteError(over1)
-        Throw over1
+      Catch ex As Exception
+        Logger.WriteError(ex)
+        Throw ex
       End Try
     End Sub
 
@@ -444,14 +444,13 @@ Namespace Utility
         ' 40) - 50 = 850.
         reportDirectConstructionCosts("00") = reportDirectConstructionCosts("00") - (reportDirectConstructionCosts("08") + reportDirectConstructionCosts("09") + reportDirectConstructionCosts("10") + reportDirectConstructionCosts("11"))
 
-        Dim c4KeihiSumKingaku As Decimal = CType(reportDirectConstructionCosts("00"), Decimal) - CType(reportDirectConstructionCosts("12"), Decimal)
-        reportDirectConstructionCosts("00") = c4KeihiSumKingaku
+        reportDirectConstructionCosts("00") = CType(reportDirectConstructionCosts("00"), Decimal) - CType(reportDirectConstructionCosts("12"), Decimal)
 
         data.Select("KousyuNbr=0")
 
-      Catch over1 As Exception
-        Logger.WriteError(over1)
-        Throw over1
+      Catch ex As Exception
+        Logger.WriteError(ex)
+        Throw ex
       End Try
     End Sub
 
@@ -511,9 +510,9 @@ Namespace Utility
           End Select
         Next
 
-      Catch over1 As Exception
-        Logger.WriteError(over1)
-        Throw over1
+      Catch ex As Exception
+        Logger.WriteError(ex)
+        Throw ex
       End Try
     End Sub
 
