@@ -182,13 +182,13 @@ Namespace Utility
         ''' 実行ログ帳票出力
         ''' </summary>
         ''' <remarks></remarks>
-        Private Function WriteReport(ByVal reportData As DataSet, ByVal comoonCode As String, ByRef outputReportList As List(Of List(Of String))) As Boolean
+        Private Function WriteReport(ByVal reportData As DataSet, ByVal commonCode As String, ByRef outputReportList As List(Of List(Of String))) As Boolean
             Dim inputFile As String = String.Empty
             Dim outputFile As String = String.Empty
 
             Try
                 'レポートパス
-                SetReportPath(inputFile, outputFile, comoonCode)
+                SetReportPath(inputFile, outputFile, commonCode)
 
                 'ファイル存在確認
                 If CheckFileExist(outputFile) = False Then
