@@ -176,21 +176,21 @@ Public Class PrintConstructionPackage
     ''' <remarks></remarks>
     Private Sub SelectPrintData()
         Try
-            Dim dtLong As DataTable = GetBreakDownHeaderData()
+            Dim dtHeadData As DataTable = GetBreakDownHeaderData()
             ' The header and footer tables are added only when rows were found, since
             ' MakeConstHeadData, MakeConstFooterData and MakeReportDataFooterLeft read row 0 of
-            ' dtLong.
-            If dtLong IsNot Nothing AndAlso dtLong.Rows.Count > 0 Then
-                reportData.Tables.Add(MakeConstHeadData(dtLong))
+            ' dtHeadData.
+            If dtHeadData IsNot Nothing AndAlso dtHeadData.Rows.Count > 0 Then
+                reportData.Tables.Add(MakeConstHeadData(dtHeadData))
             End If
             Dim dt As DataTable = GetBreakDownDetailData()
             reportData.Tables.Add(MakeConstDetailData(dt))
-            If dtLong IsNot Nothing AndAlso dtLong.Rows.Count > 0 Then
-                reportData.Tables.Add(MakeConstFooterData(dtLong))
+            If dtHeadData IsNot Nothing AndAlso dtHeadData.Rows.Count > 0 Then
+                reportData.Tables.Add(MakeConstFooterData(dtHeadData))
             End If
             reportData.Tables.Add(MakeReportDataHeader())
-            If dtLong IsNot Nothing AndAlso dtLong.Rows.Count > 0 Then
-                reportData.Tables.Add(MakeReportDataFooterLeft(dtLong))
+            If dtHeadData IsNot Nothing AndAlso dtHeadData.Rows.Count > 0 Then
+                reportData.Tables.Add(MakeReportDataFooterLeft(dtHeadData))
             End If
         Catch ex As Exception
             Throw ex
@@ -256,16 +256,16 @@ Public Class PrintConstructionPackage
     ''' 帳票作成
     ''' </summary>
     ''' <param name="reportData">帳票データ</param>
-    ''' <param name="comoonCode">帳票作成対象</param>
+    ''' <param name="commonCode">帳票作成対象</param>
     ''' <param name="outputReport">出力物リスト</param>
     ''' <remarks></remarks>
-    Private Function WriteReport(reportData As DataSet, comoonCode As String, ByRef outputReport As List(Of List(Of String))) As Boolean
+    Private Function WriteReport(reportData As DataSet, commonCode As String, ByRef outputReport As List(Of List(Of String))) As Boolean
         '帳票作成対象のテンプレートファイル名と出力ファイル名を作成
         Dim inputFileName As String = String.Empty
         Dim outputFileName As String = String.Empty
 
         Try
-            SetReportPath(inputFileName, outputFileName, comoonCode)
+            SetReportPath(inputFileName, outputFileName, commonCode)
             ' When the output file is open in Excel nothing is added to the list, so
             ' WritePrintData neither writes nor opens any file.
             If CheckFileExist(outputFileName) = False Then Return False
