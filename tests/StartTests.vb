@@ -19,7 +19,7 @@ Public Class StartTests
 
     Public Sub New()
         MakeConstruction()
-        ' 単価適用年月 (tan_tek_ymd2) holds a year and month (C0210Form.6.vb appends "/01").
+        ' 単価適用年月 (tan_tek_ymd2) holds a year and month (C0210Form.EstimateLoadAndInsert.vb appends "/01").
         Execute("local", "Update kj_kouji_h_edit Set tan_tek_ymd2 = '2024/04'")
         _logStart = If(File.Exists(_log), New FileInfo(_log).Length, 0)
     End Sub
