@@ -391,16 +391,18 @@ Public Class C0240C0260Tests
     End Sub
 
     ''' <summary>
-    ''' 内訳書印刷（国） of C0260 with 単価比率 0.5 and a 工種 heading in K002 with no line below it
-    ''' (区画線, 300,000, the last row): it keeps its own amount, and 直接工事費 above it is 舗装
+    ''' 内訳書印刷（国） with 単価比率 0.5 and a 工種 heading in K002 with no line below it (区画線,
+    ''' 300,000, the last row): it keeps its own amount, and 直接工事費 above it is 舗装
     ''' (400 m2 * 2,500) plus it.
     ''' </summary>
-    <Fact>
-    Public Sub C0260RatioBreakdownKeepsAHeadingWithNoLinesBelowIt()
+    <Theory>
+    <InlineData("C0240", "合併工事内訳書（国）_2工区")>
+    <InlineData("C0260", "点在積算書（国）_2工区")>
+    Public Sub RatioBreakdownKeepsAHeadingWithNoLinesBelowIt(form As String, report As String)
         Execute("local", "Insert Into kj_uchiwake_d_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
             ('1', '1', '01', 'K002', 4, 2, '', '区画線', '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 300000, 0, 300000, '0', '')")
         Dim messages = Run(Sub()
-                               Dim screen = Open("C0260")
+                               Dim screen = Open(form)
                                Answer("K001", "K002")
                                Find(Of Button)(screen, "KojiSelectButton").PerformClick()
                                Find(Of TextBox)(screen, "TankaRateTextBoxEx").Text = "0.5"
@@ -408,27 +410,7 @@ Public Class C0240C0260Tests
                            End Sub)
 
         Assert.Empty(messages)
-        Using book = OpenReport("点在積算書（国）_2工区")
-            Dim written As String() = Lines(book.Worksheets.First(), "J")
-            Assert.Equal({"直接工事費=1300000", "舗装=1000000", "表層工=1000000", "区画線=300000"}, written.Take(4))
-        End Using
-    End Sub
-
-    ''' <summary>The same 区画線 heading in C0240's 内訳書印刷（国） with 単価比率 0.5.</summary>
-    <Fact>
-    Public Sub C0240RatioBreakdownKeepsAHeadingWithNoLinesBelowIt()
-        Execute("local", "Insert Into kj_uchiwake_d_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
-            ('1', '1', '01', 'K002', 4, 2, '', '区画線', '', 1, 1, 'SHIKI', '式', 1, 1, '10000000', '0', '0', '0', '0', '01', '2024/04/01', 0, 300000, 0, 300000, '0', '')")
-        Dim messages = Run(Sub()
-                               Dim screen = Open("C0240")
-                               Answer("K001", "K002")
-                               Find(Of Button)(screen, "KojiSelectButton").PerformClick()
-                               Find(Of TextBox)(screen, "TankaRateTextBoxEx").Text = "0.5"
-                               Find(Of Button)(screen, "UchiwakeCButton").PerformClick()
-                           End Sub)
-
-        Assert.Empty(messages)
-        Using book = OpenReport("合併工事内訳書（国）_2工区")
+        Using book = OpenReport(report)
             Dim written As String() = Lines(book.Worksheets.First(), "J")
             Assert.Equal({"直接工事費=1300000", "舗装=1000000", "表層工=1000000", "区画線=300000"}, written.Take(4))
         End Using
