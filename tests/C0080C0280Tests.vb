@@ -416,6 +416,27 @@ Public Class C0080C0280Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 印刷 of kind 4: the shared set C001 held in the breakdown TA001 (its 5th line) lists its leaves
+    ''' under 土工, the heading of TA001's line, with TA001's own leaves.
+    ''' </summary>
+    <Fact>
+    Public Sub C0280PrintKind4ListsASharedSetInABreakdownUnderTheLineHoldingIt()
+        AddMaterialLines()
+        Execute("local", "Insert Into kj_sekouchiwake_d_edit (contract_id, work_kbn, type_nbr, kouji_nbr, uchiwake_id, uchiwake_shosai_id, meisai_gyo_nbr, common_code, meisai_common_code, meisyo, kikaku, tekiyo, suryo, tani_code, tani_name, tanka, kingaku, keijyo_ritsu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, teikyomoto_code, taiwa_kumiawase) Values
+            ('C001', '1', '01', 'K001', 1, 5, 5, 'TA001', 'C001', '共通セット', '', '', 1, 'SHIKI', '式', 33000, 33000, 1, '10000000', '0', '0', '0', '0', '', 0)")
+
+        Dim messages = Print(4)
+
+        Assert.Empty(messages)
+        Using book = OpenReport("資材明細書_3")
+            Dim rows = StatementRows(book.Worksheet("工事内訳書"))
+            ' Z001 0.5 + 0.2, M001 1.2 + 0.5 under 土工.
+            Assert.Equal("土工 600000|材料費 10500|001 生コンクリート 0.7 10500|労務費 50200|001 普通作業員 2.51 50200|機械費 102000|001 バックホウ運転 1.7 102000|舗装工 400000".Split("|"c),
+                         rows.SkipWhile(Function(r) Not r.StartsWith("土工")).Take(8).ToArray())
+        End Using
+    End Sub
+
 #End Region
 
 #Region "C0280 規則"

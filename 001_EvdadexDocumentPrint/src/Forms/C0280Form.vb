@@ -1171,10 +1171,7 @@ Namespace Forms
                                     keySeko.TaiwaKumiawase = Parse.ToString(SekoRs("taiwa_kumiawase"), False)
                                     keySeko.HiyoShubetsu = Me._initData.ChangeTableOfCommon
 
-                                    ' A shared set reached from here is filed under
-                                    ' uchiwake_shosai_id rather than detailNbr, so its rows carry
-                                    ' that number in the statements.
-                                    SearchShareSet(keySeko, volume1, dop, CType(SekoRs("uchiwake_shosai_id"), Integer))
+                                    SearchShareSet(keySeko, volume1, dop, detailNbr)
                                 ElseIf Parse.ToString(SekoRs("meisai_common_code"), False).StartsWith("#") Then
                                     taniFlagList.Add(SetSekoUchiwakeDetailData(CType(volume1, Double), HaveSetData.Rows(0), SekoRs, "T", detailNbr))
                                 End If
