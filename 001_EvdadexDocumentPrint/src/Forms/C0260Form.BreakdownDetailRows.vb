@@ -413,10 +413,10 @@ Partial Public Class C0260Form
                             If drs_sort2.Count > 0 Then
                                 levelMax = CInt(drs_sort2(0).Item("Nbr").ToString)
                             Else
-                                ' When no later row has the same level, the bound is the row
-                                ' count. This covers the rest of the table only while Nbr values
-                                ' do not exceed it.
-                                levelMax = data.Rows.Count
+                                ' When no later row has the same level, the bound is one past
+                                ' the row count. This covers the rest of the table only while Nbr
+                                ' values do not exceed the count.
+                                levelMax = data.Rows.Count + 1
                             End If
                             ' Sums rows one level deeper whose Nbr lies strictly between this row
                             ' and the next row of the same level. For example, a level-3 row with
