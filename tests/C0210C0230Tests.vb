@@ -81,6 +81,7 @@ Public Class C0210C0230Tests
     <InlineData("LevelDown@3", "1:直接工事費:1,900,000|2:道路改良:1,000,000|2:舗装:500,000|2:仮設工:200,000|2:仮囲い:200,000", "1,900,000")>
     <InlineData("DeleteWorkType@0", "1:仮設工:200,000|2:仮囲い:200,000", "200,000")>
     <InlineData("DeleteWorkType@0 Undo@0", "1:直接工事費:1,500,000|2:道路改良:1,000,000|2:舗装:500,000|1:仮設工:200,000|2:仮囲い:200,000", "1,700,000")>
+    <InlineData("DeleteWorkType@3 DeleteWorkType@0", "", "0")>
     Public Sub MenuStepsChangeTheLinesAndTheGroupTotals(steps As String, expected As String, total As String)
         AddLines()
 
@@ -90,7 +91,7 @@ Public Class C0210C0230Tests
                                       Dim parts = [step].Split("@"c)
                                       Choose(screen, CInt(parts(1)), MenuItem(screen, parts(0)))
                                   Next
-                                  Assert.Equal(expected.Split("|"c), Lines(screen))
+                                  Assert.Equal(expected.Split({"|"c}, StringSplitOptions.RemoveEmptyEntries), Lines(screen))
                                   Assert.Equal(total, screen.TyokuAllTextBoxEx.Text)
                               End Sub)
 

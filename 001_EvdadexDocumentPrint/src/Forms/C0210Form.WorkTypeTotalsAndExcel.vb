@@ -249,9 +249,8 @@ Namespace Forms
                 Next
 
                 ' Row 0, when it is level 0, is overwritten with the overall total even if it
-                ' already received its own group total; an empty table throws here and the error
-                ' is logged and rethrown.
-                If dt_Img.Rows(0).Item(1) = 0 Then
+                ' already received its own group total; an empty table has no row 0 to total.
+                If dt_Img.Rows.Count > 0 AndAlso dt_Img.Rows(0).Item(1) = 0 Then
                     dt_Img.Rows(0).Item(3) = kotaiPriKei
                 End If
 
@@ -408,15 +407,13 @@ Namespace Forms
 
                 Next
 
-                If dt_Img.Rows(0).Item(1) = 0 Then
+                If dt_Img.Rows.Count > 0 AndAlso dt_Img.Rows(0).Item(1) = 0 Then
                     dt_Img.Rows(0).Item(3) = kotaiPriKei.ToString("#,##0")
                 End If
 
                 If Not dt_Img Is Nothing Then
-                    If dt_Img.Rows.Count > 0 Then
-                        UtiwakeDataGridViewEx.DataSource = Nothing
-                        UtiwakeDataGridViewEx.DataSource = dt_Img
-                    End If
+                    UtiwakeDataGridViewEx.DataSource = Nothing
+                    UtiwakeDataGridViewEx.DataSource = dt_Img
                 End If
 
                 ' Under selection 1 this total includes only level-1 group totals, so level-2
