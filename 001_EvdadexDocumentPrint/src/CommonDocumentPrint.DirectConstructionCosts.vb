@@ -169,6 +169,9 @@ Partial Public Class CommonDocumentPrint
             '直接工事費計“D1”
             If keihiKbn.Substring(0, 1) = "1" And keihiKbn.Substring(2, 6) = "000000" Or
                keihiKbn.Substring(0, 1) = "7" And keihiKbn.Substring(2, 6) = "000000" Then
+                kingakuCalc = directConstructionCosts.Item(workArea, "D1")
+                directConstructionCosts.Item(workArea, "D1") = kingakuCalc + kingaku
+
                 flg = True
             End If
             '直接工事費_労務費計
