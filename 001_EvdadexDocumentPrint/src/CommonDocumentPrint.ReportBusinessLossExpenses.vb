@@ -116,7 +116,7 @@ Partial Public Class CommonDocumentPrint
                     commonTemporaryConstructionCosts(himoku, "08") += kingaku
                     commonTemporaryConstructionCosts("E", "28") += kingaku
                     flag = True
-                Case "6"
+                Case "6" To "69999999"
                     commonTemporaryConstructionCosts(himoku, "09") += kingaku
                     commonTemporaryConstructionCosts("E", "29") += kingaku
                     flag = True
@@ -184,7 +184,7 @@ Partial Public Class CommonDocumentPrint
                 flag = True
             End If
             '変更START '##1_09製造間接費一般管理費按分経費内訳　変更START
-            If (keihiKbn.Substring(0, 1) = "6" AndAlso keihiKbn <> "6") OrElse keihiKbn = "70000101" Then
+            If keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(himoku, "09") += kingaku
                 commonTemporaryConstructionCosts("E", "29") += kingaku
                 flag = True
@@ -220,7 +220,7 @@ Partial Public Class CommonDocumentPrint
                     commonTemporaryConstructionCosts(workArea, himoku, "08") += kingaku
                     commonTemporaryConstructionCosts(workArea, "E", "08") += kingaku
                     flag = True
-                Case "6"
+                Case "6" To "69999999"
                     commonTemporaryConstructionCosts(workArea, himoku, "09") += kingaku
                     commonTemporaryConstructionCosts(workArea, "E", "09") += kingaku
                     flag = True

@@ -194,19 +194,20 @@ Partial Public Class CommonDocumentPrint
             ' 運搬No判定
             Select Case keihiKbn
                 ' In this overload codes are compared as whole strings, not digit by digit, so a
-                ' code must match exactly.
+                ' code must match exactly; the range "6" To "69999999" takes every code starting
+                ' with 6.
                 Case "50000101", "70000101"
                     commonTemporaryConstructionCosts(workArea, himoku, "08") = commonTemporaryConstructionCosts(workArea, himoku, "08") + kingaku
                     commonTemporaryConstructionCosts(workArea, "F", "08") = commonTemporaryConstructionCosts(workArea, "F", "08") + kingaku
                     purFlg = True
-                Case "6"
+                Case "6" To "69999999"
                     commonTemporaryConstructionCosts(workArea, himoku, "09") = commonTemporaryConstructionCosts(workArea, himoku, "09") + kingaku
                     commonTemporaryConstructionCosts(workArea, "F", "09") = commonTemporaryConstructionCosts(workArea, "F", "09") + kingaku
                     purFlg = True
                 Case Else
                     ' This check runs only for codes not matched above, and Exit Sub skips every
                     ' later block, so with himoku "8" such a code adds nothing to any column,
-                    ' while "50000101", "70000101" and "6" still go on.
+                    ' while "50000101", "70000101" and codes starting with 6 still go on.
                     If himoku = "8" Then
                         Exit Sub
                     End If
@@ -279,10 +280,9 @@ Partial Public Class CommonDocumentPrint
             End Select
 
 
-            ' A code whose first character is "6" is tested here by its first character, unlike
-            ' the exact-match Case "6" above, which has already added "6" itself. "70000101" is
-            ' counted in column 09 as well as in column 08.
-            If (keihiKbn.Substring(0, 1) = "6" AndAlso keihiKbn <> "6") OrElse keihiKbn = "70000101" Then
+            ' Codes starting with "6" were already added to column 09 by the Select above.
+            ' "70000101" is counted in column 09 as well as in column 08.
+            If keihiKbn = "70000101" Then
                 commonTemporaryConstructionCosts(workArea, himoku, "09") = commonTemporaryConstructionCosts(workArea, himoku, "09") + kingaku
                 commonTemporaryConstructionCosts(workArea, "F", "09") = commonTemporaryConstructionCosts(workArea, "F", "09") + kingaku
                 purFlg = True
