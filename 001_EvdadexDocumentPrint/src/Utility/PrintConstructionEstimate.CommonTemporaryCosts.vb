@@ -90,10 +90,10 @@ Partial Public Class PrintConstructionEstimate
                             If himoku = "6" Then
                                 If kbn = 1 Then
                                     _reportCommonTemporaryConstruction1("6", "00") = _reportCommonTemporaryConstruction1("6", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
-                                    _reportCommonTemporaryConstruction1("E", "20") = _reportCommonTemporaryConstruction1("E", "20") + _reportCommonTemporaryConstruction1(himoku, "00")
+                                    _reportCommonTemporaryConstruction1("E", "20") = _reportCommonTemporaryConstruction1("E", "20") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
                                 Else
                                     _reportCommonTemporaryConstruction2("6", "00") = _reportCommonTemporaryConstruction2("6", "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
-                                    _reportCommonTemporaryConstruction2("E", "20") = _reportCommonTemporaryConstruction2("E", "20") + _reportCommonTemporaryConstruction2(himoku, "00")
+                                    _reportCommonTemporaryConstruction2("E", "20") = _reportCommonTemporaryConstruction2("E", "20") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
                                 End If
                             ElseIf himoku = "8" Then
                                 If kbn = 1 Then
@@ -104,10 +104,10 @@ Partial Public Class PrintConstructionEstimate
                             Else
                                 If kbn = 1 Then
                                     _reportCommonTemporaryConstruction1(himoku, "00") = _reportCommonTemporaryConstruction1(himoku, "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
-                                    _reportCommonTemporaryConstruction1("F", "40") = _reportCommonTemporaryConstruction1("F", "40") + _reportCommonTemporaryConstruction1(himoku, "00")
+                                    _reportCommonTemporaryConstruction1("F", "40") = _reportCommonTemporaryConstruction1("F", "40") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku")))
                                 Else
                                     _reportCommonTemporaryConstruction2(himoku, "00") = _reportCommonTemporaryConstruction2(himoku, "00") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
-                                    _reportCommonTemporaryConstruction2("F", "40") = _reportCommonTemporaryConstruction2("F", "40") + _reportCommonTemporaryConstruction2(himoku, "00")
+                                    _reportCommonTemporaryConstruction2("F", "40") = _reportCommonTemporaryConstruction2("F", "40") + Operation.OriginalFunctions.Function_TP(roundingCode, Parse.ToDouble(row("kingaku2")))
                                 End If
                             End If
                         End If
