@@ -136,9 +136,7 @@ Namespace Utility
                                             sshareEditEnt.CommonCode = row("meisai_common_code").ToString
                                             sshareEditEnt.TaiwaKumiawase = Parse.ToString(row("taiwa_kumiawase"), False)
                                             sshareEditEnt.HiyoShubetsu = _initData.ChangeTableOfCommon
-                                            ' The fourth argument here is the row's
-                                            ' uchiwake_shosai_id, not detailNbr.
-                                            SearchShareSet(sshareEditEnt, vol2, dop, CInt(row("uchiwake_shosai_id")))
+                                            SearchShareSet(sshareEditEnt, vol2, dop, detailNbr)
                                         ElseIf Parse.ToString(row("meisai_common_code"), False).StartsWith("#") Then
                                             '工種内訳登録の改行行の場合
                                             '抽出した工種内訳資料のレコードをレポート出力用Tableにレコードセット
