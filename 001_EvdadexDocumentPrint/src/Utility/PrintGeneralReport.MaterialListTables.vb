@@ -234,9 +234,9 @@ Partial Public Class PrintGeneralReport
                     For Each dRowD As DataRow In dtD.Rows
 
 
-                        ' The rounded quantity is used only by the T/N/S and P branches. The other
-                        ' branches scale by juryo.
-                        Dim kakuteichosuD = CommonDocumentPrint.RoundingUchiwakeSuryo(_initData.WorkKubun,
+                        ' Each detail row's rounded quantity is scaled by juryo, as SearchTsumiage
+                        ' scales by its ratio.
+                        Dim kakuteichosuD = juryo * CommonDocumentPrint.RoundingUchiwakeSuryo(_initData.WorkKubun,
                                                                            _initData.OrderOrgan,
                                                                            dRowD("suryo"))
 
@@ -257,7 +257,7 @@ Partial Public Class PrintGeneralReport
                             If CommonFunctions.MatchingValues(masterType, {"M", "R", "D", "H"}) OrElse
                             (masterType = "U" AndAlso CommonFunctions.MatchingValues(unitpricetype, {UserCommonCodeDataTypes.System, UserCommonCodeDataTypes.Labor})) Then
 
-                                ListDetail.Add(SetSekoUchiwakeDetailData(juryo,
+                                ListDetail.Add(SetSekoUchiwakeDetailData(kakuteichosuD,
                                                      dt(0),
                                                      dRowD,
                                                      "C",
@@ -268,7 +268,7 @@ Partial Public Class PrintGeneralReport
                                 ' Z codes listed in SundryExpensesCodeALL are left out of the
                                 ' materials lines.
                                 If Not CommonFunctions.MatchingValues(commonCode, SundryExpensesCodeALL) Then
-                                    ListDetail.Add(SetSekoUchiwakeDetailData(juryo,
+                                    ListDetail.Add(SetSekoUchiwakeDetailData(kakuteichosuD,
                                                          dt(0),
                                                          dRowD,
                                                          "C",
@@ -307,14 +307,14 @@ Partial Public Class PrintGeneralReport
                                 entity.TaiwaKumiawase = Parse.ToString(dRowD("taiwa_kumiawase"), False)
                                 entity.HiyoShubetsu = _initData.ChangeTableOfCommon
 
-                                ' A nested breakdown recurses with juryo as its quantity. Its own
-                                ' ratio is then juryo divided by its stored quantity. For example,
-                                ' 3 over 2 gives 1.5.
-                                SearchShareSet(entity, juryo, dop, detailNbr)
+                                ' A nested breakdown recurses with the scaled quantity. Its own
+                                ' ratio is then that quantity divided by its stored quantity. For
+                                ' example, 3 over 2 gives 1.5.
+                                SearchShareSet(entity, kakuteichosuD, dop, detailNbr)
 
                             ElseIf Parse.ToString(dRowD("meisai_common_code"), False).StartsWith("#") Then
 
-                                ListDetail.Add(SetSekoUchiwakeDetailData(juryo,
+                                ListDetail.Add(SetSekoUchiwakeDetailData(kakuteichosuD,
                                                      dt(0),
                                                      dRowD,
                                                      "C",
