@@ -333,12 +333,12 @@ Namespace Forms
                     _dispExpensesDirectT1(areaId, "15") = 0
 
                     _dispExpensesCommonT1(areaId, "20") = 0
-                    _dispExpensesCommonT1(areaId, "07") = 0
+                    _dispExpensesCommonT1(areaId, "27") = 0
                     _dispExpensesCommonT1(areaId, "25") = 0
                     _dispExpensesCommonT1(areaId, "29") = 0
                     _dispExpensesCommonT1(areaId, AllFTotalCode) = 0
                     _dispExpensesCommonT1(areaId, "42") = 0
-                    _dispExpensesCommonT1(areaId, "13") = 0
+                    _dispExpensesCommonT1(areaId, "53") = 0
                     _dispExpensesCommonT1(areaId, "45") = 0
                     _dispExpensesCommonT1(areaId, "49") = 0
                     _dispExpensesCommonT1(areaId, "14") = 0
