@@ -401,6 +401,10 @@ Partial Public Class C0290Form
 
                 Case EnumReportPattern.総括第13号様式
 
+                    ' 工事原価 of the whole is summed into "00" area by area, so it starts again at
+                    ' each print.
+                    _workConstructionT1("00") = 0
+                    _workConstructionT2("00") = 0
                     Dim areaCnt As Integer = _workAreaCnt
                     ' Sections are processed from the highest number down to 1, and the full count
                     ' is passed to each call.
