@@ -92,8 +92,9 @@ Partial Public Class C0290Form
                 If ent.KousyuNbr = 9 And FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                     'Fクラス(変更)で工種番号9の方は次回単価金額を表示しない
                     editRow("Kingaku2") = ""
+                Else
+                    editRow("Kingaku2") = String.Format("( {0} )", CInt(If(ent.Kingaku2 = "", "0", ent.Kingaku2)).ToString("#,##0"))
                 End If
-                editRow("Kingaku2") = String.Format("( {0} )", CInt(If(ent.Kingaku2 = "", "0", ent.Kingaku2)).ToString("#,##0"))
             End If
         Catch ex As Exception
             Logger.WriteError(ex)
