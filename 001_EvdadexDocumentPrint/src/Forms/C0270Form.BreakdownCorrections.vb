@@ -245,10 +245,9 @@ Partial Public Class C0270Form
                     total.Add(TC(tanka2 * CDec(rakusatuRitsu)))
             End Select
 
-            ' The override assumes every branch above added two entries. A master type that
-            ' matches no case leaves the list empty, so total(1) then fails inside the Try and is
-            ' logged and rethrown.
-            If detailRow("tekiyo2").ToString().Contains("*") Then
+            ' The override needs the two entries the branches above add. A master type or organ
+            ' that matches no case leaves the list empty, and then there is none to replace.
+            If total.Count > 1 AndAlso detailRow("tekiyo2").ToString().Contains("*") Then
                 total(1) = detailRow("tanka2")  ' 項目摘要に「*」が存在するとき、単価2は差し換えられない
 
             End If

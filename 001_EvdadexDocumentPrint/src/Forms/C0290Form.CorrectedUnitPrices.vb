@@ -209,9 +209,9 @@ Partial Public Class C0290Form
                 Case Else
             End Select
             ' A "*" in tekiyo2 replaces the second value with tanka2 as read from the row,
-            ' dropping keijyo and the rate. Every branch that reaches here must have added at
-            ' least two values.
-            If detailRow("tekiyo2").ToString.Contains("*") Then
+            ' dropping keijyo and the rate. An unlisted type or organ adds no values, and then
+            ' there is none to replace.
+            If result.Count > 1 AndAlso detailRow("tekiyo2").ToString.Contains("*") Then
                 result(1) = CDec(detailRow("tanka2"))
             End If
         Catch ex As Exception
