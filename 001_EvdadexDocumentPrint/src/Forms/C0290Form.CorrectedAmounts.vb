@@ -462,7 +462,7 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
             ' before the common read, so the order must stay.
             _initData.ChangeTableOfCommon = 1
             '直接工事費、間接工事の合計クリア（全体）
-            ClearCommonTemporaryConstruction(_directConstructionCostsS1, _commonTemporaryConstructionS2, _reportDirectConstructionCostsS2, _reportCommonTemporaryConstructionS2)
+            ClearCommonTemporaryConstruction(_directConstructionCostsS1, _commonTemporaryConstructionS1, _reportDirectConstructionCostsS1, _reportCommonTemporaryConstructionS1)
             ClearCommonTemporaryConstruction(_directConstructionCostsT1, _commonTemporaryConstructionT1, _reportDirectConstructionCostsT1, _reportCommonTemporaryConstructionT1)
             ClearCommonTemporaryConstruction(_directConstructionCostsT2, _commonTemporaryConstructionT2, _reportDirectConstructionCostsT2, _reportCommonTemporaryConstructionT2)
             ''直接工事費の更新処理
