@@ -1399,9 +1399,9 @@ Namespace DataOperators
             ' ChangeMasterOfUser chooses between the us_ and ma_ package tables. The same prefix
             ' goes on the config table.
             commandText.Append("Select * ")
-            commandText.Append(String.Format("From {0}_ma_construction_package as a",
+            commandText.Append(String.Format("From {0}_construction_package as a ",
                                              If(ent.ChangeMasterOfUser, "us", "ma")))
-            commandText.Append(String.Format("inner join {0}_ma_construction_package_config As b",
+            commandText.Append(String.Format("inner join {0}_construction_package_config As b ON a.id = b.id_construction_package ",
                                              If(ent.ChangeMasterOfUser, "us", "ma")))
             commandText.Append("Where common_code = ?CommonCode ")
             If ent.ChangeMasterOfUser Then
@@ -1507,7 +1507,7 @@ Namespace DataOperators
             Dim commandText As New StringBuilder
             ' Only the b columns are returned; nothing from a reaches the caller.
             commandText.Append("Select b.* ")
-            commandText.Append(String.Format("From {0}_ma_construction_package_tokyo as a ",
+            commandText.Append(String.Format("From {0}_construction_package_tokyo as a ",
                                              If(ent.ChangeMasterOfUser, "us", "ma")))
             commandText.Append(String.Format("INNER JOIN {0}_machine as b ",
                                              If(ent.ChangeMasterOfUser, "us", "ma")))
