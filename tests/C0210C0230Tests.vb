@@ -82,6 +82,10 @@ Public Class C0210C0230Tests
     <InlineData("DeleteWorkType@0", "1:仮設工:200,000|2:仮囲い:200,000", "200,000")>
     <InlineData("DeleteWorkType@0 Undo@0", "1:直接工事費:1,500,000|2:道路改良:1,000,000|2:舗装:500,000|1:仮設工:200,000|2:仮囲い:200,000", "1,700,000")>
     <InlineData("DeleteWorkType@3 DeleteWorkType@0", "", "0")>
+    <InlineData("LevelUp@2 LevelUp@4 Undo@0", "1:直接工事費:1,000,000|2:道路改良:1,000,000|1:舗装:0|1:仮設工:200,000|2:仮囲い:200,000", "1,200,000")>
+    <InlineData("Delete@2 Delete@1 Undo@0", "1:直接工事費:1,000,000|2:道路改良:1,000,000|1:仮設工:200,000|2:仮囲い:200,000", "1,200,000")>
+    <InlineData("Insert@1 Insert@4 Undo@0", "1:直接工事費:1,500,000|2::0|2:道路改良:1,000,000|2:舗装:500,000|1:仮設工:200,000|2:仮囲い:200,000", "1,700,000")>
+    <InlineData("Copy@1 Copy@2 Paste@4", "1:直接工事費:1,500,000|2:道路改良:1,000,000|2:舗装:500,000|1:仮設工:700,000|2:舗装:500,000|2:仮囲い:200,000", "2,200,000")>
     Public Sub MenuStepsChangeTheLinesAndTheGroupTotals(steps As String, expected As String, total As String)
         AddLines()
 

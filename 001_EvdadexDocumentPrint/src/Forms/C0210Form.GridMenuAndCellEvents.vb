@@ -24,6 +24,17 @@ Partial Public Class C0210Form
 
 #Region "ユーティリティーメニュー処理サブルーチン"
 
+    ''' <summary>
+    ''' <para>機能      : 元に戻す印の消去処理</para>
+    ''' <para>備考      : Each menu step calls this before it marks its own rows, so undo acts on that step's
+    ''' rows only. A copy's "3" stays for a later paste; a new copy passes False to drop it.</para>
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private Sub ClearUndoMarks(ByVal wKeepCopy As Boolean)
+        For Each objcmd As DataRow In _DetailData.Rows
+            If Not (wKeepCopy AndAlso objcmd("UNDO") = "3") Then objcmd("UNDO") = "0"
+        Next
+    End Sub
 
     ''' <summary>
     ''' <para>機能      : 元に戻す処理</para>
@@ -137,6 +148,7 @@ Partial Public Class C0210Form
             Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow).Value
             Dim wRowIndex As Integer = 0
             Dim wRow As DataRow = _DetailData.NewRow
+            ClearUndoMarks(True)
             ' wRowIndex counts every table row, including hidden ones (DISPFLG "0"). It is
             ' therefore a position in _DetailData, not in the grid.
             For Each objcmd As DataRow In _DetailData.Rows
@@ -169,6 +181,7 @@ Partial Public Class C0210Form
     Private Sub DeleteRowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteRowToolStripMenuItem.Click
         If MsgBox("選択されている行を削除します。", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow).Value
+            ClearUndoMarks(True)
             For Each objcmd As DataRow In _DetailData.Rows
                 If objcmd("ID") = wStrID Then
                     ' Rows are hidden rather than removed so that undo can show them again.
@@ -194,6 +207,7 @@ Partial Public Class C0210Form
         ' No confirmation is asked here. The row is only marked as the copy source, so Undo is not
         ' enabled, only Paste.
         Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow).Value
+        ClearUndoMarks(False)
         For Each objcmd As DataRow In _DetailData.Rows
             If objcmd("ID") = wStrID Then
                 objcmd("UNDO") = "3"
@@ -215,6 +229,7 @@ Partial Public Class C0210Form
         Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow).Value
         Dim wRowIndex As Integer = 0
         Dim wRow As DataRow = _DetailData.NewRow
+        ClearUndoMarks(True)
         For Each objcmd As DataRow In _DetailData.Rows
             ' The row marked "3" is the source. NO, Level, KOSHU with its indent, and KINGAKU are
             ' taken over as they are.
@@ -237,7 +252,7 @@ Partial Public Class C0210Form
         '再計算
         WorkTypeCalculation(4)
         _UndoNo = 4
-        ' Paste can be used once per copy. The source row keeps its "3" marker.
+        ' Paste can be used once per copy. The source row's "3" marker was cleared above.
         PastedToolStripMenuItem.Enabled = False
         UndoToolStripMenuItem.Enabled = True
     End Sub
@@ -254,6 +269,7 @@ Partial Public Class C0210Form
             Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow - 1).Value
             Dim wRowIndex As Integer = 0
             Dim wRow As DataRow = _DetailData.NewRow
+            ClearUndoMarks(True)
             For Each objcmd As DataRow In _DetailData.Rows
                 If objcmd("ID") = wStrID Then
                     wRow("NO") = objcmd("NO")
@@ -284,6 +300,7 @@ Partial Public Class C0210Form
     Private Sub LevelUpToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LevelUpToolStripMenuItem.Click
         If MsgBox("選択されている行のレベルを上げます。", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow).Value
+            ClearUndoMarks(True)
             For Each objcmd As DataRow In _DetailData.Rows
                 If objcmd("ID") = wStrID Then
                     Dim wLevel As Integer = 0
@@ -319,6 +336,7 @@ Partial Public Class C0210Form
     Private Sub LevelDownToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LevelDownToolStripMenuItem.Click
         If MsgBox("選択されている行のレベルを下げます。", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow).Value
+            ClearUndoMarks(True)
             For Each objcmd As DataRow In _DetailData.Rows
                 If objcmd("ID") = wStrID Then
                     Dim wLevel As Integer = 0
@@ -356,6 +374,7 @@ Partial Public Class C0210Form
             ' wEndFlg is 0 until the selected row is found and 1 afterwards.
             Dim wEndFlg As Integer = 0
             Dim wIndexLevel As Integer = 0
+            ClearUndoMarks(True)
             For Each objcmd As DataRow In _DetailData.Rows
                 ' This relies on table order: the children of a row follow it and have a greater
                 ' Level. For example, with levels 1,2,3,2,1 and the first row selected, the next

@@ -274,11 +274,6 @@ Namespace Forms
             vDetail.RowFilter = "DISPFLG = '1'"
             Dim dt_Img As DataTable
             dt_Img = vDetail.ToTable()
-            ' A menu step (UpdType 1-8) clears the undo markers of earlier steps in _DetailData as
-            ' in the copy below, so undo acts on this step's rows; "3" stays until it is pasted.
-            For Each row As DataRow In _DetailData.Rows
-                If UpdType > 0 AndAlso Not row("UNDO") = UpdType AndAlso Not row("UNDO") = "3" Then row("UNDO") = "0"
-            Next
 
             Dim oyaRowIndex As Integer
             Dim no As Integer = 0
