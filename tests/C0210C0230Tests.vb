@@ -105,17 +105,18 @@ Public Class C0210C0230Tests
     ''' <summary>
     ''' The level rule of the menu (2工種): a group (level 1) may go down a level or be deleted with its
     ''' lines; a line (level 2) may only go up. The amount can be typed only on a line, not on a group.
+    ''' 前行貼付 needs a row above, so the first row has none.
     ''' </summary>
     <Theory>
-    <InlineData(0, False, True, True, True)>
-    <InlineData(1, True, False, False, False)>
-    Public Sub TheMenuAndTheAmountCellFollowTheLevelOfTheRow(row As Integer, levelUp As Boolean, levelDown As Boolean, deleteWorkType As Boolean, amountReadOnly As Boolean)
+    <InlineData(0, False, True, True, True, False)>
+    <InlineData(1, True, False, False, False, True)>
+    Public Sub TheMenuAndTheAmountCellFollowTheLevelOfTheRow(row As Integer, levelUp As Boolean, levelDown As Boolean, deleteWorkType As Boolean, amountReadOnly As Boolean, copyPrevious As Boolean)
         WithScreens(pressOk:=True, screens:=Sub()
                    Dim screen = OpenC0210()
                    Click(screen.UtiwakeDataGridViewEx, 3, row)
                    Click(screen.UtiwakeDataGridViewEx, 3, row)
-                   Assert.Equal({levelUp, levelDown, deleteWorkType, amountReadOnly},
-                                {screen.LevelUpToolStripMenuItem.Enabled, screen.LevelDownToolStripMenuItem.Enabled, screen.DeleteToolStripMenuItem1.Enabled, screen.UtiwakeDataGridViewEx.Item(3, row).ReadOnly})
+                   Assert.Equal({levelUp, levelDown, deleteWorkType, amountReadOnly, copyPrevious},
+                                {screen.LevelUpToolStripMenuItem.Enabled, screen.LevelDownToolStripMenuItem.Enabled, screen.DeleteToolStripMenuItem1.Enabled, screen.UtiwakeDataGridViewEx.Item(3, row).ReadOnly, screen.PastLineToolStripMenuItem.Enabled})
                End Sub)
     End Sub
 

@@ -264,8 +264,8 @@ Partial Public Class C0210Form
     ''' <remarks></remarks>
     Private Sub PastLineToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PastLineToolStripMenuItem.Click
         If MsgBox("選択されている前の行を複写します。", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
-            ' The row above the selection is the source, so this needs a selected row below the
-            ' first.
+            ' The row above the selection is the source; CellEnter disables this item on the first
+            ' row, which has none.
             Dim wStrID As String = UtiwakeDataGridViewEx.Item(4, _GridViewRow - 1).Value
             Dim wRowIndex As Integer = 0
             Dim wRow As DataRow = _DetailData.NewRow
@@ -439,6 +439,8 @@ Partial Public Class C0210Form
             ' their own event.
             _GridViewRow = e.RowIndex
             ContextMenuStrip1.Enabled = True
+            '先頭行には前行が無いので前行の複写は不可
+            PastLineToolStripMenuItem.Enabled = e.RowIndex > 0
             With UtiwakeDataGridViewEx
                 '工種の項目を変更するへッダーの項目を並び替え
                 '追加空白行判定
