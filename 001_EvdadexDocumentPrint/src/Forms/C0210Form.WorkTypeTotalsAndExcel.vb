@@ -54,11 +54,10 @@ Namespace Forms
 
                                         If dt_Img.Rows(j).Item(1) = 1 Then
                                             If CDbl(_Header.WorkKubun) = 3 Then
-                                                ' Int floors the product and ignores
-                                                ' _HasuAdjustment, unlike the RO and TC branches;
-                                                ' with a rate of 0.9, 2,345 becomes Int(2110.5) =
-                                                ' 2110.
-                                                tangen = Int(dt_Img.Rows(j).Item(3) * _TankaRitu)
+                                                ' RO rounds to _HasuAdjustment as the other
+                                                ' branches do; with a rate of 0.9 and
+                                                ' _HasuAdjustment 1, 2,345 becomes 2111.
+                                                tangen = OriginalFunctions.RO(dt_Img.Rows(j).Item(3) * _TankaRitu, _HasuAdjustment)
                                             Else
                                                 tangen = OriginalFunctions.TC(dt_Img.Rows(j).Item(3) * _TankaRitu, _HasuAdjustment)
                                             End If
@@ -70,7 +69,7 @@ Namespace Forms
                                     Next
 
                                     ' Example: children of 1,000 and 2,345 at a rate of 0.9 with
-                                    ' WorkKubun 3 become 900 and 2110, so this parent gets 3010.
+                                    ' WorkKubun 3 become 900 and 2111, so this parent gets 3011.
                                     dt_Img.Rows(oyaRowIndex).Item(3) = kojiKei
                                     ' wkChoku is added to and never reset, so the caller's
                                     ' starting value carries into the result.
