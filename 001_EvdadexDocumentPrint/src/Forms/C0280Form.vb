@@ -3178,7 +3178,7 @@ Namespace Forms
 
             Else
 
-                sonryoKikai = ((1 - ent.SurvivalRate + ent.StandardUseYear) / ent.StandardUseYear + ent.ControlCostRate) * 1000000 / ent.DuringYearStandard
+                sonryoKikai = ((1 - ent.SurvivalRate + ent.MaintenanceRepairRatio) / ent.StandardUseYear + ent.ControlCostRate) * 1000000 / ent.DuringYearStandard
 
 
             End If
