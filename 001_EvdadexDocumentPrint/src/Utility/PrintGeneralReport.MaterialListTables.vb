@@ -402,6 +402,9 @@ Partial Public Class PrintGeneralReport
 
                 '連番
                 Dim i As Integer = 1
+                ' Each group starts with no last kept row, so its first row is never taken for the
+                ' last kept row of the previous group (Roumu always holds a number, never "").
+                lastRoumu = String.Empty
                 resultData = String.Format("{0}_DETAILS", dr("DKbn"))
                 Dim dtReport As DataTable = _tempData.Tables(TempDetail).Clone
                 dtReport.TableName = resultData
