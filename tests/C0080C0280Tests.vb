@@ -270,6 +270,43 @@ Public Class C0080C0280Tests
     End Sub
 
     ''' <summary>
+    ''' 土地改良 (工事区分 3) searches the highest direct cost in steps of 1,000 yen, up to a price of the
+    ''' planned price plus 9,000: for 2,500,000 the cost found gives 2,500,000 (発注 01: the price cut to
+    ''' 10,000 yen), and 1,000 yen more gives 2,510,000, above the limit.
+    ''' </summary>
+    <Fact>
+    Public Sub TheHighestDirectCostOfLandImprovementStaysWithinThePlannedPricePlus9000()
+        For Each table In {"kj_kouji_h_edit", "kj_uchiwake_d_edit", "kj_uchiwake_k_edit", "kj_sekouchiwake_edit", "kj_sekouchiwake_d_edit"}
+            Execute("local", "Update " & table & " Set work_kbn = '3'")
+        Next
+        Execute("local", "Update ma_expens_rate Set work_division = '3'")
+        Execute("local", "Update ma_division Set work_division = '3'")
+        Dim prices As New List(Of Decimal)
+        Dim messages = WithScreens(
+            Sub()
+                Dim screen = OpenC0080("3")
+                screen.YoteiKakakuTextBoxEx.Text = "2500000"
+                screen.HyojyunButton.PerformClick()
+                Dim max As Decimal
+                Using book = OpenReport("工事見積書")
+                    max = Column(book.Worksheet("工事見積書"), 16, "H")("直接工事費")
+                End Using
+
+                screen.YoteiKakakuTextBoxEx.Text = ""
+                For Each direct In {max, max + 1000}
+                    screen.ZentaiTyokuTextBoxEx.Text = direct.ToString()
+                    screen.HyojyunButton.PerformClick()
+                    Using book = OpenReport("工事見積書")
+                        prices.Add(EstimateAmounts(book)("工事価格"))
+                    End Using
+                Next
+            End Sub)
+
+        Assert.Empty(messages)
+        Assert.Equal({2500000D, 2510000D}, prices)
+    End Sub
+
+    ''' <summary>
     ''' 調査基準価格 stays within 75-92 % of the 工事価格 (or of the planned price): with every 補正値 at
     ''' 100 % it is cut to 92 %, at 50 % raised to 75 %.
     ''' </summary>
@@ -557,14 +594,14 @@ Public Class C0080C0280Tests
 #Region "補助"
 
     ''' <summary>
-    ''' C0080 as the program opens it for "user1 1 01 K001 c0080form 2024": signed in, with the data of
-    ''' MyApplication.SetFormInitalizeData, made the main form and shown.
+    ''' C0080 as the program opens it for "user1 1 01 K001 c0080form 2024" (or WORK for the 1): signed
+    ''' in, with the data of MyApplication.SetFormInitalizeData, made the main form and shown.
     ''' </summary>
-    Private Shared Function OpenC0080() As C0080Form
+    Private Shared Function OpenC0080(Optional work As String = "1") As C0080Form
         Assert.True(New Authenticator().BatchAuthenticate("user1"))
         Dim entity As New DocumentPrintEntity With {
             .LicenseNumber = CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber,
-            .WorkKubun = "1", .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
+            .WorkKubun = work, .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
         Dim screen = CType(TransferForms.InitialzieMainForm(GetType(C0080Form), entity), C0080Form)
         screen.Show()
         Return screen

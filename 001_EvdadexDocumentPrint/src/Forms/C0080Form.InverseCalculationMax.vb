@@ -302,6 +302,8 @@ Namespace Forms
                                 Else
                                     SumChokohiMid = SumChokohiMin
                                 End If
+                            Else
+                                SumChokohiMid = SumChokohiMin
                             End If
                             Exit For
                         Else
