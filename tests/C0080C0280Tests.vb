@@ -202,16 +202,20 @@ Public Class C0080C0280Tests
     ''' <summary>
     ''' The reverse calculation's lowest and highest direct cost both give the planned price through the
     ''' standard calculation (the 標準値印刷 of the amount typed in 直接工事費), and one yen less or more
-    ''' gives another price (発注 11: the price cut to 1,000 yen).
+    ''' gives another price (発注 11: the price cut to 1,000 yen). A planned price of 2,499,001 allows
+    ''' up to 2,500,000, which the first search can hit before its end: the highest cost is then narrowed
+    ''' to the last one giving 2,500,000.
     ''' </summary>
-    <Fact>
-    Public Sub ThePlannedPriceLiesBetweenTheLowestAndHighestDirectCostFound()
+    <Theory>
+    <InlineData("2500000")>
+    <InlineData("2499001")>
+    Public Sub ThePlannedPriceLiesBetweenTheLowestAndHighestDirectCostFound(planned As String)
         Execute("local", "Update kj_kouji_h_edit Set hatyu = '11'")
         Dim prices As New List(Of Decimal)
         Dim messages = WithScreens(
             Sub()
                 Dim screen = OpenC0080()
-                screen.YoteiKakakuTextBoxEx.Text = "2500000"
+                screen.YoteiKakakuTextBoxEx.Text = planned
                 screen.HyojyunButton.PerformClick()
                 Dim min, max As Decimal
                 Using book = OpenReport("工事見積書")

@@ -26,9 +26,9 @@ Namespace Forms
 
             ' Works back from the planned price in YoteiKakakuTextBoxEx to the direct construction
             ' cost whose construction price fits within the allowed range. It first bisects over
-            ' the whole range, then refines in fixed steps. The result is the last search
-            ' midpoint, and _KojiKakaku and the related arrays are left holding the figures for
-            ' slot 2.
+            ' the whole range, then bisects a fixed window above that result for the highest
+            ' cost whose price equals YoteiMax. _KojiKakaku and the related arrays are left
+            ' holding the figures for slot 2.
             Dim YoteiMax As Decimal = 0    '見積上限額
             Dim middleData As DocumentPrintEntity
 
@@ -356,11 +356,6 @@ Namespace Forms
                             SumChokohiMin = SumChokohiMid
                             SumChokohiMid = (SumChokohiMin + SumChokohiMax) / 2
                             For i = 1 To Kaisuu - 1
-                                ' Each pass moves the midpoint up by Syouryou2 before it is
-                                ' snapped. For work division 3, a midpoint of 5,000,000 gives Max
-                                ' 5,009,000 and a first mid of 5,004,500, which then becomes
-                                ' 5,013,500 before RO.
-                                SumChokohiMid = SumChokohiMid + Syouryou2
                                 If CDbl(_initData.WorkKubun) = 3 Then
                                     _SumChokohi(2) = OriginalFunctions.RO(SumChokohiMid + Kiki_HiChokohiFree, -2)
                                 Else
@@ -528,7 +523,7 @@ Namespace Forms
                                 ' the price equals YoteiMax. Otherwise the upper bound is lowered
                                 ' and the search goes on.
                                 If SumChokohiPre = SumChokohiMid Then
-                                    If _KojiKakaku(1) = YoteiMax Then
+                                    If _KojiKakaku(2) = YoteiMax Then
                                         SumChokohiDigi = SumChokohiMid
                                         Exit For
                                     Else
@@ -544,7 +539,7 @@ Namespace Forms
                                     End If
                                 Else
                                     SumChokohiPre = SumChokohiMid
-                                    If _KojiKakaku(1) = YoteiMax Then ' (2)を(1)にしてます
+                                    If _KojiKakaku(2) = YoteiMax Then
                                         SumChokohiMin = SumChokohiMid
                                     Else
                                         SumChokohiMax = SumChokohiMid
