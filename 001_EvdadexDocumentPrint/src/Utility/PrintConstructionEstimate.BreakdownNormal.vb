@@ -524,11 +524,15 @@ Partial Public Class PrintConstructionEstimate
                                                              entDisposalExpense2.TargetAmountForMoney,
                                                              PureConstructionCosts2,
                                                              allCommonTempory2, allDic2,
-                                                             Nothing)
+                                                             entSiteManagement2.CalcFomula1)
                 entSiteManagement2.TargetAmountForRate = entSiteManagement2.TargetAmountForMoney
 
                 entSiteManagement2.HimokuV1 = PureConstructionCosts2.ToString("#,0")
                 entSiteManagement2.HimokuV2 = entDisposalExpense2.TargetAmountForMoney.ToString("#,0")
+                entSiteManagement2.CalcFomula1 = PureConstructionCosts2.ToString("#,0") & " = " &
+                     PureConstructionCosts2.ToString("#,0") & " - " &
+                    entSiteManagement2.CalcFomula1
+                entSiteManagement2.CalcValue1 = entSiteManagement2.TargetAmountForMoney.ToString("#,0")
 
                 entHeader.FirstOrChange = 2
                 CommonDocumentPrint.CalcExpenseRatio(entHeader, entSiteManagement2, "2", entSiteManagement2.TargetAmountForRate, 0)
