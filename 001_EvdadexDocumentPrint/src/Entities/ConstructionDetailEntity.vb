@@ -21,11 +21,12 @@ Public Class ConstructionDetailEntity
     Private _culcTanka1 As Decimal = New Decimal()
     Private _decSuryo1 As Decimal = New Decimal()
     ''' <summary>
-    ''' Amounts are Integer while unit prices and quantities are Decimal, so a price times quantity
-    ''' has to become a whole number before it is stored here. An implicit assignment under Option
-    ''' Strict Off, or CInt, rounds half to even. For example, 2.5 becomes 2 and 3.5 becomes 4.
+    ''' Amounts are Long (this one) or Integer while unit prices and quantities are Decimal, so a
+    ''' price times quantity has to become a whole number before it is stored here. An implicit
+    ''' assignment under Option Strict Off, or CInt, rounds half to even. For example, 2.5 becomes 2
+    ''' and 3.5 becomes 4.
     ''' </summary>
-    Private _culcKingaku1 As Integer = 0
+    Private _culcKingaku1 As Long = 0
     Private _decTanka2 As Decimal = New Decimal()
     Private _culcTanka2 As Decimal = New Decimal()
     Private _decSuryo2 As Decimal = New Decimal()
@@ -129,11 +130,11 @@ Public Class ConstructionDetailEntity
         End Set
     End Property
     ''' <summary>金額1(課税)</summary>
-    Friend Property CulcKingaku1 As Integer
+    Friend Property CulcKingaku1 As Long
         Get
             Return _culcKingaku1
         End Get
-        Set(value As Integer)
+        Set(value As Long)
             _culcKingaku1 = value
         End Set
     End Property

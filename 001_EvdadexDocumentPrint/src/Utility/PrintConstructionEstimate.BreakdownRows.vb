@@ -397,7 +397,7 @@ Namespace Utility
                     ' Rows with a code above 08 show their amounts in parentheses with thousands
                     ' separators, e.g. 12345 becomes "( 12,345 )". The Sum columns keep the plain
                     ' number.
-                    editRow("Kingaku1") = String.Format("( {0} )", CType(If(ent.Kingaku1 = "", "0", ent.Kingaku1), Integer).ToString("#,##0"))
+                    editRow("Kingaku1") = String.Format("( {0} )", CType(If(ent.Kingaku1 = "", "0", ent.Kingaku1), Long).ToString("#,##0"))
                     If _baseParameter.FirstOrChange = 2 Then
                         If ent.KousyuNbr = 9 And _baseParameter.FirstOrChange = 2 Then
                             editRow("Kingaku2") = ""
@@ -405,7 +405,7 @@ Namespace Utility
                         If String.IsNullOrEmpty(ent.Kingaku2) = True Then
                             editRow("Kingaku2") = String.Empty
                         Else
-                            editRow("Kingaku2") = String.Format("( {0} )", CType(ent.Kingaku2, Integer).ToString("#,##0"))
+                            editRow("Kingaku2") = String.Format("( {0} )", CType(ent.Kingaku2, Long).ToString("#,##0"))
                         End If
                     End If
 
@@ -488,8 +488,8 @@ Namespace Utility
                 Dim sumKingaku2 As Object = Nothing
 
                 Dim shinbankou As String = String.Empty
-                Dim keihiTotal1 As Integer = 0
-                Dim keihiTotal2 As Integer = 0
+                Dim keihiTotal1 As Long = 0
+                Dim keihiTotal2 As Long = 0
 
                 'Detail
                 'フッターの計算時一番後ろから設定
@@ -521,8 +521,8 @@ Namespace Utility
                                 Else
                                     ' Int drops any fraction before the amount enters the running
                                     ' total.
-                                    keihiTotal1 = CType(Int(data.Rows(i)("SumKingaku1").ToString()), Integer)
-                                    keihiTotal2 = CType(Int(data.Rows(i)("SumKingaku2").ToString()), Integer)
+                                    keihiTotal1 = CType(Int(data.Rows(i)("SumKingaku1").ToString()), Long)
+                                    keihiTotal2 = CType(Int(data.Rows(i)("SumKingaku2").ToString()), Long)
                                 End If
                             Else
                                 If shinbankou <= "08" Then

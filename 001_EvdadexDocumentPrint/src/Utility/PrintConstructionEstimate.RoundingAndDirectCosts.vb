@@ -176,9 +176,7 @@ Namespace Utility
                                         kingaku1 = RO(kingaku1, -2)
                                     End If
                                 End If
-                                ' Convert.ToInt32 throws OverflowException outside the Int32
-                                ' range; the Catch below logs it and rethrows.
-                                calcEntity.CulcKingaku1 = Convert.ToInt32(kingaku1)
+                                calcEntity.CulcKingaku1 = Convert.ToInt64(kingaku1)
                                 calcEntity.KeihiKbn = wkRow.Item("KeihiKbn").ToString()
                                 '丸め合計金額加算
                                 roundedTotal = roundedTotal + kingaku1
