@@ -505,8 +505,8 @@ Partial Public Class PrintConstructionEstimate
             entSiteManagement1.HimokuV2 = entDisposalExpense1.TargetAmountForMoney.ToString("#,0")
 
             ' The string left in CalcFomula1 by Genbakanritaisyogaku becomes the subtracted part.
-            ' For example, "11,170,000 = 11,170,000 - <terms>".
-            entSiteManagement1.CalcFomula1 = PureConstructionCosts1.ToString("#,0") & " = " &
+            ' For example, "11,120,000 = 11,170,000 - <terms>".
+            entSiteManagement1.CalcFomula1 = entSiteManagement1.TargetAmountForMoney.ToString("#,0") & " = " &
                  PureConstructionCosts1.ToString("#,0") & " - " &
                 entSiteManagement1.CalcFomula1
 
@@ -529,7 +529,7 @@ Partial Public Class PrintConstructionEstimate
 
                 entSiteManagement2.HimokuV1 = PureConstructionCosts2.ToString("#,0")
                 entSiteManagement2.HimokuV2 = entDisposalExpense2.TargetAmountForMoney.ToString("#,0")
-                entSiteManagement2.CalcFomula1 = PureConstructionCosts2.ToString("#,0") & " = " &
+                entSiteManagement2.CalcFomula1 = entSiteManagement2.TargetAmountForMoney.ToString("#,0") & " = " &
                      PureConstructionCosts2.ToString("#,0") & " - " &
                     entSiteManagement2.CalcFomula1
                 entSiteManagement2.CalcValue1 = entSiteManagement2.TargetAmountForMoney.ToString("#,0")
