@@ -391,6 +391,39 @@ Public Class C0210C0230Tests
     End Sub
 
     ''' <summary>
+    ''' 印刷 of C0230 for a 治山・林道 construction (work_kbn 2, 端数調整 checked as it opens) whose 共通仮設費
+    ''' lines are 2,999,999,600: the 端数調整 takes the amounts past the Integer range, and 共通仮設費等 is written.
+    ''' </summary>
+    <Fact>
+    Public Sub C0230RoundedPrintTakesAmountsPastTheIntegerRange()
+        For Each table As String In {"kj_kouji_h_edit", "kj_uchiwake_d_edit", "kj_uchiwake_k_edit"}
+            Execute("local", "Update " & table & " Set work_kbn = '2'")
+        Next
+        Execute("local", "Update kj_uchiwake_k_edit Set tanka = 29999996, tanka2 = 29999996, kingaku = 2999999600, kingaku2 = 2999999600")
+
+        Dim messages = WithScreens(
+            Sub()
+                Assert.True(New Authenticator().BatchAuthenticate("user1"))
+                Dim entity As New DocumentPrintEntity With {
+                    .LicenseNumber = CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber,
+                    .WorkKubun = "2", .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
+                Dim menu = CType(TransferForms.InitialzieMainForm(GetType(C0190Form), entity), C0190Form)
+                menu.Show()
+                menu.KijyunKakakuRadioButtonEx.Checked = True
+                menu.ExecuteButton.PerformClick()
+                Dim screen = OpenScreen(Of C0230Form)()
+                screen.YoteiPriceTextBoxEx.Text = "3000000000"
+                screen.CheckPriceButton.PerformClick()
+            End Sub)
+
+        Assert.Empty(messages)
+        Using book = OpenReport("工事見積書（調査基準価格）")
+            Dim row = book.Worksheet("工事見積書").Row(20)
+            Assert.Equal("共通仮設費等:2999999600", row.Cell(1).GetString() & row.Cell(2).GetString() & ":" & row.Cell(5).GetString())
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' 調査基準価格 is the base of 工事価格 (2,419,600) held within 75-92 % of 予定価格: raised to 75 %
     ''' below, kept inside, cut to 92 % above.
     ''' </summary>

@@ -107,9 +107,7 @@ Namespace Forms
                                     kingaku = OriginalFunctions.RO(kingaku, -2)
                                 End If
                             End If
-                            ' CInt throws OverflowException above 2,147,483,647. The sum on the
-                            ' next lines adds the Decimal value instead.
-                            ent.CulcKingaku1 = CInt(kingaku)
+                            ent.CulcKingaku1 = CLng(kingaku)
                             ent.KeihiKbn = row("KeihiKbn").ToString
                             sumKingaku += kingaku
                             ' Find needs the primary key on Nbr set in SetUchiwakeDataColumn.
