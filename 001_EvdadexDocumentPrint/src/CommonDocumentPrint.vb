@@ -554,14 +554,14 @@ Partial Public Class CommonDocumentPrint
    ''' <param name="num1"></param>
    ''' <param name="num2"></param>
    ''' <returns></returns>
-   Public Shared Function TrancateNumber(ByVal num1 As String, ByVal num2 As String) As Integer
+   Public Shared Function TrancateNumber(ByVal num1 As String, ByVal num2 As String) As Long
 
       TrancateNumber = 0
       Dim Factor1 As Decimal
       Dim Factor2 As Decimal
 
       '戻り値
-      Dim RetVal As Integer
+      Dim RetVal As Long
 
       Factor1 = 0
       Factor2 = 0
@@ -578,9 +578,8 @@ Partial Public Class CommonDocumentPrint
             Factor2 = System.Convert.ToDecimal(num2)
          End If
 
-         ' Int floors, so "2.5" × "3" gives 7 and "-2.5" × "3" gives -8. A product outside the
-         ' Int32 range throws OverflowException.
-         RetVal = System.Convert.ToInt32(Int(Factor1 * Factor2))
+         ' Int floors, so "2.5" × "3" gives 7 and "-2.5" × "3" gives -8.
+         RetVal = System.Convert.ToInt64(Int(Factor1 * Factor2))
       Catch ex As Exception
          'ログ出力
          Logger.WriteError(ex)
