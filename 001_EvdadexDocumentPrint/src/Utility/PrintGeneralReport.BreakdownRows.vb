@@ -441,20 +441,20 @@ Partial Public Class PrintGeneralReport
             End If
 
             ' Codes above 08 are shown in brackets with thousands separators, so 1234567 becomes
-            ' "( 1,234,567 )". CInt rounds halves to even, so 1234.5 shows as 1,234.
+            ' "( 1,234,567 )". CLng rounds halves to even, so 1234.5 shows as 1,234.
             If CInt(keihiKbn) > 8 Then
                 '1．設計計算書の内訳明細単価(黄色)を比率単価に置き換える。
                 '2．比率金額=比率単価ｘ数量
                 '3．設計計算書の内訳明細金額(黄色)を比率金額に置き換える。
                 '4．仮設工事の各々の金額を比率金額に置き換える。(黄色に該当するものは、置き換えていますよ)
                 '5．共通仮設費の金額他を比率金額に置き換える。
-                editRow("Kingaku1") = String.Format("( {0} )", CInt(If(ent.Kingaku1 = "", "0", ent.Kingaku1)).ToString("#,##0"))
+                editRow("Kingaku1") = String.Format("( {0} )", CLng(If(ent.Kingaku1 = "", "0", ent.Kingaku1)).ToString("#,##0"))
                 If _entHeader.FirstOrChange = 2 Then
                     '名称科目用
                     If ent.KousyuNbr = 9 And _entHeader.FirstOrChange = 2 Then
                         editRow("Kingaku2") = ""
                     End If
-                    editRow("Kingaku2") = String.Format("( {0} )", CInt(If(ent.Kingaku2 = "", "0", ent.Kingaku2)).ToString("#,##0"))
+                    editRow("Kingaku2") = String.Format("( {0} )", CLng(If(ent.Kingaku2 = "", "0", ent.Kingaku2)).ToString("#,##0"))
                 End If
             End If
         Catch ex As Exception

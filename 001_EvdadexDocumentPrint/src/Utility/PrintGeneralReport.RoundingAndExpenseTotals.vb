@@ -157,9 +157,7 @@ Namespace Utility
                 End If
               End If
 
-              ' CInt throws OverflowException for totals outside the Integer range; the Catch
-              ' below logs it and rethrows.
-              calcEntity.CulcKingaku1 = CInt(uKingaku)
+              calcEntity.CulcKingaku1 = CLng(uKingaku)
               calcEntity.KeihiKbn = sourceRow("KeihiKbn").ToString()
 
               rKingaku = rKingaku + uKingaku
