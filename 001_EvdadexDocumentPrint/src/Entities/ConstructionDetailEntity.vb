@@ -21,16 +21,16 @@ Public Class ConstructionDetailEntity
     Private _culcTanka1 As Decimal = New Decimal()
     Private _decSuryo1 As Decimal = New Decimal()
     ''' <summary>
-    ''' Amounts are Long (this one) or Integer while unit prices and quantities are Decimal, so a
-    ''' price times quantity has to become a whole number before it is stored here. An implicit
-    ''' assignment under Option Strict Off, or CInt, rounds half to even. For example, 2.5 becomes 2
+    ''' The calculated amounts are Long while unit prices and quantities are Decimal, so a price
+    ''' times quantity has to become a whole number before it is stored here. An implicit
+    ''' assignment under Option Strict Off, or CLng, rounds half to even. For example, 2.5 becomes 2
     ''' and 3.5 becomes 4.
     ''' </summary>
     Private _culcKingaku1 As Long = 0
     Private _decTanka2 As Decimal = New Decimal()
     Private _culcTanka2 As Decimal = New Decimal()
     Private _decSuryo2 As Decimal = New Decimal()
-    Private _culcKingaku2 As Integer = 0
+    Private _culcKingaku2 As Long = 0
     ''' <summary>
     ''' String fields without an initialiser start as Nothing. This differs from TaiwaKumiawase and
     ''' Bikou1 to Bikou3, which start as String.Empty. Code reading Title through SyubetsuNbr must
@@ -169,11 +169,11 @@ Public Class ConstructionDetailEntity
         End Set
     End Property
     ''' <summary>金額3(課税)</summary>
-    Friend Property CulcKingaku2 As Integer
+    Friend Property CulcKingaku2 As Long
         Get
             Return _culcKingaku2
         End Get
-        Set(value As Integer)
+        Set(value As Long)
             _culcKingaku2 = value
         End Set
     End Property

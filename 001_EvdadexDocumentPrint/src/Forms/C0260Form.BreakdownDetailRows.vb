@@ -86,9 +86,9 @@ Partial Public Class C0260Form
                 ent.TaiwaKumiawase = row.Item("taiwa_kumiawase").ToString
                 ent.Volume1 = row("suryo1").ToString
                 ent.Tanka1 = row("tanka").ToString
-                ' CInt throws on an empty or non-numeric kingaku and rounds fractional text to a
+                ' CLng throws on an empty or non-numeric kingaku and rounds fractional text to a
                 ' whole number.
-                ent.Kingaku1 = CInt(row("kingaku").ToString)
+                ent.Kingaku1 = CLng(row("kingaku").ToString)
                 ' For first-time documents, detail rows leave column 2 empty.
                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.first Then
                     ent.Volume2 = ""
@@ -97,7 +97,7 @@ Partial Public Class C0260Form
                 Else
                     ent.Volume2 = row.Item("suryo2").ToString
                     ent.Tanka2 = row.Item("tanka2").ToString
-                    ent.Kingaku2 = CInt(row.Item("kingaku2").ToString)
+                    ent.Kingaku2 = CLng(row.Item("kingaku2").ToString)
                 End If
             Else
                 ' 工種階層(工種レベル)が内訳明細と異なった場合
@@ -115,7 +115,7 @@ Partial Public Class C0260Form
                 ent.Volume1 = row("suryo1").ToString
                 ent.Tani = row("tani_name").ToString
                 ent.Tanka1 = ""
-                ent.Kingaku1 = CInt(row("kingaku").ToString)
+                ent.Kingaku1 = CLng(row("kingaku").ToString)
                 ' Non-detail rows keep suryo2 even in first-time mode. Only their Kingaku2 is
                 ' blanked.
                 ent.Volume2 = row.Item("suryo2").ToString
@@ -123,7 +123,7 @@ Partial Public Class C0260Form
                 If FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDef.KoujiKbn.first Then
                     ent.Kingaku2 = ""
                 Else
-                    ent.Kingaku2 = CInt(row.Item("kingaku2").ToString)
+                    ent.Kingaku2 = CLng(row.Item("kingaku2").ToString)
                 End If
                 ent.KeihiKbn = ""   ' 経費工事などはnullのため考慮
                 ent.SyubetsuNbr = ""
@@ -279,16 +279,16 @@ Partial Public Class C0260Form
                 ' 経費区分が材料買掛なし、2次製品買掛なし、機械経費、手持材、展開品、事務用品費の場合'H20/06/12追加
                 If CDbl(_initData.FirstOrChange) = 1 Then
                     ' 今回分の場合
-                    editRow.Item("Kingaku2") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0")) '2011/02/21 追加
+                    editRow.Item("Kingaku2") = String.Format("( {0} )", CLng(ent.Kingaku1).ToString("#,##0")) '2011/02/21 追加
                 Else
                     ' 前回以前分の場合
-                    editRow.Item("Kingaku1") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0")) '2011/02/21 追加
+                    editRow.Item("Kingaku1") = String.Format("( {0} )", CLng(ent.Kingaku1).ToString("#,##0")) '2011/02/21 追加
                     If ent.KousyuNbr = 9 And FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDef.KoujiKbn.change Then
                         ' 次月へ繰越の場合
                         editRow.Item("Kingaku2") = ""
                     End If
-                    ' ent.Kingaku2 must hold a numeric string here, or CInt throws.
-                    editRow.Item("Kingaku2") = String.Format("( {0} )", CInt(ent.Kingaku2).ToString("#,##0")) '2011/02/21 追加
+                    ' ent.Kingaku2 must hold a numeric string here, or CLng throws.
+                    editRow.Item("Kingaku2") = String.Format("( {0} )", CLng(ent.Kingaku2).ToString("#,##0")) '2011/02/21 追加
 
                 End If
             End If
@@ -354,9 +354,9 @@ Partial Public Class C0260Form
             Dim levelMax As Integer = data.Rows.Count ' 階層比較・下位
             Dim levelUpper As Integer = 0   '内訳明細と比較する上部工種階層
             Dim levelDown As Integer = 0    '内訳明細とする下部工種階層
-            Dim totalKinK1 As Integer = 0     '集計金額（今回分）
+            Dim totalKinK1 As Long = 0     '集計金額（今回分）
             Dim sumKingakuResult As Object = Nothing   '集計金額の結果
-            Dim totalKinZ1 As Integer = 0     '集計金額（前回分）
+            Dim totalKinZ1 As Long = 0     '集計金額（前回分）
             Dim sumKingakuResult2 As Object = Nothing   '集計金額の結果
             ' Rows are walked bottom-up so that detail rows add into the running totals before
             ' their category row is reached. levelUpper always holds the level of the row just

@@ -162,9 +162,7 @@ Namespace Forms
                                 End If
                             End If
 
-                            ' Convert.ToInt32 throws OverflowException for amounts outside the
-                            ' Integer range.
-                            constructionDetail.CulcKingaku1 = Convert.ToInt32(iSumKingaku)
+                            constructionDetail.CulcKingaku1 = Convert.ToInt64(iSumKingaku)
 
                             constructionDetail.KeihiKbn = workKousyuArrayrow("KeihiKbn").ToString
 
@@ -387,8 +385,8 @@ Namespace Forms
                 Dim targetNbr As Integer = 0
                 Dim middleNbr As Integer = 0
                 Dim maxNbr As Integer = data.Rows.Count
-                Dim kingaku1 As Integer = 0
-                Dim kingaku2 As Integer = 0
+                Dim kingaku1 As Long = 0
+                Dim kingaku2 As Long = 0
                 Dim WorkKousyuNbr As Integer = 0
                 Dim ret As Object = Nothing
                 Dim ret2 As Object = Nothing

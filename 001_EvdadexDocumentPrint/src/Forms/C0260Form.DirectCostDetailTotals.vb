@@ -362,11 +362,9 @@ Partial Public Class C0260Form
                     '単位をExcel出力単位(変更単位)に合わせて丸めた場合の数量と単価を取得後、 **金額を改めて計算
                     MarumeKingaku(inputTbl, Parse.ToInteger(dRow("KousyuNbr")), dtlNbr, areaCntStr, choku1, choku2, kousyuOffset)
 
-                    ' CInt rounds halves to even and throws OverflowException past the Int32
-                    ' range, so 2.5 becomes 2, 3.5 becomes 4, and a choku of 2,147,483,648 or more
-                    ' stops the whole recalculation.
-                    cnsd.CulcKingaku1 = CInt(choku1)
-                    cnsd.CulcKingaku2 = CInt(choku2)
+                    ' CLng rounds halves to even, so 2.5 becomes 2 and 3.5 becomes 4.
+                    cnsd.CulcKingaku1 = CLng(choku1)
+                    cnsd.CulcKingaku2 = CLng(choku2)
 
                     ' For a first-only estimate the recalculated first amount goes into the
                     ' Kingaku2 columns and Kingaku1 is left as it was; otherwise each column takes

@@ -185,10 +185,8 @@ Namespace Forms
 
                             End If
 
-                            ' Convert.ToInt32 rounds any fraction to the nearest even integer. It
-                            ' throws OverflowException above Int32.MaxValue, which the Catch logs
-                            ' and rethrows.
-                            cpEn.CulcKingaku1 = Convert.ToInt32(workSumKingaku1)
+                            ' Convert.ToInt64 rounds any fraction to the nearest even integer.
+                            cpEn.CulcKingaku1 = Convert.ToInt64(workSumKingaku1)
                             cpEn.KeihiKbn = row("KeihiKbn").ToString
 
                             sumKin += workSumKingaku1

@@ -79,7 +79,7 @@ Partial Public Class C0260Form
             ' This gate requires a positive amount, while the other blocks only require a non-zero
             ' one, so a negative "00" amount skips the 現場環境改善費 figures but still runs
             ' the others. ImageUp on the "00" basic record must also be above zero.
-            If CInt(_workAllChoku("00")) > 0 AndAlso
+            If CLng(_workAllChoku("00")) > 0 AndAlso
                CInt(_workExpensesBasic("00").ImageUp) > 0 Then
                 con.WorkKubun = _workExpensesBasic("00").WorkKubun.ToString
                 con.TypeNbr = _workExpensesBasic("00").TypeNbr.ToString
