@@ -25,9 +25,9 @@ Partial Public Class C0270Form
       '経費コード　＞　08の場合、括弧が必要
       If CInt(CommonDocumentPrint.JudgeExpensesCode(ent.KeihiKbn)) > 8 Then
         '額
-        editRow("Kingaku1") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0"))
+        editRow("Kingaku1") = String.Format("( {0} )", CLng(ent.Kingaku1).ToString("#,##0"))
         '消費税額
-        editRow("Kingaku2") = String.Format("( {0} )", CInt(ent.Kingaku2).ToString("#,##0"))
+        editRow("Kingaku2") = String.Format("( {0} )", CLng(ent.Kingaku2).ToString("#,##0"))
       End If
     Catch ex As Exception
       ' The error is logged first and then raised again, so callers still get the exception.

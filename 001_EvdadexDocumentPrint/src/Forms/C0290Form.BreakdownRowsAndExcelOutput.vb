@@ -86,14 +86,14 @@ Partial Public Class C0290Form
 
         Try
             ' Expense codes above 08 are not billable. Example: 1234567 is shown as "( 1,234,567
-            ' )". CInt throws on a non-numeric amount; an empty amount counts as 0.
+            ' )". CLng throws on a non-numeric amount; an empty amount counts as 0.
             If CInt(CommonDocumentPrint.JudgeExpensesCode(ent.KeihiKbn)) > 8 Then
-                editRow("Kingaku1") = String.Format("( {0} )", CInt(If(ent.Kingaku1 = "", "0", ent.Kingaku1)).ToString("#,##0"))
+                editRow("Kingaku1") = String.Format("( {0} )", CLng(If(ent.Kingaku1 = "", "0", ent.Kingaku1)).ToString("#,##0"))
                 If ent.KousyuNbr = 9 And FirstOrChangeComboBoxEx.SelectedValue = KoujiKbn.change Then
                     'Fクラス(変更)で工種番号9の方は次回単価金額を表示しない
                     editRow("Kingaku2") = ""
                 Else
-                    editRow("Kingaku2") = String.Format("( {0} )", CInt(If(ent.Kingaku2 = "", "0", ent.Kingaku2)).ToString("#,##0"))
+                    editRow("Kingaku2") = String.Format("( {0} )", CLng(If(ent.Kingaku2 = "", "0", ent.Kingaku2)).ToString("#,##0"))
                 End If
             End If
         Catch ex As Exception

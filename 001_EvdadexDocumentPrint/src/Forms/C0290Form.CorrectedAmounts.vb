@@ -96,9 +96,9 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
             Dim nbrEnd1 As Integer = data.Rows.Count 'ナンバー１-END
             Dim KousyuNbrEnd As Integer = 0 '工種-End
             Dim KousyuNbr As Integer = 0 '工種
-            Dim sumSumKingaku1 As Integer = 0 'SumKingaku1の合計
+            Dim sumSumKingaku1 As Long = 0 'SumKingaku1の合計
             Dim sumKingaku1 As Object = Nothing
-            Dim sumSumKingaku2 As Integer = 0 'SumKingaku2の合計
+            Dim sumSumKingaku2 As Long = 0 'SumKingaku2の合計
             Dim sumKingaku2 As Object = Nothing
             Dim KeihiKbn As String = String.Empty '経費区分
             '工種１～５は通常印刷
@@ -135,8 +135,7 @@ Partial Public Class C0290Form : Inherits Evdadex.Systems.Updater.Forms.Applicat
                                         sumSumKingaku1 = 0
                                         sumSumKingaku2 = 0
                                     Case Else
-                                        ' Int floors the amount. The sums are Integer, so totals
-                                        ' above 2,147,483,647 raise OverflowException.
+                                        ' Int floors the amount.
                                         sumSumKingaku1 = Int(data.Rows(i)("SumKingaku1").ToString())
                                         sumSumKingaku2 = Int(data.Rows(i)("SumKingaku2").ToString())
                                 End Select

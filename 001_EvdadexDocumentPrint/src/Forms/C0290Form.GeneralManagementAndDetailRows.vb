@@ -369,13 +369,13 @@ Partial Public Class C0290Form
 
                 ent.Volume1 = row("suryo1").ToString
                 ent.Tanka1 = row("tanka").ToString
-                ' Converting the amount text to Integer rounds to the nearest even whole number
+                ' Converting the amount text to Long rounds to the nearest even whole number
                 ' ("1234.5" gives 1234, "1235.5" gives 1236). It throws for text that is not a
-                ' number or lies beyond the Int32 range.
-                ent.Kingaku1 = CType(row("kingaku").ToString, Integer).ToString()
+                ' number.
+                ent.Kingaku1 = CType(row("kingaku").ToString, Long).ToString()
                 ent.Volume2 = row("suryo2").ToString
                 ent.Tanka2 = row("tanka2").ToString
-                ent.Kingaku2 = CType(row("kingaku2").ToString, Integer).ToString()
+                ent.Kingaku2 = CType(row("kingaku2").ToString, Long).ToString()
 
             Else
                 ent.Indent = row("kousyu_nbr").ToString
@@ -392,10 +392,10 @@ Partial Public Class C0290Form
                 ent.Volume1 = row("suryo1").ToString
                 ent.Tani = row("tani_name").ToString
                 ent.Tanka1 = ""
-                ent.Kingaku1 = CType(row("kingaku").ToString, Integer).ToString()
+                ent.Kingaku1 = CType(row("kingaku").ToString, Long).ToString()
                 ent.Volume2 = row("suryo2").ToString
                 ent.Tanka2 = ""
-                ent.Kingaku2 = CType(row("kingaku2").ToString, Integer).ToString()
+                ent.Kingaku2 = CType(row("kingaku2").ToString, Long).ToString()
                 ent.KeihiKbn = ""
                 ent.SyubetsuNbr = ""
                 ent.TaiwaKumiawase = ""
@@ -432,7 +432,7 @@ Partial Public Class C0290Form
                 ' True. The lists must be long enough for the indexes used.
                 If row("shinki_kosyu_flg").ToString = "*" Then
                     ent.Tanka1 = row("tanka").ToString
-                    ent.Kingaku1 = CType(row("kingaku").ToString, Integer).ToString()
+                    ent.Kingaku1 = CType(row("kingaku").ToString, Long).ToString()
                     ent.Volume2 = row("suryo2").ToString
                     ' With marumeFlg set, the second estimate's unit price and amount print blank.
                     If marumeFlg Then
@@ -440,7 +440,7 @@ Partial Public Class C0290Form
                         ent.Kingaku2 = ""
                     Else
                         ent.Tanka2 = row("tanka2").ToString
-                        ent.Kingaku2 = CType(row("kingaku2").ToString, Integer).ToString()
+                        ent.Kingaku2 = CType(row("kingaku2").ToString, Long).ToString()
                     End If
 
                 Else
@@ -470,10 +470,10 @@ Partial Public Class C0290Form
                 ent.Volume1 = row("suryo1").ToString
                 ent.Tani = row("tani_name").ToString
                 ent.Tanka1 = ""
-                ent.Kingaku1 = CType(row("kingaku").ToString, Integer).ToString()
+                ent.Kingaku1 = CType(row("kingaku").ToString, Long).ToString()
                 ent.Volume2 = row("suryo2").ToString
                 ent.Tanka2 = ""
-                ent.Kingaku2 = CType(row("kingaku2").ToString, Integer).ToString()
+                ent.Kingaku2 = CType(row("kingaku2").ToString, Long).ToString()
                 ent.KeihiKbn = ""
                 ent.SyubetsuNbr = ""
                 ent.TaiwaKumiawase = ""
