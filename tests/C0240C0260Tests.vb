@@ -417,24 +417,26 @@ Public Class C0240C0260Tests
     End Sub
 
     ''' <summary>
-    ''' 内訳書印刷（国） of C0260 where K002's 表層工 is 400 m2 at 7,500,000 (3,000,000,000, past the
+    ''' 内訳書印刷（国） of C0260 (and C0240) where K002's 表層工 is 400 m2 at 7,500,000 (3,000,000,000, past the
     ''' Integer range) and a 支給品 line 支給鋼材 of 3,000,000,000 follows: for a 当初 and a 変更
     ''' construction, at 単価比率 1, at 0.9 (6,750,000 a m2) and with 端数調整, the line and the 工種
     ''' above it print its amount and 支給鋼材 its own in parentheses.
     ''' </summary>
     <Theory>
-    <InlineData("1", "1", False, 3000000000L)>
-    <InlineData("1", "0.9", False, 2700000000L)>
-    <InlineData("1", "1", True, 3000000000L)>
-    <InlineData("2", "0.9", False, 2700000000L)>
-    <InlineData("2", "1", True, 3000000000L)>
-    Public Sub C0260BreakdownPrintsAmountsPastTheIntegerRange(kind As String, ratio As String, hasu As Boolean, amount As Long)
+    <InlineData("C0260", "点在積算書（国）_2工区", "1", "1", False, 3000000000L)>
+    <InlineData("C0260", "点在積算書（国）_2工区", "1", "0.9", False, 2700000000L)>
+    <InlineData("C0260", "点在積算書（国）_2工区", "1", "1", True, 3000000000L)>
+    <InlineData("C0260", "点在積算書（国）_2工区", "2", "0.9", False, 2700000000L)>
+    <InlineData("C0260", "点在積算書（国）_2工区", "2", "1", True, 3000000000L)>
+    <InlineData("C0240", "合併工事内訳書（国）_2工区", "1", "0.9", False, 2700000000L)>
+    <InlineData("C0240", "合併工事内訳書（国）_2工区", "2", "1", True, 3000000000L)>
+    Public Sub BreakdownPrintsAmountsPastTheIntegerRange(form As String, report As String, kind As String, ratio As String, hasu As Boolean, amount As Long)
         Execute("local", "Update kj_kouji_h_edit Set kouji_kbn = '" & kind & "'")
         Execute("local", "Update kj_uchiwake_d_edit Set tanka = tanka * 1500, tanka2 = tanka2 * 1500, kingaku = 3000000000, kingaku2 = 3000000000 Where kouji_nbr = 'K002'")
         Execute("local", "Insert Into kj_uchiwake_d_edit (contract_id, work_kbn, type_nbr, kouji_nbr, nbr, kousyu_nbr, syubetsu_nbr, meisyo, kikaku, suryo1, suryo2, tani_code, tani_name, keijyo_ritsu, roumu, keihi_kbn, kadou_kbn1, kadou_kbn2, kadou_kbn3, kadou_kbn4, tiku_code, tan_tek_ymd, tanka, kingaku, tanka2, kingaku2, taiwa_kumiawase, teikyomoto_code) Values
             ('1', '1', '01', 'K002', 4, 6, 'TB001', '支給鋼材', '', 1, 1, 'SHIKI', '式', 1, 1, '65000101', '0', '0', '0', '0', '01', '2024/04/01', 3000000000, 3000000000, 3000000000, 3000000000, '0', '')")
         Dim messages = Run(Sub()
-                               Dim screen = Open("C0260")
+                               Dim screen = Open(form)
                                Find(Of CheckBox)(screen, "HasuCheckBoxEx1").Checked = hasu
                                Answer("K001", "K002")
                                Find(Of Button)(screen, "KojiSelectButton").PerformClick()
@@ -443,7 +445,7 @@ Public Class C0240C0260Tests
                            End Sub)
 
         Assert.Empty(messages)
-        Using book = OpenReport("点在積算書（国）_2工区")
+        Using book = OpenReport(report)
             Dim sheet = book.Worksheets.First()
             Assert.Equal({"直接工事費=" & amount, "舗装=" & amount, "表層工=" & amount}, Lines(sheet, "J").Take(3))
             Assert.Equal(String.Format("( {0:#,##0} )", amount), Text(sheet, "支給鋼材", "J"))

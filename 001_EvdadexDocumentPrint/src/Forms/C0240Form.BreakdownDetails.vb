@@ -96,7 +96,7 @@ Namespace Forms
         Private Sub EditUchiwakeDetailData(ByVal row As DataRow, ByRef ent As ConstructionDetailEntity, ByVal areaCnt As Integer)
             Try
                 ' kousyu_nbr must be numeric, or CDbl throws. Only level-6 rows carry unit prices
-                ' and expense codes. kingaku and kingaku2 must hold numbers; CInt rounds halves to
+                ' and expense codes. kingaku and kingaku2 must hold numbers; CLng rounds halves to
                 ' even, so 2.5 gives 2.
                 If (CDbl(row("kousyu_nbr").ToString) = DocumentPrintDefinition.KousyuLevelNumber.Level6) Then
                     '印字位置補正
@@ -121,7 +121,7 @@ Namespace Forms
                     '単価１
                     ent.Tanka1 = row("tanka").ToString
                     '金額１
-                    ent.Kingaku1 = CInt(row("kingaku").ToString)
+                    ent.Kingaku1 = CLng(row("kingaku").ToString)
 
                     '変更の場合
                     '設計変更の場合
@@ -138,7 +138,7 @@ Namespace Forms
                         '単価２
                         ent.Tanka2 = row("tanka2").ToString
                         '金額２
-                        ent.Kingaku2 = CInt(row("kingaku2").ToString)
+                        ent.Kingaku2 = CLng(row("kingaku2").ToString)
                     End If
                 Else
                     '印字位置補正
@@ -167,7 +167,7 @@ Namespace Forms
                     '単価１
                     ent.Tanka1 = ""
                     '金額１
-                    ent.Kingaku1 = CInt(row("kingaku").ToString)
+                    ent.Kingaku1 = CLng(row("kingaku").ToString)
                     '数量２
                     ent.Volume2 = row("suryo2").ToString
                     '単価２
@@ -180,7 +180,7 @@ Namespace Forms
                     Else
 
                         '金額２
-                        ent.Kingaku2 = CInt(row("kingaku2").ToString)
+                        ent.Kingaku2 = CLng(row("kingaku2").ToString)
                     End If
                     ' These stay blank for non-level-6 rows. Bracketing and the expense-code
                     ' checks apply only to level-6 rows.
@@ -351,15 +351,15 @@ Namespace Forms
                     ' 1,234,567 )".
                     If _initData.FirstOrChange = 1 Then
                         '設計変更（（　）付き）
-                        editRow("Kingaku2") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0"))
+                        editRow("Kingaku2") = String.Format("( {0} )", CLng(ent.Kingaku1).ToString("#,##0"))
                     Else
                         '契約明細書（（　）付き）
-                        editRow("Kingaku1") = String.Format("( {0} )", CInt(ent.Kingaku1).ToString("#,##0"))
+                        editRow("Kingaku1") = String.Format("( {0} )", CLng(ent.Kingaku1).ToString("#,##0"))
                         If ((ent.KousyuNbr = 9) And (FirstOrChangeComboBoxEx.SelectedValue = DocumentPrintDefinition.KoujiKbn.change)) Then
                             '変更前の場合
                             editRow("Kingaku2") = ""
                         End If
-                        editRow("Kingaku2") = String.Format("( {0} )", CInt(ent.Kingaku2).ToString("#,##0"))
+                        editRow("Kingaku2") = String.Format("( {0} )", CLng(ent.Kingaku2).ToString("#,##0"))
                     End If
                 End If
             Catch ex As Exception
@@ -442,9 +442,9 @@ Namespace Forms
                 Dim middleNbr As Integer = data.Rows.Count
                 Dim backKousyuNbr As Integer = 0
                 Dim frontKousyuNbr As Integer = 0
-                Dim sumKingaku As Integer = 0
+                Dim sumKingaku As Long = 0
                 Dim meisai As Object = Nothing
-                Dim keihiKbn As Integer = 0
+                Dim keihiKbn As Long = 0
                 Dim obj As Object = Nothing
                 Dim comp As String = String.Empty
                 ' Rows are walked from last to first so every child subtotal is already written

@@ -71,7 +71,7 @@ Partial Public Class C0240Form
             Dim ent5 As New DocumentPrintEntity
             ' Image-up costs apply only when there are direct costs and ImageUp is positive.
             ' Otherwise Costs is set to 0, so the sum below gains nothing from this step.
-            If CInt(_workAllChoku("00")) > 0 AndAlso CInt(_workExpensesBasic("00").ImageUp) > 0 Then
+            If CLng(_workAllChoku("00")) > 0 AndAlso CInt(_workExpensesBasic("00").ImageUp) > 0 Then
                 ent5.WorkKubun = _workExpensesBasic("00").WorkKubun.ToString()
                 ent5.TypeNbr = _workExpensesBasic("00").TypeNbr.ToString()
                 ent5.OrderOrgan = _workExpensesBasic("00").OrderOrgan.ToString()
