@@ -215,23 +215,9 @@ Public Class C0080C0280Tests
         Dim messages = WithScreens(
             Sub()
                 Dim screen = OpenC0080()
-                screen.YoteiKakakuTextBoxEx.Text = planned
-                screen.HyojyunButton.PerformClick()
-                Dim min, max As Decimal
-                Using book = OpenReport("工事見積書")
-                    min = Column(book.Worksheet("工事見積書"), 16, "F")("直接工事費")
-                    max = Column(book.Worksheet("工事見積書"), 16, "H")("直接工事費")
-                End Using
-                Assert.True(min <= max)
-
-                screen.YoteiKakakuTextBoxEx.Text = ""
-                For Each direct In {min - 1, min, max, max + 1}
-                    screen.ZentaiTyokuTextBoxEx.Text = direct.ToString()
-                    screen.HyojyunButton.PerformClick()
-                    Using book = OpenReport("工事見積書")
-                        prices.Add(EstimateAmounts(book)("工事価格"))
-                    End Using
-                Next
+                Dim found = FoundDirectCosts(screen, planned)
+                Assert.True(found("F") <= found("H"))
+                prices.AddRange(PricesOf(screen, {found("F") - 1, found("F"), found("H"), found("H") + 1}))
             End Sub)
 
         Assert.Empty(messages)
@@ -251,22 +237,8 @@ Public Class C0080C0280Tests
         Dim messages = WithScreens(
             Sub()
                 Dim screen = OpenC0080()
-                screen.YoteiKakakuTextBoxEx.Text = "2700000"
-                screen.HyojyunButton.PerformClick()
-                Dim min, max As Decimal
-                Using book = OpenReport("工事見積書")
-                    min = Column(book.Worksheet("工事見積書"), 16, "F")("直接工事費")
-                    max = Column(book.Worksheet("工事見積書"), 16, "H")("直接工事費")
-                End Using
-
-                screen.YoteiKakakuTextBoxEx.Text = ""
-                For Each direct In {min - 1, min, max, max + 1}
-                    screen.ZentaiTyokuTextBoxEx.Text = direct.ToString()
-                    screen.HyojyunButton.PerformClick()
-                    Using book = OpenReport("工事見積書")
-                        prices.Add(EstimateAmounts(book)("工事価格"))
-                    End Using
-                Next
+                Dim found = FoundDirectCosts(screen, "2700000")
+                prices.AddRange(PricesOf(screen, {found("F") - 1, found("F"), found("H"), found("H") + 1}))
             End Sub)
 
         Assert.Empty(messages)
@@ -289,21 +261,8 @@ Public Class C0080C0280Tests
         Dim messages = WithScreens(
             Sub()
                 Dim screen = OpenC0080("3")
-                screen.YoteiKakakuTextBoxEx.Text = "2500000"
-                screen.HyojyunButton.PerformClick()
-                Dim max As Decimal
-                Using book = OpenReport("工事見積書")
-                    max = Column(book.Worksheet("工事見積書"), 16, "H")("直接工事費")
-                End Using
-
-                screen.YoteiKakakuTextBoxEx.Text = ""
-                For Each direct In {max, max + 1000}
-                    screen.ZentaiTyokuTextBoxEx.Text = direct.ToString()
-                    screen.HyojyunButton.PerformClick()
-                    Using book = OpenReport("工事見積書")
-                        prices.Add(EstimateAmounts(book)("工事価格"))
-                    End Using
-                Next
+                Dim max = FoundDirectCosts(screen, "2500000")("H")
+                prices.AddRange(PricesOf(screen, {max, max + 1000}))
             End Sub)
 
         Assert.Empty(messages)
@@ -609,6 +568,32 @@ Public Class C0080C0280Tests
         Dim screen = CType(TransferForms.InitialzieMainForm(GetType(C0080Form), entity), C0080Form)
         screen.Show()
         Return screen
+    End Function
+
+    ''' <summary>
+    ''' 標準値印刷 of the planned price PLANNED: the lowest ("F") and highest ("H") 直接工事費 the reverse
+    ''' calculation writes on 工事見積書.
+    ''' </summary>
+    Private Shared Function FoundDirectCosts(screen As C0080Form, planned As String) As Dictionary(Of String, Decimal)
+        screen.YoteiKakakuTextBoxEx.Text = planned
+        screen.HyojyunButton.PerformClick()
+        Using book = OpenReport("工事見積書")
+            Return {"F", "H"}.ToDictionary(Function(c) c, Function(c) Column(book.Worksheet("工事見積書"), 16, c)("直接工事費"))
+        End Using
+    End Function
+
+    ''' <summary>The 工事価格 that 標準値印刷 gives for each direct cost typed in 直接工事費, with no planned price.</summary>
+    Private Shared Function PricesOf(screen As C0080Form, directs As IEnumerable(Of Decimal)) As List(Of Decimal)
+        Dim prices As New List(Of Decimal)
+        screen.YoteiKakakuTextBoxEx.Text = ""
+        For Each direct In directs
+            screen.ZentaiTyokuTextBoxEx.Text = direct.ToString()
+            screen.HyojyunButton.PerformClick()
+            Using book = OpenReport("工事見積書")
+                prices.Add(EstimateAmounts(book)("工事価格"))
+            End Using
+        Next
+        Return prices
     End Function
 
     ''' <summary>A line of K001's 直接工事費 (kj_uchiwake_d_edit) or 共通仮設費 (kj_uchiwake_k_edit).</summary>

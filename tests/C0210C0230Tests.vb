@@ -401,20 +401,7 @@ Public Class C0210C0230Tests
         Next
         Execute("local", "Update kj_uchiwake_k_edit Set tanka = 29999996, tanka2 = 29999996, kingaku = 2999999600, kingaku2 = 2999999600")
 
-        Dim messages = WithScreens(
-            Sub()
-                Assert.True(New Authenticator().BatchAuthenticate("user1"))
-                Dim entity As New DocumentPrintEntity With {
-                    .LicenseNumber = CType(Threading.Thread.CurrentPrincipal, UserPrincipal).LicenseNumber,
-                    .WorkKubun = "2", .TypeNbr = "01", .ConstructionNumber = "K001", .ExpensesAppliedYears = 2024}
-                Dim menu = CType(TransferForms.InitialzieMainForm(GetType(C0190Form), entity), C0190Form)
-                menu.Show()
-                menu.KijyunKakakuRadioButtonEx.Checked = True
-                menu.ExecuteButton.PerformClick()
-                Dim screen = OpenScreen(Of C0230Form)()
-                screen.YoteiPriceTextBoxEx.Text = "3000000000"
-                screen.CheckPriceButton.PerformClick()
-            End Sub)
+        Dim messages = WithScreens(Sub() PrintC0230("3000000000", "2"))
 
         Assert.Empty(messages)
         Using book = OpenReport("工事見積書（調査基準価格）")
@@ -468,8 +455,8 @@ Public Class C0210C0230Tests
         Assert.False(Directory.Exists(OutputDirectory))
     End Sub
 
-    Private Shared Sub PrintC0230(plannedPrice As String)
-        Dim screen = OpenC0230()
+    Private Shared Sub PrintC0230(plannedPrice As String, Optional work As String = "1")
+        Dim screen = OpenC0230(work)
         screen.YoteiPriceTextBoxEx.Text = plannedPrice
         screen.CheckPriceButton.PerformClick()
     End Sub
@@ -483,8 +470,8 @@ Public Class C0210C0230Tests
         Return OpenScreen(Of C0210Form)()
     End Function
 
-    Private Shared Function OpenC0230() As C0230Form
-        OpenFromC0190(Function(menu) menu.KijyunKakakuRadioButtonEx)
+    Private Shared Function OpenC0230(Optional work As String = "1") As C0230Form
+        OpenFromC0190(Function(menu) menu.KijyunKakakuRadioButtonEx, work)
         Return OpenScreen(Of C0230Form)()
     End Function
 
